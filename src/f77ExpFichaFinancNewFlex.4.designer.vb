@@ -1,0 +1,52 @@
+Partial Class f77ExpFichaFinancNewFlex
+    Inherits VBLibrary.VB6Form
+
+    Public WithEvents mskDtFinal As VBLibrary.VB6MaskEdBox
+    Public WithEvents Label3 As VBLibrary.VB6Label
+    Public WithEvents Label4 As VBLibrary.VB6Label
+    Public WithEvents Frame10 As VBLibrary.VB6Frame
+    Public WithEvents mskDtRescInicial As VBLibrary.VB6MaskEdBox
+    Public WithEvents mskDtRescFinal As VBLibrary.VB6MaskEdBox
+    Public WithEvents Label14 As VBLibrary.VB6Label
+    Public WithEvents Label13 As VBLibrary.VB6Label
+    Public WithEvents SSTab1_TabPage2 As System.Windows.Forms.TabPage
+    Public WithEvents Label15 As VBLibrary.VB6Label
+    Public WithEvents lstFilial As VBLibrary.VB6CheckedListBox
+    Public WithEvents cmdSelFilTodos As VBLibrary.VB6CommandButton
+    Public WithEvents cmdDesmFilTodos As VBLibrary.VB6CommandButton
+    Public WithEvents SSTab1_TabPage3 As System.Windows.Forms.TabPage
+    Public WithEvents LblCargos As VBLibrary.VB6Label
+    Public WithEvents lstCargo As VBLibrary.VB6CheckedListBox
+    Public WithEvents cmdSelCrgTodos As VBLibrary.VB6CommandButton
+    Public WithEvents cmdDesmCrgTodos As VBLibrary.VB6CommandButton
+    Public WithEvents SSTab1_TabPage4 As System.Windows.Forms.TabPage
+    Public WithEvents cmdDesmLotacTodos As VBLibrary.VB6CommandButton
+    Public WithEvents cmdSelLotacTodos As VBLibrary.VB6CommandButton
+    Public WithEvents lstLotac As VBLibrary.VB6CheckedListBox
+    Public WithEvents LblLotacao As VBLibrary.VB6Label
+    Public WithEvents SSTab1_TabPage5 As System.Windows.Forms.TabPage
+    Public WithEvents cmdSelTpPess As VBLibrary.VB6CommandButton
+    Public WithEvents cmdDesmTpPess As VBLibrary.VB6CommandButton
+    Public WithEvents lstTpPess As VBLibrary.VB6CheckedListBox
+    Public WithEvents SSTab1_TabPage6 As System.Windows.Forms.TabPage
+    Public WithEvents lstTpFolha As VBLibrary.VB6CheckedListBox
+    Public WithEvents CmdSelTodos As VBLibrary.VB6CommandButton
+    Public WithEvents CmdDesTodos As VBLibrary.VB6CommandButton
+    Public WithEvents SSTab1_TabPage7 As System.Windows.Forms.TabPage
+    Public WithEvents Label12 As VBLibrary.VB6Label
+    Public WithEvents Label11 As VBLibrary.VB6Label
+    Public WithEvents CRMATR1 As CRSelMat80.CRMATR
+    Public WithEvents SSTab1_TabPage8 As System.Windows.Forms.TabPage
+    Public WithEvents cmdDesmTimeTodos As VBLibrary.VB6CommandButton
+    Public WithEvents cmdSelTimeTodos As VBLibrary.VB6CommandButton
+    Public WithEvents lstTime As VBLibrary.VB6CheckedListBox
+    Public WithEvents SSTab1_TabPage9 As System.Windows.Forms.TabPage
+    Public WithEvents cmdDesmCodRecebTodos As VBLibrary.VB6CommandButton
+    Public WithEvents cmdSelCodRecebTodos As VBLibrary.VB6CommandButton
+    Public WithEvents lstCodReceb As VBLibrary.VB6CheckedListBox
+    Public WithEvents SSTab1_TabPage10 As System.Windows.Forms.TabPage
+    Public WithEvents fraColunas As VBLibrary.VB6Frame
+    Public WithEvents fraCampos As VBLibrary.VB6Frame
+    Public WithEvents CmDialog_old As VBLibrary.VB6CommonDialog
+    Public WithEvents CRTBAR1 As CRToolBar80.CRTBAR
+End Class

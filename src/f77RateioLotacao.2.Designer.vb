@@ -1,0 +1,56 @@
+Partial Class f77RateioLotacao
+    Inherits VBLibrary.VB6Form
+
+    Public WithEvents Picture1 As VBLibrary.VB6PictureBox
+    Public WithEvents lblTitulo As VBLibrary.VB6Label
+    Public WithEvents Label13 As VBLibrary.VB6Label
+    Public WithEvents SSTab1 As VBLibrary.VB6SSTab
+    Public WithEvents SSTab1_TabPage0 As System.Windows.Forms.TabPage
+    Public WithEvents picOk As VBLibrary.VB6PictureBox
+    Public WithEvents cmdBuscaFolhas As VBLibrary.VB6CommandButton
+    Public WithEvents grCot As VBLibrary.VB6MSFlexGrid
+    Public WithEvents txeCompet As VBLibrary.VB6MaskEdBox
+    Public WithEvents Label4 As VBLibrary.VB6Label
+    Public WithEvents Label3 As VBLibrary.VB6Label
+    Public WithEvents Label5 As VBLibrary.VB6Label
+    Public WithEvents SSTab1_TabPage1 As System.Windows.Forms.TabPage
+    Public WithEvents cmdPLst_000 As VBLibrary.VB6CommandButton
+    Public WithEvents frEstrLotacao As VBLibrary.VB6Frame
+    Public WithEvents cmdPLst_001 As VBLibrary.VB6CommandButton
+    Public WithEvents opEstrLot_000 As VBLibrary.VB6OptionButton
+    Public WithEvents opEstrLot_001 As VBLibrary.VB6OptionButton
+    Public WithEvents txSubDvLot As VBLibrary.VB6TextBox
+    Public WithEvents Frame3 As VBLibrary.VB6Frame
+    Public WithEvents optOpc_000 As VBLibrary.VB6OptionButton
+    Public WithEvents optOpc_001 As VBLibrary.VB6OptionButton
+    Public WithEvents optOpc_002 As VBLibrary.VB6OptionButton
+    Public WithEvents Frame4 As VBLibrary.VB6Frame
+    Public WithEvents opRes_000 As VBLibrary.VB6OptionButton
+    Public WithEvents opRes_001 As VBLibrary.VB6OptionButton
+    Public WithEvents opRes_002 As VBLibrary.VB6OptionButton
+    Public WithEvents Frame5 As VBLibrary.VB6Frame
+    Public WithEvents cmdPLst_002 As VBLibrary.VB6CommandButton
+    Public WithEvents txNomeIndic As VBLibrary.VB6TextBox
+    Public WithEvents txDivisCotac As VBLibrary.VB6TextBox
+    Public WithEvents txMultiplCotac As VBLibrary.VB6TextBox
+    Public WithEvents txValorCotac As VBLibrary.VB6TextBox
+    Public WithEvents cmdCotacao As VBLibrary.VB6CommandButton
+    Public WithEvents txCodIndic As VBLibrary.VB6TextBox
+    Public WithEvents txeDataCotac As VBLibrary.VB6MaskEdBox
+    Public WithEvents Label8 As VBLibrary.VB6Label
+    Public WithEvents Label6 As VBLibrary.VB6Label
+    Public WithEvents Label1 As VBLibrary.VB6Label
+    Public WithEvents Label2 As VBLibrary.VB6Label
+    Public WithEvents Label7 As VBLibrary.VB6Label
+    Public WithEvents Label9 As VBLibrary.VB6Label
+    Public WithEvents txNomeLotacao As VBLibrary.VB6TextBox
+    Public WithEvents cbFilial As VBLibrary.VB6ComboBox
+    Public WithEvents cmdImprime As VBLibrary.VB6CommandButton
+    Public WithEvents cmdFolhaResumo As VBLibrary.VB6CommandButton
+    Public WithEvents cmdReciboPagto As VBLibrary.VB6CommandButton
+    Public WithEvents PL1 As CRPLst80.PL
+    Public WithEvents lblLotGps As VBLibrary.VB6Label
+    Public WithEvents Label11 As VBLibrary.VB6Label
+    Public WithEvents cmdGeraRateio As VBLibrary.VB6CommandButton
+    Public WithEvents CRTBAR1 As CRToolBar80.CRTBAR
+End Class
