@@ -1,6 +1,7 @@
 #!/bin/bash
 # Starts MariaDB on 127.0.0.1 if it is not running, then (re)creates the database named in $1
-# (default zentaria) with the program's user, and loads src/db/schema.sql and src/db/seed.sql.
+# (default zentaria) with the program's user, and loads src/db/schema.sql, the stand-ins'
+# src/db/schema_*.sql and src/db/seed.sql.
 set -e
 DB=${1:-zentaria}
 HERE=$(cd "$(dirname "$0")/.." && pwd)
@@ -18,7 +19,7 @@ CREATE USER IF NOT EXISTS 'zentaria'@'localhost' IDENTIFIED BY 'zentaria';
 GRANT ALL ON \`$DB\`.* TO 'zentaria'@'127.0.0.1';
 GRANT ALL ON \`$DB\`.* TO 'zentaria'@'localhost';
 SQL
-for f in schema.sql seed.sql; do
-  [ -f "$HERE/src/db/$f" ] && mysql -uroot "$DB" < "$HERE/src/db/$f"
+for f in "$HERE"/src/db/schema.sql "$HERE"/src/db/schema_*.sql "$HERE"/src/db/seed.sql; do
+  [ -f "$f" ] && mysql -uroot "$DB" < "$f"
 done
 echo "database $DB ready"
