@@ -33,12 +33,13 @@ Namespace VBLibrary.VBRUN
         vbFixedDouble = 3
     End Enum
 
-    Public Enum MousePointerConstants
-        vbDefault = 0
-        [Default] = 0
-        vbHourglass = 11
-        Hourglass = 11
-    End Enum
+    ''' <summary>Constants rather than an Enum, so a file that imports them keeps Format and the other functions.</summary>
+    Public NotInheritable Class MousePointerConstants
+        Public Const vbDefault As Short = 0
+        Public Const [Default] As Short = 0
+        Public Const vbHourglass As Short = 11
+        Public Const Hourglass As Short = 11
+    End Class
 
     Public Enum ScaleModeConstants
         vbPixels = 3
