@@ -1948,9 +1948,9 @@ Namespace VBLibrary
             Dim i As Integer = If(leftToRight, 1, 0)
             Do While i < style.Length
                 If style(i) = "\"c AndAlso i < style.Length - 1 Then
-                    pattern.Add(style(i + 1)) : i += 2
+                    pattern.Add(CStr(style(i + 1))) : i += 2
                 Else
-                    pattern.Add(If(style(i) = "@"c, Nothing, style(i))) : i += 1
+                    pattern.Add(If(style(i) = "@"c, Nothing, CStr(style(i)))) : i += 1
                 End If
             Loop
             Dim slots As Integer = pattern.FindAll(Function(p) p Is Nothing).Count
@@ -1995,12 +1995,12 @@ Namespace VBLibrary
 
         Private Sub InitializeElements(Of T)(ByVal items As T(), ByVal first As Integer)
             Dim init As MethodInfo = GetType(T).GetMethod("InitializeUDT", Type.EmptyTypes)
-            If init Is Nothing Then Exit Sub
+            If init Is Nothing OrElse Not GetType(T).IsValueType Then Exit Sub
             For i As Integer = first To items.Length - 1
-                Dim item As Object = items(i)
-                If item Is Nothing Then item = Activator.CreateInstance(GetType(T))
+                ' A ValueType variable holds the box itself; an Object one would be copied on each use.
+                Dim item As ValueType = DirectCast(CObj(items(i)), ValueType)
                 init.Invoke(item, Nothing)
-                items(i) = CType(item, T)
+                items(i) = DirectCast(CObj(item), T)
             Next
         End Sub
     End Module
