@@ -136,4 +136,19 @@ Public Class VBLibraryTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ToolbarFindsButtonsByTheKeyInTheirTagAndRaisesButtonClick()
+        Dim strip As New ToolStrip
+        Dim bar As New VB6Toolbar With {.ToolStrip = strip}
+        strip.Items.Add(New ToolStripButton("Sai") With {.Tag = "Key" & vbCr & "SAI" & vbLf})
+        strip.Items.Add(New ToolStripButton("Empresa") With {.Tag = "Key" & vbCr & "EMPRESA" & vbLf})
+        Dim clicked As String = ""
+        AddHandler bar.ButtonClick, Sub(b) clicked = b.Key
+        bar.Buttons("EMPRESA").Enabled = False
+        Assert.False(strip.Items(1).Enabled)
+        Assert.Equal(2, bar.Buttons.Count)
+        strip.Items(0).PerformClick()
+        Assert.Equal("SAI", clicked)
+    End Sub
+
 End Class

@@ -1013,6 +1013,12 @@ Namespace VBLibrary
             End Set
         End Property
 
+        ''' <summary>A disabled tab can't be chosen, as in VB6.</summary>
+        Protected Overrides Sub OnSelecting(ByVal e As TabControlCancelEventArgs)
+            MyBase.OnSelecting(e)
+            If e.TabPage IsNot Nothing AndAlso Not e.TabPage.Enabled Then e.Cancel = True
+        End Sub
+
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
             Dim previous As Short = mPrevious
@@ -1280,9 +1286,11 @@ Namespace VBLibrary
                 Return mStrip
             End Get
             Set(ByVal value As ToolStrip)
-                If mStrip IsNot Nothing Then RemoveHandler mStrip.ItemClicked, AddressOf StripClicked
                 mStrip = value
-                If mStrip IsNot Nothing Then AddHandler mStrip.ItemClicked, AddressOf StripClicked
+                For Each item As ToolStripItem In mStrip.Items
+                    AddHandler item.Click, AddressOf ItemClick
+                Next
+                AddHandler mStrip.ItemAdded, Sub(s, e) AddHandler e.Item.Click, AddressOf ItemClick
             End Set
         End Property
 
@@ -1302,8 +1310,8 @@ Namespace VBLibrary
             End Get
         End Property
 
-        Private Sub StripClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs)
-            RaiseEvent ButtonClick(ButtonOf(e.ClickedItem))
+        Private Sub ItemClick(ByVal sender As Object, ByVal e As EventArgs)
+            RaiseEvent ButtonClick(ButtonOf(CType(sender, ToolStripItem)))
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit

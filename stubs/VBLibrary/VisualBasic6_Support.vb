@@ -5,11 +5,17 @@ Public Module VisualBasic6_Support
     Public Class App6
         Public Shared Property HelpFile As String = ""
 
-        ''' <summary>True when another copy of this program is running.</summary>
+        Private Shared mInstance As Threading.Mutex
+        Private Shared mFirst As Boolean
+
+        ''' <summary>True when another copy of this program holds the program's named mutex.</summary>
         Public Shared ReadOnly Property PrevInstance As Boolean
             Get
-                Dim current As Process = Process.GetCurrentProcess()
-                Return Process.GetProcessesByName(current.ProcessName).Length > 1
+                If mInstance Is Nothing Then
+                    Dim program As Reflection.Assembly = If(Reflection.Assembly.GetEntryAssembly(), GetType(App6).Assembly)
+                    mInstance = New Threading.Mutex(True, "App6." & program.GetName().Name, mFirst)
+                End If
+                Return Not mFirst
             End Get
         End Property
     End Class
