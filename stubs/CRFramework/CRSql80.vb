@@ -1,0 +1,61 @@
+' Stand-in for the vendor's CRSql80: it turns the vendor's value markers in SQL into literals for
+' the database: $[text] becomes a quoted string (quotes doubled), %number the number (NULL when
+' empty). Text between quotes is left as it is.
+Namespace CRSql80
+
+    Public Class CRSql
+        Private mSQLGerado As String = ""
+        Private mMsgErro As String = ""
+
+        ''' <summary>Translates pSql into CR_SQLGerado; False, with CR_MsgErro, when a marker is not closed.</summary>
+        Public Function CR_Traduz(ByVal pSql As String, Optional ByVal pLog As Boolean = False) As Boolean
+            Dim sb As New Text.StringBuilder
+            Dim i As Integer = 0
+            Dim fAspas As Boolean = False
+            mMsgErro = ""
+            Do While i < pSql.Length
+                Dim c As Char = pSql(i)
+                If c = "'"c Then
+                    fAspas = Not fAspas
+                    sb.Append(c)
+                    i += 1
+                ElseIf Not fAspas And c = "$"c And i + 1 < pSql.Length AndAlso pSql(i + 1) = "["c Then
+                    Dim iFim As Integer = pSql.IndexOf("]"c, i + 2)
+                    If iFim < 0 Then
+                        mMsgErro = "Marcador $[ sem ] na posição " & (i + 1)
+                        mSQLGerado = pSql
+                        Return False
+                    End If
+                    sb.Append("'").Append(pSql.Substring(i + 2, iFim - i - 2).Replace("'", "''")).Append("'")
+                    i = iFim + 1
+                ElseIf Not fAspas And c = "%"c Then
+                    Dim j As Integer = i + 1
+                    Do While j < pSql.Length AndAlso (Char.IsDigit(pSql(j)) Or pSql(j) = "."c Or (pSql(j) = "-"c And j = i + 1))
+                        j += 1
+                    Loop
+                    Dim sNumero As String = pSql.Substring(i + 1, j - i - 1)
+                    sb.Append(IIf(sNumero = "" Or sNumero = "-", "NULL", sNumero))
+                    i = j
+                Else
+                    sb.Append(c)
+                    i += 1
+                End If
+            Loop
+            mSQLGerado = sb.ToString()
+            Return True
+        End Function
+
+        Public ReadOnly Property CR_SQLGerado As String
+            Get
+                Return mSQLGerado
+            End Get
+        End Property
+
+        Public ReadOnly Property CR_MsgErro As String
+            Get
+                Return mMsgErro
+            End Get
+        End Property
+    End Class
+
+End Namespace
