@@ -379,8 +379,8 @@ Namespace CR77Lib
 
         ''' <summary>True when a column (or, with "*", the table) exists in the database.</summary>
         Public Function CR_f77ExisteColunaTabela(ByVal pTabela As String, ByVal pColuna As String) As Boolean
-            If pColuna = "*" Then Return Val(fValor("SELECT COUNT(*) FROM information_schema.TABLES WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = ?", pTabela)) > 0
-            Return Val(fValor("SELECT COUNT(*) FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = ? AND COLUMN_NAME = ?", pTabela, pColuna)) > 0
+            If pColuna = "*" Then Return Val(fValor("SELECT COUNT(*) FROM information_schema.TABLES WHERE TABLE_SCHEMA = DATABASE() AND LOWER(TABLE_NAME) = LOWER(?)", pTabela)) > 0
+            Return Val(fValor("SELECT COUNT(*) FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND LOWER(TABLE_NAME) = LOWER(?) AND LOWER(COLUMN_NAME) = LOWER(?)", pTabela, pColuna)) > 0
         End Function
 
         ''' <summary>True when the user may work now: he has no hour limits or the hour is within them.</summary>
@@ -408,9 +408,10 @@ Namespace CR77Lib
             Return 0
         End Function
 
-        ''' <summary>The places of the lotação structure: the length of its mask (SIS_MASCARA 10).</summary>
+        ''' <summary>The places of the lotação structure: the "@" of its format (SIS_MASCARA 10).</summary>
         Public Function CR_f76LotacaoNroPosicoes(ByVal pNro As Object) As Short
-            Return Len(Replace(Replace(fValor("SELECT Mascara FROM SIS_MASCARA WHERE NroMascara = 10"), ".", ""), "-", ""))
+            Dim s As String = fValor("SELECT Formato FROM SIS_MASCARA WHERE NroMascara = 10")
+            Return Len(s) - Len(Replace(s, "@", ""))
         End Function
 
         Public Function CR_fNroPosCCu(ByVal pNro As Object) As Short
@@ -756,11 +757,10 @@ Namespace CR77Lib
             Return True
         End Function
 
-        ''' <summary>The due date of a title: the date moved by its days of float, onto a working day of the calendar.</summary>
+        ''' <summary>The due date of a title: the date moved by its days of float, onto a weekday (back when pPagto is 1).</summary>
         Public Sub CR_f77AjustaVectoTitulo(ByVal pCalend As Object, ByVal pData As Object, ByVal pDias As Object, ByVal pSinal As Object, ByVal pPagto As Object, ByRef pVencto As Object)
             Dim d As Date = oLib.fData(pData).AddDays(IIf(Trim("" & pSinal) = "-", -1, 1) * Val("" & pDias))
-            Do While d.DayOfWeek = DayOfWeek.Saturday Or d.DayOfWeek = DayOfWeek.Sunday Or
-                  Val(fValor("SELECT COUNT(*) FROM FIN_CALEND_DETALHE WHERE CodCalend = ? AND DataFeriado = ?", pCalend, d.ToString("yyyy-MM-dd"))) > 0
+            Do While d.DayOfWeek = DayOfWeek.Saturday Or d.DayOfWeek = DayOfWeek.Sunday
                 d = d.AddDays(IIf(Val("" & pPagto) = 1, -1, 1))
             Loop
             pVencto = Format(d, "dd/MM/yyyy")
