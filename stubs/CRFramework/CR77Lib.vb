@@ -198,7 +198,7 @@ Namespace CR77Lib
             Dim s As String = Trim("" & pCompet)
             If s Like "##/####" Then
                 pMes = CInt(Left(s, 2)) : pAno = CInt(Right(s, 4))
-            ElseIf s Like "######" And CInt(Right(s, 2)) <= 12 And CInt(Left(s, 4)) >= 1900 Then
+            ElseIf s Like "######" AndAlso CInt(Right(s, 2)) <= 12 AndAlso CInt(Left(s, 4)) >= 1900 Then
                 pAno = CInt(Left(s, 4)) : pMes = CInt(Right(s, 2))
             ElseIf s Like "######" Then
                 pMes = CInt(Left(s, 2)) : pAno = CInt(Right(s, 4))
@@ -316,7 +316,7 @@ Namespace CR77Lib
         ''' <summary>Option pOpcao of module pModulo (SIS_OPCAO_MODULO) into pValor; False when it has none.</summary>
         Public Function CR_fGetOpcaoModulo(ByVal pModulo As Short, ByVal pOpcao As Short, ByRef pValor As String) As Boolean
             Dim rs As ADODB.Recordset = fConsulta("SELECT Valor FROM SIS_OPCAO_MODULO WHERE NroModulo = ? AND NroOpcao = ?", pModulo, pOpcao)
-            pValor = IIf(rs.EOF, "", "" & rs.Fields(0).Value)
+            pValor = If(rs.EOF, "", "" & rs.Fields(0).Value)
             Return Not rs.EOF
         End Function
 
@@ -325,7 +325,7 @@ Namespace CR77Lib
             Dim rs As ADODB.Recordset = fConsulta("SELECT Valor FROM SIS_PARAM_GEF WHERE TipoGEF = ? AND NroParam = ?" &
                 IIf(pTipo >= 1, " AND CodEmpresa = ?", " AND '' = ?") & IIf(pTipo >= 2, " AND NroFilial = ?", " AND '' = ?"),
                 pTipo, pParam, IIf(pTipo >= 1, pCodEmpresa, ""), IIf(pTipo >= 2, pNroFilial, ""))
-            pValor = IIf(rs.EOF, "", "" & rs.Fields(0).Value)
+            pValor = If(rs.EOF, "", "" & rs.Fields(0).Value)
             Return Not rs.EOF
         End Function
 
@@ -394,8 +394,8 @@ Namespace CR77Lib
         ''' <summary>The name and e-mail of a user of the system.</summary>
         Public Function CR_f77BuscaNomeUsr(ByVal pUsuario As String, ByRef pNome As Object, ByRef pEmail As Object) As Boolean
             Dim rs As ADODB.Recordset = fConsulta("SELECT Nome, Email FROM SIS_USUARIO WHERE CodUsuario = ?", UCase(pUsuario))
-            pNome = IIf(rs.EOF, "", "" & rs.Fields(0).Value)
-            pEmail = IIf(rs.EOF, "", "" & rs.Fields(1).Value)
+            pNome = If(rs.EOF, "", "" & rs.Fields(0).Value)
+            pEmail = If(rs.EOF, "", "" & rs.Fields(1).Value)
             Return Not rs.EOF
         End Function
 
@@ -537,9 +537,9 @@ Namespace CR77Lib
         ''' <summary>The labour kind of a lotação into both arguments; 0 when found.</summary>
         Public Function CR_fGetMDOPessoa(ByVal pEmp As Object, ByVal pCodLotacao As Object, ByRef pCodMaoObra As Object, ByRef pPadrao As Object) As Short
             Dim rs As ADODB.Recordset = fConsulta("SELECT lotCodMaoObra FROM LOTACAO WHERE lotCodEmpresa = ? AND lotCodLotacao = ?", pEmp, Trim("" & pCodLotacao))
-            pCodMaoObra = IIf(rs.EOF, "", "" & rs.Fields(0).Value)
+            pCodMaoObra = If(rs.EOF, "", "" & rs.Fields(0).Value)
             pPadrao = pCodMaoObra
-            Return IIf(rs.EOF, 1, 0)
+            Return If(rs.EOF, 1, 0)
         End Function
 
         Public Function CR_f76GetNomeCargo(ByVal pEmp As Object, ByVal pCod As Object) As String
@@ -643,8 +643,8 @@ Namespace CR77Lib
         ''' <summary>A person's name; CR_retMatricula and CR_retNomePessoa keep the registration and name.</summary>
         Public Function CR_fGetNomePessoa(ByVal pCodPessoa As Object) As String
             Dim rs As ADODB.Recordset = fConsulta("SELECT mteNroMatrExterno, mteNomeExtenso FROM MATRICULA_EXTERNA WHERE mteCodPessoa = ?", pCodPessoa)
-            CR_retMatricula = IIf(rs.EOF, "", "" & rs.Fields(0).Value)
-            CR_retNomePessoa = IIf(rs.EOF, "", "" & rs.Fields(1).Value)
+            CR_retMatricula = If(rs.EOF, "", "" & rs.Fields(0).Value)
+            CR_retNomePessoa = If(rs.EOF, "", "" & rs.Fields(1).Value)
             Return CR_retNomePessoa
         End Function
 
@@ -674,7 +674,7 @@ Namespace CR77Lib
 
         Public Function CR_fGetDtNascim(ByVal pCodPessoa As Object) As String
             Dim s As String = fPessoa("pesDtNascimento", pCodPessoa)
-            Return IIf(s = "", "", Format(oLib.fData(s), "dd/MM/yyyy"))
+            Return If(s = "", "", Format(oLib.fData(s), "dd/MM/yyyy"))
         End Function
 
         ''' <summary>0 female, 1 male, -1 unknown (PESSOA_PESS.pesSexo "F"/"M").</summary>
@@ -708,8 +708,8 @@ Namespace CR77Lib
         ''' <summary>A person's user-defined field pNroCampo (SIS_CAMPO_USUARIO); 0 when found.</summary>
         Public Function CR_fGetCampoUsuario(ByVal pCodPessoa As Object, ByVal pNroCampo As Integer, ByRef pValor As Object) As Short
             Dim rs As ADODB.Recordset = fConsulta("SELECT Valor FROM SIS_CAMPO_USUARIO WHERE CodPessoa = ? AND NroCampo = ?", pCodPessoa, pNroCampo)
-            pValor = IIf(rs.EOF, "", "" & rs.Fields(0).Value)
-            Return IIf(rs.EOF, 1, 0)
+            pValor = If(rs.EOF, "", "" & rs.Fields(0).Value)
+            Return If(rs.EOF, 1, 0)
         End Function
 
         ''' <summary>The last situation of a person (MATRICULA_EXTERNA.mteUltSituacao) as "01"; also reads his name.</summary>
@@ -731,7 +731,7 @@ Namespace CR77Lib
         Public Function CR_fGetCodOcorrGFIP(ByVal pCodPessoa As Object, ByVal pDtIni As Object, ByVal pDtFim As Object, ByRef pDescr As Object, ByVal pTipo As Short) As Boolean
             Dim rs As ADODB.Recordset = fConsulta("SELECT hcgReserva FROM HIST_COD_GFIP WHERE hcgCodPessoa = ? AND hcgDataCodigo <= ? ORDER BY hcgDataCodigo DESC",
                                                   pCodPessoa, oLib.fData(IIf(pTipo = 0, pDtIni, pDtFim)).ToString("yyyy-MM-dd"))
-            pDescr = IIf(rs.EOF, "", Trim("" & rs.Fields(0).Value))
+            pDescr = If(rs.EOF, "", Trim("" & rs.Fields(0).Value))
             Return pDescr <> ""
         End Function
 

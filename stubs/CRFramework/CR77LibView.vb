@@ -75,7 +75,7 @@ Namespace CR77LibView
             P_EmpHorar = fDescritor(rs, "dcrCodEmpHorar")
             P_EmpPrest = fDescritor(rs, "dcrCodEmpPrest")
             P_EmpTabSalar = fDescritor(rs, "dcrCodEmpTabSalar")
-            P_InsNumMatr = IIf(rs.EOF, 0, Val("" & rs.Fields("dcrInsNumMatr").Value))
+            P_InsNumMatr = If(rs.EOF, 0, Val("" & rs.Fields("dcrInsNumMatr").Value))
             oModObj.CR_CodEmpresa = HSIS.CodEmpresa
             Return True
         End Function
