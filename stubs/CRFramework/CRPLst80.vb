@@ -42,6 +42,8 @@ Namespace CRPLst80
         Public Event Change(ByVal Indice As Short, ByVal Status As Boolean)
         Public Event TrapError(ByVal Tipo As Short, ByVal CodErro As Integer, ByVal Descricao As String, ByVal OndeOcorreu As String)
 
+        ' VB6's persistent drawing: the designers set it, Windows Forms draws without it.
+        Public AutoRedraw As Boolean
         Public DBClasse As Short
         Public DBConexao As ADODB.Connection
         Public Tipo As crEnumTipoPickList

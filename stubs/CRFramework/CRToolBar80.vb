@@ -57,6 +57,8 @@ Namespace CRToolBar80
             {6, "SALVA", "Salvar", 4}, {7, "CANCELA", "Cancelar", 5}, {8, "ATIVADESATIVA", "Ativar/Desativar", 6},
             {9, "IMPRIME", "Imprimir", 7}, {10, "SAI", "Sair", 0}}
 
+        ' VB6's persistent drawing: the designers set it, Windows Forms draws without it.
+        Public AutoRedraw As Boolean
         Private ReadOnly mBarra As New ToolStrip
         Private ReadOnly mItens As New Dictionary(Of Integer, ToolStripButton)
 
