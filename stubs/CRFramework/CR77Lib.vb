@@ -31,6 +31,13 @@ Namespace CR77Lib
         Public I_ModBloqInatRestAcesso As Boolean
         Public I_RestricaoHorario As Short
 
+        ' The vendor's objects that the program reaches through With blocks.
+        Public oModObj As New CRModObj
+        Public oSQL As New CRSql80.CRSql
+        Public oProgresso As New CRProgresso
+        Public oRegistry As New CRRegistry
+        Public Const crLOCAL_MACHINE As Integer = 2
+
         ' Privilege that a resource needs to be reached at all, and the full privilege.
         Public Const CR_PvNead As Integer = 0
         Public Const CR_PvFull As Integer = -1
@@ -351,7 +358,7 @@ Namespace CR77Lib
     ''' Lookups on the registers: each reads the table its name points to, for the company whose
     ''' registers of that kind the session uses (the P_Emp* code passed in).
     ''' </summary>
-    Public Module oModObj
+    Public Class CRModObj
         Public CR_CodEmpresa As String = ""
         Public CR_NroWSAtual As Short
         Public CR_TipoRestricao As Short
@@ -766,32 +773,12 @@ Namespace CR77Lib
             pVencto = Format(d, "dd/MM/yyyy")
         End Sub
 
-    End Module
+    End Class
 
 
-    ''' <summary>SQL with the vendor's markers: $[text] and %number, translated by CRSql80.CRSql.</summary>
-    Public Module oSQL
-        Private ReadOnly mSql As New CRSql80.CRSql
-
-        Public Function CR_Traduz(ByVal pSql As String, Optional ByVal pLog As Boolean = False) As Boolean
-            Return mSql.CR_Traduz(pSql, pLog)
-        End Function
-
-        Public ReadOnly Property CR_SQLGerado As String
-            Get
-                Return mSql.CR_SQLGerado
-            End Get
-        End Property
-
-        Public ReadOnly Property CR_MsgErro As String
-            Get
-                Return mSql.CR_MsgErro
-            End Get
-        End Property
-    End Module
 
     ''' <summary>The progress window of long processes: a title, a message and a bar from 0 to 100.</summary>
-    Public Module oProgresso
+    Public Class CRProgresso
         Public CR_iAtivaGlobal As Boolean
         Public CR_iPermiteInterromper As Boolean
         Public CR_iTituloJanela As String = ""
@@ -822,7 +809,7 @@ Namespace CR77Lib
             If Not mJanela Is Nothing Then mJanela.Close()
             mJanela = Nothing
         End Sub
-    End Module
+    End Class
 
     ''' <summary>
     ''' Sign-in stand-in: there is no password server. The user is the one signed in from the
@@ -851,8 +838,7 @@ Namespace CR77Lib
     ''' Registry stand-in: the values go to a settings file (ZentaRia.reg.txt in the user's
     ''' application data folder), one "key\name=value" a line, instead of the Windows registry.
     ''' </summary>
-    Public Module oRegistry
-        Public Const crLOCAL_MACHINE As Integer = 2
+    Public Class CRRegistry
         Public CR_HKEY As Integer
         Public CR_PermanentKey As String = ""
         Public CR_SubKey As String = ""
@@ -866,7 +852,7 @@ Namespace CR77Lib
             lLinhas.Add(sChave & pValor)
             IO.File.WriteAllLines(sArquivo, lLinhas)
         End Sub
-    End Module
+    End Class
 
     ''' <summary>The calendar: a small dialog to pick a date.</summary>
     Public Module oCalend

@@ -3,7 +3,11 @@
 Namespace CR77LibConfig
 
     ''' <summary>The file dialog: Action 1 opens, 2 saves; with CancelError a cancel raises error 32755.</summary>
-    Public Module oCmdDialog
+    Public Module CR77LibConfig
+        Public oCmdDialog As New CRCmdDialog
+    End Module
+
+    Public Class CRCmdDialog
         Public DialogTitle As String = ""
         Public CancelError As Boolean
         Public InitDir As String = ""
@@ -28,6 +32,6 @@ Namespace CR77LibConfig
                 End Using
             End Set
         End Property
-    End Module
+    End Class
 
 End Namespace
