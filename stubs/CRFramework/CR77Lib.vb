@@ -36,6 +36,7 @@ Namespace CR77Lib
         Public oSQL As New CRSql80.CRSql
         Public oProgresso As New CRProgresso
         Public oRegistry As New CRRegistry
+        Public oSegMgr As New CRSegMgr80.RecursoSistema
         Public Const crLOCAL_MACHINE As Integer = 2
 
         ' Privilege that a resource needs to be reached at all, and the full privilege.
