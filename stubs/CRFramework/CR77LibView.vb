@@ -10,6 +10,8 @@ Namespace CR77LibView
 
         ''' <summary>The main window, set by CR_s76SetMDI; reached late-bound by the forms.</summary>
         Public FMDI As Object
+        ''' <summary>The screen the main window stands on (0 the first), as the main window keeps it.</summary>
+        Public FMDINroTela As Short
 
         Public Sub CR_s76SetMDI(ByVal pForm As Object)
             FMDI = pForm
