@@ -140,9 +140,29 @@ Namespace CR77Lib
 
     ''' <summary>The database the reports log on to: the session's settings.</summary>
     Public Module CR_oRegConexao
-        Public FonteDados As String = ""
-        Public UserID As String = ""
-        Public UserPWD As String = ""
+        Private Function fChave(ByVal pChave As String) As String
+            If HSIS.BDConexao Is Nothing Then Return ""
+            Dim b As New Data.Common.DbConnectionStringBuilder With {.ConnectionString = HSIS.BDConexao.ConnectionString}
+            Return If(b.ContainsKey(pChave), CStr(b(pChave)), "")
+        End Function
+
+        Public ReadOnly Property FonteDados As String
+            Get
+                Return fChave("Database")
+            End Get
+        End Property
+
+        Public ReadOnly Property UserID As String
+            Get
+                Return fChave("User ID")
+            End Get
+        End Property
+
+        Public ReadOnly Property UserPWD As String
+            Get
+                Return fChave("Password")
+            End Get
+        End Property
     End Module
 
     ''' <summary>Formatting and parsing of dates, values, competences and texts.</summary>
