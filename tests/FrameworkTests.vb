@@ -15,6 +15,9 @@ Public Class FrameworkTests
     Public Sub Dispose() Implements IDisposable.Dispose
         CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM FILIAL WHERE filCodEmpresa = '9T1'")
         CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM MATRICULA_EXTERNA WHERE mteCodEmpresa = '9T1'")
+        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM SIS_PERFIL_FILIAL WHERE CodEmpresa = '9T1'")
+        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM SIS_USUARIO_PERFIL WHERE CodUsuario = 'T9USR'")
+        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM SIS_OPCAO_MODULO WHERE NroModulo = 99")
         CR77LibLogin.HSIS.BDConexao.Close()
     End Sub
 
@@ -79,6 +82,30 @@ Public Class FrameworkTests
         Assert.Equal(987654, oModObj.CR_fGetMatrOuPessoa("9T1", 0, "", 0, "M-77", 1, 2))
         Assert.Equal("", oModObj.CR_fGetNomePessoa(987655))
         Assert.Equal("", oModObj.CR_retMatricula)
+    End Sub
+
+
+    <Fact>
+    Public Sub RestrictionsColumnsAndOptionsComeFromTheDatabase()
+        With CR77LibLogin.HSIS.BDConexao
+            .Execute("INSERT INTO SIS_USUARIO_PERFIL (CodUsuario, CodPerfil) VALUES ('T9USR', 'T9P')")
+            .Execute("INSERT INTO SIS_PERFIL_FILIAL (CodPerfil, CodEmpresa, NroFilial) VALUES ('T9P', '9T1', 2), ('T9P', '9T1', 5)")
+            .Execute("INSERT INTO SIS_OPCAO_MODULO (NroModulo, NroOpcao, Valor) VALUES (99, 1, '2')")
+        End With
+        CR77LibLogin.HSIS.UsrNome = "t9usr"
+        CR77LibLogin.HSIS.UsrNivel = 1
+        Assert.Equal(" AND F IN (2,5)", CR_GetSqlAplRestricao("9T1", "F", "", 2))
+        Assert.Equal("", CR_GetSqlAplRestricao("9T1", "F", "", 1))
+        CR77LibLogin.HSIS.UsrNivel = 0
+        Assert.Equal("", CR_GetSqlAplRestricao("9T1", "F", "", 2))
+        Assert.True(oModObj.CR_f77ExisteColunaTabela("FILIAL", "*"))
+        Assert.True(oModObj.CR_f77ExisteColunaTabela("FILIAL", "FILNOMEFILIAL"))
+        Assert.False(oModObj.CR_f77ExisteColunaTabela("FILIAL", "filNaoHa"))
+        Dim sValor As String = "x"
+        Assert.True(oFAD.CR_fGetOpcaoModulo(99, 1, sValor))
+        Assert.Equal("2", sValor)
+        Assert.False(oFAD.CR_fGetOpcaoModulo(99, 2, sValor))
+        Assert.Equal("", sValor)
     End Sub
 
 End Class
