@@ -151,4 +151,24 @@ Public Class VBLibraryTests
         Assert.Equal("SAI", clicked)
     End Sub
 
+    <Fact>
+    Public Sub ListsRaiseClickWhenCodeChoosesAnItemButNotWhenCleared()
+        Using f As New VB6Form
+            Dim cb As New VB6ComboBox
+            Dim lst As New VB6CheckedListBox
+            f.Controls.Add(cb)
+            f.Controls.Add(lst)
+            Dim clicks As New List(Of String)
+            AddHandler cb.Click, Sub() clicks.Add("cb " & cb.ListIndex & " " & cb.Text)
+            AddHandler lst.Click, Sub() clicks.Add("lst " & lst.SelCount)
+            cb.AddItem("001 - Matriz")
+            cb.ListIndex = 0
+            cb.Clear()
+            lst.AddItem("A")
+            lst.set_Selected(0, True)
+            lst.Selected(0) = True
+            Assert.Equal(New String() {"cb 0 001 - Matriz", "lst 1"}, clicks.ToArray())
+        End Using
+    End Sub
+
 End Class

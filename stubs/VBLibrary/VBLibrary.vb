@@ -611,14 +611,18 @@ Namespace VBLibrary
         Inherits ComboBox
 
         Private mNewIndex As Integer = -1
+        Private mClearing As Boolean
         Public Shadows Event Click()
 
         Public Sub AddItem(ByVal Item As Object, Optional ByVal Index As Integer = -1)
             mNewIndex = VB6Lists.AddItem(Items, Sorted, Item, Index)
         End Sub
 
+        ''' <summary>Empties the list without a Click, as VB6's Clear.</summary>
         Public Sub Clear()
+            mClearing = True
             Items.Clear()
+            mClearing = False
         End Sub
 
         Public Property ItemData(ByVal Index As Integer) As Integer
@@ -678,7 +682,7 @@ Namespace VBLibrary
 
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
-            If Live(Me) Then RaiseEvent Click()
+            If Not mClearing AndAlso Live(Me) Then RaiseEvent Click()
         End Sub
     End Class
 
@@ -798,24 +802,31 @@ Namespace VBLibrary
             End Get
         End Property
 
+        ''' <summary>A change made by code raises Click once the check has changed, as in VB6.</summary>
         Public Property Selected(ByVal Index As Integer) As Boolean
             Get
                 Return GetItemChecked(Index)
             End Get
             Set(ByVal value As Boolean)
+                If GetItemChecked(Index) = value Then Exit Property
+                mSetting = True
                 SetItemChecked(Index, value)
+                mSetting = False
+                If Live(Me) Then RaiseEvent Click()
             End Set
         End Property
+
+        Private mSetting As Boolean
 
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
             If Not CheckOnClick AndAlso Live(Me) Then RaiseEvent Click()
         End Sub
 
-        ''' <summary>VB6 raises Click once the check has changed; Windows Forms tells before.</summary>
+        ''' <summary>A user's check: Windows Forms tells before the change, so Click is raised after it.</summary>
         Protected Overrides Sub OnItemCheck(ByVal ice As ItemCheckEventArgs)
             MyBase.OnItemCheck(ice)
-            If Not Live(Me) Then Exit Sub
+            If mSetting OrElse Not Live(Me) Then Exit Sub
             If IsHandleCreated Then BeginInvoke(New Action(Sub() RaiseEvent Click()))
         End Sub
     End Class
