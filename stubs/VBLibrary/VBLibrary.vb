@@ -19,6 +19,7 @@ Namespace VBLibrary
         Private mBorderStyle As Short
         Private mByCode As Boolean
         Private mUnloaded As Boolean
+        Private mLoading As Boolean
 
         Public Property HelpContextID As Integer
         Public Property MDIChild As Boolean
@@ -122,7 +123,12 @@ Namespace VBLibrary
 
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             VB6ControlArrayJoin.Join(Me)
-            MyBase.OnLoad(e)
+            mLoading = True
+            Try
+                MyBase.OnLoad(e)
+            Finally
+                mLoading = False
+            End Try
         End Sub
 
         Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
@@ -152,7 +158,10 @@ Namespace VBLibrary
         ''' <summary>VB6's Unload statement: closes a shown form, or unloads one that was never shown.</summary>
         Friend Sub Unload6()
             If IsDisposed Then Exit Sub
-            If IsHandleCreated Then
+            If mLoading Then
+                ' Unloaded from its own Load: the form is closed once the load is over.
+                BeginInvoke(New Action(AddressOf Unload6))
+            ElseIf IsHandleCreated Then
                 mByCode = True
                 Close()
             ElseIf RaiseUnload(1) Then
