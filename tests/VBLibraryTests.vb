@@ -119,6 +119,14 @@ Public Class VBLibraryTests
     End Sub
 
     <Fact>
+    Public Sub DateTextsReadDayFirst()
+        Assert.True(VB6Methods.IsDate6("31/01/2024"))
+        Assert.False(VB6Methods.IsDate6("__/__/____"))
+        Assert.Equal(New Date(2024, 3, 7), VB6Methods.CDate6("07/03/2024"))
+        Assert.Equal("20240307", VB6Methods.Format6("07/03/2024", "yyyymmdd"))
+    End Sub
+
+    <Fact>
     Public Sub GridAddItemSplitsTabsAndRemoveItemDropsTheRow()
         Using g As New VB6MSFlexGrid
             g.Cols = 3

@@ -1891,7 +1891,12 @@ Namespace VBLibrary
             Return Split(Expression, Delimiter, Limit, Compare)
         End Function
 
+        ''' <summary>The program's dates are written day first (dd/mm/yyyy), as on the Brazilian systems it ran on.</summary>
+        Private ReadOnly DateCulture As New Globalization.CultureInfo("pt-BR")
+
         Public Function IsDate6(ByVal Expression As Object) As Boolean
+            Dim d As Date
+            If TypeOf Expression Is String Then Return Date.TryParse(CStr(Expression), DateCulture, Globalization.DateTimeStyles.None, d)
             Return IsDate(Expression)
         End Function
 
@@ -1900,6 +1905,7 @@ Namespace VBLibrary
         End Function
 
         Public Function CDate6(ByVal Expression As Object) As Date
+            If TypeOf Expression Is String Then Return Date.Parse(CStr(Expression), DateCulture)
             Return CDate(Expression)
         End Function
 
@@ -1936,8 +1942,8 @@ Namespace VBLibrary
             Dim dateStyle As Boolean = Style.IndexOfAny({"d"c, "y"c, "h"c, "n"c, "s"c}) >= 0 OrElse (Style.Contains("m") AndAlso Style.IndexOfAny({"0"c, "#"c}) < 0)
             If dateStyle Then
                 If TypeOf Expression Is String Then
-                    If Not IsDate(Expression) Then Return CStr(Expression)
-                    Expression = CDate(Expression)
+                    If Not IsDate6(Expression) Then Return CStr(Expression)
+                    Expression = CDate6(Expression)
                 End If
                 Return Format(Expression, DatePattern(Style))
             End If
