@@ -124,6 +124,7 @@ Public Class VBLibraryTests
         Assert.False(VB6Methods.IsDate6("__/__/____"))
         Assert.Equal(New Date(2024, 3, 7), VB6Methods.CDate6("07/03/2024"))
         Assert.Equal("20240307", VB6Methods.Format6("07/03/2024", "yyyymmdd"))
+        Assert.Equal(30L, VB6VariantMethods.DateDiff6("d", "01/01/2024", "31/01/2024"))
     End Sub
 
     <Fact>

@@ -2062,14 +2062,19 @@ Namespace VBLibrary
 
     Public Module VB6VariantMethods
 
+        ''' <summary>Date texts are read day first, as CDate6 reads them.</summary>
+        Private Function AsDate(ByVal value As Object) As Object
+            Return If(TypeOf value Is String, CDate6(value), value)
+        End Function
+
         Public Function DateAdd6(ByVal Interval As String, ByVal Number As Double, ByVal DateValue As Object) As Date
-            Return DateAdd(Interval, Number, DateValue)
+            Return DateAdd(Interval, Number, AsDate(DateValue))
         End Function
 
         Public Function DateDiff6(ByVal Interval As String, ByVal Date1 As Object, ByVal Date2 As Object,
                                   Optional ByVal DayOfWeek As FirstDayOfWeek = FirstDayOfWeek.Sunday,
                                   Optional ByVal WeekOfYear As FirstWeekOfYear = FirstWeekOfYear.Jan1) As Long
-            Return DateDiff(Interval, Date1, Date2, DayOfWeek, WeekOfYear)
+            Return DateDiff(Interval, AsDate(Date1), AsDate(Date2), DayOfWeek, WeekOfYear)
         End Function
     End Module
 
