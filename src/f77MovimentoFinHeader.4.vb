@@ -15,34 +15,6 @@ Imports VBLibrary.Design
 Partial Friend Class f77MovimentoFinHeader
     Inherits VB6Form
 
-    Dim oMovHeader As o77MovFinHeader
-
-    Dim oMovDetalhe As o77MovFinDetalhe
-
-    Dim lsUsrPrivInd As String
-
-    Dim X As Short
-
-    ' iCtrlExp: Controla Edição e não permite cancelar Download para
-    ' outro Database
-    Dim iCtrlExp As Short
-
-
-    ' Variavel que controla a mudança de Status do movimento
-    Dim idAltStatus As Boolean
-
-
-    Public TxCampo As VB6ControlArray(Of VB6TextBox)
-
-    Public WithEvents cmdDePara As VBLibrary.VB6CommandButton
-
-    Public WithEvents lstTitulos As VBLibrary.VB6CheckedListBox
-
-    Public WithEvents cmdExportacao As VBLibrary.VB6CommandButton
-    Public WithEvents PL1 As CRPLst80.PL
-    Public WithEvents CmdDetalhes As VBLibrary.VB6CommandButton
-    Public WithEvents GridHeader As VBLibrary.VB6MSFlexGrid
-    Public WithEvents CRTBAR1 As CRToolBar80.CRTBAR
 
     ''' <summary>
     ''' Opens the lookup list for the field button at Index (0 to 6). Any other Index matches no
