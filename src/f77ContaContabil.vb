@@ -1273,16 +1273,16 @@ Trata_Erro:
     Private Sub txeCodContabilExportado_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txeCodContabilExportado.Enter
         ' SelectAll is posted to run after the Enter processing. If it ran immediately, the masked
         ' box would reset the selection when it places the caret.
-        Me.BeginInvoke(New Action(Sub() SetMaskedTextBoxSelectAll(CType(sender, MaskedTextBox))))
+        Me.BeginInvoke(New Action(Sub() SetMaskedTextBoxSelectAll(CType(sender, System.Windows.Forms.MaskedTextBox))))
 
     End Sub
 
-    Private Sub SetMaskedTextBoxSelectAll(ByVal txtbox As MaskedTextBox)
+    Private Sub SetMaskedTextBoxSelectAll(ByVal txtbox As System.Windows.Forms.MaskedTextBox)
         txtbox.SelectAll()
     End Sub
 
     Private Sub txeCodContaEstrutDetalhe_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txeCodContaEstrutDetalhe.Enter
-        Me.BeginInvoke(New Action(Sub() SetMaskedTextBoxSelectAll(CType(sender, MaskedTextBox))))
+        Me.BeginInvoke(New Action(Sub() SetMaskedTextBoxSelectAll(CType(sender, System.Windows.Forms.MaskedTextBox))))
     End Sub
 
     Private Sub txeCodContabilExportado_GotFocus() Handles txeCodContabilExportado.GotFocus
