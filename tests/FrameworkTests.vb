@@ -5,20 +5,34 @@ Imports CR77Lib
 Public Class FrameworkTests
     Implements IDisposable
 
+    ' The session's values that the tests change, given back when each test ends.
+    Private ReadOnly mCodEmpresa As String = CR77LibLogin.HSIS.CodEmpresa
+    Private ReadOnly mUsrNome As String = CR77LibLogin.HSIS.UsrNome
+    Private ReadOnly mUsrNivel As Short = CR77LibLogin.HSIS.UsrNivel
+    Private ReadOnly mCultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
-        CR77LibLogin.HSIS.BDConexao = New ADODB.Connection
-        CR77LibLogin.HSIS.BDConexao.Open("Server=127.0.0.1;Port=3306;User ID=zentaria;Password=zentaria;Database=" & If(Environment.GetEnvironmentVariable("ZENTARIA_BD"), "zentaria_test"))
+        If CR77LibLogin.HSIS.BDConexao Is Nothing OrElse CR77LibLogin.HSIS.BDConexao.State = 0 Then
+            CR77LibLogin.HSIS.BDConexao = New ADODB.Connection
+            CR77LibLogin.HSIS.BDConexao.Open("Server=127.0.0.1;Port=3306;User ID=zentaria;Password=zentaria;Database=" & If(Environment.GetEnvironmentVariable("ZENTARIA_BD"), "zentaria_test"))
+        End If
         CR77LibLogin.HSIS.CodEmpresa = "9T1"
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM FILIAL WHERE filCodEmpresa = '9T1'")
-        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM MATRICULA_EXTERNA WHERE mteCodEmpresa = '9T1'")
-        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM SIS_PERFIL_FILIAL WHERE CodEmpresa = '9T1'")
-        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM SIS_USUARIO_PERFIL WHERE CodUsuario = 'T9USR'")
-        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM SIS_OPCAO_MODULO WHERE NroModulo = 99")
-        CR77LibLogin.HSIS.BDConexao.Close()
+        With CR77LibLogin.HSIS.BDConexao
+            .Execute("DELETE FROM FILIAL WHERE filCodEmpresa = '9T1'")
+            .Execute("DELETE FROM MATRICULA_EXTERNA WHERE mteCodEmpresa = '9T1'")
+            .Execute("DELETE FROM SIS_PERFIL_FILIAL WHERE CodEmpresa = '9T1'")
+            .Execute("DELETE FROM SIS_USUARIO_PERFIL WHERE CodUsuario = 'T9USR'")
+            .Execute("DELETE FROM SIS_OPCAO_MODULO WHERE NroModulo = 99")
+        End With
+        CR77LibLogin.HSIS.CodEmpresa = mCodEmpresa
+        CR77LibLogin.HSIS.UsrNome = mUsrNome
+        CR77LibLogin.HSIS.UsrNivel = mUsrNivel
+        oModObj.CR_CodEmpresa = mCodEmpresa
+        Threading.Thread.CurrentThread.CurrentCulture = mCultura
     End Sub
 
     <Fact>
