@@ -457,9 +457,9 @@ Namespace CR77Lib
                               pCodEmpresa, pCompetencia, pModulo)) = 0
         End Function
 
-        ''' <summary>The external file of report pCodigo in layout pLayout (SIS_RELATORIO_EXT).</summary>
-        Public Function CR_f76GetNomeExtRel(ByVal pCodigo As String, ByVal pLayout As Object) As String
-            Return fValor("SELECT NomeArquivo FROM SIS_RELATORIO_EXT WHERE CodRelatorio = ? AND CodLayout = ?", pCodigo, pLayout)
+        ''' <summary>The report file of model pModelo of document pCodigo (RELDOC_DETAL.rldNomeExterno).</summary>
+        Public Function CR_f76GetNomeExtRel(ByVal pCodigo As String, ByVal pModelo As Object) As String
+            Return fValor("SELECT rldNomeExterno FROM RELDOC_DETAL WHERE rldCodIdent = ? AND rldCodDetal = ?", pCodigo, pModelo)
         End Function
 
         ''' <summary>True (and a message) when pSql finds rows that still use the record.</summary>
@@ -526,13 +526,13 @@ Namespace CR77Lib
             Return fValor("SELECT ccuDenominacao FROM CENTRO_CUSTO WHERE ccuCodEmpresa = ? AND ccuCodCentroCusto = ?", pEmp, Trim("" & pCod))
         End Function
 
-        ''' <summary>The result centre that a cost centre reports to (CENTRO_CUSTO.ccuCodCResultado).</summary>
+        ''' <summary>The result centre that a cost centre reports to (CENTRO_CUSTO.ccuCodCentroResultado).</summary>
         Public Function CR_fGetCResultado(ByVal pEmp As Object, ByVal pCod As Object) As String
-            Return fValor("SELECT ccuCodCResultado FROM CENTRO_CUSTO WHERE ccuCodEmpresa = ? AND ccuCodCentroCusto = ?", pEmp, Trim("" & pCod))
+            Return fValor("SELECT ccuCodCentroResultado FROM CENTRO_CUSTO WHERE ccuCodEmpresa = ? AND ccuCodCentroCusto = ?", pEmp, Trim("" & pCod))
         End Function
 
         Public Function CR_f77GetNomeCResultado(ByVal pEmp As Object, ByVal pCod As Object) As String
-            Return CR_fGetNomeCCusto(pEmp, pCod)
+            Return fValor("SELECT crsDenominacao FROM CENTRO_RESULTADO WHERE crsCodEmpresa = ? AND crsCodCentroResultado = ?", pEmp, Trim("" & pCod))
         End Function
 
         Public Function CR_fGetjPatrAfetacaoCCusto(ByVal pEmp As Object, ByVal pCod As Object) As String
@@ -636,15 +636,15 @@ Namespace CR77Lib
             Return Val(fContaMDO("ccoCodHistorico", pEmp, pPlano, pConta, pMaoObra))
         End Function
 
-        ''' <summary>The description of a code of characteristic pAssunto (its own table: Codigo, Denominacao).</summary>
+        ''' <summary>The description of a code of characteristic pAssunto (its own table: cadCodDetAssunto, cadDenominacao).</summary>
         Public Function CR_fGetDescrCarac(ByVal pAssunto As String, ByVal pCod As Object) As String
-            Return fValor("SELECT Denominacao FROM " & fTabela(pAssunto) & " WHERE Codigo = ?", Trim("" & pCod))
+            Return fValor("SELECT cadDenominacao FROM " & fTabela(pAssunto) & " WHERE cadCodDetAssunto = ?", Trim("" & pCod))
         End Function
 
         ''' <summary>A financial register's name (pTipo 1) or e-mail (3); pTipo 2 an economic index's name.</summary>
         Public Function CR_f77GetDescrFinanc(ByVal pTipo As Short, ByVal pTabela As String, ByVal pCod As Object) As String
             If pTipo = 2 Then Return fValor("SELECT iecDenominacao FROM INDIC_ECONOMICO WHERE iecCodIndicEconomico = ?", Trim("" & pCod))
-            Return fValor("SELECT " & IIf(pTipo = 3, "Email", "Denominacao") & " FROM " & fTabela(pTabela) & " WHERE Codigo = ?", Trim("" & pCod))
+            Return fValor("SELECT " & IIf(pTipo = 3, "EmailAutorizador", "Denominacao") & " FROM " & fTabela(pTabela) & " WHERE Codigo = ?", Trim("" & pCod))
         End Function
 
         Public Function CR_fGetNomeProjeto(ByVal pCod As Object) As String
@@ -652,11 +652,11 @@ Namespace CR77Lib
         End Function
 
         Public Function CR_fGetNomeProjetoAtividade(ByVal pProjeto As Object, ByVal pAtividade As Object) As String
-            Return fValor("SELECT Denominacao FROM PROJETO_ATIVIDADE WHERE CodProjeto = ? AND Codigo = ?", Trim("" & pProjeto), Trim("" & pAtividade))
+            Return fValor("SELECT Denominacao FROM PROJETO_ATIVIDADE WHERE CodProjeto = ? AND CodAtividade = ?", Trim("" & pProjeto), Trim("" & pAtividade))
         End Function
 
         Public Function CR_fGetNomeProjetoTime(ByVal pCod As Object) As String
-            Return CR_fGetDescrCarac("PROJETO_TIME", pCod)
+            Return fValor("SELECT Denominacao FROM PROJETO_TIME WHERE CodTime = ?", Trim("" & pCod))
         End Function
 
         Public Function CR_fGetNomeTipoPessoa(ByVal pCod As Object) As String
@@ -676,14 +676,19 @@ Namespace CR77Lib
             Return CR_retNomePessoa
         End Function
 
-        ''' <summary>The name of a person of a company (the supervisor of a GPS report).</summary>
-        Public Function CR_fGetNomeGPS(ByVal pCodEmpresa As Object, ByVal pCodPessoa As Object) As String
-            Return fValor("SELECT mteNomeExtenso FROM MATRICULA_EXTERNA WHERE mteCodEmpresa = ? AND mteCodPessoa = ?", pCodEmpresa, pCodPessoa)
+        ''' <summary>The name of a company's GPS code (GPRS).</summary>
+        Public Function CR_fGetNomeGPS(ByVal pCodEmpresa As Object, ByVal pCodGRPS As Object) As String
+            Return fValor("SELECT grpDenominacao FROM GPRS WHERE grpCodEmpresa = ? AND grpCodGRPS = ?", pCodEmpresa, pCodGRPS)
         End Function
 
-        ''' <summary>The person of a registration number (pMatricula) in a company, or -1.</summary>
+        ''' <summary>
+        ''' The person of a registration number (pMatricula) of a company, in the branch pNroFilial (0:
+        ''' any) and registration grouping pAgrupMatr ("": any); -1 when there is none.
+        ''' </summary>
         Public Function CR_fGetMatrOuPessoa(ByVal pCodEmpresa As Object, ByVal pNroFilial As Object, ByVal pAgrupMatr As Object, ByVal pCodPessoa As Object, ByVal pMatricula As Object, ByVal pDe As Short, ByVal pPara As Short) As Integer
-            Dim s As String = fValor("SELECT mteCodPessoa FROM MATRICULA_EXTERNA WHERE mteCodEmpresa = ? AND mteNroMatrExterno = ?", pCodEmpresa, Trim("" & pMatricula))
+            Dim s As String = fValor("SELECT mteCodPessoa FROM MATRICULA_EXTERNA WHERE mteCodEmpresa = ? AND mteNroMatrExterno = ?" &
+                                     " AND (? = 0 OR mteNroFilial = ?) AND (? = '' OR mteCodAgrupMatr = ?)",
+                                     pCodEmpresa, Trim("" & pMatricula), Val("" & pNroFilial), Val("" & pNroFilial), Trim("" & pAgrupMatr), Trim("" & pAgrupMatr))
             Return IIf(s = "", -1, Val(s))
         End Function
 
