@@ -602,7 +602,7 @@ Namespace CR77Lib
         End Function
 
         Public Function CR_fGetNomeGrupo(ByVal pEmp As Object, ByVal pGrupo As Object) As String
-            Return fValor("SELECT gsgDenomGrupamento FROM GRUPAMENTO WHERE gsgCodEmpresa = ? AND gsgCodGrupo = ? ORDER BY gsgCodSubGrupo", pEmp, pGrupo)
+            Return fValor("SELECT grpDenominacao FROM GRUPO WHERE grpCodEmpresa = ? AND grpCodGrupo = ?", pEmp, pGrupo)
         End Function
 
         Public Function CR_fGetNomeSubGrupo(ByVal pEmp As Object, ByVal pGrupo As Object, ByVal pSubGrupo As Object) As String
