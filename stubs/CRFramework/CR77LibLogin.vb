@@ -9,7 +9,8 @@ Namespace CR77LibLogin
         Public CodEmpresa As String = ""
         Public NomeEmpresa As String = ""
         Public CustomID As String = ""
-        Public NroModulo As Short
+        ' This program is module 6: the main window reads its own options as module 6's.
+        Public NroModulo As Short = 6
         Public NroEstacao As Short
         Public VERSAO As String = ""
         Public UsrNome As String = ""
