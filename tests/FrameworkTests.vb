@@ -65,8 +65,8 @@ Public Class FrameworkTests
     Public Sub MarkersBecomeQuotedTextAndNumbers()
         Assert.True(oSQL.CR_Traduz("SELECT * FROM T WHERE A =$[O'Neil] AND B = %12 AND C = % AND D LIKE '%x%'", False))
         Assert.Equal("SELECT * FROM T WHERE A ='O''Neil' AND B = 12 AND C = NULL AND D LIKE '%x%'", oSQL.CR_SQLGerado)
-        Assert.True(oSQL.CR_Traduz("VALUES (%5,%-1.5,$[a])", False))
-        Assert.Equal("VALUES (5,-1.5,'a')", oSQL.CR_SQLGerado)
+        Assert.True(oSQL.CR_Traduz("VALUES (%5,%-1.5,$[a]b],$[c])", False))
+        Assert.Equal("VALUES (5,-1.5,'a]b','c')", oSQL.CR_SQLGerado)
         Assert.False(oSQL.CR_Traduz("WHERE A = $[aberto", False))
         Assert.NotEqual("", oSQL.CR_MsgErro)
     End Sub

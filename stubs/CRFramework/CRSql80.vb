@@ -20,7 +20,12 @@ Namespace CRSql80
                     sb.Append(c)
                     i += 1
                 ElseIf Not fAspas And c = "$"c And i + 1 < pSql.Length AndAlso pSql(i + 1) = "["c Then
+                    ' The marker ends at the first "]" that ends the statement or stands before a
+                    ' separator, so a "]" inside the value (an encoded password) stays in it.
                     Dim iFim As Integer = pSql.IndexOf("]"c, i + 2)
+                    Do While iFim >= 0 AndAlso iFim + 1 < pSql.Length AndAlso (",) ;" & vbCr & vbLf).IndexOf(pSql(iFim + 1)) < 0
+                        iFim = pSql.IndexOf("]"c, iFim + 1)
+                    Loop
                     If iFim < 0 Then
                         mMsgErro = "Marcador $[ sem ] na posição " & (i + 1)
                         mSQLGerado = pSql
