@@ -119,7 +119,8 @@ Namespace CR77LibView
         ''' </summary>
         Public Function CR_f77CarregaCustomizacoes() As Boolean
             Dim rs As ADODB.Recordset = fConsulta("SELECT CodCustom, Descricao FROM SIS_CUSTOMIZACAO WHERE NroModulo = ? ORDER BY CodCustom", HSIS.NroModulo)
-            FMDI.mnuCustom.Visible = Not rs.EOF
+            ' Without any, the designer's "<lista vazia>" item stays, disabled.
+            FMDI.mnuCustomOpc(0).Enabled = Not rs.EOF
             Dim i As Integer = 0
             Do While Not rs.EOF
                 Dim sCod As String = "" & rs.Fields(0).Value
