@@ -66,7 +66,7 @@ Namespace CRRelMgr80
 
         ''' <summary>Prints (or previews) the report: its job goes to HSIS.DiretorioTemp\<report>.txt.</summary>
         Public Function Action(ByVal pAcao As Short) As Boolean
-            Return fGrava(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, IO.Path.GetFileNameWithoutExtension(ReportFileName) & ".txt"))
+            Return fGrava(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, IO.Path.GetFileNameWithoutExtension(ReportFileName.Replace("\", "/")) & ".txt"))
         End Function
 
         ''' <summary>Exports the report: its job goes to PrintFileName.</summary>
