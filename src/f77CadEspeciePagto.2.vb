@@ -12,13 +12,13 @@ Partial Class f77CadEspeciePagto
     Dim lsUsrPrivInd As String = ""
     '*********************
 
-    Public WithEvents opAnexarArqDoc_000 As VB6OptionButton, opAnexarArqDoc_001 As VB6OptionButton
-    Public WithEvents opGerTituloHeaderGlobal_001 As VB6OptionButton, opGerTituloHeaderGlobal_000 As VB6OptionButton
-    Public WithEvents opGerTituloHeader_003 As VB6OptionButton, opGerTituloHeader_002 As VB6OptionButton, opGerTituloHeader_001 As VB6OptionButton
-    Public WithEvents opPagTitulo_001 As VB6OptionButton, opPagTitulo_000 As VB6OptionButton
-    Public WithEvents opSinalFlout_001 As VB6OptionButton, opSinalFlout_000 As VB6OptionButton
-    Public WithEvents opDtPagamento_003 As VB6OptionButton, opDtPagamento_002 As VB6OptionButton
-    Public WithEvents opDtPagamento_001 As VB6OptionButton, opDtPagamento_000 As VB6OptionButton
+    Public WithEvents opAnexarArqDoc_000 As VB6OptionButton
+    Public WithEvents opGerTituloHeaderGlobal_001 As VB6OptionButton
+    Public WithEvents opGerTituloHeader_003 As VB6OptionButton
+    Public WithEvents opPagTitulo_001 As VB6OptionButton
+    Public WithEvents opSinalFlout_001 As VB6OptionButton
+    Public WithEvents opDtPagamento_003 As VB6OptionButton
+    Public WithEvents opDtPagamento_001 As VB6OptionButton
 
 
     Private Sub opGerTitulo_Click(ByRef Index As Short)

@@ -129,4 +129,115 @@ L0:
 
     End Sub
 
+    ''' <summary>
+    ''' Toolbar buttons. lfModoEdicao is 1 while a new species is typed and 2 once a shown one is
+    ''' changed; Salva inserts only in mode 1. The option arrays are stored by their index.
+    ''' </summary>
+    Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.VB6Button) Handles CRTBAR1.Clicado
+        On Error GoTo L0
+        Dim i As Short
+        Select Case button.Key
+            Case "SAI"
+                VBLibrary.VB6Methods.Unload6(Me)
+                Exit Sub
+            Case "INCLUI"
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.priInclusao, 0) Then Exit Sub
+                Call sLimpaTela()
+                lfModoEdicao = 1
+                SSTab1.Enabled = True
+                SSTab1.TabEnabled(3) = False
+                txCodEspecie.Enabled = True
+                txCodEspecie.SetFocus()
+                Call sSetBotoesEdit(True)
+            Case "EDITA"
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivAltera, 0) Then Exit Sub
+                lfModoEdicao = 2
+                SSTab1.Enabled = True
+                Call sSetBotoesEdit(True)
+            Case "EXCLUI"
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
+                If oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                    MousePointer = MousePointerConstants.vbHourglass
+                    ' Exclui also removes the species' links to payroll types.
+                    oEspPag.CodEmpresa = "000"
+                    oEspPag.CodEspecie = txCodEspecie.Text
+                    oEspPag.Exclui()
+                    If oEspPag.Retorno = 0 Then
+                        Call oAudit.CR_Registra("Financeiro-Espécie de Pagamento/Exclui: " & txCodEspecie.Text)
+                        CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crCancelar)
+                    End If
+                End If
+            Case "SALVA"
+                If Trim(txCodEspecie.Text) = "" Then
+                    oErr.CR_Msg(13, 64, "Crítica")
+                    SSTab1.Tab = 0
+                    txCodEspecie.SetFocus()
+                    Exit Sub
+                End If
+                If Trim(txDenominacao.Text) = "" Then
+                    oErr.CR_Msg(14, 64, "Crítica")
+                    SSTab1.Tab = 0
+                    txDenominacao.SetFocus()
+                    Exit Sub
+                End If
+                MousePointer = MousePointerConstants.vbHourglass
+                With oEspPag
+                    .CodEmpresa = "000"
+                    .CodEspecie = txCodEspecie.Text
+                    .BuscaChave()
+                    .Denominacao = txDenominacao.Text
+                    .Habilitado = chkDesabilitada.Value
+                    .IdAnexoSimNaoDoc = IIf(opAnexarArqDoc(1).Value, 1, 0)
+                    ' Individual titles keep the header option; global ones store 1 or 2 by the
+                    ' global option chosen, as sMostraTela reads them back.
+                    .GeracaoTitulo = IIf(opGerTitulo(0).Value, 0, IIf(opGerTituloHeaderGlobal(0).Value, 1, 2))
+                    .GeraHeader = 0
+                    For i = 0 To 3
+                        If opGerTituloHeader(i).Value Then .GeraHeader = i
+                        If opDtPagamento(i).Value Then .FloutDtTitulo = i
+                    Next i
+                    .CodFornecedor = txCodFornecedor.Text
+                    .EmailpAprovador = chkEmailAprov.Value
+                    .EmailpUsrHumanus = chkEmailUsr.Value
+                    .CodAutPagto = txCodAutorizador.Text
+                    .InicNroSeqTitulo = txNroSeqTitulo.Text
+                    .CodFormaPagto = txCodFormaPagto.Text
+                    .CodSiglaAreaGeradora = txSiglaAreaGeradora.Text
+                    .CodSiglaPagto = txSiglaPagamento.Text
+                    .CodSeriePagto = txSeriePagamento.Text
+                    .CodNatDespesa = txNatDespesa.Text
+                    .CodMoeda = txCodMoeda.Text
+                    .CodStatusPagto = txCodStatus.Text
+                    .UtilizaCalendario = chkUtilizaCalendario.Value
+                    .NroDiasFlout = Val(txDiasFlout.Text)
+                    .SinalFlout = IIf(opSinalFlout(0).Value, 0, 1)
+                    .PagtoTitulo = IIf(opPagTitulo(0).Value, 0, 1)
+                    .CodEmpresaPlanoContas = P_EmpPlnContbl
+                    .CodPlanoContas = txCodPlanoContas.Text
+                    .CodContaEstruturaMestra = txContaMestra.Text
+                    .Salva(lfModoEdicao)
+                    If .Retorno > 2 Then
+                        oErr.CR_Msg(.Retorno, 16, "Atualização")
+                    ElseIf .Retorno = 0 Then
+                        Call oAudit.CR_Registra("Financeiro-Espécie de Pagamento/" & IIf(lfModoEdicao = 1, "Inclui: ", "Edita: ") & txCodEspecie.Text)
+                        lfModoEdicao = 0
+                        Call sSetBotoesEdit(False)
+                        Call sMostraGrid()
+                        Call sMostraTela()
+                    End If
+                End With
+            Case "CANCELA"
+                lfModoEdicao = 0
+                Call sLimpaTela()
+                Call sSetBotoesEdit(False)
+                Call sMostraGrid()
+        End Select
+L1:
+        MousePointer = MousePointerConstants.vbDefault
+        Exit Sub
+L0:
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        Resume L1
+    End Sub
+
 End Class

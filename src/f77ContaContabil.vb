@@ -1220,7 +1220,7 @@ Trata_Erro:
 
     End Sub
 
-    Private Sub txCodContaEstrutDetalhe_Change()
+    Private Sub txCodContaEstrutDetalhe_Change() Handles txeCodContaEstrutDetalhe.Change
         If lfLoading = False Then
             'Activate the ToolBar
             CRTBAR1.CR_SetBarra("2021100")

@@ -511,4 +511,94 @@ L0:
         End If
     End Sub
 
+    ''' <summary>
+    ''' Toolbar buttons, joined in New by AddHandler. lfModoEdicao is 1 while a new master account is
+    ''' typed and 2 while the shown one is edited; Salva inserts only in mode 1.
+    ''' </summary>
+    Private Sub CRTBAR1_Clicado(ByVal button As VB6Button)
+        On Error GoTo L1
+        Select Case button.Key
+            Case "SAI"
+                VB6Methods.Unload6(Me)
+                Exit Sub
+            Case "INCLUI"
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.PRIV_INCLUI, 0) Then Exit Sub
+                sLimpaTela()
+                lfModoEdicao = 1
+                frEdicao.Enabled = True
+                frEdicao.Caption = "Inclusão"
+                txCodContaEstrutMestra.Enabled = True
+                txCodContaEstrutMestra.SetFocus()
+                CRTBAR1.CR_SetBarra("2022102")
+            Case "EDITA"
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.PR_EDITA, 0) Then Exit Sub
+                lfModoEdicao = 2
+                frEdicao.Enabled = True
+                frEdicao.Caption = "Edição"
+                CRTBAR1.CR_SetBarra("2021102")
+            Case "EXCLUI"
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
+                If oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                    Me.MousePointer = 11
+                    With oCtaEstr
+                        .CodEmpresa = P_EmpPlnContbl
+                        .CodPlanoContas = txCodPlanoContas.Text
+                        .CodContaEstrutMestra = CRBiblioteca.GetTextBoxValue(txCodContaEstrutMestra)
+                        .Exclui()
+                        If .Retorno = 0 Then
+                            oAudit.CR_Registra("Estrutura Contabilização/Exclui:" & txCodPlanoContas.Text & "-" & .CodContaEstrutMestra)
+                            CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crCancelar)
+                        End If
+                    End With
+                End If
+            Case "SALVA"
+                If Trim(CRBiblioteca.GetTextBoxValue(txCodContaEstrutMestra)) = "" Then
+                    oErr.CR_Msg(13, 64, "Crítica")
+                    txCodContaEstrutMestra.SetFocus()
+                    Exit Sub
+                End If
+                If Trim(txDenominacao.Text) = "" Then
+                    oErr.CR_Msg(14, 64, "Crítica")
+                    txDenominacao.SetFocus()
+                    Exit Sub
+                End If
+                Me.MousePointer = 11
+                With oCtaEstr
+                    .CodEmpresa = P_EmpPlnContbl
+                    .CodPlanoContas = txCodPlanoContas.Text
+                    .CodContaEstrutMestra = CRBiblioteca.GetTextBoxValue(txCodContaEstrutMestra)
+                    .Denominacao = txDenominacao.Text
+                    ' Natureza 1 is Débito and 2 Crédito; the scope is the combo position plus one.
+                    .Natureza = IIf(opNatureza(0).Value, "1", "2")
+                    .CaractOrganiz = cbCaractOrganiz.ListIndex + 1
+                    .IdCaracFuncTipoSalar = ckIdCaracFuncTipoSalar.Value
+                    .IdCaracFuncCodReceb = ckIdCaracFuncCodReceb.Value
+                    .IdCaracFuncTipoPessoa = ckIdCaracFuncTipoPessoa.Value
+                    .IdCaracFuncCodMaoObra = ckIdCaracFuncCodMaoObra.Value
+                    .Reserva = CStr(chkNaoPartManad.Value)
+                    .Salva(IIf(lfModoEdicao = 1, 1, 0))
+                    If .Retorno > 2 Then
+                        oErr.CR_Msg(.Retorno, vbCritical, "Atualização")
+                    ElseIf .Retorno = 0 Then
+                        oAudit.CR_Registra("Estrutura Contabilização/" & IIf(lfModoEdicao = 1, "Inclui:", "Edita:") & txCodPlanoContas.Text & "-" & .CodContaEstrutMestra)
+                        CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crCancelar)
+                    End If
+                End With
+            Case "CANCELA"
+                sLimpaTela()
+                sMostraContas()
+                CRTBAR1.CR_SetBarra("1022201")
+            Case "IMPRIME"
+                ' The report form prints either every plan or the one in F_ctbCodPlanoContas.
+                CTLib.F_ctbCodPlanoContas = txCodPlanoContas.Text
+                f77EstruturaContaImprime.Show(0, Nothing)
+        End Select
+L0:
+        Me.MousePointer = 0
+        Exit Sub
+L1:
+        oErr.CR_ExibeErros(ERR.Number, ERR.Description, 16, "Operação", 0)
+        Resume L0
+    End Sub
+
 End Class

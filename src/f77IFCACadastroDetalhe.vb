@@ -346,4 +346,115 @@ TrataErro:
         End If
     End Sub
 
+    Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.VB6Button) Handles CRTBAR1.Clicado
+
+        On Error GoTo TrataErro
+        Select Case button.Key
+            Case "SAI"
+                VB6Methods.Unload6(Me)
+                Exit Sub
+            Case "ATIVADESATIVA"
+                ' Ativa a edição de um cadastro novo, ou desativa a edição em curso sem salvar.
+                If lfModoEdicao = 0 AndAlso Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.priInclusao, 0) Then Exit Sub
+                lfLoading = True
+                txCodigo.Text = ""
+                txDenom.Text = ""
+                txEmail.Text = ""
+                txtCodAlternativo.Text = ""
+                chkDesabilitada.Value = VBRUN.CheckBoxConstants.vbUnchecked
+                lfLoading = False
+                If lfModoEdicao = 0 Then
+                    lfModoEdicao = 1
+                    frEdicao.Visible = True
+                    txCodigo.Enabled = True
+                    txCodigo.SetFocus()
+                    CRTBAR1.CR_SetBotao(CRToolBar80.crEnumTBBotoes.cr_tb_CANCELA, CRToolBar80.crEnumTBBotaoStatus.cr_tb_BOTAO_ESCONDIDO)
+                Else
+                    lfModoEdicao = 0
+                    frEdicao.Visible = False
+                    txCodigo.Enabled = False
+                    CRTBAR1.CR_SetBarra("1222202")
+                    sMostraGrid()
+                End If
+            Case "CHAMA_CONSULTA"
+                'Mostra o cadastro selecionado no grid para edição
+                With oCarDet
+                    .CodAssunto = CT_CodTabela
+                    .Codigo = sCodigo
+                    .TotalSet = False
+                    .MontaSet(liOrdem)
+                    If .Retorno = 0 Then
+                        lfLoading = True
+                        txCodigo.Text = .Codigo
+                        txDenom.Text = .Denominacao
+                        txEmail.Text = .Email
+                        txtCodAlternativo.Text = .CodAlternativo
+                        chkDesabilitada.Value = .Habilitado
+                        lfLoading = False
+                        lfModoEdicao = 2
+                        frEdicao.Visible = True
+                        txCodigo.Enabled = False
+                        CRTBAR1.CR_SetBotao(CRToolBar80.crEnumTBBotoes.cr_tb_ATIVADESATIVA, CRToolBar80.crEnumTBBotaoStatus.cr_tb_BOTAO_HABILITADO)
+                        CRTBAR1.CR_SetBotao(CRToolBar80.crEnumTBBotoes.cr_tb_CANCELA, CRToolBar80.crEnumTBBotaoStatus.cr_tb_BOTAO_ESCONDIDO)
+                    End If
+                End With
+            Case "SALVA"
+                If Trim(txCodigo.Text) = "" Then
+                    CR77Lib.oErr.CR_Msg(13, 64, "Crítica")
+                    txCodigo.SetFocus()
+                    Exit Sub
+                End If
+                If Trim(txDenom.Text) = "" Then
+                    CR77Lib.oErr.CR_Msg(14, 64, "Crítica")
+                    txDenom.SetFocus()
+                    Exit Sub
+                End If
+                MousePointer = VBRUN.MousePointerConstants.vbHourglass
+                sCodigo = txCodigo.Text
+                With oCarDet
+                    .CodAssunto = CT_CodTabela
+                    .CodEmpresa = sCodEmpTabela
+                    .Codigo = sCodigo
+                    .Denominacao = txDenom.Text
+                    .Email = txEmail.Text
+                    .CodAlternativo = txtCodAlternativo.Text
+                    .Habilitado = chkDesabilitada.Value
+                    ' lfModoEdicao 1 inserts and 2 updates; Retorno 15 or 45 is shown as its message.
+                    .Salva(lfModoEdicao)
+                    If .Retorno > 2 Then
+                        CR77Lib.oErr.CR_Msg(.Retorno, 16, "Atualização")
+                    ElseIf .Retorno = 0 Then
+                        CR77Lib.oAudit.CR_Registra("Cadastros Auxiliares/" & CT_CodTabela & IIf(lfModoEdicao = 1, "/Inclui:", "/Edita:") & sCodigo)
+                        CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.cr_tb_ATIVADESATIVA)
+                    End If
+                End With
+            Case "CANCELA"
+                'Cancela (exclui) o cadastro selecionado no grid
+                If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
+                If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                    With oCarDet
+                        .CodAssunto = CT_CodTabela
+                        .CodEmpresa = sCodEmpTabela
+                        .Codigo = sCodigo
+                        .Exclui()
+                        If .Retorno = 0 Then
+                            CR77Lib.oAudit.CR_Registra("Cadastros Auxiliares/" & CT_CodTabela & "/Exclui:" & sCodigo)
+                            txCodigo.Text = ""
+                            CRTBAR1.CR_SetBarra("1222202")
+                            sMostraGrid()
+                        End If
+                    End With
+                End If
+        End Select
+
+Saida:
+        MousePointer = VBRUN.MousePointerConstants.vbDefault
+        Exit Sub
+
+TrataErro:
+        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        Resume Saida
+
+    End Sub
+
 End Class

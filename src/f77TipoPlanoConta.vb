@@ -274,4 +274,108 @@ L1:
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Toolbar buttons, joined in New by AddHandler.
+    ''' </summary>
+    Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.VB6Button)
+
+        On Error GoTo L3
+
+        Select Case button.Key
+            Case "SAI"
+                VB6Methods.Unload6(Me)
+                Exit Sub
+
+            Case "INCLUI"
+                If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.PRIV_INCLUI, 0) Then Exit Sub
+                lfLoading = True
+                Me.txCodTpPlano.Text = ""
+                Me.txDenominacao.Text = ""
+                Me.opPlanoPermanente(0).Value = True
+                Me.chkHabilitado.Value = 0
+                lfLoading = False
+                Me.frEdicao.Enabled = True
+                Me.frEdicao.Caption = "Inclusão"
+                liModoEdicao = 1
+                Me.txCodTpPlano.Enabled = True
+                Me.txCodTpPlano.SetFocus()
+                Me.CRTBAR1.CR_SetBarra("2222102")
+
+            Case "EDITA"
+                If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.PR_EDITA, 0) Then Exit Sub
+                Call Me.sBuscaDados()
+                Me.frEdicao.Enabled = True
+                Me.frEdicao.Caption = "Edição"
+                liModoEdicao = 0
+                Me.txCodTpPlano.Enabled = False
+                Me.CRTBAR1.CR_SetBarra("2222101")
+
+            Case "EXCLUI"
+                If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
+                If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                    Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
+                    With oTpPlano
+                        .CodEmpresa = CR77Lib.P_EmpPlnContbl
+                        .CodPlanoContas = Me.txCodTpPlano.Text
+                        .Exclui()
+                        If .Retorno = 0 Then
+                            CR77Lib.oAudit.CR_Registra("Plano de Contas/Exclui:" & Me.txCodTpPlano.Text)
+                            Me.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crCancelar)
+                        End If
+                    End With
+                End If
+
+            Case "SALVA"
+                If Trim(Me.txCodTpPlano.Text) = "" Then
+                    CR77Lib.oErr.CR_Msg(13, 64, "Crítica")
+                    Me.txCodTpPlano.SetFocus()
+                    Exit Sub
+                End If
+                If Trim(Me.txDenominacao.Text) = "" Then
+                    CR77Lib.oErr.CR_Msg(14, 64, "Crítica")
+                    Me.txDenominacao.SetFocus()
+                    Exit Sub
+                End If
+                Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
+                With oTpPlano
+                    .CodEmpresa = CR77Lib.P_EmpPlnContbl
+                    .CodPlanoContas = Me.txCodTpPlano.Text
+                    .Denominacao = Me.txDenominacao.Text
+                    ' A new plan starts with an empty reserve; an edited one keeps what sBuscaDados read.
+                    If liModoEdicao = 1 Then .Reserva = ""
+                    .PlanoPermanente = IIf(Me.opPlanoPermanente(1).Value, 1, 0)
+                    .Habilitado = Me.chkHabilitado.Value
+                    .Salva(liModoEdicao)
+                    If .Retorno > 2 Then
+                        CR77Lib.oErr.CR_Msg(.Retorno, 16, "Atualização")
+                    ElseIf .Retorno = 0 Then
+                        CR77Lib.oAudit.CR_Registra("Plano de Contas/" & IIf(liModoEdicao = 1, "Inclui:", "Edita:") & Me.txCodTpPlano.Text)
+                        Me.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crCancelar)
+                    End If
+                End With
+
+            Case "CANCELA"
+                liModoEdicao = 0
+                lfLoading = True
+                Me.txCodTpPlano.Text = ""
+                Me.txDenominacao.Text = ""
+                Me.chkHabilitado.Value = 0
+                lfLoading = False
+                Me.frEdicao.Caption = "..."
+                Me.frEdicao.Enabled = False
+                Me.txCodTpPlano.Enabled = False
+                Me.CRTBAR1.CR_SetBarra("1222201")
+                Call Me.sMostraGrid()
+        End Select
+
+L2:
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
+        Exit Sub
+
+L3:
+        CR77Lib.oErr.CR_ExibeErros(Err().Number, Err().Description, 16, "Operação", 0)
+        Resume L2
+
+    End Sub
 End Class

@@ -628,4 +628,99 @@ ErrorHandler:
             Call CRTBAR1.CR_SetBarra("2111101")
         End If
     End Sub
+	'** Trata os botões da CRToolBar (ligado no New por AddHandler)
+	Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.VB6Button)
+		On Error GoTo ErrorHandler
+		Select Case button.Key
+			Case "SAI"
+				Unload6(Me)
+				Exit Sub
+			Case "INCLUI"
+				If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.PRIV_INCLUI, 0) Then Exit Sub
+				SSTab1.Tab = 0
+				lfLoading = True
+				txCodTpPlano.Text = ""
+				txDenominacao.Text = ""
+				opPlanoPermanente(0).Value = True
+				chkHabilitado.Value = VBLibrary.VBRUN.CheckBoxConstants.vbUnchecked
+				lfLoading = False
+				frEdicao.Enabled = True
+				frEdicao.Caption = "Inclusão"
+				liModoEdicao = 1
+				txCodTpPlano.Enabled = True
+				txCodTpPlano.SetFocus()
+				Call CRTBAR1.CR_SetBarra("2222102")
+			Case "EDITA"
+				If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.PR_EDITA, 0) Then Exit Sub
+				SSTab1.Tab = 0
+				Call sBuscaDados()
+				frEdicao.Enabled = True
+				frEdicao.Caption = "Edição"
+				liModoEdicao = 0
+				txCodTpPlano.Enabled = False
+				Call CRTBAR1.CR_SetBarra("2222101")
+			Case "EXCLUI"
+				If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
+				If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+					MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
+					'** Exclui o plano com suas contas estruturadas, contas contábeis e grupamentos
+					With oTpPlano
+						.CodEmpresa = CR77Lib.P_EmpPlnContbl
+						.CodPlanoContas = txCodTpPlano.Text
+						.Exclui()
+						If .Retorno = 0 Then
+							Call CR77Lib.oAudit.CR_Registra("Plano de Contas/Exclui:" & txCodTpPlano.Text)
+							Call CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crCancelar)
+						End If
+					End With
+				End If
+			Case "SALVA"
+				If Trim(txCodTpPlano.Text) = "" Then
+					Call CR77Lib.oErr.CR_Msg(13, 64, "Crítica")
+					txCodTpPlano.SetFocus()
+					Exit Sub
+				End If
+				If Trim(txDenominacao.Text) = "" Then
+					Call CR77Lib.oErr.CR_Msg(14, 64, "Crítica")
+					txDenominacao.SetFocus()
+					Exit Sub
+				End If
+				MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
+				With oTpPlano
+					.CodEmpresa = CR77Lib.P_EmpPlnContbl
+					.CodPlanoContas = txCodTpPlano.Text
+					.Denominacao = txDenominacao.Text
+					' A new plan starts with an empty reserve; an edited one keeps what sBuscaDados read.
+					If liModoEdicao = 1 Then .Reserva = ""
+					.PlanoPermanente = IIf(opPlanoPermanente(1).Value, 1, 0)
+					.Habilitado = chkHabilitado.Value
+					' liModoEdicao 1 inserts and 0 updates; Retorno 15 or 45 is shown as its message.
+					.Salva(liModoEdicao)
+					If .Retorno > 2 Then
+						Call CR77Lib.oErr.CR_Msg(.Retorno, 16, "Atualização")
+					ElseIf .Retorno = 0 Then
+						Call CR77Lib.oAudit.CR_Registra("Plano de Contas/" & IIf(liModoEdicao = 1, "Inclui:", "Edita:") & txCodTpPlano.Text)
+						Call CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crCancelar)
+					End If
+				End With
+			Case "CANCELA"
+				liModoEdicao = 0
+				lfLoading = True
+				txCodTpPlano.Text = ""
+				txDenominacao.Text = ""
+				chkHabilitado.Value = VBLibrary.VBRUN.CheckBoxConstants.vbUnchecked
+				lfLoading = False
+				frEdicao.Caption = "..."
+				frEdicao.Enabled = False
+				txCodTpPlano.Enabled = False
+				Call CRTBAR1.CR_SetBarra("1222201")
+				Call sMostraGrid()
+		End Select
+ExitClicado:
+		MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
+		Exit Sub
+ErrorHandler:
+		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+		Resume ExitClicado
+	End Sub
 End Class
