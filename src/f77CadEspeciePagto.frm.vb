@@ -462,7 +462,7 @@ L1:
 		
 		lsUsrPrivInd = PE_Priv.EspPagto
 		Call CRTBAR1.CR_MostraTitulo(HSIS.MostraTituloTBar)
-		Call CRTBAR1.CR_SetBarra("2222202")
+		Call CRTBAR1.CR_SetBarra("1222202")
 		
         oEspPag.BDConexao = HSIS.BDConexao
         oEspPag.BDClasse = HSIS.BDClasse

@@ -46,14 +46,14 @@ Partial Class f77CalendHeader
         '
         Me.txCodCalend.Enabled = False
         Me.txCodCalend.Location = New System.Drawing.Point(84, 20)
-        Me.txCodCalend.MaxLength = 10
+        Me.txCodCalend.MaxLength = 20
         Me.txCodCalend.Name = "txCodCalend"
         Me.txCodCalend.Size = New System.Drawing.Size(83, 20)
         '
         'txDescricao
         '
         Me.txDescricao.Location = New System.Drawing.Point(84, 48)
-        Me.txDescricao.MaxLength = 60
+        Me.txDescricao.MaxLength = 70
         Me.txDescricao.Name = "txDescricao"
         Me.txDescricao.Size = New System.Drawing.Size(353, 20)
         '

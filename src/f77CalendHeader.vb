@@ -90,7 +90,8 @@ Partial Friend Class f77CalendHeader
                         oErr.CR_Msg(15, 16, "Atualização")
                         Exit Sub
                     End If
-                    fExecuta("INSERT INTO FIN_CALEND_HEADER (CodEmpresa, CodCalend, Descricao, Habilitado) VALUES (?, ?, ?, ?)", HSIS.CodEmpresa, txCodCalend.Text, txDescricao.Text, chkHabilitado.Value)
+                    ' A calendar made here serves every branch of the company (NroFilial 0).
+                    fExecuta("INSERT INTO FIN_CALEND_HEADER (CodEmpresa, NroFilial, CodCalend, Descricao, Habilitado) VALUES (?, 0, ?, ?, ?)", HSIS.CodEmpresa, txCodCalend.Text, txDescricao.Text, chkHabilitado.Value)
                 Else
                     fExecuta("UPDATE FIN_CALEND_HEADER SET Descricao = ?, Habilitado = ? WHERE CodEmpresa = ? AND CodCalend = ?", txDescricao.Text, chkHabilitado.Value, HSIS.CodEmpresa, txCodCalend.Text)
                 End If

@@ -353,9 +353,16 @@ TrataErro:
             Case "SAI"
                 VB6Methods.Unload6(Me)
                 Exit Sub
-            Case "ATIVADESATIVA"
-                ' Ativa a edição de um cadastro novo, ou desativa a edição em curso sem salvar.
-                If lfModoEdicao = 0 AndAlso Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.priInclusao, 0) Then Exit Sub
+            Case "INCLUI", "ATIVADESATIVA", "CANCELA"
+                ' INCLUI starts a new entry and CANCELA drops the one edited; ATIVADESATIVA, which
+                ' the form clicks on the grid's blank row and shows while an entry is edited, does
+                ' the first when nothing is edited and the second otherwise.
+                If button.Key = "INCLUI" Or (button.Key = "ATIVADESATIVA" And lfModoEdicao = 0) Then
+                    If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.priInclusao, 0) Then Exit Sub
+                    lfModoEdicao = 1
+                Else
+                    lfModoEdicao = 0
+                End If
                 lfLoading = True
                 txCodigo.Text = ""
                 txDenom.Text = ""
@@ -363,21 +370,18 @@ TrataErro:
                 txtCodAlternativo.Text = ""
                 chkDesabilitada.Value = VBRUN.CheckBoxConstants.vbUnchecked
                 lfLoading = False
-                If lfModoEdicao = 0 Then
-                    lfModoEdicao = 1
-                    frEdicao.Visible = True
-                    txCodigo.Enabled = True
+                frEdicao.Visible = (lfModoEdicao = 1)
+                txCodigo.Enabled = (lfModoEdicao = 1)
+                If lfModoEdicao = 1 Then
                     txCodigo.SetFocus()
-                    CRTBAR1.CR_SetBotao(CRToolBar80.crEnumTBBotoes.cr_tb_CANCELA, CRToolBar80.crEnumTBBotaoStatus.cr_tb_BOTAO_ESCONDIDO)
+                    CRTBAR1.CR_SetBotao(CRToolBar80.crEnumTBBotoes.cr_tb_CANCELA, CRToolBar80.crEnumTBBotaoStatus.cr_tb_BOTAO_HABILITADO)
                 Else
-                    lfModoEdicao = 0
-                    frEdicao.Visible = False
-                    txCodigo.Enabled = False
                     CRTBAR1.CR_SetBarra("1222202")
                     sMostraGrid()
                 End If
-            Case "CHAMA_CONSULTA"
-                'Mostra o cadastro selecionado no grid para edição
+            Case "EDITA"
+                ' The form clicks this button as cr_tb_CHAMA_CONSULTA: the entry picked in the grid
+                ' is called up for editing.
                 With oCarDet
                     .CodAssunto = CT_CodTabela
                     .Codigo = sCodigo
@@ -394,10 +398,23 @@ TrataErro:
                         lfModoEdicao = 2
                         frEdicao.Visible = True
                         txCodigo.Enabled = False
-                        CRTBAR1.CR_SetBotao(CRToolBar80.crEnumTBBotoes.cr_tb_ATIVADESATIVA, CRToolBar80.crEnumTBBotaoStatus.cr_tb_BOTAO_HABILITADO)
-                        CRTBAR1.CR_SetBotao(CRToolBar80.crEnumTBBotoes.cr_tb_CANCELA, CRToolBar80.crEnumTBBotaoStatus.cr_tb_BOTAO_ESCONDIDO)
+                        CRTBAR1.CR_SetBarra("2222102")
                     End If
                 End With
+            Case "EXCLUI"
+                If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
+                If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                    With oCarDet
+                        .CodAssunto = CT_CodTabela
+                        .CodEmpresa = sCodEmpTabela
+                        .Codigo = sCodigo
+                        .Exclui()
+                        If .Retorno = 0 Then
+                            CR77Lib.oAudit.CR_Registra("Cadastros Auxiliares/" & CT_CodTabela & "/Exclui:" & sCodigo)
+                            CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.cr_tb_CANCELA)
+                        End If
+                    End With
+                End If
             Case "SALVA"
                 If Trim(txCodigo.Text) = "" Then
                     CR77Lib.oErr.CR_Msg(13, 64, "Crítica")
@@ -425,26 +442,9 @@ TrataErro:
                         CR77Lib.oErr.CR_Msg(.Retorno, 16, "Atualização")
                     ElseIf .Retorno = 0 Then
                         CR77Lib.oAudit.CR_Registra("Cadastros Auxiliares/" & CT_CodTabela & IIf(lfModoEdicao = 1, "/Inclui:", "/Edita:") & sCodigo)
-                        CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.cr_tb_ATIVADESATIVA)
+                        CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.cr_tb_CANCELA)
                     End If
                 End With
-            Case "CANCELA"
-                'Cancela (exclui) o cadastro selecionado no grid
-                If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
-                If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
-                    With oCarDet
-                        .CodAssunto = CT_CodTabela
-                        .CodEmpresa = sCodEmpTabela
-                        .Codigo = sCodigo
-                        .Exclui()
-                        If .Retorno = 0 Then
-                            CR77Lib.oAudit.CR_Registra("Cadastros Auxiliares/" & CT_CodTabela & "/Exclui:" & sCodigo)
-                            txCodigo.Text = ""
-                            CRTBAR1.CR_SetBarra("1222202")
-                            sMostraGrid()
-                        End If
-                    End With
-                End If
         End Select
 
 Saida:
