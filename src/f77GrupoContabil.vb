@@ -316,7 +316,7 @@ Partial Friend Class f77GrupoContabil
                         iRetorno = oErr.CR_Msg(.Retorno, vbCritical, "Atualização")
                     Else
                         If .Retorno = 0 Then
-                            oAudit.CR_Registra("Contabilização da Rubricas/Inclui:" & txCodGrupo.Text & "-" & txCodPlanoContas.Text & "-" & CStr(CTLib.F_gcoCodSubGrupo))
+                            oAudit.CR_Registra("Contabilização da Rubricas/Inclui:" & txCodGrupo.Text & "-" & txCodPlanoContas.Text & "-" & txSubGrupo.Text)
                             CRTBAR1.CR_ClicaBotao(crEnumTBBotoes.tbbConsulta)
                         End If
                     End If

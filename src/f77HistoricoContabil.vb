@@ -120,7 +120,7 @@ Partial Friend Class f77HistoricoContabil
                     .Salva(liModoEdicao)
                     Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
                     If .Retorno = 0 Then
-                        oAudit.CR_Registra("Históricos Contábeis/" & (If(P_ModoOperacao = CTLib.I_INCLUI, "Inclui:", "Edita:")) & txCodHistorico.Text)
+                        oAudit.CR_Registra("Históricos Contábeis/" & (If(liModoEdicao = CTLib.I_INCLUI, "Inclui:", "Edita:")) & txCodHistorico.Text)
                         CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_ATUALIZA)
                     End If
 

@@ -59,7 +59,7 @@ Partial Friend Class f77HistoricoContabilComplemento
                         .CodComplHistorico = CShort(txCodCplHistorico.Text)
                         .Exclui()
                         If .Retorno = 0 Then
-                            oAudit.CR_Registra("Históricos Contábeis/Exclui:" & CTLib.F_cplCodComplHistorico)
+                            oAudit.CR_Registra("Históricos Contábeis/Exclui:" & txCodCplHistorico.Text)
                             CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tbbFechaEdicao)
                         End If
                     End With
@@ -92,7 +92,7 @@ Partial Friend Class f77HistoricoContabilComplemento
                     .Salva(liModoEdicao)
                     MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
                     If .Retorno = 0 Then
-                        oAudit.CR_Registra("Históricos Contábeis/" & If(P_ModoOperacao = 1, "Inclui:", "Edita:") & txCodCplHistorico.Text)
+                        oAudit.CR_Registra("Históricos Contábeis/" & If(liModoEdicao = 1, "Inclui:", "Edita:") & txCodCplHistorico.Text)
                         CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tbbFechaEdicao)
                     End If
                 End With
