@@ -31,13 +31,10 @@ Partial Friend Class f77ExpFichaFinancNewFlex
 	''' A Short branch number holds values up to 32767.
 	''' </summary>
 	Private NroFilial As Short
-	Private CodLotacao As String
-	Private NomeLotacao As String
 	''' <summary>
 	''' An Integer holds values up to 2147483647.
 	''' </summary>
 	Private Matricula As Integer
-	Private NomeFunc As String
 	'Vetores da selecao
 	Private vEmpresa() As String
 	''' <summary>

@@ -1,0 +1,46 @@
+Option Strict Off
+Option Explicit On
+''' <summary>
+''' Summary of the occurrences that a generation logged, titled by CTLib.CT_sTitResumo.
+''' CT_iTipoResumo 1: the project allocation's log, APJ + the workstation number + .LOG in the temp folder.
+''' </summary>
+Friend Class f77Resumo
+    Inherits VBLibrary.VB6Form
+
+    Friend WithEvents txResumo As VBLibrary.VB6TextBox
+    Friend WithEvents cmdFechar As VBLibrary.VB6CommandButton
+
+    Public Sub New()
+        MyBase.New()
+        txResumo = New VBLibrary.VB6TextBox
+        cmdFechar = New VBLibrary.VB6CommandButton
+        txResumo.Multiline = True
+        txResumo.ReadOnly = True
+        txResumo.ScrollBars = ScrollBars.Both
+        txResumo.WordWrap = False
+        txResumo.SetBounds(8, 8, 584, 320)
+        cmdFechar.Text = "Fechar"
+        cmdFechar.SetBounds(508, 336, 84, 24)
+        Controls.AddRange(New Control() {txResumo, cmdFechar})
+        ClientSize = New System.Drawing.Size(600, 368)
+        StartPosition = FormStartPosition.CenterScreen
+    End Sub
+
+    Private Sub Form_Load() Handles MyBase.Load
+        Dim sArq As String = ""
+
+        Text = CT_sTitResumo
+        Select Case CT_iTipoResumo
+            Case 1
+                sArq = HSIS.DiretorioTemp & "APJ" & VBLibrary.VB6Methods.Format6(HSIS.NroEstacao, "0000#") & ".LOG"
+        End Select
+        If sArq <> "" AndAlso System.IO.File.Exists(sArq) Then
+            txResumo.Text = System.IO.File.ReadAllText(sArq, System.Text.Encoding.Default)
+        End If
+    End Sub
+
+    Private Sub cmdFechar_Click() Handles cmdFechar.Click
+        Close()
+    End Sub
+
+End Class
