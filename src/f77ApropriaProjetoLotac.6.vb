@@ -281,7 +281,7 @@ Trata_Erro:
                 x = InStr(grCot.Text, ".")
                 ' Text before the "." plus the last two characters restores the code, so "01.02"
                 ' becomes "0102".
-                vtCodFolha(y) = Left(grCot.Text, x - 1) & Right(grCot.Text, 2)
+                vtCodFolha(y) = VB.Left(grCot.Text, x - 1) & VB.Right(grCot.Text, 2)
                 'Data inicio da vigência
                 grCot.Col = 4
                 vtDtInicVigencia(y) = grCot.Text

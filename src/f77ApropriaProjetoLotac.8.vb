@@ -24,7 +24,7 @@ Partial Class f77ApropriaProjetoLotac
 
         Select Case button.Key
             Case "SAI"
-                Unload(Me)
+                Unload6(Me)
                 Exit Sub
 
             Case "IMPRIME"
@@ -80,7 +80,7 @@ Partial Class f77ApropriaProjetoLotac
                         vtTpFol(iCountChk) = iTipoFolha
                         vtCaracFolha(iCountChk) = CR_fCaracFolhaNum(grCot.Text, iTipoFolha)
                     End If
-                    DoEvents()
+                    DoEvents6()
                 Next iFor
 
                 If iCountChk = 0 Then
@@ -105,7 +105,7 @@ Partial Class f77ApropriaProjetoLotac
                     End If
                 End If
 
-                MousePointer = vbHourglass
+                MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
                 Report1.LogOnServer(CR_oRegConexao.FonteDados, CR_oRegConexao.UserID, CR_oRegConexao.UserPWD)
                 Report1.SelectionFormula = ""
 
@@ -379,7 +379,7 @@ Trata_Erro:
     End Sub
 
     Private Sub Form_Unload(ByRef Cancel As Short) Handles MyBase.Unload
-        MousePointer = vbHourglass
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 
         ' Errors are ignored so that a recordset that is already closed cannot stop the form from
         ' unloading.
@@ -397,7 +397,7 @@ Trata_Erro:
 
         Sql = ""
 
-        DoEvents()
+        DoEvents6()
         MousePointer = vbNormal
 
         My.Forms.f77ApropriaProjeto = Nothing
@@ -411,7 +411,7 @@ Trata_Erro:
         If grCot.Text <> "" Then
             grCot.Col = 3
             If grCot.CellPicture Is picOk.Picture Then
-                grCot.CellPicture = LoadPicture()
+                grCot.CellPicture = LoadPicture6()
             Else
                 grCot.CellPicture = picOk.Picture
             End If
