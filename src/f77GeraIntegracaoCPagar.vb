@@ -398,4 +398,489 @@ TrataErro:
         grEspPg.Col = 2
         grEspPg.Text = "?"
     End Sub
+    ''' <summary>
+    ''' Generates the accounts-payable integration of the current company in three phases. Phase 1
+    ''' splits the grouped allocation values of the selected payrolls by cost center and by the
+    ''' subgroup configuration rows into CONTABIL_TRAB_PROJ_ATIV_CPAG under the run key DataChave
+    ''' and HoraChave. Phase 2 sums those rows per account of each selected payment species into
+    ''' detail lines and one title header with the species' next title number. Phase 3 sets
+    ''' finProcMovIntFin = 1 on the payroll detail rows of the run. An error before a species is
+    ''' finished undoes the run's titles, numbers and marks.
+    ''' </summary>
+    Private Sub cmdGeraCtbl_Click() Handles cmdGeraCtbl.Click
+        Dim i, x, s, y, byFilial As Short
+        Dim countreg As Integer
+        Dim lCodPessoa As Integer
+        Dim iRet, bAlterouFila, iEspProc, TipoFile As Short
+        Dim BCompara As Boolean
+        Dim dFolhaVal, dRefer, dFolhaRateio, wTotalRateioCalculado, wTotalRateioFilial, dTotCredito As Double
+        Dim wPercentualCalculado, wPercentualFilial As Double
+        Dim sCodGrupoFal As String = ""
+        Dim wFrom As String = ""
+        Dim wControleSituacao As String = ""
+        Dim sCampoAux As String = ""
+        Dim sCalend_Cod As String = ""
+        Dim sCalend_Den As String = ""
+        Dim wUsrNome As String = ""
+        Dim wEMAIL As String = ""
+        Dim wDtTitulo As Object = Nothing
+        Dim wgaux As Object = Nothing
+
+        On Error GoTo erro_Renamed
+
+        If oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = 1 Or oLib.CR_fValidaCompetencia(txeCompetF.FormattedText) = 1 Then
+            i = oErr.CR_Msg(535, 16, "Crítica")
+            SSTab1.Tab = 0
+            Exit Sub
+        End If
+        If FolhaAberta Then
+            If oErr.CR_Msg(743, 20, "Crítica") = vbYes Then Exit Sub
+        End If
+        If (Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataInicio)) = "") <> (Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataFinal)) = "") _
+           Or Not VB6Methods.IsDate6(txeDtProcessamento.FormattedText) Then
+            i = oErr.CR_Msg(22, 64, "Crítica")
+            SSTab1.Tab = 0
+            Exit Sub
+        End If
+        If Trim(txTpPlano.Text) = "" Or Trim(txDenomGrupo.Text) = "" Then
+            i = oErr.CR_Msg(24, 64, "Crítica")
+            SSTab1.Tab = 0
+            Exit Sub
+        End If
+        fSelFilial()
+
+        ' Selected payment species, then selected payrolls, from index 1.
+        ReDim vtCodEspecie(0)
+        For x = 1 To grEspPg.Rows - 1
+            grEspPg.Row = x
+            grEspPg.Col = 2
+            If grEspPg.CellPicture Is picOk.Picture Then
+                ReDim Preserve vtCodEspecie(UBound(vtCodEspecie) + 1)
+                grEspPg.Col = 0
+                vtCodEspecie(UBound(vtCodEspecie)) = grEspPg.Text
+            End If
+        Next x
+        If UBound(vtCodEspecie) = 0 Then
+            i = oErr.CR_Msg(853, 16, "Crítica")
+            SSTab1.Tab = 3
+            Exit Sub
+        End If
+        ReDim vtCodEspecieProc(0)
+        iEspProc = 0
+        s = 0
+        ReDim vtCodFolha(0)
+        ReDim vtCompetencia(0)
+        ReDim vtDtInicVigencia(0)
+        ReDim vtDtFimVigencia(0)
+        ReDim vtTpFol(0)
+        ReDim vtCaracFolha(0)
+        For x = 1 To grCot.Rows - 1
+            grCot.Row = x
+            grCot.Col = 2
+            If grCot.CellPicture Is picOk.Picture Then
+                s = s + 1
+                ReDim Preserve vtCodFolha(s)
+                ReDim Preserve vtCompetencia(s)
+                ReDim Preserve vtDtInicVigencia(s)
+                ReDim Preserve vtDtFimVigencia(s)
+                ReDim Preserve vtTpFol(s)
+                ReDim Preserve vtCaracFolha(s)
+                grCot.Col = 0
+                vtCodFolha(s) = VB.Left(grCot.Text, InStr(grCot.Text, ".") - 1) & VB.Right(grCot.Text, 2)
+                grCot.Col = 3
+                vtCompetencia(s) = VB.Left(grCot.Text, 4) & VB.Right(grCot.Text, 2)
+                grCot.Col = 4
+                vtDtInicVigencia(s) = grCot.Text
+                grCot.Col = 5
+                vtDtFimVigencia(s) = grCot.Text
+                grCot.Col = 6
+                vtTpFol(s) = oModObj.CR_fGetTipoFolha(P_EmpTpFolha, Trim(vtCodFolha(s)))
+                vtCaracFolha(s) = CR_fCaracFolhaNum(grCot.Text, vtTpFol(s))
+            End If
+        Next x
+        If s = 0 Then
+            i = oErr.CR_Msg(854, 16, "Crítica")
+            Exit Sub
+        End If
+
+        If fVerVincLot() = 0 Then
+            If VB6Methods.MsgBox6("Há Lotação sem vinculação com Centro de Custo. Você deseja cancelar e revisar as vinculações?", vbCritical + vbYesNo, "Crítica") = vbYes Then Exit Sub
+        End If
+        VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
+
+        ' The competence month gives dtInicio and dtFim, the default payment-date range and the
+        ' previous competence that fVerifFFTransf looks at.
+        dtInicio = DateSerial(VB.Left(lsDtCompet, 4), VB.Right(lsDtCompet, 2), 1)
+        dtFim = DateAdd("d", -1, DateAdd("m", 1, dtInicio))
+        If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataInicio)) <> "" Then
+            datai = txeDataInicio.FormattedText
+            dataf = txeDataFinal.FormattedText
+        Else
+            datai = dtInicio
+            dataf = dtFim
+        End If
+        compet_ant = Year(DateAdd("m", -1, dtInicio)) * 100 + Month(DateAdd("m", -1, dtInicio))
+        vrTpPlanoUtl = vrTpPlano
+        If fCargaCtaEstr() = -1 Then
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+            Exit Sub
+        End If
+
+        DataChave = Today
+        HoraChave = VB6Methods.Format6(TimeOfDay, "hh:mm:ss", 0, 0)
+        oCtTrab.DataGeracao = DataChave
+        oCtTrab.HoraGeracao = HoraChave
+        oCtTrab.CodEmpresa = HSIS.CodEmpresa
+        If oCtTrab.VerifChavePrinc() Then GoTo fim
+
+        ' Phase 1
+        Sql = "SELECT rtlCodEmpresa, rtlNroFilial, rtlCodLotacao, rtlCodPessoa, grrCodGrupo, grrCodSubGrupo,"
+        Sql = Sql & " sum(rtlValorMonetario * grrFatorMultipl / grrFatorDivisao) AS VLM,"
+        Sql = Sql & " sum(rtlValorReferencia * grrFatorMultipl / grrFatorDivisao) AS VLR,"
+        Sql = Sql & " mapCodCentroCusto, mapParticipacao, rtlDataPagto"
+        wFrom = " FROM GRUPAMENTO_RUBRICA, FICHAFINANC_DETALHE, RATEIO_LOTAC, MAPA_CUSTO"
+        wFrom = wFrom & " WHERE grrCodEmpresa='" & P_EmpRubrica & "' AND grrCodGrupo=" & vrCodGrupo
+        wFrom = wFrom & " AND rtlCodEmpresa='" & HSIS.CodEmpresa & "'"
+        wFrom = wFrom & " AND finCodPessoa = rtlCodPessoa AND finDataCompet = rtlDataCompet"
+        wFrom = wFrom & " AND finTipoFolha = rtlTipoFolha AND finTipoFolhaSecund = rtlTipoFolhaSecund"
+        wFrom = wFrom & " AND finDtInicVigencia = rtlDtInicVigencia AND finCaracFolha = rtlCaracFolha"
+        wFrom = wFrom & " AND finCodigoRubrica = rtlCodigoRubrica AND rtlCodigoRubrica = grrCodigoRubrica"
+        wFrom = wFrom & " AND rtlCodLotacao = mapCodLotacao AND grrReferValor = 1"
+        wFrom = wFrom & " AND mapCodEmpresa='" & P_EmpLotac & "'"
+        For x = 1 To UBound(vtCodFolha)
+            wFrom = wFrom & IIf(x = 1, " AND ((", " OR (") & "rtlDataCompet = " & vtCompetencia(x) & " AND rtlTipoFolhaSecund = '" & vtCodFolha(x) & "'"
+            If vtTpFol(x) <> 2 Then
+                wFrom = wFrom & " AND rtlDtInicVigencia = " & oLib.CR_FormatData(vtDtInicVigencia(x), HSIS.BDClasse)
+                wFrom = wFrom & " AND rtlDtFimVigencia = " & oLib.CR_FormatData(vtDtFimVigencia(x), HSIS.BDClasse)
+            End If
+            wFrom = wFrom & " AND rtlCaracFolha = " & vtCaracFolha(x) & ")"
+        Next x
+        wFrom = wFrom & ")"
+        For x = 1 To UBound(vtCodSubGrupo)
+            wFrom = wFrom & IIf(x = 1, " AND (", " OR ") & "grrCodSubGrupo = " & vtCodSubGrupo(x)
+        Next x
+        wFrom = wFrom & ")"
+        For x = 1 To UBound(vFilial)
+            wFrom = wFrom & IIf(x = 1, " AND (", " OR ") & "rtlNroFilial = " & vFilial(x)
+        Next x
+        If UBound(vFilial) > 0 Then wFrom = wFrom & ")"
+        wFrom = wFrom & " AND rtlDataPagto BETWEEN " & oLib.CR_FormatData(datai, HSIS.BDClasse) & " AND " & oLib.CR_FormatData(dataf, HSIS.BDClasse)
+        If opRegAlvo(0).Value Then
+            wControleSituacao = " AND (finProcMovIntFin Is Null OR finProcMovIntFin=0)"
+        ElseIf opRegAlvo(1).Value Then
+            wControleSituacao = " AND finProcMovIntFin=1"
+        End If
+        ' One person's rows and one value's cost-center rows arrive together, which the
+        ' remainder splits and the person lookups rely on.
+        Sql = Sql & wFrom & wControleSituacao
+        Sql = Sql & " GROUP BY rtlCodEmpresa, rtlNroFilial, rtlCodLotacao, rtlCodPessoa, grrCodGrupo, grrCodSubGrupo, mapCodCentroCusto, mapParticipacao, rtlDataPagto"
+        Sql = Sql & " ORDER BY rtlCodEmpresa, rtlNroFilial, rtlCodLotacao, rtlCodPessoa, grrCodGrupo, grrCodSubGrupo, rtlDataPagto, mapCodCentroCusto, mapParticipacao"
+        dset = HSIS.BDConexao.Execute(Sql, , 0)
+        i = CR_fSetProgresso("Geração Integração Contas a Pagar...", 2, "Inicializando...", "", 0)
+        Do While Not dset.EOF
+            dFolhaVal = oLib.CR_fFormataValor(dset.Fields("VLM").Value)
+            dRefer = oLib.CR_fFormataValor(dset.Fields("VLR").Value)
+            ' The share that completes 100 percent takes the remainder, so the parts add up to
+            ' the whole value.
+            If wPercentualCalculado + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value) = 100 Then
+                dFolhaRateio = dFolhaVal - wTotalRateioCalculado
+                wPercentualCalculado = 0
+                wTotalRateioCalculado = 0
+            Else
+                dFolhaRateio = oLib.CR_fTrunca(dFolhaVal * (oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value) / 100), 2)
+                wTotalRateioCalculado = wTotalRateioCalculado + dFolhaRateio
+                wPercentualCalculado = wPercentualCalculado + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value)
+            End If
+            If UBound(vtCSGI) < dset.Fields("grrCodSubGrupo").Value Then
+                VB6Methods.MsgBox6("Subgrupo contábil sem definição de conta! (" & dset.Fields("grrCodSubGrupo").Value & ")", vbCritical, "Crítica")
+                GoTo fim
+            End If
+            For byFilial = vtCSGI(dset.Fields("grrCodSubGrupo").Value) To vtCSGF(dset.Fields("grrCodSubGrupo").Value)
+                If byFilial = 0 Then GoTo ProxFilial
+                lCodPessoaPsq = dset.Fields("rtlCodPessoa").Value
+                iFilialPsq = dset.Fields("rtlNroFilial").Value
+                If lCodPessoa <> lCodPessoaPsq Then
+                    bAlterouFila = 0
+                    If iCtblTransf = 1 Then
+                        bAlterouFila = fVerifTransf()
+                    ElseIf iCtblTransf = 2 Then
+                        bAlterouFila = fVerifFFTransf()
+                    End If
+                    iRet = fPsqFF(lCodPessoaPsq)
+                    lCodPessoa = lCodPessoaPsq
+                    If bAlterouFila = -1 Or iRet = -1 Then GoTo fim
+                End If
+                ' Transfers: with 1 a "PA" row goes to the former workplace; with 2 and no
+                ' transfer "P", "PA" and "PDC" rows are skipped, and with a transfer "PDD" rows.
+                sCodGrupoFal = UCase(Trim(vtCodGrupamento(byFilial)))
+                BCompara = (bAlterouFila = 0 Or sCodGrupoFal <> "PA")
+                If iCtblTransf = 2 Then
+                    If bAlterouFila = 0 And (sCodGrupoFal = "P" Or sCodGrupoFal = "PA" Or sCodGrupoFal = "PDC") Then GoTo ProxFilial
+                    If bAlterouFila <> 0 And sCodGrupoFal = "PDD" Then GoTo ProxFilial
+                ElseIf iCtblTransf = 0 Then
+                    BCompara = True
+                End If
+                With oCtTrab
+                    .CodEmpresa = HSIS.CodEmpresa
+                    If BCompara Then
+                        .NroFilial = dset.Fields("rtlNroFilial").Value
+                        .CodLotacao = dset.Fields("rtlCodLotacao").Value
+                        .CodCentroCusto = dset.Fields("mapCodCentroCusto").Value
+                    Else
+                        .NroFilial = iNroFilialGer
+                        .CodLotacao = sCodLotacGer
+                        .CodCentroCusto = IIf(sCodCCustoGer = "", dset.Fields("mapCodCentroCusto").Value, sCodCCustoGer)
+                    End If
+                    .CodPatrAfetado = VB.Left(oModObj.CR_fGetjPatrAfetacaoCCusto(P_EmpCCusto, .CodCentroCusto), 17)
+                    If Trim(vtCodCentroResultado(byFilial)) <> "" Then .CodCentroCusto = Trim(vtCodCentroResultado(byFilial))
+                    .CodPessoa = lCodPessoaPsq
+                    .CodGrupo = dset.Fields("grrCodGrupo").Value
+                    .CodSubGrupo = dset.Fields("grrCodSubGrupo").Value
+                    .CodContaEstrutMestra = vtCodContaEstrutMestra(byFilial)
+                    .TipoSalar = sTipoSalario
+                    .CodReceb = sCodRecebimento
+                    .TipoPessoa = sTipoPessoa
+                    .CodMaoObra = sCodMaoObra
+                    .CodTime = sCodTime
+                    ' Title date: 0 the competence's last day, 1 the payment date, 2 the
+                    ' generation date, otherwise the typed processing date.
+                    Select Case vtFloutDtTitulo(byFilial)
+                        Case 0
+                            wDtTitulo = dtFim
+                        Case 1
+                            wDtTitulo = dset.Fields("rtlDataPagto").Value
+                        Case 2
+                            wDtTitulo = DataChave
+                        Case Else
+                            wDtTitulo = txeDtProcessamento.FormattedText
+                    End Select
+                    .DataPagto = wDtTitulo
+                    If vtUtilizaCalendario(byFilial) = 1 Then
+                        fBuscaCalendario(HSIS.CodEmpresa, iFilialPsq, sCalend_Cod, sCalend_Den)
+                        oModObj.CR_f77AjustaVectoTitulo(sCalend_Cod, wDtTitulo, vtNroDiasFlout(byFilial), vtSinalFlout(byFilial), vtPagtoTitulo(byFilial), wgaux)
+                        .DataPagto = wgaux
+                    End If
+                    If wPercentualFilial + vtPercentual(byFilial) = 100 Then
+                        .Valor = dFolhaRateio - wTotalRateioFilial
+                        wPercentualFilial = 0
+                        wTotalRateioFilial = 0
+                    Else
+                        .Valor = oLib.CR_fTrunca(dFolhaRateio * (vtPercentual(byFilial) / 100), 2)
+                        wTotalRateioFilial = wTotalRateioFilial + .Valor
+                        wPercentualFilial = wPercentualFilial + vtPercentual(byFilial)
+                    End If
+                    .Refer = IIf(sCodGrupoFal = "PA" Or sCodGrupoFal = "P", dRefer, 0)
+                    .DataHora = DataChave & HoraChave & VB6Methods.Format6(.DataPagto, "dd/mm/yyyy", 0, 0)
+                    .TipoRateio = 2
+                    .SalvaProjAtiv(1)
+                End With
+                countreg = countreg + 1
+ProxFilial:
+            Next byFilial
+            dset.MoveNext()
+            VB6Methods.DoEvents6()
+        Loop
+        If countreg = 0 Then
+            i = oErr.CR_Msg(16, 16, "Crítica")
+            GoTo fim
+        End If
+        TipoFile = 1
+
+        ' Phase 2: one detail line per cost center of each account, under one title per species.
+        Sql = "SELECT * FROM FIN_ESPECIE_PAGTO WHERE CodEmpresa ='000'"
+        For x = 1 To UBound(vtCodEspecie)
+            Sql = Sql & IIf(x = 1, " AND (", " OR ") & "CodEspecie = '" & vtCodEspecie(x) & "'"
+        Next x
+        Sql = Sql & ") ORDER BY CodEspecie ASC"
+        dsetEP = HSIS.BDConexao.Execute(Sql, , 0)
+        Do While Not dsetEP.EOF
+            NroSeqTitulo = Val("" & dsetEP.Fields("InicNroSeqTitulo").Value)
+            NroSeqTituloOriginal = NroSeqTitulo
+            y = 0
+            dTotCredito = 0
+            Sql = "SELECT * FROM CONTA_ESTRUTURA, CONTA_CONTABIL"
+            Sql = Sql & " WHERE cstCodEmpresa = ccoCodEmpresa AND cstCodPlanoContas = ccoCodPlanoContas"
+            Sql = Sql & " AND cstCodContaEstrutMestra = ccoCodContaEstrutMestra"
+            Sql = Sql & " AND cstCodEmpresa = '" & dsetEP.Fields("CodEmpresaPlanoContas").Value & "'"
+            Sql = Sql & " AND cstCodPlanoContas = '" & vrTpPlanoUtl & "' AND cstCodPlanoContas = '" & dsetEP.Fields("CodPlanoContas").Value & "'"
+            Sql = Sql & " AND cstCodContaEstrutMestra = '" & dsetEP.Fields("CodContaEstruturaMestra").Value & "'"
+            Sql = Sql & " AND (ccoCaracOrgEmpresa = '000' OR ccoCaracOrgEmpresa = '" & HSIS.CodEmpresa & "')"
+            Sql = Sql & " ORDER BY ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe ASC"
+            dset = HSIS.BDConexao.Execute(Sql, , 0)
+            Do While Not dset.EOF
+                Sql = "SELECT sum(cttValor) AS VLR, cttNroFilial, cttCodCentroCusto, cttCodPatrAfetado, cttCodMaoObra, cttDataPagto"
+                Sql = Sql & IIf(dsetEP.Fields("GeracaoTitulo").Value = 0, ", cttCodPessoa, cttTipoPessoa", "")
+                Sql = Sql & " FROM CONTABIL_TRAB_PROJ_ATIV_CPAG"
+                Sql = Sql & " WHERE cttCodEmpresa = '" & HSIS.CodEmpresa & "'"
+                Sql = Sql & " AND cttDataGeracao = " & oLib.CR_FormatData(DataChave, HSIS.BDClasse)
+                Sql = Sql & " AND cttHoraGeracao = '" & HoraChave & "'"
+                Sql = Sql & " AND cttCodContaEstrutMestra = '" & dset.Fields("cstCodContaEstrutMestra").Value & "'"
+                If dset.Fields("cstIdCaracFuncTipoSalar").Value = 1 Then Sql = Sql & " AND cttTipoSalar = '" & dset.Fields("ccoCaracFuncTipoSalar").Value & "'"
+                If dset.Fields("cstIdCaracFuncCodReceb").Value = 1 Then Sql = Sql & " AND cttCodReceb = '" & dset.Fields("ccoCaracFuncCodReceb").Value & "'"
+                If dset.Fields("cstIdCaracFuncTipoPessoa").Value = 1 Then Sql = Sql & " AND cttTipoPessoa = '" & dset.Fields("ccoCaracFuncTipoPessoa").Value & "'"
+                If dset.Fields("cstIdCaracFuncCodMaoObra").Value = 1 Then Sql = Sql & " AND cttCodMaoObra = '" & dset.Fields("ccoCaracFuncCodMaoObra").Value & "'"
+                Sql = Sql & " GROUP BY cttNroFilial, cttCodCentroCusto, cttCodPatrAfetado, cttCodMaoObra, cttDataPagto"
+                Sql = Sql & IIf(dsetEP.Fields("GeracaoTitulo").Value = 0, ", cttCodPessoa, cttTipoPessoa", "")
+                dsettrb = HSIS.BDConexao.Execute(Sql, , 0)
+                Do While Not dsettrb.EOF
+                    If oLib.CR_fFormataValor(dsettrb.Fields("VLR").Value) <> 0 Then
+                        y = y + 1
+                        With oMovFDet
+                            .ID_DATA_GERACAO = DataChave
+                            .ID_HORA_GERACAO = HoraChave
+                            .ID_EMP_CODIGO_HUMANUS = HSIS.CodEmpresa
+                            .ID_EMP_RAZAO_SOC_HUMANUS = HSIS.NomeEmpresa
+                            .ID_COMPETENCIA = VB.Mid(lsDtCompet, 5, 2) & "/" & VB.Mid(lsDtCompet, 1, 4)
+                            .ID_ESPECIE_PAGAMENTO = dsetEP.Fields("CodEspecie").Value
+                            .ID_ESPECIE_PAGAMENTO_DENOM = dsetEP.Fields("Denominacao").Value
+                            .ID_SIGLA_AREA = "" & dsetEP.Fields("CodSiglaAreaGeradora").Value
+                            .ID_SIGLA_PAGAMENTO = "" & dsetEP.Fields("CodSiglaPagto").Value
+                            .ID_TITULO = NroSeqTitulo + 1
+                            .ID_INVOICE = .ID_TITULO
+                            .ID_SERIE = "" & dsetEP.Fields("CodSeriePagto").Value
+                            .ID_NATUREZA_DESPESA = "" & dsetEP.Fields("CodNatDespesa").Value
+                            .ID_DATA_EMISSAO = DataChave
+                            .ID_STATUS_TITULO = "" & dsetEP.Fields("CodStatusPagto").Value
+                            .ID_LINHA = y
+                            .ID_NATUREZA_LANCAMENTO = IIf(dset.Fields("cstNatureza").Value = "1", "1", "2")
+                            .ID_CONTA_CONTABIL = "" & dset.Fields("ccoCodContabilExportado").Value
+                            .ID_CLASSE_FINANCEIRA_CODIGO = "" & dset.Fields("ccoReserva").Value
+                            .ID_HISTORICO_CONTABIL = fGetDescrHist("" & dset.Fields("ccoCodHistorico").Value)
+                            .ID_FILIAL_CODIGO_HUMANUS = "" & dsettrb.Fields("cttNroFilial").Value
+                            oModObj.CR_CodEmpresa = HSIS.CodEmpresa
+                            .ID_FILIAL_DENOMINACAO_HUMANUS = oModObj.CR_fGetNomeFilial("" & dsettrb.Fields("cttNroFilial").Value)
+                            .ID_DATA_VENCIMENTO = dsettrb.Fields("cttDataPagto").Value
+                            If dsetEP.Fields("GeracaoTitulo").Value = 0 Then
+                                .ID_TIPO_FORNECEDOR = "I"
+                                .ID_TIPO_PESSOA_COLABORADOR = dsettrb.Fields("cttTipoPessoa").Value
+                                oModObj.CR_fGetNomePessoa(dsettrb.Fields("cttCodPessoa").Value)
+                                .ID_MATRICULA_COLABORADOR = oModObj.CR_retMatricula
+                                .ID_RAZAO_SOCIAL_FORNECEDOR = oModObj.CR_retNomePessoa
+                                .ID_CPF_COLABORADOR = VB.Left(oModObj.CR_fBuscaCPF(dsettrb.Fields("cttCodPessoa").Value), 11)
+                                sCampoAux = oModObj.CR_fGetUltSitPessoa(dsettrb.Fields("cttCodPessoa").Value)
+                                .ID_SITUACAO_COLABORADOR = VB.Left(sCampoAux, 2)
+                                .ID_SIT_COLAB_DENOMINACAO = fGetNomeUltSit(VB.Left(sCampoAux, 2))
+                            Else
+                                .ID_TIPO_FORNECEDOR = "G"
+                                .ID_FORNECEDOR_CODIGO = "" & dsetEP.Fields("CodFornecedor").Value
+                            End If
+                            .ID_CENTRO_CUSTO_CODIGO = dsettrb.Fields("cttCodCentroCusto").Value
+                            .ID_CENTRO_CUSTO_DENOMINACAO = VB.Left(oModObj.CR_fGetNomeCCusto(P_EmpCCusto, dsettrb.Fields("cttCodCentroCusto").Value), 70)
+                            .ID_PATR_AFETACAO_CODIGO = "" & dsettrb.Fields("cttCodPatrAfetado").Value
+                            .ID_MAOOBRA_CODIGO = "" & dsettrb.Fields("cttCodMaoObra").Value
+                            .ID_VALOR = oLib.CR_fFormataValor(dsettrb.Fields("VLR").Value)
+                            dTotCredito = dTotCredito + dsettrb.Fields("VLR").Value
+                            .ID_MOEDA = VB.Left("" & dsetEP.Fields("CodMoeda").Value, 3)
+                            .ID_APROVADOR_CODIGO = VB.Left("" & dsetEP.Fields("CodAutPagto").Value, 17)
+                            .ID_USR_HUMANUS_GERADOR = HSIS.UsrNome
+                            oModObj.CR_f77BuscaNomeUsr(HSIS.UsrNome, wUsrNome, wEMAIL)
+                            .ID_USR_HUMANUS_GERADOR_DENOM = VB.Left(wUsrNome, 70)
+                            .ID_USR_HUMANUS_GERADOR_EMAIL = VB.Left(wEMAIL, 70)
+                            .ID_TEXTO_ERRO = ""
+                            .ID_DATA_SYSTEM = DataChave
+                            .BuscaChave()
+                            .Salva(1)
+                        End With
+                    End If
+                    dsettrb.MoveNext()
+                Loop
+                dset.MoveNext()
+            Loop
+            ' A species with no lines gets no title and keeps its number.
+            If y <> 0 Then
+                With oMovFHea
+                    .ID_DATA_GERACAO = DataChave
+                    .ID_HORA_GERACAO = HoraChave
+                    .ID_EMP_CODIGO_HUMANUS = HSIS.CodEmpresa
+                    .ID_EMP_RAZAO_SOC_HUMANUS = HSIS.NomeEmpresa
+                    .ID_FILIAL_CODIGO_HUMANUS = "0"
+                    .ID_COMPETENCIA = VB.Mid(lsDtCompet, 5, 2) & "/" & VB.Mid(lsDtCompet, 1, 4)
+                    .ID_ESPECIE_PAGAMENTO = dsetEP.Fields("CodEspecie").Value
+                    .ID_ESPECIE_PAGAMENTO_DENOM = dsetEP.Fields("Denominacao").Value
+                    .ID_SIGLA_AREA = "" & dsetEP.Fields("CodSiglaAreaGeradora").Value
+                    .ID_SIGLA_PAGAMENTO = "" & dsetEP.Fields("CodSiglaPagto").Value
+                    .ID_TITULO = NroSeqTitulo + 1
+                    .ID_INVOICE = .ID_TITULO
+                    .ID_SERIE = "" & dsetEP.Fields("CodSeriePagto").Value
+                    .ID_NATUREZA_DESPESA = "" & dsetEP.Fields("CodNatDespesa").Value
+                    .ID_DATA_EMISSAO = DataChave
+                    .ID_STATUS_TITULO = "" & dsetEP.Fields("CodStatusPagto").Value
+                    .ID_VALOR_TOTAL_TITULO = oLib.CR_fFormataValor(dTotCredito)
+                    .ID_TEXTO_ERRO = ""
+                    .ID_DATA_SYSTEM = DataChave
+                    .BuscaChave()
+                    .Salva(1)
+                End With
+                With oEspPag
+                    .CodEmpresa = "000"
+                    .CodEspecie = dsetEP.Fields("CodEspecie").Value
+                    .TotalSet = False
+                    .MontaSet()
+                    If .Retorno = 0 Then
+                        .InicNroSeqTitulo = NroSeqTitulo + 1
+                        .BuscaChave()
+                        .Salva(2)
+                    End If
+                End With
+                iEspProc = iEspProc + 1
+                ReDim Preserve vtCodEspecieProc(iEspProc)
+                vtCodEspecieProc(iEspProc) = dsetEP.Fields("CodEspecie").Value
+            End If
+            oAudit.CR_Registra("Geração da Integração Contas a Pagar/Compet.Inicial: " & txeCompet.FormattedText & " Compet.Final:" & txeCompetF.FormattedText & "  Espécie de Pagamento: " & dsetEP.Fields("CodEspecie").Value & " Data/Hora: " & DataChave & "/" & HoraChave)
+            TipoFile = 2
+            dsetEP.MoveNext()
+        Loop
+
+        ' Phase 3
+        dset = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & wFrom & wControleSituacao, , 0)
+        Do While Not dset.EOF
+            Sql = "UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = 1"
+            Sql = Sql & " WHERE finCodPessoa = " & dset.Fields("finCodPessoa").Value
+            Sql = Sql & " AND finTipoFolha ='" & dset.Fields("finTipoFolha").Value & "'"
+            Sql = Sql & " AND finTipoFolhaSecund ='" & dset.Fields("finTipoFolhaSecund").Value & "'"
+            Sql = Sql & " AND finDataCompet = " & dset.Fields("finDataCompet").Value
+            Sql = Sql & " AND finDtInicVigencia = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").Value, HSIS.BDClasse)
+            Sql = Sql & " AND finCaracFolha = " & dset.Fields("finCaracFolha").Value
+            Sql = Sql & " AND finCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
+            HSIS.BDConexao.Execute(Sql, , -1)
+            dset.MoveNext()
+        Loop
+        VB6Methods.MsgBox6("Rotina concluída com sucesso!", vbInformation, Me.Caption)
+
+fim:
+        CR_sResetProgresso()
+        VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+        Exit Sub
+
+erro_Renamed:
+        Select Case oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Geração Integração Contas a Pagar Sql.: " & Sql)
+            Case 4
+                Resume
+            Case 5
+                Resume Next
+        End Select
+        If TipoFile = 2 Then Resume Next
+        If TipoFile = 0 Then Resume fim
+        ' Undo: the run's titles, the species' numbers and the payroll marks.
+        VB6Methods.MsgBox6("Aguarde, removendo geração parcial em função do erro!", vbCritical, "Exclusão Geração Parcial")
+        oMovFHea.ID_DATA_GERACAO = DataChave
+        oMovFHea.ID_HORA_GERACAO = HoraChave
+        oMovFHea.ID_EMP_CODIGO_HUMANUS = HSIS.CodEmpresa
+        oMovFHea.RemoveChavePrinc()
+        For x = 1 To iEspProc
+            With oEspPag
+                .CodEmpresa = "000"
+                .CodEspecie = vtCodEspecieProc(x)
+                .TotalSet = False
+                .MontaSet()
+                If .Retorno = 0 Then
+                    .InicNroSeqTitulo = NroSeqTituloOriginal
+                    .BuscaChave()
+                    .Salva(2)
+                End If
+            End With
+        Next x
+        Resume fim
+    End Sub
+
 End Class
