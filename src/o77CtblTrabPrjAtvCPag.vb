@@ -103,14 +103,14 @@ L2:
         cmd.ActiveConnection = BD
         cmd.CommandType = ADODB.CommandTypeEnum.adCmdText
         cmd.CommandText = pSql
+        ' Dates go as yyyy-mm-dd and numbers with a decimal point, whatever the culture.
         For Each vValor As Object In pValores
             If TypeOf vValor Is Date Then
-                cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adDate, ADODB.ParameterDirectionEnum.adParamInput, 0, vValor))
-            ElseIf TypeOf vValor Is String Then
-                cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(vValor)), vValor))
-            Else
-                cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adDouble, ADODB.ParameterDirectionEnum.adParamInput, 0, vValor))
+                vValor = Format(vValor, "yyyy-MM-dd")
+            ElseIf Not TypeOf vValor Is String Then
+                vValor = Trim(Str(vValor))
             End If
+            cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(vValor)), vValor))
         Next
         fComando = cmd
     End Function
