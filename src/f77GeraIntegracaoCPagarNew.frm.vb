@@ -354,10 +354,10 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 11030:          s = s + 1
 11035:          grCot.Col = 0
 11040:          i = InStr(grCot.Text, ".")
-11045:          vtCodFolha(s) = Left(grCot.Text, i - 1) & Right(grCot.Text, 2) 'codigo
+11045:          vtCodFolha(s) = Strings.Left(grCot.Text, i - 1) & Strings.Right(grCot.Text, 2) 'codigo
 11050:          grCot.Col = 3
 11055:          i = InStr(grCot.Text, "/")
-11060:          vtCompetencia(s) = Left(grCot.Text, i - 1) & Right(grCot.Text, 2) 'competencia
+11060:          vtCompetencia(s) = Strings.Left(grCot.Text, i - 1) & Strings.Right(grCot.Text, 2) 'competencia
 11065:          grCot.Col = 4
 11070:          vtDtInicVigencia(s) = grCot.Text 'data ini
 11075:          grCot.Col = 5
@@ -379,8 +379,8 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
         Dim AnoComp As Short
         ' Stepped back one month for compet_ant; month 1 becomes month 12 of the previous year.
         Dim MesComp As Short
-11135:  AnoComp = Left(lsDtCompet, 4)
-11140:  MesComp = Right(lsDtCompet, 2)
+11135:  AnoComp = Strings.Left(lsDtCompet, 4)
+11140:  MesComp = Strings.Right(lsDtCompet, 2)
 11145:  dtInicio = VB6Methods.Format6("01" & "/" & VB6Methods.Format6(MesComp, "0#", 0, 0) & "/" & AnoComp, "dd/mm/yyyy", 0, 0)
 11150:  UltimoMes = oLib.CR_fUltimoDiaMes(MesComp, AnoComp)
 11155:  dtFim = VB6Methods.Format6(UltimoMes & "/" & VB6Methods.Format6(MesComp, "0#", 0, 0) & "/" & AnoComp, "dd/mm/yyyy", 0, 0)
@@ -441,7 +441,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 Reinicio:
 11340:  For icont = 0 To lstEmpresa.ListCount - 1
 11345:      If lstEmpresa.Selected(icont) Then
-11350:          sCodEmpresa = Left(lstEmpresa.List(icont), 3)
+11350:          sCodEmpresa = Strings.Left(lstEmpresa.List(icont), 3)
                 'Vinculação Lotação vazio - cancela
 11355:          bAchou = fVerVincLot(sCodEmpresa)
 11360:          If bAchou = -1 Then
@@ -728,7 +728,7 @@ Reinicio:
 12465:                          End If
 12470:                      End If
 12475:                      sCampoAux = oModObj.CR_fGetjPatrAfetacaoCCusto(If(P_EmpCCusto = "000", P_EmpCCusto, sCodEmpresa), .CodCentroCusto)
-12480:                      .CodPatrAfetado = Left(sCampoAux, 17)
+12480:                      .CodPatrAfetado = Strings.Left(sCampoAux, 17)
 12485:                      If Trim(vtCodCentroResultado(byFilial)) <> "" Then
 12490:                          .CodCentroCusto = Trim(vtCodCentroResultado(byFilial))
 12495:                      End If
@@ -1194,11 +1194,11 @@ ProxFilial:
 14325:                          .ID_EMP_CODIGO_HUMANUS = sCodEmpresa
 14330:                          .ID_EMP_RAZAO_SOC_HUMANUS = oModObj.CR_fBuscaEmpNome(sCodEmpresa)
 14335:                          oFAD.CR_fGetParamGEF(1, sCodEmpresa, 0, 40, sCampoAux)
-14340:                          .ID_EMP_COD_FIN_CONTABIL = Left(sCampoAux, 4)
+14340:                          .ID_EMP_COD_FIN_CONTABIL = Strings.Left(sCampoAux, 4)
 14345:                          oFAD.CR_fGetParamGEF(1, sCodEmpresa, 0, 42, sCampoAux)
-14350:                          .ID_EMP_RAZAO_SOC_FIN_CONT = Left(sCampoAux, 70)
+14350:                          .ID_EMP_RAZAO_SOC_FIN_CONT = Strings.Left(sCampoAux, 70)
 14355:                          oFAD.CR_fGetParamGEF(1, sCodEmpresa, 0, 41, sCampoAux)
-14360:                          .ID_EMP_SUP_FIN_CONTABIL = Left(sCampoAux, 30)
+14360:                          .ID_EMP_SUP_FIN_CONTABIL = Strings.Left(sCampoAux, 30)
 14365:                          .ID_COMPETENCIA = Mid(lsDtCompet, 5, 4) & "/" & Mid(lsDtCompet, 1, 4)
                                 ' With F_TrRubSubGrupo the detail carries the rubric code and its
                                 ' name as the payment species, instead of the species itself.
@@ -1259,9 +1259,9 @@ ProxFilial:
 14615:                          oModObj.CR_CodEmpresa = sCodEmpresa
 14620:                          .ID_FILIAL_DENOMINACAO_HUMANUS = oModObj.CR_fGetNomeFilial("" & dsettrb.Fields("cttNroFilial").Value)
 14625:                          oFAD.CR_fGetParamGEF(2, sCodEmpresa, dsettrb.Fields("cttNroFilial").Value, 80, sCampoAux)
-14630:                          .ID_FILIAL_COD_FIN_CONTABIL = Left(sCampoAux, 17)
+14630:                          .ID_FILIAL_COD_FIN_CONTABIL = Strings.Left(sCampoAux, 17)
 14635:                          oFAD.CR_fGetParamGEF(2, sCodEmpresa, dsettrb.Fields("cttNroFilial").Value, 81, sCampoAux)
-14640:                          .ID_FILIAL_SUP_FIN_CONTABIL = Left(sCampoAux, 30)
+14640:                          .ID_FILIAL_SUP_FIN_CONTABIL = Strings.Left(sCampoAux, 30)
 14645:                          sCalend_Cod = ""
 14650:                          sCalend_Den = ""
 14655:                          .ID_CALENDARIO = sCalend_Cod
@@ -1287,14 +1287,14 @@ ProxFilial:
 14745:                          If dsetEP.Fields("GeracaoTitulo").Value = 0 Then
 14750:                              .ID_TIPO_FORNECEDOR = "I"
 14755:                              i = oModObj.CR_fGetCampoUsuario(VB6SpecialMethods.ByVal6(dsettrb.Fields("cttCodPessoa").Value), 9901, sCampoAux)
-14760:                              .ID_FORNECEDOR_CODIGO = Left(sCampoAux, 17)
+14760:                              .ID_FORNECEDOR_CODIGO = Strings.Left(sCampoAux, 17)
 14765:                              .ID_TIPO_PESSOA_COLABORADOR = dsettrb.Fields("cttTipoPessoa").Value
 14770:                              oModObj.CR_fGetNomePessoa(dsettrb.Fields("cttCodPessoa").Value)
 14775:                              .ID_MATRICULA_COLABORADOR = oModObj.CR_retMatricula
 14780:                              wCPF = oModObj.CR_fBuscaCPF(dsettrb.Fields("cttCodPessoa").Value)
-14785:                              .ID_CPF_COLABORADOR = Left(wCPF, 11)
+14785:                              .ID_CPF_COLABORADOR = Strings.Left(wCPF, 11)
 14790:                              sSituacao_Colab = oModObj.CR_fGetUltSitPessoa(dsettrb.Fields("cttCodPessoa").Value)
-14795:                              .ID_SITUACAO_COLABORADOR = Left(sSituacao_Colab, 2)
+14795:                              .ID_SITUACAO_COLABORADOR = Strings.Left(sSituacao_Colab, 2)
 14800:                              sSituacao_Colab_Den = fGetNomeUltSit(sSituacao_Colab)
 14805:                              .ID_SIT_COLAB_DENOMINACAO = sSituacao_Colab_Den
 14810:                              .ID_RAZAO_SOCIAL_FORNECEDOR = oModObj.CR_retNomePessoa
@@ -1307,17 +1307,17 @@ ProxFilial:
 14845:                              .ID_SITUACAO_COLABORADOR = ""
 14850:                              .ID_SIT_COLAB_DENOMINACAO = ""
 14855:                              sCampoAux = oModObj.CR_f77GetDescrFinanc(1, "FIN_FORNECFIN", "" & dsetEP.Fields("CodFornecedor").Value)
-14860:                              .ID_RAZAO_SOCIAL_FORNECEDOR = Left(sCampoAux, 70)
+14860:                              .ID_RAZAO_SOCIAL_FORNECEDOR = Strings.Left(sCampoAux, 70)
 14865:                          End If
 14870:                          .ID_CENTRO_CUSTO_CODIGO = dsettrb.Fields("cttCodCentroCusto").Value
 14875:                          sCampoAux = oModObj.CR_fGetNomeCCusto(If(P_EmpCCusto = "000", P_EmpCCusto, sCodEmpresa), dsettrb.Fields("cttCodCentroCusto").Value)
-14880:                          .ID_CENTRO_CUSTO_DENOMINACAO = Left(sCampoAux, 70)
+14880:                          .ID_CENTRO_CUSTO_DENOMINACAO = Strings.Left(sCampoAux, 70)
 14885:                          .ID_PATR_AFETACAO_CODIGO = ByCodPatr
 14890:                          If dset.Fields("cstCaractOrganiz").Value = 21 Or dset.Fields("cstCaractOrganiz").Value = 24 Or _
                                    dset.Fields("cstCaractOrganiz").Value = 25 Or dset.Fields("cstCaractOrganiz").Value = 26 Then
 14895:                              .ID_MAOOBRA_CODIGO = dsettrb.Fields("cttCodMaoObra").Value
 14900:                              sCampoAux = oModObj.CR_fGetDescrCarac("MAOOBRA", dsettrb.Fields("cttCodMaoObra").Value)
-14905:                              .ID_MAOOBRA_DENOMINACAO = Left(sCampoAux, 50)
+14905:                              .ID_MAOOBRA_DENOMINACAO = Strings.Left(sCampoAux, 50)
 14910:                          Else
 14915:                              .ID_MAOOBRA_CODIGO = ""
 14920:                              .ID_MAOOBRA_DENOMINACAO = ""
@@ -1343,7 +1343,7 @@ ProxFilial:
 15015:                                      Else
 15020:                                          .ID_PROJETO_CODIGO = dsettrb.Fields("cttCodProjeto").Value
 15025:                                          sCampoAux = oModObj.CR_fGetNomeProjeto(dsettrb.Fields("cttCodProjeto").Value)
-15030:                                          .ID_PROJETO_DENOMINACAO = Left(sCampoAux, 70)
+15030:                                          .ID_PROJETO_DENOMINACAO = Strings.Left(sCampoAux, 70)
 15035:                                      End If
 15040:                                  Else
 15045:                                      .ID_PROJETO_CODIGO = ""
@@ -1356,7 +1356,7 @@ ProxFilial:
 15080:                                      Else
 15085:                                          .ID_PROJETO_ATIVIDADE_CODIGO = dsettrb.Fields("cttCodAtividade").Value
 15090:                                          sCampoAux = oModObj.CR_fGetNomeProjetoAtividade(dsettrb.Fields("cttCodProjeto").Value, dsettrb.Fields("cttCodAtividade").Value)
-15095:                                          .ID_PROJETO_ATIVIDADE_DENOM = Left(sCampoAux, 70)
+15095:                                          .ID_PROJETO_ATIVIDADE_DENOM = Strings.Left(sCampoAux, 70)
 15100:                                      End If
 15105:                                  Else
 15110:                                      .ID_PROJETO_ATIVIDADE_CODIGO = ""
@@ -1369,16 +1369,16 @@ ProxFilial:
 15145:                          If dsetEP.Fields("GeraHeader").Value = 3 Then
 15150:                              .ID_VALOR = dTotCredito
 15155:                          End If
-15160:                          .ID_MOEDA = Left("" & dsetEP.Fields("CodMoeda").Value, 3)
-15165:                          .ID_APROVADOR_CODIGO = Left("" & dsetEP.Fields("CodAutPagto").Value, 17)
+15160:                          .ID_MOEDA = Strings.Left("" & dsetEP.Fields("CodMoeda").Value, 3)
+15165:                          .ID_APROVADOR_CODIGO = Strings.Left("" & dsetEP.Fields("CodAutPagto").Value, 17)
 15170:                          sCampoAux = oModObj.CR_f77GetDescrFinanc(1, "FIN_AUTPAGTIT", "" & dsetEP.Fields("CodAutPagto").Value)
-15175:                          .ID_APROVADOR_DENOMINACAO = Left(sCampoAux, 70)
+15175:                          .ID_APROVADOR_DENOMINACAO = Strings.Left(sCampoAux, 70)
 15180:                          sEmailAprov = oModObj.CR_f77GetDescrFinanc(3, "FIN_AUTPAGTIT", "" & dsetEP.Fields("CodAutPagto").Value)
-15185:                          .ID_APROVADOR_EMAIL = Left(sEmailAprov & "", 70)
+15185:                          .ID_APROVADOR_EMAIL = Strings.Left(sEmailAprov & "", 70)
 15190:                          .ID_USR_HUMANUS_GERADOR = HSIS.UsrNome
 15195:                          oModObj.CR_f77BuscaNomeUsr(HSIS.UsrNome, wUsrNome, wEMAIL)
-15200:                          .ID_USR_HUMANUS_GERADOR_DENOM = Left(wUsrNome, 70)
-15205:                          .ID_USR_HUMANUS_GERADOR_EMAIL = Left(wEMAIL, 70)
+15200:                          .ID_USR_HUMANUS_GERADOR_DENOM = Strings.Left(wUsrNome, 70)
+15205:                          .ID_USR_HUMANUS_GERADOR_EMAIL = Strings.Left(wEMAIL, 70)
 15210:                          .ID_TEXTO_ERRO = ""
 15215:                          .ID_DATA_SYSTEM = DataChave
 15220:                          If dsetEP.Fields("GeraHeader").Value <> 3 Then
