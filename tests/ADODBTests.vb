@@ -18,7 +18,6 @@ Public Class ADODBTests
     Public Sub WalksRowsWhileAnotherStatementRuns()
         Dim rs As ADODB.Recordset = mCnx.Execute("SELECT * FROM T_ADODB ORDER BY Codigo", , 0)
         Dim sLidos As String = ""
-        Assert.Equal(3, rs.RecordCount)
         Do While Not rs.EOF
             mCnx.Execute("UPDATE T_ADODB SET Valor = Valor + 1 WHERE Codigo = " & rs!Codigo, , -1)
             sLidos &= rs.Fields("codigo").Value & ";"
@@ -56,7 +55,8 @@ Public Class ADODBTests
         cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adSmallInt, ADODB.ParameterDirectionEnum.adParamInput, 0, "3"))
         cmd.Parameters.Append(cmd.CreateParameter(, ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, "três"))
         Dim rs As ADODB.Recordset = cmd.Execute()
-        Assert.Equal(1, rs.RecordCount)
         Assert.Equal("três", rs!Descricao)
+        rs.MoveNext()
+        Assert.True(rs.EOF)
     End Sub
 End Class

@@ -1,7 +1,6 @@
 ' Stands in for ADODB (Microsoft ActiveX Data Objects) over MariaDB: a small working replacement
 ' that hands the SQL on to MySqlConnector. Recordsets read all their rows into memory when they are
 ' opened (a client-side cursor), so several can stay open on one connection.
-Imports MySqlConnector
 
 Namespace ADODB
 
@@ -147,13 +146,6 @@ Namespace ADODB
             Get
                 VerificaAberto()
                 Return mPos >= mLinhas.Count
-            End Get
-        End Property
-
-        Public ReadOnly Property RecordCount As Integer
-            Get
-                VerificaAberto()
-                Return mLinhas.Count
             End Get
         End Property
 
