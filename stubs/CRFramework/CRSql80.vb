@@ -1,6 +1,6 @@
 ' Stand-in for the vendor's CRSql80: it turns the vendor's value markers in SQL into literals for
 ' the database: $[text] becomes a quoted string (quotes doubled), %number the number (NULL when
-' empty). Text between quotes is left as it is.
+' empty), @dd/mm/yyyy[ hh:mm[:ss]] a date literal (NULL when empty). Text between quotes is left as it is.
 Namespace CRSql80
 
     Public Class CRSql
@@ -41,6 +41,18 @@ Namespace CRSql80
                     Dim sNumero As String = pSql.Substring(i + 1, j - i - 1)
                     sb.Append(IIf(sNumero = "" Or sNumero = "-", "NULL", sNumero))
                     i = j
+                ElseIf Not fAspas And c = "@"c Then
+                    Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(pSql.Substring(i + 1), "^(\d{1,2})/(\d{1,2})/(\d{4})( \d{1,2}:\d{2}(:\d{2})?)?")
+                    If m.Success Then
+                        sb.Append("'").Append(m.Groups(3).Value & "-" & m.Groups(2).Value.PadLeft(2, "0"c) & "-" & m.Groups(1).Value.PadLeft(2, "0"c) & m.Groups(4).Value).Append("'")
+                        i += 1 + m.Length
+                    ElseIf i + 1 >= pSql.Length OrElse (",) ;" & vbCr & vbLf).IndexOf(pSql(i + 1)) >= 0 Then
+                        sb.Append("NULL")
+                        i += 1
+                    Else
+                        sb.Append(c)
+                        i += 1
+                    End If
                 Else
                     sb.Append(c)
                     i += 1
