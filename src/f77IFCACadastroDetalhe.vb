@@ -346,4 +346,115 @@ TrataErro:
         End If
     End Sub
 
+    Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.VB6Button) Handles CRTBAR1.Clicado
+
+        On Error GoTo TrataErro
+        Select Case button.Key
+            Case "SAI"
+                VB6Methods.Unload6(Me)
+                Exit Sub
+            Case "INCLUI", "ATIVADESATIVA", "CANCELA"
+                ' INCLUI starts a new entry and CANCELA drops the one edited; ATIVADESATIVA, which
+                ' the form clicks on the grid's blank row and shows while an entry is edited, does
+                ' the first when nothing is edited and the second otherwise.
+                If button.Key = "INCLUI" Or (button.Key = "ATIVADESATIVA" And lfModoEdicao = 0) Then
+                    If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.priInclusao, 0) Then Exit Sub
+                    lfModoEdicao = 1
+                Else
+                    lfModoEdicao = 0
+                End If
+                lfLoading = True
+                txCodigo.Text = ""
+                txDenom.Text = ""
+                txEmail.Text = ""
+                txtCodAlternativo.Text = ""
+                chkDesabilitada.Value = VBRUN.CheckBoxConstants.vbUnchecked
+                lfLoading = False
+                frEdicao.Visible = (lfModoEdicao = 1)
+                txCodigo.Enabled = (lfModoEdicao = 1)
+                If lfModoEdicao = 1 Then
+                    txCodigo.SetFocus()
+                    CRTBAR1.CR_SetBotao(CRToolBar80.crEnumTBBotoes.cr_tb_CANCELA, CRToolBar80.crEnumTBBotaoStatus.cr_tb_BOTAO_HABILITADO)
+                Else
+                    CRTBAR1.CR_SetBarra("1222202")
+                    sMostraGrid()
+                End If
+            Case "EDITA"
+                ' The form clicks this button as cr_tb_CHAMA_CONSULTA: the entry picked in the grid
+                ' is called up for editing.
+                With oCarDet
+                    .CodAssunto = CT_CodTabela
+                    .Codigo = sCodigo
+                    .TotalSet = False
+                    .MontaSet(liOrdem)
+                    If .Retorno = 0 Then
+                        lfLoading = True
+                        txCodigo.Text = .Codigo
+                        txDenom.Text = .Denominacao
+                        txEmail.Text = .Email
+                        txtCodAlternativo.Text = .CodAlternativo
+                        chkDesabilitada.Value = .Habilitado
+                        lfLoading = False
+                        lfModoEdicao = 2
+                        frEdicao.Visible = True
+                        txCodigo.Enabled = False
+                        CRTBAR1.CR_SetBarra("2222102")
+                    End If
+                End With
+            Case "EXCLUI"
+                If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
+                If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                    With oCarDet
+                        .CodAssunto = CT_CodTabela
+                        .CodEmpresa = sCodEmpTabela
+                        .Codigo = sCodigo
+                        .Exclui()
+                        If .Retorno = 0 Then
+                            CR77Lib.oAudit.CR_Registra("Cadastros Auxiliares/" & CT_CodTabela & "/Exclui:" & sCodigo)
+                            CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.cr_tb_CANCELA)
+                        End If
+                    End With
+                End If
+            Case "SALVA"
+                If Trim(txCodigo.Text) = "" Then
+                    CR77Lib.oErr.CR_Msg(13, 64, "Crítica")
+                    txCodigo.SetFocus()
+                    Exit Sub
+                End If
+                If Trim(txDenom.Text) = "" Then
+                    CR77Lib.oErr.CR_Msg(14, 64, "Crítica")
+                    txDenom.SetFocus()
+                    Exit Sub
+                End If
+                MousePointer = VBRUN.MousePointerConstants.vbHourglass
+                sCodigo = txCodigo.Text
+                With oCarDet
+                    .CodAssunto = CT_CodTabela
+                    .CodEmpresa = sCodEmpTabela
+                    .Codigo = sCodigo
+                    .Denominacao = txDenom.Text
+                    .Email = txEmail.Text
+                    .CodAlternativo = txtCodAlternativo.Text
+                    .Habilitado = chkDesabilitada.Value
+                    ' lfModoEdicao 1 inserts and 2 updates; Retorno 15 or 45 is shown as its message.
+                    .Salva(lfModoEdicao)
+                    If .Retorno > 2 Then
+                        CR77Lib.oErr.CR_Msg(.Retorno, 16, "Atualização")
+                    ElseIf .Retorno = 0 Then
+                        CR77Lib.oAudit.CR_Registra("Cadastros Auxiliares/" & CT_CodTabela & IIf(lfModoEdicao = 1, "/Inclui:", "/Edita:") & sCodigo)
+                        CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.cr_tb_CANCELA)
+                    End If
+                End With
+        End Select
+
+Saida:
+        MousePointer = VBRUN.MousePointerConstants.vbDefault
+        Exit Sub
+
+TrataErro:
+        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        Resume Saida
+
+    End Sub
+
 End Class
