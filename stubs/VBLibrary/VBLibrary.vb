@@ -72,6 +72,43 @@ Namespace VBLibrary
             End Set
         End Property
 
+        ''' <summary>VB6's position and size are in twips.</summary>
+        Public Shadows Property Left As Single
+            Get
+                Return MyBase.Left * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Left = CInt(value / TwipsPerPixel)
+            End Set
+        End Property
+
+        Public Shadows Property Top As Single
+            Get
+                Return MyBase.Top * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Top = CInt(value / TwipsPerPixel)
+            End Set
+        End Property
+
+        Public Shadows Property Width As Single
+            Get
+                Return MyBase.Width * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Width = CInt(value / TwipsPerPixel)
+            End Set
+        End Property
+
+        Public Shadows Property Height As Single
+            Get
+                Return MyBase.Height * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Height = CInt(value / TwipsPerPixel)
+            End Set
+        End Property
+
         Public Property MaxButton As Boolean
             Get
                 Return MaximizeBox
@@ -406,6 +443,9 @@ Namespace VBLibrary
 
     ''' <summary>Whether a control's VB6 events may be raised: not while its form is being built.</summary>
     Friend Module VB6Events
+        ''' <summary>VB6 measures in twips: 15 to a pixel on the 96 dpi screens it was drawn for.</summary>
+        Friend Const TwipsPerPixel As Integer = 15
+
         Friend Function Live(ByVal c As Control) As Boolean
             Dim f As Form = c.FindForm()
             If f Is Nothing Then Return False
@@ -441,6 +481,16 @@ Namespace VBLibrary
                 Dim back As Color = BackColor
                 [ReadOnly] = value
                 BackColor = back
+            End Set
+        End Property
+
+        ''' <summary>VB6's width is in twips.</summary>
+        Public Shadows Property Width As Single
+            Get
+                Return MyBase.Width * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Width = CInt(value / TwipsPerPixel)
             End Set
         End Property
 
@@ -865,6 +915,34 @@ Namespace VBLibrary
             End Get
             Set(ByVal value As String)
                 Text = value
+            End Set
+        End Property
+
+        ''' <summary>VB6's position and size are in twips.</summary>
+        Public Shadows Property Left As Single
+            Get
+                Return MyBase.Left * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Left = CInt(value / TwipsPerPixel)
+            End Set
+        End Property
+
+        Public Shadows Property Top As Single
+            Get
+                Return MyBase.Top * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Top = CInt(value / TwipsPerPixel)
+            End Set
+        End Property
+
+        Public Shadows Property Height As Single
+            Get
+                Return MyBase.Height * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Height = CInt(value / TwipsPerPixel)
             End Set
         End Property
 
@@ -1566,6 +1644,13 @@ Namespace VBLibrary
             Rows = 2
         End Sub
 
+        ''' <summary>VB6's height is in twips: the forms size their row count on it.</summary>
+        Public Shadows ReadOnly Property Height As Single
+            Get
+                Return MyBase.Height * TwipsPerPixel
+            End Get
+        End Property
+
         Public Property Rows As Integer
             Get
                 Return View.Rows.Count
@@ -1682,10 +1767,10 @@ Namespace VBLibrary
 
         Public Property ColWidth(ByVal Index As Integer) As Integer
             Get
-                Return View.Columns(Index).Width * 15
+                Return View.Columns(Index).Width * TwipsPerPixel
             End Get
             Set(ByVal value As Integer)
-                View.Columns(Index).Width = Math.Max(value \ 15, 2)
+                View.Columns(Index).Width = Math.Max(value \ TwipsPerPixel, 2)
             End Set
         End Property
 
