@@ -1767,10 +1767,12 @@ Namespace VBLibrary
 
         Public Property ColWidth(ByVal Index As Integer) As Integer
             Get
-                Return View.Columns(Index).Width * TwipsPerPixel
+                Return If(View.Columns(Index).Visible, View.Columns(Index).Width * TwipsPerPixel, 0)
             End Get
             Set(ByVal value As Integer)
-                View.Columns(Index).Width = Math.Max(value \ TwipsPerPixel, 2)
+                ' A width of 0 hides the column, as in VB6.
+                View.Columns(Index).Visible = value > 0
+                If value > 0 Then View.Columns(Index).Width = Math.Max(value \ TwipsPerPixel, View.Columns(Index).MinimumWidth)
             End Set
         End Property
 
