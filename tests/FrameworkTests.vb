@@ -67,6 +67,8 @@ Public Class FrameworkTests
         Assert.Equal("SELECT * FROM T WHERE A ='O''Neil' AND B = 12 AND C = NULL AND D LIKE '%x%'", oSQL.CR_SQLGerado)
         Assert.True(oSQL.CR_Traduz("VALUES (%5,%-1.5,$[a]b],$[c])", False))
         Assert.Equal("VALUES (5,-1.5,'a]b','c')", oSQL.CR_SQLGerado)
+        Assert.True(oSQL.CR_Traduz("WHERE D = @1/3/2024 AND E = @01/03/2024 10:30 AND F = @", False))
+        Assert.Equal("WHERE D = '2024-03-01' AND E = '2024-03-01 10:30' AND F = NULL", oSQL.CR_SQLGerado)
         Assert.False(oSQL.CR_Traduz("WHERE A = $[aberto", False))
         Assert.NotEqual("", oSQL.CR_MsgErro)
     End Sub
