@@ -100,6 +100,37 @@ Module CTLib
     Public sTitulo As String = ""
     Public gsDiretorio As String = ""
 
+    'Modos de edicao das telas de cadastro (mesmos valores de P_ModoOperacao)
+    Public Const I_RNULL As Short = 0
+    Public Const I_INCLUI As Short = 1
+    Public Const I_EDITA As Short = 2
+
+    'Opcoes do modulo lidas na carga da MDI
+    Public Structure TD_Opcoes
+        Dim VincEspFolhaUsr As Boolean
+    End Structure
+
+    'Privilegios individuais do usuario por recurso, lidos em CT_fVerificaAcesso
+    Public Structure TD_Privilegio
+        Dim PlConta As String
+        Dim HistContab As String
+        Dim ComplHist As String
+        Dim IntegrFin As String
+        Dim CadAux As String
+        Dim CalPagto As String
+        Dim EspPagto As String
+        Dim EstrContab As String
+        Dim ContabRubr As String
+        Dim GerIntegrFin As String
+        Dim EdcIntegrFin As String
+    End Structure
+
+    'Recurso do sistema e o privilegio do usuario nele
+    Public Structure TD_Recurso
+        Dim CodRecurso As String
+        Dim Privilegio As String
+    End Structure
+
     '--------------------------------------------------------------------------------------------------------
     'VERIFICA TODAS AS PERMISSOES DE ACESSO AO SISTEMA
     '--------------------------------------------------------------------------------------------------------
@@ -297,7 +328,7 @@ Module CTLib
                     PE_Priv.EspPagto = CT_Rec(I).Privilegio
                     If iRetorno = 0 Then
                         If CR_f76ChecaUsrPriv(PE_Priv.EspPagto, CR_PvNead, 1) = False Then
-                            FMDI.mnuCadAuxOpc(1).Enabled = False
+                            FMDI.mnuCadAuxOpc(2).Enabled = False
                         End If
                     End If
                 Case "APROP" 'Privilegio de Apropiacao

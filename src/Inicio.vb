@@ -1,9 +1,41 @@
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("ZentaRia.Tests")>
+
 ''' <summary>
 ''' The program's start: settings, the session's connection, the signed-in user, then the main window.
 ''' </summary>
 Public Module Inicio
 
     Public Sub Main()
+        Application.AddMessageFilter(New FiltroEntrada)
+        If Not fAbreSessao() Then Exit Sub
     End Sub
+
+    ''' <summary>
+    ''' Opens HSIS.BDConexao on the settings in App.config (pBanco, when given, replaces BancoDados),
+    ''' sets the database class and lets the sign-in sign in the module's user.
+    ''' </summary>
+    Public Function fAbreSessao(Optional pBanco As String = "") As Boolean
+        Dim oCfg = System.Configuration.ConfigurationManager.AppSettings
+        Dim oLgn As CRLgnMgr80.CRPerfil
+
+        On Error GoTo L0
+        If pBanco = "" Then pBanco = oCfg("BancoDados")
+        HSIS.BDConexao = New ADODB.Connection
+        HSIS.BDConexao.Open("Server=" & oCfg("Servidor") & ";Port=" & oCfg("Porta") & ";Database=" & pBanco & ";User ID=" & oCfg("Usuario") & ";Password=" & oCfg("Senha"))
+        HSIS.BDClasse = CShort(oCfg("ClasseBD"))
+
+        oLgn = oLogin.CR_LoginInterno(oCfg("UsuarioModulo"))
+        If oLgn Is Nothing OrElse oLgn.CR_UserID = "" Then Return False
+        HSIS.UsrNivel = oLgn.CR_UserNivel
+        HSIS.UsrNome = oLgn.CR_UserID
+        HSIS.UsrNomeNivel = oLgn.CR_UserNomeNivel
+        HSIS.UsrPrivilegioNivel = oLgn.CR_UserPrivilegioNivel
+        oAudit.CR_aUserID = UCase(HSIS.UsrNome)
+        Return True
+
+L0:
+        oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Abertura da Sessão")
+        Return False
+    End Function
 
 End Module

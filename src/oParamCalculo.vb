@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 
-Friend Class oParamCalculo
+Friend Class o77ParametroCalculo
 	Implements System.IDisposable
 	'-------------------------------------
 	'-- PRIVATE DECLARATIONS
