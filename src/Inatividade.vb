@@ -23,10 +23,10 @@ Module Inatividade
     End Function
 
     Class FiltroEntrada
-        Implements IMessageFilter
+        Implements System.Windows.Forms.IMessageFilter
 
         ' WM_KEYDOWN to WM_SYSDEADCHAR (&H100-&H109) and WM_MOUSEMOVE to WM_MOUSEWHEEL (&H200-&H20A).
-        Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        Public Function PreFilterMessage(ByRef m As System.Windows.Forms.Message) As Boolean Implements System.Windows.Forms.IMessageFilter.PreFilterMessage
             If (m.Msg >= &H100 And m.Msg <= &H109) Or (m.Msg >= &H200 And m.Msg <= &H20A) Then I_UltimaEntrada = Environment.TickCount
             Return False
         End Function

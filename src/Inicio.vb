@@ -6,7 +6,7 @@
 Public Module Inicio
 
     Public Sub Main()
-        Application.AddMessageFilter(New FiltroEntrada)
+        System.Windows.Forms.Application.AddMessageFilter(New FiltroEntrada)
         If Not fAbreSessao() Then Exit Sub
     End Sub
 

@@ -20,8 +20,8 @@ Friend Class f77InfoSessao
         Controls.Add(cmdOK)
         AcceptButton = cmdOK
         ClientSize = New System.Drawing.Size(344, 186)
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterScreen
+        FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Text = "Informações da Sessão"
     End Sub
 

@@ -5,17 +5,34 @@ Imports CR77Lib
 Public Class FrameworkTests
     Implements IDisposable
 
+    ' The session's values that the tests change, given back when each test ends.
+    Private ReadOnly mCodEmpresa As String = CR77LibLogin.HSIS.CodEmpresa
+    Private ReadOnly mUsrNome As String = CR77LibLogin.HSIS.UsrNome
+    Private ReadOnly mUsrNivel As Short = CR77LibLogin.HSIS.UsrNivel
+    Private ReadOnly mCultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
-        CR77LibLogin.HSIS.BDConexao = New ADODB.Connection
-        CR77LibLogin.HSIS.BDConexao.Open("Server=127.0.0.1;Port=3306;User ID=zentaria;Password=zentaria;Database=" & If(Environment.GetEnvironmentVariable("ZENTARIA_BD"), "zentaria_test"))
+        If CR77LibLogin.HSIS.BDConexao Is Nothing OrElse CR77LibLogin.HSIS.BDConexao.State = 0 Then
+            CR77LibLogin.HSIS.BDConexao = New ADODB.Connection
+            CR77LibLogin.HSIS.BDConexao.Open("Server=127.0.0.1;Port=3306;User ID=zentaria;Password=zentaria;Database=" & If(Environment.GetEnvironmentVariable("ZENTARIA_BD"), "zentaria_test"))
+        End If
         CR77LibLogin.HSIS.CodEmpresa = "9T1"
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM FILIAL WHERE filCodEmpresa = '9T1'")
-        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM MATRICULA_EXTERNA WHERE mteCodEmpresa = '9T1'")
-        CR77LibLogin.HSIS.BDConexao.Close()
+        With CR77LibLogin.HSIS.BDConexao
+            .Execute("DELETE FROM FILIAL WHERE filCodEmpresa = '9T1'")
+            .Execute("DELETE FROM MATRICULA_EXTERNA WHERE mteCodEmpresa = '9T1'")
+            .Execute("DELETE FROM SIS_PERFIL_FILIAL WHERE CodEmpresa = '9T1'")
+            .Execute("DELETE FROM SIS_USUARIO_PERFIL WHERE CodUsuario = 'T9USR'")
+            .Execute("DELETE FROM SIS_OPCAO_MODULO WHERE NroModulo = 99")
+        End With
+        CR77LibLogin.HSIS.CodEmpresa = mCodEmpresa
+        CR77LibLogin.HSIS.UsrNome = mUsrNome
+        CR77LibLogin.HSIS.UsrNivel = mUsrNivel
+        oModObj.CR_CodEmpresa = mCodEmpresa
+        Threading.Thread.CurrentThread.CurrentCulture = mCultura
     End Sub
 
     <Fact>
@@ -48,8 +65,10 @@ Public Class FrameworkTests
     Public Sub MarkersBecomeQuotedTextAndNumbers()
         Assert.True(oSQL.CR_Traduz("SELECT * FROM T WHERE A =$[O'Neil] AND B = %12 AND C = % AND D LIKE '%x%'", False))
         Assert.Equal("SELECT * FROM T WHERE A ='O''Neil' AND B = 12 AND C = NULL AND D LIKE '%x%'", oSQL.CR_SQLGerado)
-        Assert.True(oSQL.CR_Traduz("VALUES (%5,%-1.5,$[a])", False))
-        Assert.Equal("VALUES (5,-1.5,'a')", oSQL.CR_SQLGerado)
+        Assert.True(oSQL.CR_Traduz("VALUES (%5,%-1.5,$[a]b],$[c])", False))
+        Assert.Equal("VALUES (5,-1.5,'a]b','c')", oSQL.CR_SQLGerado)
+        Assert.True(oSQL.CR_Traduz("WHERE D = @1/3/2024 AND E = @01/03/2024 10:30 AND F = @", False))
+        Assert.Equal("WHERE D = '2024-03-01' AND E = '2024-03-01 10:30' AND F = NULL", oSQL.CR_SQLGerado)
         Assert.False(oSQL.CR_Traduz("WHERE A = $[aberto", False))
         Assert.NotEqual("", oSQL.CR_MsgErro)
     End Sub
@@ -79,6 +98,30 @@ Public Class FrameworkTests
         Assert.Equal(987654, oModObj.CR_fGetMatrOuPessoa("9T1", 0, "", 0, "M-77", 1, 2))
         Assert.Equal("", oModObj.CR_fGetNomePessoa(987655))
         Assert.Equal("", oModObj.CR_retMatricula)
+    End Sub
+
+
+    <Fact>
+    Public Sub RestrictionsColumnsAndOptionsComeFromTheDatabase()
+        With CR77LibLogin.HSIS.BDConexao
+            .Execute("INSERT INTO SIS_USUARIO_PERFIL (CodUsuario, CodPerfil) VALUES ('T9USR', 'T9P')")
+            .Execute("INSERT INTO SIS_PERFIL_FILIAL (CodPerfil, CodEmpresa, NroFilial) VALUES ('T9P', '9T1', 2), ('T9P', '9T1', 5)")
+            .Execute("INSERT INTO SIS_OPCAO_MODULO (NroModulo, NroOpcao, Valor) VALUES (99, 1, '2')")
+        End With
+        CR77LibLogin.HSIS.UsrNome = "t9usr"
+        CR77LibLogin.HSIS.UsrNivel = 1
+        Assert.Equal(" AND F IN (2,5)", CR_GetSqlAplRestricao("9T1", "F", "", 2))
+        Assert.Equal("", CR_GetSqlAplRestricao("9T1", "F", "", 1))
+        CR77LibLogin.HSIS.UsrNivel = 0
+        Assert.Equal("", CR_GetSqlAplRestricao("9T1", "F", "", 2))
+        Assert.True(oModObj.CR_f77ExisteColunaTabela("FILIAL", "*"))
+        Assert.True(oModObj.CR_f77ExisteColunaTabela("FILIAL", "FILNOMEFILIAL"))
+        Assert.False(oModObj.CR_f77ExisteColunaTabela("FILIAL", "filNaoHa"))
+        Dim sValor As String = "x"
+        Assert.True(oFAD.CR_fGetOpcaoModulo(99, 1, sValor))
+        Assert.Equal("2", sValor)
+        Assert.False(oFAD.CR_fGetOpcaoModulo(99, 2, sValor))
+        Assert.Equal("", sValor)
     End Sub
 
 End Class

@@ -10,6 +10,8 @@ Namespace CR77LibView
 
         ''' <summary>The main window, set by CR_s76SetMDI; reached late-bound by the forms.</summary>
         Public FMDI As Object
+        ''' <summary>The screen the main window stands on (0 the first), as the main window keeps it.</summary>
+        Public FMDINroTela As Short
 
         Public Sub CR_s76SetMDI(ByVal pForm As Object)
             FMDI = pForm
@@ -117,7 +119,8 @@ Namespace CR77LibView
         ''' </summary>
         Public Function CR_f77CarregaCustomizacoes() As Boolean
             Dim rs As ADODB.Recordset = fConsulta("SELECT CodCustom, Descricao FROM SIS_CUSTOMIZACAO WHERE NroModulo = ? ORDER BY CodCustom", HSIS.NroModulo)
-            FMDI.mnuCustom.Visible = Not rs.EOF
+            ' Without any, the designer's "<lista vazia>" item stays, disabled.
+            FMDI.mnuCustomOpc(0).Enabled = Not rs.EOF
             Dim i As Integer = 0
             Do While Not rs.EOF
                 Dim sCod As String = "" & rs.Fields(0).Value
