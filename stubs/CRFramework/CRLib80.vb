@@ -25,15 +25,10 @@ Namespace CRLib80
         ''' <summary>What the user typed: a masked box without its literals and prompts ("" when
         ''' nothing was typed), any other box its text.</summary>
         Public Function GetTextBoxValue(ByVal pCaixa As Control) As String
-            If TypeOf pCaixa Is MaskedTextBox Then
-                Dim oMascara As MaskedTextBox = pCaixa
-                Dim iFormato As MaskFormat = oMascara.TextMaskFormat
-                oMascara.TextMaskFormat = MaskFormat.ExcludePromptAndLiterals
-                GetTextBoxValue = Trim(oMascara.Text)
-                oMascara.TextMaskFormat = iFormato
-            Else
-                GetTextBoxValue = pCaixa.Text
+            If TypeOf pCaixa Is MaskedTextBox AndAlso CType(pCaixa, MaskedTextBox).MaskedTextProvider IsNot Nothing Then
+                Return Trim(CType(pCaixa, MaskedTextBox).MaskedTextProvider.ToString(False, False))
             End If
+            Return pCaixa.Text
         End Function
 
     End Module
