@@ -26,9 +26,11 @@ Namespace CRLib80
         ''' nothing was typed), any other box its text.</summary>
         Public Function GetTextBoxValue(ByVal pCaixa As Control) As String
             If TypeOf pCaixa Is MaskedTextBox AndAlso CType(pCaixa, MaskedTextBox).MaskedTextProvider IsNot Nothing Then
-                Return Trim(CType(pCaixa, MaskedTextBox).MaskedTextProvider.ToString(False, False))
+                ' The mask's own reading: inside a Change event, Mono's Text still ignores a new TextMaskFormat.
+                GetTextBoxValue = Trim(CType(pCaixa, MaskedTextBox).MaskedTextProvider.ToString(False, False))
+            Else
+                GetTextBoxValue = pCaixa.Text
             End If
-            Return pCaixa.Text
         End Function
 
     End Module
