@@ -22,32 +22,11 @@ CREATE TABLE FOLHA_RESUMO (
   Valor1 VARCHAR(20), Valor2 VARCHAR(20), Valor3 VARCHAR(20)
 );
 
--- Saved queries of a screen (o76InformacaoAlvo) and the segments of their clauses.
-CREATE TABLE IF NOT EXISTS GRL_INFOR_ALVO_N (
-  griTipoBanco SMALLINT NOT NULL, griCodInfAlvo VARCHAR(10) NOT NULL, griDenominacao VARCHAR(70),
-  griPropSentenca SMALLINT,
-  PRIMARY KEY (griTipoBanco, griCodInfAlvo)
-);
+-- Saved queries of a screen (o76InformacaoAlvo; GRL_INFOR_ALVO_N is in schema.sql) and the segments
+-- of their clauses.
 ALTER TABLE GRL_INFOR_ALVO_N ADD COLUMN IF NOT EXISTS griPropSentenca SMALLINT;
 CREATE TABLE GRL_INFOR_ALVO_CLAUS (
   gicTipoBanco SMALLINT NOT NULL, gicCodInfAlvo VARCHAR(10) NOT NULL, gicCodClausula VARCHAR(2) NOT NULL,
   gicNroSegmento SMALLINT NOT NULL, gicTextoSegmento VARCHAR(70),
   PRIMARY KEY (gicTipoBanco, gicCodInfAlvo, gicCodClausula, gicNroSegmento)
-);
-
--- Groups of rubricas, their groupings and the groupings' rubricas (o76GruposRubricas,
--- o76Grupamento, o76GrupamRubrica), with the columns the program's SQL names.
-CREATE TABLE IF NOT EXISTS GRUPO (
-  grpCodEmpresa VARCHAR(3) NOT NULL, grpCodGrupo SMALLINT NOT NULL, grpDenominacao VARCHAR(70),
-  PRIMARY KEY (grpCodEmpresa, grpCodGrupo)
-);
-CREATE TABLE IF NOT EXISTS GRUPAMENTO (
-  gsgCodEmpresa VARCHAR(3) NOT NULL, gsgCodGrupo SMALLINT NOT NULL, gsgCodSubGrupo SMALLINT NOT NULL,
-  gsgCodGrupamento VARCHAR(10), gsgDenomGrupamento VARCHAR(70),
-  PRIMARY KEY (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo)
-);
-CREATE TABLE IF NOT EXISTS GRUPAMENTO_RUBRICA (
-  grrCodEmpresa VARCHAR(3) NOT NULL, grrCodGrupo SMALLINT NOT NULL, grrCodSubGrupo SMALLINT NOT NULL,
-  grrCodigoRubrica INT NOT NULL, grrReferValor SMALLINT, grrFatorMultipl DOUBLE, grrFatorDivisao DOUBLE,
-  PRIMARY KEY (grrCodEmpresa, grrCodGrupo, grrCodSubGrupo, grrCodigoRubrica)
 );
