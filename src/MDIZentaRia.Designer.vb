@@ -217,6 +217,7 @@ Partial Class MDIZentaRia
         '
         'Timer1
         '
+        Me.Timer1.Interval = 1000
         Me.Timer1.Name6 = "Timer1"
         Me.Timer1.ParentForm = Me
         '

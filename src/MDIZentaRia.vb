@@ -135,7 +135,7 @@ L0:
         CR_s76SetMDI(Me)
         mnuArqOpc(4).Checked = HSIS.MostraTituloTBar
 
-        Me.WindowState = FormWindowState.Maximized
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
 
         fErroCargaMDI = False
         sSetStatus(True)
@@ -715,9 +715,9 @@ L0:
     Private Sub GetPosMonitor()
         Dim totalScreen As Integer
 
-        totalScreen = Screen.AllScreens.Count
+        totalScreen = System.Windows.Forms.Screen.AllScreens.Count
         If totalScreen >= 2 Then
-            If Me.Location.X + (Me.Size.Width \ 2) > Screen.AllScreens(0).Bounds.Width Then
+            If Me.Location.X + (Me.Size.Width \ 2) > System.Windows.Forms.Screen.AllScreens(0).Bounds.Width Then
                 FMDINroTela = 1
             Else
                 FMDINroTela = 0

@@ -1871,6 +1871,8 @@ Namespace VBLibrary
 
         Public Function Len6(ByVal Expression As Object) As Integer
             If Expression Is Nothing OrElse IsDBNull(Expression) Then Return 0
+            ' A user-defined type gives its size in bytes, as VB6's Len(udt).
+            If Expression.GetType().IsValueType AndAlso Not TypeOf Expression Is IConvertible Then Return Runtime.InteropServices.Marshal.SizeOf(Expression)
             Return Len(CStr(Expression))
         End Function
 
