@@ -19,6 +19,7 @@ Namespace VBLibrary
         Private mBorderStyle As Short
         Private mByCode As Boolean
         Private mUnloaded As Boolean
+        Private mLoading As Boolean
 
         Public Property HelpContextID As Integer
         Public Property MDIChild As Boolean
@@ -122,7 +123,12 @@ Namespace VBLibrary
 
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             VB6ControlArrayJoin.Join(Me)
-            MyBase.OnLoad(e)
+            mLoading = True
+            Try
+                MyBase.OnLoad(e)
+            Finally
+                mLoading = False
+            End Try
         End Sub
 
         Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
@@ -152,7 +158,10 @@ Namespace VBLibrary
         ''' <summary>VB6's Unload statement: closes a shown form, or unloads one that was never shown.</summary>
         Friend Sub Unload6()
             If IsDisposed Then Exit Sub
-            If IsHandleCreated Then
+            If mLoading Then
+                ' Unloaded from its own Load: the form is closed once the load is over.
+                BeginInvoke(New Action(AddressOf Unload6))
+            ElseIf IsHandleCreated Then
                 mByCode = True
                 Close()
             ElseIf RaiseUnload(1) Then
@@ -1884,7 +1893,12 @@ Namespace VBLibrary
             Return Split(Expression, Delimiter, Limit, Compare)
         End Function
 
+        ''' <summary>The program's dates are written day first (dd/mm/yyyy), as on the Brazilian systems it ran on.</summary>
+        Private ReadOnly DateCulture As New Globalization.CultureInfo("pt-BR")
+
         Public Function IsDate6(ByVal Expression As Object) As Boolean
+            Dim d As Date
+            If TypeOf Expression Is String Then Return Date.TryParse(CStr(Expression), DateCulture, Globalization.DateTimeStyles.None, d)
             Return IsDate(Expression)
         End Function
 
@@ -1893,6 +1907,7 @@ Namespace VBLibrary
         End Function
 
         Public Function CDate6(ByVal Expression As Object) As Date
+            If TypeOf Expression Is String Then Return Date.Parse(CStr(Expression), DateCulture)
             Return CDate(Expression)
         End Function
 
@@ -1929,8 +1944,8 @@ Namespace VBLibrary
             Dim dateStyle As Boolean = Style.IndexOfAny({"d"c, "y"c, "h"c, "n"c, "s"c}) >= 0 OrElse (Style.Contains("m") AndAlso Style.IndexOfAny({"0"c, "#"c}) < 0)
             If dateStyle Then
                 If TypeOf Expression Is String Then
-                    If Not IsDate(Expression) Then Return CStr(Expression)
-                    Expression = CDate(Expression)
+                    If Not IsDate6(Expression) Then Return CStr(Expression)
+                    Expression = CDate6(Expression)
                 End If
                 Return Format(Expression, DatePattern(Style))
             End If
@@ -2049,14 +2064,19 @@ Namespace VBLibrary
 
     Public Module VB6VariantMethods
 
+        ''' <summary>Date texts are read day first, as CDate6 reads them.</summary>
+        Private Function AsDate(ByVal value As Object) As Object
+            Return If(TypeOf value Is String, CDate6(value), value)
+        End Function
+
         Public Function DateAdd6(ByVal Interval As String, ByVal Number As Double, ByVal DateValue As Object) As Date
-            Return DateAdd(Interval, Number, DateValue)
+            Return DateAdd(Interval, Number, AsDate(DateValue))
         End Function
 
         Public Function DateDiff6(ByVal Interval As String, ByVal Date1 As Object, ByVal Date2 As Object,
                                   Optional ByVal DayOfWeek As FirstDayOfWeek = FirstDayOfWeek.Sunday,
                                   Optional ByVal WeekOfYear As FirstWeekOfYear = FirstWeekOfYear.Jan1) As Long
-            Return DateDiff(Interval, Date1, Date2, DayOfWeek, WeekOfYear)
+            Return DateDiff(Interval, AsDate(Date1), AsDate(Date2), DayOfWeek, WeekOfYear)
         End Function
     End Module
 
