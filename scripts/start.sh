@@ -5,6 +5,7 @@ set -e
 cd "$(dirname "$0")/.."
 dotnet build src/ZentaRia.vbproj -v q -nologo
 bash scripts/db.sh zentaria
-export MONO_IOMAP=all
+# stubs/ holds calc.exe, the calculator the toolbar starts.
+export MONO_IOMAP=all PATH="$PWD/stubs:$PATH"
 if [ -n "$DISPLAY" ]; then mono src/bin/Debug/net48/ZentaRia.exe "$@"
 else xvfb-run -a mono src/bin/Debug/net48/ZentaRia.exe "$@"; fi
