@@ -30,7 +30,6 @@ Public Module Inicio
         HSIS.UsrNome = oLgn.CR_UserID
         HSIS.UsrNomeNivel = oLgn.CR_UserNomeNivel
         HSIS.UsrPrivilegioNivel = oLgn.CR_UserPrivilegioNivel
-        oAudit.CR_aUserID = UCase(HSIS.UsrNome)
         Return True
 
 L0:
