@@ -36,7 +36,7 @@ Friend Class f77Cotacao
         lblIndic.SetBounds(8, 8, 384, 16)
         lstCotacao.SetBounds(8, 28, 384, 120)
         Dim i As Short
-        Dim vCampo() As Control = {txeData, txValor, txMult, txDiv}
+        Dim vCampo() As System.Windows.Forms.Control = {txeData, txValor, txMult, txDiv}
         Dim vTitulo() As String = {"Data", "Valor", "Multiplicador", "Divisor"}
         For i = 0 To 3
             Dim lbl As New VBLibrary.VB6Label
@@ -50,11 +50,11 @@ Friend Class f77Cotacao
         cmdConfirma.SetBounds(216, 202, 84, 24)
         cmdCancela.Text = "Cancelar"
         cmdCancela.SetBounds(308, 202, 84, 24)
-        Controls.AddRange(New Control() {lblIndic, lstCotacao, cmdConfirma, cmdCancela})
+        Controls.AddRange(New System.Windows.Forms.Control() {lblIndic, lstCotacao, cmdConfirma, cmdCancela})
         Text = "Cotação"
         ClientSize = New System.Drawing.Size(400, 234)
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterScreen
+        FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
     End Sub
 
     Private Function fNovoIndice() As o77IndiceFator

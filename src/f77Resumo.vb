@@ -16,14 +16,14 @@ Friend Class f77Resumo
         cmdFechar = New VBLibrary.VB6CommandButton
         txResumo.Multiline = True
         txResumo.ReadOnly = True
-        txResumo.ScrollBars = ScrollBars.Both
+        txResumo.ScrollBars = System.Windows.Forms.ScrollBars.Both
         txResumo.WordWrap = False
         txResumo.SetBounds(8, 8, 584, 320)
         cmdFechar.Text = "Fechar"
         cmdFechar.SetBounds(508, 336, 84, 24)
-        Controls.AddRange(New Control() {txResumo, cmdFechar})
+        Controls.AddRange(New System.Windows.Forms.Control() {txResumo, cmdFechar})
         ClientSize = New System.Drawing.Size(600, 368)
-        StartPosition = FormStartPosition.CenterScreen
+        StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
     End Sub
 
     Private Sub Form_Load() Handles MyBase.Load
