@@ -740,15 +740,15 @@ L1:
                             ' The Crystal formula needs Date(y,m,d), so the grid's dd/mm/yyyy text
                             ' is parsed and split. Runs of type 2 skip the date filter, as in the
                             ' calculation.
-                            sSelFormula = sSelFormula & " AND {RATEIO_CCUSTO.rtcDtInicVigencia} = Date(" & Year(CDate(vtDtInicVigencia(iLin))) & "," & Month(CDate(vtDtInicVigencia(iLin))) & "," & Microsoft.VisualBasic.Day(CDate(vtDtInicVigencia(iLin))) & ")"
-                            sSelFormula = sSelFormula & " AND {RATEIO_CCUSTO.rtcDtFimVigencia} = Date(" & Year(CDate(vtDtFimVigencia(iLin))) & "," & Month(CDate(vtDtFimVigencia(iLin))) & "," & Microsoft.VisualBasic.Day(CDate(vtDtFimVigencia(iLin))) & ")"
+                            sSelFormula = sSelFormula & " AND {RATEIO_CCUSTO.rtcDtInicVigencia} = Date(" & Year(CDate(vtDtInicVigencia(iLin))) & "," & Month(CDate(vtDtInicVigencia(iLin))) & "," & Day(CDate(vtDtInicVigencia(iLin))) & ")"
+                            sSelFormula = sSelFormula & " AND {RATEIO_CCUSTO.rtcDtFimVigencia} = Date(" & Year(CDate(vtDtFimVigencia(iLin))) & "," & Month(CDate(vtDtFimVigencia(iLin))) & "," & Day(CDate(vtDtFimVigencia(iLin))) & ")"
                         End If
                         sSelFormula = sSelFormula & " AND {RATEIO_CCUSTO.rtcCaracFolha} = " & vtCaracFolha(iLin) & ")"
                     Else
                         sSelFormula = sSelFormula & " OR ({RATEIO_CCUSTO.rtcTipoFolhaSecund} = '" & vtCodFolha(iLin) & "'"
                         If vtTpFol(iLin) <> 2 Then
-                            sSelFormula = sSelFormula & " AND {RATEIO_CCUSTO.rtcDtInicVigencia} = Date(" & Year(CDate(vtDtInicVigencia(iLin))) & "," & Month(CDate(vtDtInicVigencia(iLin))) & "," & Microsoft.VisualBasic.Day(CDate(vtDtInicVigencia(iLin))) & ")"
-                            sSelFormula = sSelFormula & " AND {RATEIO_CCUSTO.rtcDtFimVigencia} = Date(" & Year(CDate(vtDtFimVigencia(iLin))) & "," & Month(CDate(vtDtFimVigencia(iLin))) & "," & Microsoft.VisualBasic.Day(CDate(vtDtFimVigencia(iLin))) & ")"
+                            sSelFormula = sSelFormula & " AND {RATEIO_CCUSTO.rtcDtInicVigencia} = Date(" & Year(CDate(vtDtInicVigencia(iLin))) & "," & Month(CDate(vtDtInicVigencia(iLin))) & "," & Day(CDate(vtDtInicVigencia(iLin))) & ")"
+                            sSelFormula = sSelFormula & " AND {RATEIO_CCUSTO.rtcDtFimVigencia} = Date(" & Year(CDate(vtDtFimVigencia(iLin))) & "," & Month(CDate(vtDtFimVigencia(iLin))) & "," & Day(CDate(vtDtFimVigencia(iLin))) & ")"
                         End If
                         sSelFormula = sSelFormula & " AND {RATEIO_CCUSTO.rtcCaracFolha} = " & vtCaracFolha(iLin) & ")"
                     End If

@@ -1087,8 +1087,8 @@ Inclui_Ocorrencia_Err:
                             If vtTpFol(j) <> 2 Then
                                 ' The dates come from the grid's dd/mm/yyyy text and are rebuilt
                                 ' as Date(y,m,d) for the report formula.
-                                sTexto = sTexto & " AND {RATEIO_PROJETO.rtpDtInicVigencia} = Date(" & Year(vtDtInicVigencia(j)) & "," & Month(vtDtInicVigencia(j)) & "," & Microsoft.VisualBasic.Day(vtDtInicVigencia(j)) & ")"
-                                sTexto = sTexto & " AND {RATEIO_PROJETO.rtpDtFimVigencia} = Date(" & Year(vtDtFimVigencia(j)) & "," & Month(vtDtFimVigencia(j)) & "," & Microsoft.VisualBasic.Day(vtDtFimVigencia(j)) & ")"
+                                sTexto = sTexto & " AND {RATEIO_PROJETO.rtpDtInicVigencia} = Date(" & Year(vtDtInicVigencia(j)) & "," & Month(vtDtInicVigencia(j)) & "," & Day(vtDtInicVigencia(j)) & ")"
+                                sTexto = sTexto & " AND {RATEIO_PROJETO.rtpDtFimVigencia} = Date(" & Year(vtDtFimVigencia(j)) & "," & Month(vtDtFimVigencia(j)) & "," & Day(vtDtFimVigencia(j)) & ")"
                                 sTexto = sTexto & " AND {RATEIO_PROJETO.rtpCaracFolha} = " & CStr(vtCaracFolha(j)) & ")"
                             Else
                                 sTexto = sTexto & " AND {RATEIO_PROJETO.rtpCaracFolha} = " & CStr(vtCaracFolha(j)) & ")"
@@ -1096,8 +1096,8 @@ Inclui_Ocorrencia_Err:
                         Else
                             sTexto = sTexto & " OR ({RATEIO_PROJETO.rtpTipoFolhaSecund} = '" & vtCodFolha(j) & "'"
                             If vtTpFol(j) <> 2 Then
-                                sTexto = sTexto & " AND {RATEIO_PROJETO.rtpDtInicVigencia} = Date(" & Year(vtDtInicVigencia(j)) & "," & Month(vtDtInicVigencia(j)) & "," & Microsoft.VisualBasic.Day(vtDtInicVigencia(j)) & ")"
-                                sTexto = sTexto & " AND {RATEIO_PROJETO.rtpDtFimVigencia} = Date(" & Year(vtDtFimVigencia(j)) & "," & Month(vtDtFimVigencia(j)) & "," & Microsoft.VisualBasic.Day(vtDtFimVigencia(j)) & ")"
+                                sTexto = sTexto & " AND {RATEIO_PROJETO.rtpDtInicVigencia} = Date(" & Year(vtDtInicVigencia(j)) & "," & Month(vtDtInicVigencia(j)) & "," & Day(vtDtInicVigencia(j)) & ")"
+                                sTexto = sTexto & " AND {RATEIO_PROJETO.rtpDtFimVigencia} = Date(" & Year(vtDtFimVigencia(j)) & "," & Month(vtDtFimVigencia(j)) & "," & Day(vtDtFimVigencia(j)) & ")"
                                 sTexto = sTexto & " AND {RATEIO_PROJETO.rtpCaracFolha} = " & CStr(vtCaracFolha(j)) & ")"
                             Else
                                 sTexto = sTexto & " AND {RATEIO_PROJETO.rtpCaracFolha} = " & CStr(vtCaracFolha(j)) & ")"
@@ -1131,8 +1131,8 @@ Inclui_Ocorrencia_Err:
                         If j = 1 Then
                             sTexto = sTexto & " AND (({RATEIO_PROJETO_ATIV.rtpTipoFolhaSecund} = '" & vtCodFolha(j) & "'"
                             If vtTpFol(j) <> 2 Then
-                                sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpDtInicVigencia} = Date(" & Year(vtDtInicVigencia(j)) & "," & Month(vtDtInicVigencia(j)) & "," & Microsoft.VisualBasic.Day(vtDtInicVigencia(j)) & ")"
-                                sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpDtFimVigencia} = Date(" & Year(vtDtFimVigencia(j)) & "," & Month(vtDtFimVigencia(j)) & "," & Microsoft.VisualBasic.Day(vtDtFimVigencia(j)) & ")"
+                                sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpDtInicVigencia} = Date(" & Year(vtDtInicVigencia(j)) & "," & Month(vtDtInicVigencia(j)) & "," & Day(vtDtInicVigencia(j)) & ")"
+                                sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpDtFimVigencia} = Date(" & Year(vtDtFimVigencia(j)) & "," & Month(vtDtFimVigencia(j)) & "," & Day(vtDtFimVigencia(j)) & ")"
                                 sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpCaracFolha} = " & CStr(vtCaracFolha(j)) & ")"
                             Else
                                 sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpCaracFolha} = " & CStr(vtCaracFolha(j)) & ")"
@@ -1140,8 +1140,8 @@ Inclui_Ocorrencia_Err:
                         Else
                             sTexto = sTexto & " OR ({RATEIO_PROJETO_ATIV.rtpTipoFolhaSecund} = '" & vtCodFolha(j) & "'"
                             If vtTpFol(j) <> 2 Then
-                                sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpDtInicVigencia} = Date(" & Year(vtDtInicVigencia(j)) & "," & Month(vtDtInicVigencia(j)) & "," & Microsoft.VisualBasic.Day(vtDtInicVigencia(j)) & ")"
-                                sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpDtFimVigencia} = Date(" & Year(vtDtFimVigencia(j)) & "," & Month(vtDtFimVigencia(j)) & "," & Microsoft.VisualBasic.Day(vtDtFimVigencia(j)) & ")"
+                                sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpDtInicVigencia} = Date(" & Year(vtDtInicVigencia(j)) & "," & Month(vtDtInicVigencia(j)) & "," & Day(vtDtInicVigencia(j)) & ")"
+                                sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpDtFimVigencia} = Date(" & Year(vtDtFimVigencia(j)) & "," & Month(vtDtFimVigencia(j)) & "," & Day(vtDtFimVigencia(j)) & ")"
                                 sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpCaracFolha} = " & CStr(vtCaracFolha(j)) & ")"
                             Else
                                 sTexto = sTexto & " AND {RATEIO_PROJETO_ATIV.rtpCaracFolha} = " & CStr(vtCaracFolha(j)) & ")"

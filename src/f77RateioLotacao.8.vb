@@ -125,11 +125,11 @@ Partial Friend Class f77RateioLotacao
                     ' the date format. The grid text is parsed by CDate.
                     sSelFormLotac = sSelFormLotac & _
                                     " AND {RATEIO_LOTAC.rtlDtInicVigencia} = Date(" & _
-                                    CStr(Year(CDate(Me.vtDtInicVigencia(i)))) & "," & CStr(Month(CDate(Me.vtDtInicVigencia(i)))) & "," & CStr(Microsoft.VisualBasic.Day(CDate(Me.vtDtInicVigencia(i)))) & ")"
+                                    CStr(Year(CDate(Me.vtDtInicVigencia(i)))) & "," & CStr(Month(CDate(Me.vtDtInicVigencia(i)))) & "," & CStr(Day(CDate(Me.vtDtInicVigencia(i)))) & ")"
 
                     sSelFormLotac = sSelFormLotac & _
                                     " AND {RATEIO_LOTAC.rtlDtFimVigencia} = Date(" & _
-                                    CStr(Year(CDate(Me.vtDtFimVigencia(i)))) & "," & CStr(Month(CDate(Me.vtDtFimVigencia(i)))) & "," & CStr(Microsoft.VisualBasic.Day(CDate(Me.vtDtFimVigencia(i)))) & ")"
+                                    CStr(Year(CDate(Me.vtDtFimVigencia(i)))) & "," & CStr(Month(CDate(Me.vtDtFimVigencia(i)))) & "," & CStr(Day(CDate(Me.vtDtFimVigencia(i)))) & ")"
                 End If
 
                 sSelFormLotac = sSelFormLotac & _
@@ -142,11 +142,11 @@ Partial Friend Class f77RateioLotacao
                 If Not Me.vtTpFol(i) = 2 Then
                     sSelFormLotac = sSelFormLotac & _
                                     " AND {RATEIO_LOTAC.rtlDtInicVigencia} = Date(" & _
-                                    CStr(Year(CDate(Me.vtDtInicVigencia(i)))) & "," & CStr(Month(CDate(Me.vtDtInicVigencia(i)))) & "," & CStr(Microsoft.VisualBasic.Day(CDate(Me.vtDtInicVigencia(i)))) & ")"
+                                    CStr(Year(CDate(Me.vtDtInicVigencia(i)))) & "," & CStr(Month(CDate(Me.vtDtInicVigencia(i)))) & "," & CStr(Day(CDate(Me.vtDtInicVigencia(i)))) & ")"
 
                     sSelFormLotac = sSelFormLotac & _
                                     " AND {RATEIO_LOTAC.rtlDtFimVigencia} = Date(" & _
-                                    CStr(Year(CDate(Me.vtDtFimVigencia(i)))) & "," & CStr(Month(CDate(Me.vtDtFimVigencia(i)))) & "," & CStr(Microsoft.VisualBasic.Day(CDate(Me.vtDtFimVigencia(i)))) & ")"
+                                    CStr(Year(CDate(Me.vtDtFimVigencia(i)))) & "," & CStr(Month(CDate(Me.vtDtFimVigencia(i)))) & "," & CStr(Day(CDate(Me.vtDtFimVigencia(i)))) & ")"
                 End If
 
                 sSelFormLotac = sSelFormLotac & _

@@ -262,7 +262,7 @@ Pula1:
         ' The start of validity is compared with >= here, while the count query uses equality.
         sCab2 = sCab2 & " and {FICHAFINANC_HEADER.fihDtInicVigencia} >= " & "Date(" & _
                                Year(RT_dDtIniVig) & "," & Month(RT_dDtIniVig) & "," & _
-                               Microsoft.VisualBasic.Day(RT_dDtIniVig) & ") "
+                               Day(RT_dDtIniVig) & ") "
 
         sCab2 = sCab2 & " and {FICHAFINANC_HEADER.fihCaracFolha} = " & RT_iFolhaComplem
 
@@ -279,7 +279,7 @@ Pula1:
         If RT_iTipoFlCalc <> 2 Then
             sCab2 = sCab2 & " and  {FICHAFINANC_HEADER.fihDtFimVigencia} <= Date(" & _
                                Year(RT_dDtFimVig) & "," & Month(RT_dDtFimVig) & "," & _
-                               Microsoft.VisualBasic.Day(RT_dDtFimVig) & ")"
+                               Day(RT_dDtFimVig) & ")"
         End If
 
 

@@ -221,11 +221,13 @@ Namespace CR77Lib
             Return Date.DaysInMonth(CInt(pAno), CInt(pMes))
         End Function
 
-        ' Month and year of a competence written "mm/yyyy", "yyyymm" or "mmyyyy"; False when it is none.
+        ' Month and year of a competence written "mm/yyyy", "yyyy/mm", "yyyymm" or "mmyyyy"; False when it is none.
         Private Function fCompetencia(ByVal pCompet As String, ByRef pMes As Integer, ByRef pAno As Integer) As Boolean
             Dim s As String = Trim("" & pCompet)
             If s Like "##/####" Then
                 pMes = CInt(Left(s, 2)) : pAno = CInt(Right(s, 4))
+            ElseIf s Like "####/##" Then
+                pAno = CInt(Left(s, 4)) : pMes = CInt(Right(s, 2))
             ElseIf s Like "######" AndAlso CInt(Right(s, 2)) <= 12 AndAlso CInt(Left(s, 4)) >= 1900 Then
                 pAno = CInt(Left(s, 4)) : pMes = CInt(Right(s, 2))
             ElseIf s Like "######" Then

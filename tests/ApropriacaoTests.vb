@@ -1,0 +1,96 @@
+Imports System.Windows.Forms
+Imports ZentaRia
+
+''' <summary>
+''' The payroll of March 2024 that the Apropriação and Rateio tests allocate: run 01.01 of company
+''' 001, person 901 in lotação L1 with salary (rubric 10, allocated) and INSS (rubric 20, not
+''' allocated), and the screen's helpers.
+''' </summary>
+Public Module Folhas
+
+    Public Sub Executa(ByVal ParamArray pSql() As String)
+        For Each s As String In pSql
+            CR77LibLogin.HSIS.BDConexao.Execute(s)
+        Next
+    End Sub
+
+    Public Function Valor(ByVal pSql As String) As Object
+        Dim rs = CR77LibLogin.HSIS.BDConexao.Execute(pSql)
+        If rs.EOF Then Return Nothing
+        Return rs.Fields(0).Value
+    End Function
+
+    Public Sub CriaFolha()
+        AbreSessao()
+        ' The forms take their icon from the main window.
+        If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New Form
+        ' The program's regional dates (dd/mm/yyyy, as the grids show them) with its SQL's numbers.
+        Dim oCultura = CType(Globalization.CultureInfo.InvariantCulture.Clone(), Globalization.CultureInfo)
+        oCultura.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+        Threading.Thread.CurrentThread.CurrentCulture = oCultura
+        Executa("DELETE FROM TIPOFOLHA", "DELETE FROM PARAMCALC", "DELETE FROM RUBRICA", "DELETE FROM FICHAFINANC_HEADER",
+                "DELETE FROM FICHAFINANC_DETALHE", "DELETE FROM PROJETO_PESSOA", "DELETE FROM RATEIO_PROJETO", "DELETE FROM RATEIO_LOTAC",
+                "DELETE FROM HIST_LOTACAO", "DELETE FROM MOVIMENTO", "DELETE FROM PESSOA_FUNC", "DELETE FROM PESSOA_FIS_FUNC",
+                "INSERT INTO TIPOFOLHA (tflCodEmpresa, tflCodFolha, tflDenominFolha, tflDenominRotina, tflTipoFolha, tflFolhaConsolidadora) VALUES ('001', '0101', 'Mensal', 'Folha Mensal', 1, 0)",
+                "INSERT INTO PARAMCALC VALUES ('001', '0101', 202403, '2024-03-01', '2024-03-31', 0, 0, '2024-04-05', 0, '')",
+                "INSERT INTO RUBRICA (rubCodEmpresa, rubCodigoRubrica, rubDenominacao, rubTipo, rubParticipaRateio, rubIndImpressao, rubPrioridade) VALUES ('001', 10, 'Salário', 'P', 1, 6, 1), ('001', 20, 'INSS', 'D', 0, 6, 2)",
+                "INSERT INTO FICHAFINANC_HEADER (fihCodPessoa, fihTipoFolha, fihTipoFolhaSecund, fihDataCompet, fihDtInicVigencia, fihDtFimVigencia, fihCaracFolha, fihCodEmpresa, fihNroFilial, fihCodLotacao, fihDataPagto, fihCodGRPS, fihNroMatrExterno, fihNomeExtenso) VALUES (901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, '001', 1, 'L1', '2024-04-05', 'G1', '901', 'Ana Teste')",
+                "INSERT INTO FICHAFINANC_DETALHE VALUES (901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 10, 30, 1000, 0), (901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 20, 0, 100, 0)",
+                "INSERT INTO PESSOA_FUNC (pfuCodPessoa, pfuDtInicioContrato) VALUES (901, '2020-01-01')",
+                "INSERT INTO PESSOA_FIS_FUNC (pffCodPessoa) VALUES (901)")
+    End Sub
+
+    ''' <summary>Runs a form's handler as its control's event or the user's keyboard does.</summary>
+    Public Sub Aciona(ByVal pForm As Object, ByVal pHandler As String, ByVal ParamArray pArgs() As Object)
+        pForm.GetType().GetMethod(pHandler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.IgnoreCase).Invoke(pForm, pArgs)
+    End Sub
+
+    ''' <summary>Types the competence, searches the runs and ticks the first one.</summary>
+    Public Sub BuscaEMarca(ByVal f As VBLibrary.VB6Form)
+        Dim oForm As Object = f
+        oForm.txeCompet.Text = "202403"
+        Aciona(f, "txeCompet_LostFocus")
+        Aciona(f, "cmdBuscaFolhas_Click")
+        oForm.grCot.Row = 1
+        Aciona(f, "grCot_Click")
+    End Sub
+
+    Public Function Relatorio(ByVal pNome As String) As String
+        Return IO.File.ReadAllText(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, pNome & ".txt"))
+    End Function
+
+End Module
+
+''' <summary>
+''' Apropriação menu: allocation of the payroll to projects and cost centres, its prints and the
+''' quotation of an indicator.
+''' </summary>
+Public Class ApropriacaoTests
+
+    Public Sub New()
+        CriaFolha()
+        Executa("INSERT INTO PROJETO_PESSOA VALUES (901, 'P1', 202401, 0, 60, 1), (901, 'P2', 202401, 0, 40, 0)")
+        CTLib.CT_TipoRateioProjeto = 0
+        CTLib.CT_RateioProjetoLotac = 0
+    End Sub
+
+    <Fact>
+    Public Sub ProjetoBuscaFolhasEGeraRateio()
+        Dim f As New f77ApropriaProjetoLotac
+        f.Show(0)
+        f.lstTpFolha.set_Selected(0, True)
+        BuscaEMarca(f)
+        Assert.Equal("01.01", f.grCot.get_TextMatrix(1, 1))
+        Assert.Equal("Folha Mensal", f.grCot.get_TextMatrix(1, 2))
+
+        Responde(DialogResult.Yes)
+        Aciona(f, "cmdGeraRateio_Click")
+        ' The allocated salary splits 60/40, the last project taking the rest; INSS goes whole to the main project.
+        Assert.Equal(600.0, Valor("SELECT rtpValorMonetario FROM RATEIO_PROJETO WHERE rtpCodProjeto = 'P1' AND rtpCodigoRubrica = 10"))
+        Assert.Equal(400.0, Valor("SELECT rtpValorMonetario FROM RATEIO_PROJETO WHERE rtpCodProjeto = 'P2' AND rtpCodigoRubrica = 10"))
+        Assert.Equal(100.0, Valor("SELECT SUM(rtpValorMonetario) FROM RATEIO_PROJETO WHERE rtpCodProjeto = 'P1' AND rtpCodigoRubrica = 20"))
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM RATEIO_PROJETO WHERE rtpCodProjeto = 'P2' AND rtpCodigoRubrica = 20")))
+        f.Close()
+    End Sub
+
+End Class
