@@ -25,12 +25,9 @@ Namespace CRLib80
         ''' <summary>What the user typed: a masked box without its literals and prompts ("" when
         ''' nothing was typed), any other box its text.</summary>
         Public Function GetTextBoxValue(ByVal pCaixa As Control) As String
-            If TypeOf pCaixa Is MaskedTextBox Then
-                Dim oMascara As MaskedTextBox = pCaixa
-                Dim iFormato As MaskFormat = oMascara.TextMaskFormat
-                oMascara.TextMaskFormat = MaskFormat.ExcludePromptAndLiterals
-                GetTextBoxValue = Trim(oMascara.Text)
-                oMascara.TextMaskFormat = iFormato
+            If TypeOf pCaixa Is MaskedTextBox AndAlso CType(pCaixa, MaskedTextBox).MaskedTextProvider IsNot Nothing Then
+                ' The mask's own reading: inside a Change event, Mono's Text still ignores a new TextMaskFormat.
+                GetTextBoxValue = Trim(CType(pCaixa, MaskedTextBox).MaskedTextProvider.ToString(False, False))
             Else
                 GetTextBoxValue = pCaixa.Text
             End If

@@ -1680,6 +1680,16 @@ Namespace VBLibrary
             End Set
         End Property
 
+        ''' <summary>The height in twips, as the callers size their rows by it (Height / 230).</summary>
+        Public Shadows Property Height As Integer
+            Get
+                Return MyBase.Height * 15
+            End Get
+            Set(ByVal value As Integer)
+                MyBase.Height = value \ 15
+            End Set
+        End Property
+
         Public Property ColAlignment(ByVal Index As Integer) As MSFlexGridLib.AlignmentSettings
             Get
                 Return Array.IndexOf(Aligns, View.Columns(Index).DefaultCellStyle.Alignment)
@@ -1736,9 +1746,9 @@ Namespace VBLibrary
             End Set
         End Property
 
-        ''' <summary>Adds a row whose cells are the tab-separated parts of Item, at Index or at the end.</summary>
+        ''' <summary>Adds a row whose cells are the tab-separated parts of Item, at Index or (none or -1) at the end.</summary>
         Public Sub AddItem(ByVal Item As String, Optional ByVal Index As Object = Nothing)
-            Dim at As Integer = If(Index Is Nothing, View.Rows.Count, CInt(Index))
+            Dim at As Integer = If(Index Is Nothing OrElse CInt(Index) < 0, View.Rows.Count, CInt(Index))
             View.Rows.Insert(at, 1)
             Dim parts() As String = CStr(If(Item, "")).Split(ChrW(9))
             For c As Integer = 0 To Math.Min(parts.Length, Cols) - 1
