@@ -1,0 +1,229 @@
+''' <summary>
+''' Integração Financeira › Edição (issue 14): titles of a generation that the test inserts, searched,
+''' edited, deleted, exported, their detail lines and the De-Para mappings, through the forms that the
+''' main window opens.
+''' </summary>
+Public Class EdicaoFinanceiraTests
+    Implements IDisposable
+
+    Private ReadOnly mCultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    Public Sub New()
+        AbreSessao()
+        ' The main window that the forms take their icon from (MDIZentaRia is not in the build yet).
+        If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New System.Windows.Forms.Form
+        If ZentaRia.CTLib.PE_Priv.EdcIntegrFin = "" Then
+            ' A user holding every privilege of the module, as the main window's company choice gives them.
+            CR77LibLogin.HSIS.UsrNivel = 1
+            CR77LibLogin.HSIS.UsrPrivilegioNivel = "11111111"
+            Assert.True(ZentaRia.CTLib.CT_fVerificaAcesso())
+        End If
+        ' The program's regional settings (pt-BR): its dates go into SQL as dd/mm/yyyy.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        CR77LibLogin.HSIS.CustomID = ""
+        Executa("DELETE FROM MOV_FINANCEIRO_HEADER WHERE ID_COMPETENCIA = '03/2024'")
+        Executa("DELETE FROM MOV_FINANCEIRO_DETALHE WHERE ID_COMPETENCIA = '03/2024'")
+        Executa("DELETE FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = 'E1'")
+        Executa("INSERT INTO FIN_ESPECIE_PAGTO (CodEmpresa, CodEspecie, Denominacao) VALUES (?, 'E1', 'Especie 1')", CR77LibLogin.HSIS.CodEmpresa)
+        Responde(System.Windows.Forms.DialogResult.OK)
+        For Each sTitulo In {"T1", "T2"}
+            Executa("INSERT INTO MOV_FINANCEIRO_HEADER (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_ESPECIE_PAGAMENTO_DENOM, ID_TITULO, ID_DATA_VENCIMENTO, ID_VALOR_TOTAL_TITULO, ID_STATUS_TITULO) VALUES ('2024-03-15', '10:20:30', ?, '1', '03/2024', 'E1', 'Especie 1', ?, '20/03/2024', '150.5', '0')", CR77LibLogin.HSIS.CodEmpresa, sTitulo)
+            For iLinha = 1 To 2
+                Executa("INSERT INTO MOV_FINANCEIRO_DETALHE (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_TITULO, ID_LINHA, ID_VALOR, ID_TIPO_FORNECEDOR, ID_CONTA_CONTABIL, ID_STATUS_TITULO) VALUES ('2024-03-15', '10:20:30', ?, '1', '03/2024', 'E1', ?, ?, '75.25', 'I', '1.1.01', '0')", CR77LibLogin.HSIS.CodEmpresa, sTitulo, CStr(iLinha))
+            Next
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As System.Windows.Forms.Form In New List(Of System.Windows.Forms.Form)(System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form))
+            f.Dispose()
+        Next
+        Threading.Thread.CurrentThread.CurrentCulture = mCultura
+    End Sub
+
+    Private Shared Sub Executa(ByVal pSql As String, ParamArray pValores() As Object)
+        Dim oCmd As New ADODB.Command
+        oCmd.ActiveConnection = CR77LibLogin.HSIS.BDConexao
+        oCmd.CommandText = pSql
+        For Each v In pValores
+            oCmd.Parameters.Append(oCmd.CreateParameter(, , , , v))
+        Next
+        oCmd.Execute()
+    End Sub
+
+    Private Shared Function Le(ByVal pSql As String) As Object
+        Dim rs = CR77LibLogin.HSIS.BDConexao.Execute(pSql)
+        Return If(rs.EOF, Nothing, rs.Fields(0).Value)
+    End Function
+
+    ''' <summary>The header form with the generation of 03/2024 chosen in its list (job 70).</summary>
+    Private Function fAbreGeracao() As ZentaRia.f77MovimentoFinHeader
+        Dim f As New ZentaRia.f77MovimentoFinHeader
+        f.Show()
+        f.MskCompet.Text = "032024"
+        Assert.Equal(1, f.CbLista.ListCount)
+        f.CbLista.ListIndex = 0
+        Return f
+    End Function
+
+    ''' <summary>Calls one of a form's own handlers, as its control would.</summary>
+    Private Shared Sub Chama(ByVal pForm As Object, ByVal pMetodo As String)
+        pForm.GetType().GetMethod(pMetodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(pForm, Nothing)
+    End Sub
+
+    ''' <summary>Clicks a row of a grid: it becomes the current row, then the form's Click handler runs.</summary>
+    Private Shared Sub ClicaLinha(ByVal pForm As Object, ByVal pGrid As VBLibrary.VB6MSFlexGrid, ByVal pLinha As Integer, Optional ByVal pEvento As String = "Click")
+        pGrid.Row = pLinha
+        Chama(pForm, pGrid.Name & "_" & pEvento)
+    End Sub
+
+    <Fact>
+    Public Sub BuscaOsTitulosDaGeracao()
+        Dim f = fAbreGeracao()
+        Assert.Equal("T1", f.GridHeader.get_TextMatrix(1, 2))
+        Assert.Equal("T2", f.GridHeader.get_TextMatrix(2, 2))
+        Assert.True(f.cmdExportacao.Enabled)
+        Assert.Empty(Dialogos)
+    End Sub
+
+    <Fact>
+    Public Sub EditaESalvaOCabecalhoEOStatusDosDetalhes()
+        Executa("DELETE FROM FIN_STATUSTIT WHERE Codigo = '9'")
+        Executa("INSERT INTO FIN_STATUSTIT (CodEmpresa, Codigo, Denominacao) VALUES (?, '9', 'Pago')", CR77LibLogin.HSIS.CodEmpresa)
+        Dim f = fAbreGeracao()
+        ClicaLinha(f, f.GridHeader, 1, "DblClick")
+        Assert.Equal("T1", f.TxCampo(16).Text)
+        Responde(System.Windows.Forms.DialogResult.OK)
+        f.TxCampo(27).Text = "NF-9"
+        ' The status comes from its pick list (the first entry is taken) and is carried to the title's lines.
+        f.cmdPLst(5).PerformClick()
+        Assert.Equal("9", f.TxCampo(28).Text)
+        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+        Assert.Equal("NF-9", Le("SELECT ID_INVOICE FROM MOV_FINANCEIRO_HEADER WHERE ID_TITULO = 'T1'"))
+        Assert.True(IsDBNull(Le("SELECT ID_INVOICE FROM MOV_FINANCEIRO_HEADER WHERE ID_TITULO = 'T2'")))
+        Assert.Equal(2L, Le("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T1' AND ID_STATUS_TITULO = '9' AND ID_STATUS_TITULO_DENOMINACAO = 'Pago'"))
+        Assert.Equal(0L, Le("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T2' AND ID_STATUS_TITULO = '9'"))
+        Assert.Equal({"Status do Pagamento", "Aviso"}, Dialogos.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ExcluiOTituloESeusDetalhes()
+        Dim f = fAbreGeracao()
+        ClicaLinha(f, f.GridHeader, 1)
+        Responde(System.Windows.Forms.DialogResult.Yes)
+        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
+        Assert.Equal(0L, Le("SELECT COUNT(*) FROM MOV_FINANCEIRO_HEADER WHERE ID_TITULO = 'T1'"))
+        Assert.Equal(0L, Le("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T1'"))
+        Assert.Equal(2L, Le("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T2'"))
+        Assert.Equal("T2", f.GridHeader.get_TextMatrix(1, 2))
+    End Sub
+
+    <Fact>
+    Public Sub AbreOsDetalhesDoTitulo()
+        Dim f = fAbreGeracao()
+        ClicaLinha(f, f.GridHeader, 1)
+        Assert.True(f.CmdDetalhes.Enabled)
+        Dim sLinha As String = ""
+        Responde(System.Windows.Forms.DialogResult.OK)
+        AddHandler ZentaRia.My.MyProject.Forms.f77MovimentoFinDet.Shown, Sub() sLinha = ZentaRia.My.MyProject.Forms.f77MovimentoFinDet.GridDet.get_TextMatrix(2, 28)
+        f.CmdDetalhes.PerformClick()
+        Assert.Equal("2", sLinha)
+        Assert.Equal({"Detalhes dos Títulos"}, Dialogos.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub AbreODeParaNaEspecieDePagamento()
+        CR77LibLogin.HSIS.CustomID = "CST0083"
+        Executa("DELETE FROM CST_DEPARA WHERE TipoDePara = 'FIN_ESPECIE_PAGTO'")
+        Executa("INSERT INTO CST_DEPARA (TipoDePara, CodHumanus, DenHumanus, CodDestino, DenDestino) VALUES ('FIN_ESPECIE_PAGTO', 'E1', 'Especie 1', 'D1', 'Destino 1')")
+        Dim f = fAbreGeracao()
+        f.cmdDePara.PerformClick()
+        Dim d = ZentaRia.My.MyProject.Forms.frmCadDePara
+        Assert.StartsWith("FIN_ESPECIE_PAGTO", d.cmbTipoDePara.Text)
+        Assert.Equal("E1", d.msfDados.get_TextMatrix(1, 0))
+        Assert.Equal("D1", d.msfDados.get_TextMatrix(1, 2))
+    End Sub
+
+    ''' <summary>The detail form of title T1, as the header form opens it (job 73).</summary>
+    Private Function fAbreDetalhes() As ZentaRia.f77MovimentoFinDet
+        Dim f = fAbreGeracao()
+        ClicaLinha(f, f.GridHeader, 1)
+        Dim d As New ZentaRia.f77MovimentoFinDet
+        d.Show()
+        Return d
+    End Function
+
+    <Fact>
+    Public Sub ListaEMostraAsLinhasDoTitulo()
+        Dim d = fAbreDetalhes()
+        Assert.Equal("1", d.GridDet.get_TextMatrix(1, 28))
+        Assert.Equal("2", d.GridDet.get_TextMatrix(2, 28))
+        Assert.Equal("", d.GridDet.get_TextMatrix(3, 28))
+        ClicaLinha(d, d.GridDet, 2)
+        Assert.Equal("2", d.TxDetalhe(30).Text)
+        Assert.Equal("1.1.01", d.TxDetalhe(40).Text)
+        Assert.Empty(Dialogos)
+    End Sub
+
+    <Fact>
+    Public Sub EditaSalvaEExcluiUmaLinha()
+        Dim d = fAbreDetalhes()
+        ClicaLinha(d, d.GridDet, 1, "DblClick")
+        d.TxDetalhe(40).Text = "2.2.02"
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+        Assert.Equal("2.2.02", Le("SELECT ID_CONTA_CONTABIL FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T1' AND ID_LINHA = '1'"))
+        Assert.Equal("1.1.01", Le("SELECT ID_CONTA_CONTABIL FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T1' AND ID_LINHA = '2'"))
+        Assert.Empty(Dialogos)
+
+        ClicaLinha(d, d.GridDet, 2)
+        Responde(System.Windows.Forms.DialogResult.Yes)
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
+        Assert.Equal(1L, Le("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T1'"))
+        Assert.Equal(2L, Le("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T2'"))
+        Assert.Equal("", d.GridDet.get_TextMatrix(2, 28))
+    End Sub
+
+    <Fact>
+    Public Sub NavegaNosMapeamentosPorTipo()
+        Executa("DELETE FROM CST_DEPARA WHERE TipoDePara IN ('SINDICATO', 'EMPRESA')")
+        Executa("INSERT INTO CST_DEPARA (TipoDePara, CodHumanus, DenHumanus, CodDestino, DenDestino) VALUES ('SINDICATO', 'S1', 'Sindicato 1', 'DS1', 'Destino S1'), ('EMPRESA', '001', 'Empresa', 'DE1', 'Destino E')")
+        Dim d As New ZentaRia.frmCadDePara
+        d.Show()
+        d.sSetaTabela("sindicato")
+        Assert.Equal("S1", d.msfDados.get_TextMatrix(1, 0))
+        Assert.Equal("", d.msfDados.get_TextMatrix(2, 0))
+        ClicaLinha(d, d.msfDados, 1)
+        Assert.Equal("DS1", d.txtCodDestino.Text)
+        Assert.Equal("Destino S1", d.txtDenDestino.Text)
+        Assert.Empty(Dialogos)
+    End Sub
+
+    <Fact>
+    Public Sub IncluiEditaEExcluiUmMapeamento()
+        Executa("DELETE FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO'")
+        Dim d As New ZentaRia.frmCadDePara
+        d.Show()
+        d.sSetaTabela("SINDICATO")
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_INCLUI)
+        d.txtCodHumanus(0).Text = "S9"
+        d.txtDenHumanus.Text = "Sindicato 9"
+        d.txtCodDestino.Text = "X9"
+        d.txtDenDestino.Text = "Destino 9"
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+        Assert.Equal("X9", Le("SELECT CodDestino FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO' AND CodHumanus = 'S9'"))
+        Assert.Equal("S9", d.msfDados.get_TextMatrix(1, 0))
+
+        ClicaLinha(d, d.msfDados, 1, "DblClick")
+        d.txtCodDestino.Text = "Y9"
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+        Assert.Equal("Y9", Le("SELECT CodDestino FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO' AND CodHumanus = 'S9'"))
+        Assert.Empty(Dialogos)
+
+        ClicaLinha(d, d.msfDados, 1)
+        Responde(System.Windows.Forms.DialogResult.Yes)
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
+        Assert.Equal(0L, Le("SELECT COUNT(*) FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO'"))
+        Assert.Equal("", d.msfDados.get_TextMatrix(1, 0))
+    End Sub
+
+End Class
