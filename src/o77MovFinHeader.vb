@@ -542,7 +542,7 @@ LclErro:
         End If
 
 
-        If mID_DATA_GERACAO <> "" Then
+        If CStr(mID_DATA_GERACAO) <> "" Then
             mSQL = mSQL & " AND ID_DATA_GERACAO = @" & mID_DATA_GERACAO
         End If
 

@@ -27,14 +27,17 @@ Public Class EdicaoFinanceiraTests
         Executa("INSERT INTO FIN_ESPECIE_PAGTO (CodEmpresa, CodEspecie, Denominacao) VALUES (?, 'E1', 'Especie 1')", CR77LibLogin.HSIS.CodEmpresa)
         Responde(System.Windows.Forms.DialogResult.OK)
         For Each sTitulo In {"T1", "T2"}
-            Executa("INSERT INTO MOV_FINANCEIRO_HEADER (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_ESPECIE_PAGAMENTO_DENOM, ID_TITULO, ID_DATA_VENCIMENTO, ID_VALOR_TOTAL_TITULO, ID_STATUS_TITULO) VALUES ('2024-03-15', '10:20:30', ?, '1', '03/2024', 'E1', 'Especie 1', ?, '20/03/2024', '150.5', '0')", CR77LibLogin.HSIS.CodEmpresa, sTitulo)
+            Executa("INSERT INTO MOV_FINANCEIRO_HEADER (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_ESPECIE_PAGAMENTO_DENOM, ID_TITULO, ID_DATA_VENCIMENTO, ID_VALOR_TOTAL_TITULO, ID_STATUS_TITULO) VALUES ('2024-03-15', '10:20:30', ?, '1', '03/2024', 'E1', 'Especie 1', ?, '20/03/2024', '150,50', '0')", CR77LibLogin.HSIS.CodEmpresa, sTitulo)
             For iLinha = 1 To 2
-                Executa("INSERT INTO MOV_FINANCEIRO_DETALHE (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_TITULO, ID_LINHA, ID_VALOR, ID_TIPO_FORNECEDOR, ID_CONTA_CONTABIL, ID_STATUS_TITULO) VALUES ('2024-03-15', '10:20:30', ?, '1', '03/2024', 'E1', ?, ?, '75.25', 'I', '1.1.01', '0')", CR77LibLogin.HSIS.CodEmpresa, sTitulo, CStr(iLinha))
+                Executa("INSERT INTO MOV_FINANCEIRO_DETALHE (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_TITULO, ID_LINHA, ID_VALOR, ID_TIPO_FORNECEDOR, ID_CONTA_CONTABIL, ID_STATUS_TITULO, ID_FORNECEDOR_CODIGO, ID_MATRICULA_COLABORADOR, ID_CPF_COLABORADOR, ID_CENTRO_CUSTO_CODIGO, ID_DATA_EMISSAO, ID_DATA_VENCIMENTO, ID_SERIE, ID_NATUREZA_DESPESA, ID_NATUREZA_LANCAMENTO, ID_EMP_COD_FIN_CONTABIL, ID_FILIAL_COD_FIN_CONTABIL, ID_ESPECIE_PAGAMENTO_DENOM) VALUES ('2024-03-15', '10:20:30', ?, '1', '03/2024', 'E1', ?, ?, '75,25', ?, '1.1.01', '0', ?, ?, '12345678901', 'CC1', '15/03/2024', '20/03/2024', 'S1', 'ND1', ?, 'EF1', 'FF1', 'Especie 1')", CR77LibLogin.HSIS.CodEmpresa, sTitulo, CStr(iLinha), If(sTitulo = "T1", "I", "G"), "F" & iLinha, CStr(100 + iLinha), CStr(iLinha))
             Next
         Next
     End Sub
 
+    Private ReadOnly mDiretorioTemp As String = CR77LibLogin.HSIS.DiretorioTemp
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        CR77LibLogin.HSIS.DiretorioTemp = mDiretorioTemp
         For Each f As System.Windows.Forms.Form In New List(Of System.Windows.Forms.Form)(System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form))
             f.Dispose()
         Next
@@ -56,9 +59,18 @@ Public Class EdicaoFinanceiraTests
         Return If(rs.EOF, Nothing, rs.Fields(0).Value)
     End Function
 
-    ''' <summary>The header form with the generation of 03/2024 chosen in its list (job 70).</summary>
-    Private Function fAbreGeracao() As ZentaRia.f77MovimentoFinHeader
-        Dim f As New ZentaRia.f77MovimentoFinHeader
+    ''' <summary>
+    ''' The header form that the main window's Edição menu opens for the customisation, with the
+    ''' generation of 03/2024 chosen in its list (job 70).
+    ''' </summary>
+    Private Function fAbreGeracao() As Object
+        Dim f As Object
+        Select Case CR77LibLogin.HSIS.CustomID
+            Case "CST0060", "CST0121", "CST0124"
+                f = New ZentaRia.f77MovimentoFinHeaderNew
+            Case Else
+                f = New ZentaRia.f77MovimentoFinHeader
+        End Select
         f.Show()
         f.MskCompet.Text = "032024"
         Assert.Equal(1, f.CbLista.ListCount)
@@ -224,6 +236,89 @@ Public Class EdicaoFinanceiraTests
         d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
         Assert.Equal(0L, Le("SELECT COUNT(*) FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO'"))
         Assert.Equal("", d.msfDados.get_TextMatrix(1, 0))
+    End Sub
+
+    ''' <summary>Exports every title of the list (job 75) into an empty folder; the files written, by name.</summary>
+    Private Function fExporta(ByVal f As Object) As SortedDictionary(Of String, String())
+        Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "zentaria_exportacao")
+        If IO.Directory.Exists(sDir) Then IO.Directory.Delete(sDir, True)
+        IO.Directory.CreateDirectory(sDir)
+        ' The folder chooser opens on the session's temporary folder; closing it keeps that folder.
+        CR77LibLogin.HSIS.DiretorioTemp = sDir
+        f.cmdExportacao.PerformClick()
+        f.cmdSelFilTodos.PerformClick()
+        Responde(System.Windows.Forms.DialogResult.Cancel)
+        f.cmdGeraExportacao.PerformClick()
+        Assert.Equal({"Seleção de Diretório"}, Dialogos.ToArray())
+        Dim oArquivos As New SortedDictionary(Of String, String())
+        For Each sArquivo In IO.Directory.GetFiles(sDir)
+            oArquivos(IO.Path.GetFileName(sArquivo)) = IO.File.ReadAllLines(sArquivo)
+        Next
+        Return oArquivos
+    End Function
+
+    ''' <summary>
+    ''' Each customisation writes its files in its own layout: T1's lines are of individual
+    ''' suppliers (first pass), T2's of global ones (second pass); line 1 is a debit, line 2 a credit.
+    ''' </summary>
+    <Theory>
+    <InlineData("CST0036", "001_RH_D1_20032024.csv")>
+    <InlineData("CST0083", "001_RH_D1_20032024.csv|001_RH_F1_20032024.csv")>
+    <InlineData("CST0104", "20240315.txt")>
+    <InlineData("CST0060", "DE1_15032024_8.txt")>
+    <InlineData("CST0121", "001_G_20032024.csv|001_I_20032024.csv")>
+    <InlineData("CST0124", "20240315_E1.txt")>
+    Public Sub ExportaOsTitulosNoLeiauteDaCustomizacao(ByVal pCustomID As String, ByVal pArquivos As String)
+        CR77LibLogin.HSIS.CustomID = pCustomID
+        Executa("DELETE FROM CST_DEPARA WHERE TipoDePara IN ('FIN_ESPECIE_PAGTO', 'EMPRESA', 'FILIAL')")
+        Executa("INSERT INTO CST_DEPARA (TipoDePara, CodHumanus, CodDestino) VALUES ('FIN_ESPECIE_PAGTO', 'E1', 'D1'), ('EMPRESA', ?, 'DE1'), ('FILIAL', ?, 'DF1')", CR77LibLogin.HSIS.CodEmpresa, CR77LibLogin.HSIS.CodEmpresa & ";1")
+        Executa("DELETE FROM FIN_SIGLAREAGER WHERE Codigo = 'A1'")
+        Executa("INSERT INTO FIN_SIGLAREAGER (CodEmpresa, Codigo, Denominacao) VALUES (?, 'A1', 'RH')", CR77LibLogin.HSIS.CodEmpresa)
+        Executa("UPDATE MOV_FINANCEIRO_DETALHE SET ID_SIGLA_AREA = 'A1' WHERE ID_COMPETENCIA = '03/2024'")
+        Executa("DELETE FROM PARAMETRO_EMPRESA WHERE parEmpNroSequencial = 3000")
+        Executa("INSERT INTO PARAMETRO_EMPRESA (parEmpCodEmpresa, parEmpNroSequencial, parEmpConteudoParam) VALUES (?, 3000, '7')", CR77LibLogin.HSIS.CodEmpresa)
+
+        Dim oArquivos = fExporta(fAbreGeracao())
+        Assert.Equal(Split(pArquivos, "|"), oArquivos.Keys.ToArray())
+        Dim l() As String = oArquivos.Values.First()
+        Select Case pCustomID
+            Case "CST0036"
+                Dim c() As String = Split(l(0), ";")
+                Assert.Equal({"I", "1.1.01    ", "12345678901   ", "20240315", "20240320", "15050         ", "2E00000001", "E100000T1"}, {c(0), c(5), c(7), c(10), c(11), c(13), c(15), c(24)})
+                c = Split(l(1), ";")
+                Assert.Equal({"", "2E00000002", "E100000T2"}, {Trim(c(7)), c(15), c(24)})
+            Case "CST0083"
+                Assert.Equal({"EF1;FF1 ;RH ;T100101  ;001;   ;ND1       ;D1    ;S1;15/03/2024;20/03/2024;          75,25;         ;         ;         ",
+                              "EF1;FF1 ;RH ;T100102  ;001;   ;ND1       ;D1    ;S1;15/03/2024;20/03/2024;          75,25;         ;         ;         "}, l)
+                Assert.Equal({"EF1;FF1 ;RH ;T2       ;001;   ;ND1       ;F1    ;S1;15/03/2024;20/03/2024;         150,50;         ;         ;         "}, oArquivos("001_RH_F1_20032024.csv"))
+            Case "CST0104"
+                Assert.Equal(11, l.Length)
+                Assert.Equal("FPDE1 20240315" & Space(181) & "00000", l(0))
+                Assert.StartsWith("TTDE1 KA2024033120240331BRLFOPAG03/2024    FOPAG03/2024", l(1))
+                Assert.StartsWith("DDS1F1         7525           20240320A", l(2))
+                Assert.Contains("ND1     DF1", l(2))
+                Assert.StartsWith("DS401.1.01    7525           CC1", l(3))
+                Assert.StartsWith("DS501.1.01", l(5))
+                Assert.EndsWith("00010", Trim(l(10)))
+            Case "CST0060"
+                Assert.Equal(9, l.Length)
+                Assert.Equal("H;E1;DE1-D1-101;15/03/2024;15/03/2024;BRL;;20/03/2024;03/2024;", l(0))
+                Assert.Equal("P;E1;DE1-D1-102;2;1;1.1.01;CC1;75,25;75,25;;", l(5))
+                Assert.Equal("I;E1;DE1-D1-0324;1;N;150,50;150,50;", l(7))
+                ' The file number follows the company's parameter 3000, which keeps the last one.
+                Assert.Equal("8", Le("SELECT parEmpConteudoParam FROM PARAMETRO_EMPRESA WHERE parEmpNroSequencial = 3000"))
+            Case "CST0121"
+                Assert.Equal({"DATA;TIPO DE CONTA;CONTA;TEXTO;VALOR DÉBITO;VALOR CRÉDITO;TIPO DE CONTRA PARTIDA;CONTA;CENTRO DE CUSTO;MOEDA;EMPRESA",
+                              "20/03/2024;001::Fornecedor;1.1.01;Especie 1-03/2024;75,25;;;;CC1;BRL;GVS",
+                              "20/03/2024;001::Fornecedor;1.1.01;Especie 1-03/2024;;75,25;;;CC1;BRL;GVS"}, oArquivos("001_I_20032024.csv"))
+            Case "CST0124"
+                ' One file per species and generation date: the second pass (T2) writes it again.
+                Assert.Equal(2, l.Length)
+                Assert.StartsWith("L3410001", l(0))
+                Assert.Contains("00F2      00000000T2", l(0))
+                Assert.Contains("0000000000150.5000", l(0))
+                Assert.Equal("U000101.1.00001.004           000000000000150.50", l(1))
+        End Select
     End Sub
 
 End Class

@@ -358,7 +358,10 @@ Namespace CR77Lib
         End Function
 
         Public Function CR_fGetParametrosSistema(ByVal pTipo As CRLibFAD80.crEnumFAD_TipoGEF, ByVal pCodEmpresa As String, ByVal pNroFilial As Object, ByVal pParam As Integer, ByRef pValor As Object) As Boolean
-            Return CR_fGetParamGEF(pTipo, pCodEmpresa, pNroFilial, pParam, pValor)
+            ' The callers ask for a company's parameter: a row of PARAMETRO_EMPRESA, which they update themselves.
+            Dim rs As ADODB.Recordset = fConsulta("SELECT parEmpConteudoParam FROM PARAMETRO_EMPRESA WHERE parEmpCodEmpresa = ? AND parEmpNroSequencial = ?", pCodEmpresa, pParam)
+            pValor = If(rs.EOF, "", "" & rs.Fields(0).Value)
+            Return Not rs.EOF
         End Function
 
     End Module

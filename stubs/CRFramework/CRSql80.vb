@@ -1,6 +1,7 @@
 ' Stand-in for the vendor's CRSql80: it turns the vendor's value markers in SQL into literals for
 ' the database: $[text] becomes a quoted string (quotes doubled), %number the number (NULL when
-' empty), @dd/mm/yyyy[ hh:mm[:ss]] a date literal (NULL when empty). Text between quotes is left as it is.
+' empty), @dd/mm/yyyy[ hh:mm[:ss]] a date literal (NULL when empty), IN LIST the database's IN. Text
+' between quotes is left as it is.
 Namespace CRSql80
 
     Public Class CRSql
@@ -15,7 +16,11 @@ Namespace CRSql80
             mMsgErro = ""
             Do While i < pSql.Length
                 Dim c As Char = pSql(i)
-                If c = "'"c Then
+                If Not fAspas AndAlso String.Compare(pSql, i, " IN LIST ", 0, 9, True) = 0 Then
+                    ' The vendor's list operator: "x IN LIST (...)" is the database's "x IN (...)".
+                    sb.Append(" IN ")
+                    i += 9
+                ElseIf c = "'"c Then
                     fAspas = Not fAspas
                     sb.Append(c)
                     i += 1
