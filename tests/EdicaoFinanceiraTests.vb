@@ -89,8 +89,11 @@ Public Class EdicaoFinanceiraTests
         Chama(pForm, pGrid.Name & "_" & pEvento)
     End Sub
 
-    <Fact>
-    Public Sub BuscaOsTitulosDaGeracao()
+    <Theory>
+    <InlineData("CST0083")>
+    <InlineData("CST0060")>
+    Public Sub BuscaOsTitulosDaGeracao(ByVal pCustomID As String)
+        CR77LibLogin.HSIS.CustomID = pCustomID
         Dim f = fAbreGeracao()
         Assert.Equal("T1", f.GridHeader.get_TextMatrix(1, 2))
         Assert.Equal("T2", f.GridHeader.get_TextMatrix(2, 2))
@@ -98,8 +101,11 @@ Public Class EdicaoFinanceiraTests
         Assert.Empty(Dialogos)
     End Sub
 
-    <Fact>
-    Public Sub EditaESalvaOCabecalhoEOStatusDosDetalhes()
+    <Theory>
+    <InlineData("CST0083")>
+    <InlineData("CST0060")>
+    Public Sub EditaESalvaOCabecalhoEOStatusDosDetalhes(ByVal pCustomID As String)
+        CR77LibLogin.HSIS.CustomID = pCustomID
         Executa("DELETE FROM FIN_STATUSTIT WHERE Codigo = '9'")
         Executa("INSERT INTO FIN_STATUSTIT (CodEmpresa, Codigo, Denominacao) VALUES (?, '9', 'Pago')", CR77LibLogin.HSIS.CodEmpresa)
         Dim f = fAbreGeracao()
@@ -118,8 +124,11 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal({"Status do Pagamento", "Aviso"}, Dialogos.ToArray())
     End Sub
 
-    <Fact>
-    Public Sub ExcluiOTituloESeusDetalhes()
+    <Theory>
+    <InlineData("CST0083")>
+    <InlineData("CST0060")>
+    Public Sub ExcluiOTituloESeusDetalhes(ByVal pCustomID As String)
+        CR77LibLogin.HSIS.CustomID = pCustomID
         Dim f = fAbreGeracao()
         ClicaLinha(f, f.GridHeader, 1)
         Responde(System.Windows.Forms.DialogResult.Yes)
@@ -130,8 +139,11 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("T2", f.GridHeader.get_TextMatrix(1, 2))
     End Sub
 
-    <Fact>
-    Public Sub AbreOsDetalhesDoTitulo()
+    <Theory>
+    <InlineData("CST0083")>
+    <InlineData("CST0060")>
+    Public Sub AbreOsDetalhesDoTitulo(ByVal pCustomID As String)
+        CR77LibLogin.HSIS.CustomID = pCustomID
         Dim f = fAbreGeracao()
         ClicaLinha(f, f.GridHeader, 1)
         Assert.True(f.CmdDetalhes.Enabled)
@@ -143,9 +155,11 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal({"Detalhes dos Títulos"}, Dialogos.ToArray())
     End Sub
 
-    <Fact>
-    Public Sub AbreODeParaNaEspecieDePagamento()
-        CR77LibLogin.HSIS.CustomID = "CST0083"
+    <Theory>
+    <InlineData("CST0083")>
+    <InlineData("CST0060")>
+    Public Sub AbreODeParaNaEspecieDePagamento(ByVal pCustomID As String)
+        CR77LibLogin.HSIS.CustomID = pCustomID
         Executa("DELETE FROM CST_DEPARA WHERE TipoDePara = 'FIN_ESPECIE_PAGTO'")
         Executa("INSERT INTO CST_DEPARA (TipoDePara, CodHumanus, DenHumanus, CodDestino, DenDestino) VALUES ('FIN_ESPECIE_PAGTO', 'E1', 'Especie 1', 'D1', 'Destino 1')")
         Dim f = fAbreGeracao()
