@@ -33,19 +33,13 @@ Public Module BaseTeste
         mTimer.Start()
     End Sub
 
-    Private Function fTextos(ByVal pControle As System.Windows.Forms.Control) As String
-        For Each c As System.Windows.Forms.Control In pControle.Controls
-            fTextos &= " " & c.Text & fTextos(c)
-        Next
-    End Function
-
     Private Sub mTimer_Tick() Handles mTimer.Tick
         Dim lForms As New List(Of System.Windows.Forms.Form)
         For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
             If f.Modal Then lForms.Add(f)
         Next
         For Each f In lForms
-            Dialogos.Add(f.Text & fTextos(f))
+            Dialogos.Add(f.Text)
             f.DialogResult = mResposta
             f.Close()
         Next

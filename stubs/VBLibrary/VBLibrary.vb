@@ -1644,13 +1644,6 @@ Namespace VBLibrary
             Rows = 2
         End Sub
 
-        ''' <summary>VB6's height is in twips: the forms size their row count on it.</summary>
-        Public Shadows ReadOnly Property Height As Single
-            Get
-                Return MyBase.Height * TwipsPerPixel
-            End Get
-        End Property
-
         Public Property Rows As Integer
             Get
                 Return View.Rows.Count
