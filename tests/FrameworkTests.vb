@@ -75,6 +75,9 @@ Public Class FrameworkTests
 
     <Fact>
     Public Sub PrivilegesFollowTheUsersFlags()
+        CR77LibLogin.HSIS.UsrNivel = 0
+        Assert.True(CR_f76ChecaUsrPriv("", 1, 1))
+        CR77LibLogin.HSIS.UsrNivel = 1
         Assert.True(CR_f76ChecaUsrPriv("0100", CR_PvNead, 1))
         Assert.False(CR_f76ChecaUsrPriv("0000", CR_PvNead, 1))
         Assert.False(CR_f76ChecaUsrPriv("", CR_PvNead, 1))

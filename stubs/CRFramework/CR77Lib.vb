@@ -57,10 +57,12 @@ Namespace CR77Lib
         ''' <summary>
         ''' A user's privilege on a resource is a string of flags "1"/"0", one a privilege in the
         ''' order of CRSegMgr80.crEnumPrivilegios (position 1 is value 1). CR_PvNead asks for any
-        ''' privilege at all, CR_PvFull for all of them. pSilencioso 0 tells the user when refused.
+        ''' privilege at all, CR_PvFull for all of them. A user of level 0 has every privilege (his
+        ''' resources are never read: CTLib.CT_fVerificaAcesso). pSilencioso 0 tells the user when refused.
         ''' </summary>
         Public Function CR_f76ChecaUsrPriv(ByVal pPrivilegio As String, ByVal pNecessario As Integer, ByVal pSilencioso As Short) As Boolean
             Dim sPriv As String = Trim("" & pPrivilegio)
+            If HSIS.UsrNivel = 0 Then Return True
             Select Case pNecessario
                 Case CR_PvNead
                     CR_f76ChecaUsrPriv = InStr(sPriv, "1") > 0
