@@ -223,11 +223,13 @@ Namespace CR77Lib
             Return Date.DaysInMonth(CInt(pAno), CInt(pMes))
         End Function
 
-        ' Month and year of a competence written "mm/yyyy", "yyyymm" or "mmyyyy"; False when it is none.
+        ' Month and year of a competence written "mm/yyyy", "yyyy/mm", "yyyymm" or "mmyyyy"; False when it is none.
         Private Function fCompetencia(ByVal pCompet As String, ByRef pMes As Integer, ByRef pAno As Integer) As Boolean
             Dim s As String = Trim("" & pCompet)
             If s Like "##/####" Then
                 pMes = CInt(Left(s, 2)) : pAno = CInt(Right(s, 4))
+            ElseIf s Like "####/##" Then
+                pAno = CInt(Left(s, 4)) : pMes = CInt(Right(s, 2))
             ElseIf s Like "######" AndAlso CInt(Right(s, 2)) <= 12 AndAlso CInt(Left(s, 4)) >= 1900 Then
                 pAno = CInt(Left(s, 4)) : pMes = CInt(Right(s, 2))
             ElseIf s Like "######" Then
@@ -360,7 +362,10 @@ Namespace CR77Lib
         End Function
 
         Public Function CR_fGetParametrosSistema(ByVal pTipo As CRLibFAD80.crEnumFAD_TipoGEF, ByVal pCodEmpresa As String, ByVal pNroFilial As Object, ByVal pParam As Integer, ByRef pValor As Object) As Boolean
-            Return CR_fGetParamGEF(pTipo, pCodEmpresa, pNroFilial, pParam, pValor)
+            ' The callers ask for a company's parameter: a row of PARAMETRO_EMPRESA, which they update themselves.
+            Dim rs As ADODB.Recordset = fConsulta("SELECT parEmpConteudoParam FROM PARAMETRO_EMPRESA WHERE parEmpCodEmpresa = ? AND parEmpNroSequencial = ?", pCodEmpresa, pParam)
+            pValor = If(rs.EOF, "", "" & rs.Fields(0).Value)
+            Return Not rs.EOF
         End Function
 
     End Module
