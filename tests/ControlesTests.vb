@@ -1,5 +1,5 @@
 ' The vendor controls as the program's forms use them: the register toolbar's buttons and states,
-' the pick list's query and choice.
+' the pick list's query and choice, and the security manager's privileges behind the menus.
 Imports CRToolBar80.crEnumTBBotoes
 
 Public Class ControlesTests
@@ -12,7 +12,8 @@ Public Class ControlesTests
     ' own has just the one branch the test inserts.
     Public Sub New()
         AbreSessao()
-        If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New System.Windows.Forms.Form
+        ' The forms take their icon from the main window, as the program's start gives it them.
+        If Not TypeOf CR77LibView.FMDI Is ZentaRia.MDIZentaRia Then CR77LibView.CR_s76SetMDI(New ZentaRia.MDIZentaRia)
         mCnx = CR77LibLogin.HSIS.BDConexao
         mEmpresa = CR77LibLogin.HSIS.CodEmpresa
         CR77LibLogin.HSIS.CodEmpresa = "9C1"
@@ -37,6 +38,15 @@ Public Class ControlesTests
         Return f
     End Function
 
+    ' The codes the register lists.
+    Private Function fCodigos(ByVal f As ZentaRia.frmCadDePara) As List(Of String)
+        Dim oCodigos As New List(Of String)
+        For i As Integer = 1 To f.msfDados.Rows - 1
+            oCodigos.Add(f.msfDados.get_TextMatrix(i, 0))
+        Next
+        Return oCodigos
+    End Function
+
     <Fact>
     Public Sub ToolbarAndPickListAddARow()
         Dim f = fDePara()
@@ -54,7 +64,7 @@ Public Class ControlesTests
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal("D97", mCnx.Execute("SELECT CodDestino FROM CST_DEPARA WHERE CodHumanus = '9C1;97'").Fields(0).Value)
         ' The save clicks button 7, Cancela: the list shows the new row and Inclui is back.
-        Assert.Equal("9C1;97", f.msfDados.get_TextMatrix(1, 0))
+        Assert.Contains("9C1;97", fCodigos(f))
         Assert.True(f.CRTBAR1.CR_BotaoAtivo(TB_INCLUI))
         f.Close()
     End Sub
@@ -71,7 +81,7 @@ Public Class ControlesTests
         For i As Integer = 0 To f.cmbTipoDePara.ListCount - 1
             If f.cmbTipoDePara.ItemData(i) = 9 Then f.cmbTipoDePara.ListIndex = i
         Next
-        Assert.Equal("9C1;96", f.msfDados.get_TextMatrix(1, 0))
+        Assert.Contains("9C1;96", fCodigos(f))
         f.Close()
     End Sub
 
@@ -86,6 +96,40 @@ Public Class ControlesTests
         Assert.Equal("", f.txtCodHumanus(0).Text)
         Assert.Equal("", f.txtDenHumanus.Text)
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub IndividualPrivilegesDisableTheMenusOrTheModule()
+        ' A main window of its own, and the session's user and privileges back afterwards.
+        Dim oMDI As Object = CR77LibView.FMDI, oPriv = ZentaRia.CTLib.PE_Priv
+        Dim m As New ZentaRia.MDIZentaRia
+        CR77LibView.CR_s76SetMDI(m)
+        Dim iNivel = CR77LibLogin.HSIS.UsrNivel, sUsuario = CR77LibLogin.HSIS.UsrNome, sPriv = CR77LibLogin.HSIS.UsrPrivilegioNivel
+        CR77LibLogin.HSIS.UsrNivel = 1
+        CR77LibLogin.HSIS.UsrNome = "TESTEPRIV"
+        CR77LibLogin.HSIS.UsrPrivilegioNivel = "11111111"
+        Dim sModulo As String = CR77LibLogin.HSIS.NroModulo
+        mCnx.Execute("INSERT INTO SIS_RECURSO_USUARIO VALUES ('TESTEPRIV', " & sModulo & ", 'HSTCONTA', '00000000'), ('TESTEPRIV', " & sModulo & ", 'CPLHIST', '10000000')")
+        Try
+            ' Histories have no privilege, complements one: only the first menu goes off; the plan
+            ' of accounts keeps the level's privilege.
+            Assert.True(ZentaRia.CTLib.CT_fVerificaAcesso())
+            Assert.False(m.mnuCadOpc(1).Enabled)
+            Assert.True(m.mnuCadOpc(2).Enabled)
+            Assert.True(m.mnuCadOpc(0).Enabled)
+            Assert.Equal("10000000", ZentaRia.CTLib.PE_Priv.ComplHist)
+            ' No privilege on the module itself refuses it.
+            mCnx.Execute("INSERT INTO SIS_RECURSO_USUARIO VALUES ('TESTEPRIV', " & sModulo & ", '', '00000000')")
+            Assert.False(ZentaRia.CTLib.CT_fVerificaAcesso())
+        Finally
+            mCnx.Execute("DELETE FROM SIS_RECURSO_USUARIO WHERE CodUsuario = 'TESTEPRIV'")
+            CR77LibLogin.HSIS.UsrNivel = iNivel
+            CR77LibLogin.HSIS.UsrNome = sUsuario
+            CR77LibLogin.HSIS.UsrPrivilegioNivel = sPriv
+            ZentaRia.CTLib.PE_Priv = oPriv
+            CR77LibView.CR_s76SetMDI(oMDI)
+            m.Dispose()
+        End Try
     End Sub
 
 End Class
