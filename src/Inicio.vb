@@ -8,6 +8,7 @@ Public Module Inicio
     Public Sub Main()
         System.Windows.Forms.Application.AddMessageFilter(New FiltroEntrada)
         If Not fAbreSessao() Then Exit Sub
+        System.Windows.Forms.Application.Run(My.Forms.MDIZentaRia)
     End Sub
 
     ''' <summary>
