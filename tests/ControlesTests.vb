@@ -1,5 +1,6 @@
 ' The vendor controls as the program's forms use them: the register toolbar's buttons and states,
-' the pick list's query and choice, and the security manager's privileges behind the menus.
+' the pick list's query and choice, the security manager's privileges behind the menus, and the
+' payroll module's rubrica groups that a chart of accounts' duplication copies.
 Imports CRToolBar80.crEnumTBBotoes
 
 Public Class ControlesTests
@@ -96,6 +97,39 @@ Public Class ControlesTests
         Assert.Equal("", f.txtCodHumanus(0).Text)
         Assert.Equal("", f.txtDenHumanus.Text)
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DuplicatingAPlanCopiesItsRubricaGroup()
+        Dim e As String = CR77Lib.P_EmpRubrica, p As String = CR77Lib.P_EmpPlnContbl
+        Dim sLimpa() As String = {"DELETE FROM TIPO_PLANO WHERE tplCodPlanoContas IN ('T8', 'T9')", "DELETE FROM GRUPO WHERE grpCodGrupo IN (81, 82)",
+            "DELETE FROM GRUPAMENTO WHERE gsgCodGrupo IN (81, 82)", "DELETE FROM GRUPAMENTO_RUBRICA WHERE grrCodGrupo IN (81, 82)"}
+        For Each sSql In sLimpa
+            mCnx.Execute(sSql)
+        Next
+        mCnx.Execute("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplHabilitado, tplPlanoPermanente) VALUES ('" & p & "', 'T8', 'Origem', 0, 0)")
+        mCnx.Execute("INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES ('" & e & "', 81, 'Grupo Origem')")
+        mCnx.Execute("INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgCodGrupamento, gsgDenomGrupamento) VALUES ('" & e & "', 81, 1, 'A', 'Sub A'), ('" & e & "', 81, 2, 'B', 'Sub B')")
+        mCnx.Execute("INSERT INTO GRUPAMENTO_RUBRICA (grrCodEmpresa, grrCodGrupo, grrCodSubGrupo, grrCodigoRubrica, grrReferValor, grrFatorMultipl, grrFatorDivisao) VALUES ('" & e & "', 81, 1, 100, 1, 1.5, 2), ('" & e & "', 81, 2, 200, 0, 1, 1)")
+        Dim f As New ZentaRia.f77TipoPlanoContaNew
+        f.Show()
+        f.SSTab1.Tab = 1
+        f.txCodPlanoOrigem.Text = "T8" : f.txCodPlanoDestino.Text = "T9" : f.txDenomPlanoDestino.Text = "Destino"
+        f.txCodGrupoOrigem.Text = "81" : f.txCodGrupoDestino.Text = "82" : f.txDenomGrupoDestino.Text = "Grupo Destino"
+        Responde(System.Windows.Forms.DialogResult.Yes)
+        f.cmdDuplicacao.PerformClick()
+        Try
+            Assert.Equal({"Confirmação Operação"}, Dialogos)
+            ' The group, its groupings and their rubricas stand again under the new group.
+            Assert.Equal("Grupo Destino", mCnx.Execute("SELECT grpDenominacao FROM GRUPO WHERE grpCodGrupo = 82").Fields(0).Value)
+            Assert.Equal(2, CInt(mCnx.Execute("SELECT COUNT(*) FROM GRUPAMENTO WHERE gsgCodGrupo = 82 AND gsgDenomGrupamento LIKE 'Sub %'").Fields(0).Value))
+            Assert.Equal(2.5, CDbl(mCnx.Execute("SELECT SUM(grrFatorMultipl) FROM GRUPAMENTO_RUBRICA WHERE grrCodGrupo = 82").Fields(0).Value))
+        Finally
+            f.Close()
+            For Each sSql In sLimpa
+                mCnx.Execute(sSql)
+            Next
+        End Try
     End Sub
 
     <Fact>
