@@ -21,17 +21,26 @@ Public Module BaseTeste
 
     ''' <summary>The captions of the dialogs answered since the last call of Responde.</summary>
     Public ReadOnly Dialogos As New List(Of String)
+    ''' <summary>The texts of those dialogs' controls, one string a dialog.</summary>
+    Public ReadOnly Textos As New List(Of String)
     Private WithEvents mTimer As System.Windows.Forms.Timer
     Private mResposta As System.Windows.Forms.DialogResult
 
     ''' <summary>From now on, closes every modal dialog (message boxes included) with pResposta.</summary>
     Public Sub Responde(ByVal pResposta As System.Windows.Forms.DialogResult)
         Dialogos.Clear()
+        Textos.Clear()
         mResposta = pResposta
         If Not mTimer Is Nothing Then mTimer.Dispose()
         mTimer = New System.Windows.Forms.Timer With {.Interval = 200}
         mTimer.Start()
     End Sub
+
+    Private Function fTextos(ByVal pControle As System.Windows.Forms.Control) As String
+        For Each c As System.Windows.Forms.Control In pControle.Controls
+            fTextos &= " " & c.Text & fTextos(c)
+        Next
+    End Function
 
     Private Sub mTimer_Tick() Handles mTimer.Tick
         Dim lForms As New List(Of System.Windows.Forms.Form)
@@ -40,6 +49,7 @@ Public Module BaseTeste
         Next
         For Each f In lForms
             Dialogos.Add(f.Text)
+            Textos.Add(fTextos(f))
             f.DialogResult = mResposta
             f.Close()
         Next

@@ -1,0 +1,230 @@
+Imports System.Windows.Forms
+Imports CR77LibLogin
+
+''' <summary>
+''' The start and the main window's jobs (Arquivo, toolbar, Ajuda, Customização), each through a main
+''' window opened as Main opens it, with the seed's company chosen in its list.
+''' </summary>
+Public Class InicioTests
+    Implements IDisposable
+
+    Private ReadOnly mMDI As ZentaRia.MDIZentaRia
+
+    Public Sub New()
+        AbreSessao()
+        Responde(DialogResult.OK)
+        mMDI = New ZentaRia.MDIZentaRia
+        mMDI.Show()
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Responde(DialogResult.Yes)
+        If Not mMDI.IsDisposed Then mMDI.Close()
+        ' Closing the main window ends the session (its Unload drops the connection and the options).
+        ZentaRia.Inicio.fAbreSessao(Environ("ZENTARIA_BD"))
+        ZentaRia.CTLib.oOpcMgr = New CROpcMgr80.CRGerenciadorOpcoes
+    End Sub
+
+    Private Sub EscolheEmpresa()
+        mMDI.cbEmpresa.ListIndex = -1
+        mMDI.mnuArqOpc(0).PerformClick()
+        mMDI.cbEmpresa.ListIndex = mMDI.cbEmpresa.FindString("001 - ")
+        Application.DoEvents()
+    End Sub
+
+    Private Function fAuditado(ByVal pOcorrencia As String) As Boolean
+        Return HSIS.BDConexao.Execute("SELECT COUNT(*) FROM SIS_AUDITORIA WHERE Ocorrencia = '" & pOcorrencia & "'").Fields(0).Value > 0
+    End Function
+
+    <Fact>
+    Public Sub Inicio_AbreASessaoComOUsuarioDasConfiguracoes()
+        Assert.Equal("ADMIN", HSIS.UsrNome)
+        Assert.Equal("ATIVO", mMDI.stBar.Panels(3).Text)
+    End Sub
+
+    <Fact>
+    Public Sub Job1_EscolherEmpresaHabilitaOsMenusEGuardaAEscolha()
+        mMDI.mnuArqOpc(0).PerformClick()
+        Assert.True(mMDI.picSelEmp.Visible)
+        Assert.False(mMDI.mnuCadastros.Enabled)
+        EscolheEmpresa()
+        Assert.Equal("001", HSIS.CodEmpresa)
+        Assert.Equal("001-Empresa Modelo", mMDI.stBar.Panels(2).Text)
+        Assert.True(mMDI.mnuCadastros.Enabled)
+        Assert.False(mMDI.picSelEmp.Visible)
+        Dim sArquivo = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "ZentaRia.reg.txt")
+        Assert.Contains("UltimaSelecao\Empresa=001", IO.File.ReadAllText(sArquivo))
+    End Sub
+
+    <Fact>
+    Public Sub Job1_OAcessoDoUsuarioDesabilitaOQueEleNaoPode()
+        Dim sModulo As String = HSIS.NroModulo
+        HSIS.BDConexao.Execute("DELETE FROM SIS_RECURSO_USUARIO WHERE CodUsuario = 'OPER'")
+        HSIS.BDConexao.Execute("INSERT INTO SIS_RECURSO_USUARIO VALUES ('OPER', " & sModulo & ", '', '1'), ('OPER', " & sModulo & ", 'ESPPAGTO', '0'), ('OPER', " & sModulo & ", 'APROP', '0')")
+        HSIS.UsrNome = "OPER"
+        HSIS.UsrNivel = 1
+        HSIS.UsrPrivilegioNivel = "11111"
+        EscolheEmpresa()
+        Assert.False(mMDI.mnuCadAuxOpc(2).Enabled)
+        Assert.True(mMDI.mnuCadAuxOpc(1).Enabled)
+        Assert.False(mMDI.mnuApropRat.Enabled)
+        Assert.False(mMDI.Toolbar_Button8.Enabled)
+        Assert.True(mMDI.mnuContab.Enabled)
+        ' A user refused the module has every menu disabled.
+        HSIS.BDConexao.Execute("UPDATE SIS_RECURSO_USUARIO SET Privilegio = '0' WHERE CodUsuario = 'OPER' AND CodRecurso = ''")
+        EscolheEmpresa()
+        HSIS.BDConexao.Execute("DELETE FROM SIS_RECURSO_USUARIO WHERE CodUsuario = 'OPER'")
+        Assert.False(mMDI.mnuCadastros.Enabled)
+        Assert.False(mMDI.mnuContab.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub MenusAbremSuasTelas()
+        EscolheEmpresa()
+        Dim aMenus() As ToolStripMenuItem = {mMDI.mnuCadOpc(0), mMDI.mnuCadOpc(1), mMDI.mnuCadOpc(2), mMDI.mnuCadAuxOpc(0),
+            mMDI.mnuCadAuxOpc(1), mMDI.mnuCadAuxOpc(2), mMDI.mnuApropOpc(0), mMDI.mnuApropOpc(2), mMDI.mnuApropOpc(4),
+            mMDI.mnuApropOpc(5), mMDI.mnuContOpc(0), mMDI.mnuContOpc(1), mMDI.mnuContOpc(3), mMDI.mnuContOpc(5),
+            mMDI.mnuContOpc(7), mMDI.mnuIntFin(0), mMDI.mnuIntFin(1)}
+        Dim aTelas() As String = {"f77TipoPlanoContaNew", "f77HistoricoContabil", "f77HistoricoContabilComplemento",
+            "f77IFCACadastroHeader", "f77CalendHeader", "f77CadEspeciePagto", "f77ApropriaProjetoLotac", "f77ApropriaCCusto",
+            "f77RateioLotacao", "f77ExpFichaFinancNewFlex", "f77EstruturaConta", "f77GrupoContabil", "f77GeraContabilizacaoNew",
+            "f77ContabilizacaoImprime", "f77MovimContabilImprime", "f77GeraIntegracaoCPagar", "f77MovimentoFinHeader"}
+        For i = 0 To aMenus.Length - 1
+            aMenus(i).PerformClick()
+            Application.DoEvents()
+            Dim lAbertas As New List(Of Form)
+            For Each f As Form In Application.OpenForms
+                If f IsNot mMDI Then lAbertas.Add(f)
+            Next
+            Assert.Contains(aTelas(i), lAbertas.Select(Function(f) f.GetType().Name))
+            For Each f In lAbertas
+                f.Close()
+            Next
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Job2_TrocaDeSenhaVaiAoLogin()
+        EscolheEmpresa()
+        mMDI.mnuArqOpc(2).PerformClick()
+        Assert.Contains("Troca de Senha", Dialogos)
+    End Sub
+
+    <Fact>
+    Public Sub Job3_BloqueiaRecusaOFechamentoEDesbloqueia()
+        EscolheEmpresa()
+        mMDI.mnuArqOpc(3).PerformClick()
+        Assert.Equal("BLOQUEADO", mMDI.stBar.Panels(3).Text)
+        Assert.False(mMDI.mnuCadastros.Enabled)
+        mMDI.Close()
+        Assert.False(mMDI.IsDisposed)
+        Assert.Contains("Aviso", Dialogos)
+        mMDI.mnuArqOpc(3).PerformClick()
+        Assert.Equal("ATIVO", mMDI.stBar.Panels(3).Text)
+        Assert.True(mMDI.mnuCadastros.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub Job3_InatividadeBloqueiaEOLoginDesbloqueia()
+        EscolheEmpresa()
+        CR77Lib.I_TempoMaxInatividade = 1
+        ZentaRia.Inatividade.I_UltimaEntrada = Environment.TickCount - 61000
+        Try
+            mMDI.GetType().GetMethod("Timer1_Timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mMDI, Nothing)
+        Finally
+            CR77Lib.I_TempoMaxInatividade = 0
+        End Try
+        Assert.True(fAuditado("Módulo bloqueado por limite do tempo de inatividade"))
+        Assert.True(fAuditado("Módulo desbloqueado"))
+        Assert.Equal("ATIVO", mMDI.stBar.Panels(3).Text)
+    End Sub
+
+    <Fact>
+    Public Sub Job4_TitulosDaBarraLigamEDesligam()
+        Dim fAntes As Boolean = HSIS.MostraTituloTBar
+        mMDI.mnuArqOpc(4).PerformClick()
+        Assert.Equal(Not fAntes, HSIS.MostraTituloTBar)
+        Assert.Equal(HSIS.MostraTituloTBar, mMDI.mnuArqOpc(4).Checked)
+    End Sub
+
+    <Fact>
+    Public Sub Job5_SairPedeConfirmacao()
+        Responde(DialogResult.No)
+        mMDI.Toolbar_Button1.PerformClick()
+        Assert.False(mMDI.IsDisposed)
+        Assert.Contains("Encerramento", Dialogos)
+        Responde(DialogResult.Yes)
+        mMDI.Toolbar_Button1.PerformClick()
+        Assert.True(mMDI.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub Job6_CalendarioDevolveAData()
+        mMDI.Toolbar_Button4.PerformClick()
+        Assert.Equal(Today, CR77Lib.I_dArgRet)
+    End Sub
+
+    <Fact>
+    Public Sub Job7_CalculadoraAbre()
+        Dim sPath = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs")) & ":" & sPath)
+        Try
+            mMDI.Toolbar_Button5.PerformClick()
+            ' Mono names a process by its program's path.
+            Dim aCalc As New List(Of Process)
+            For i = 1 To 50
+                aCalc = Process.GetProcesses().Where(Function(p) p.ProcessName.EndsWith("xcalc")).ToList()
+                If aCalc.Count > 0 Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.NotEmpty(aCalc)
+            For Each p In aCalc
+                p.Kill()
+            Next
+        Finally
+            Environment.SetEnvironmentVariable("PATH", sPath)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Job8_AjudaMostraOArquivo()
+        mMDI.mnuAjuOpc(0).PerformClick()
+        Assert.Contains("Ajuda", Dialogos)
+    End Sub
+
+    <Fact>
+    Public Sub Job9_InformacoesDaSessao()
+        EscolheEmpresa()
+        mMDI.mnuAjuOpc(2).PerformClick()
+        Assert.Contains("Informações da Sessão", Dialogos)
+        Assert.Contains(Textos, Function(s) s.Contains("ADMIN") AndAlso s.Contains("001 - Empresa Modelo"))
+    End Sub
+
+    <Fact>
+    Public Sub Job11_CustomizacaoExecutaOPrograma()
+        Dim sMarca = IO.Path.Combine(IO.Path.GetTempPath(), "zentaria_custom.txt")
+        Dim sScript = IO.Path.Combine(IO.Path.GetTempPath(), "zentaria_custom.sh")
+        IO.File.Delete(sMarca)
+        IO.File.WriteAllText(sScript, "#!/bin/sh" & vbLf & "echo ok > " & sMarca & vbLf)
+        Process.Start("chmod", "+x " & sScript).WaitForExit()
+        HSIS.BDConexao.Execute("DELETE FROM SIS_CUSTOMIZACAO")
+        HSIS.BDConexao.Execute("INSERT INTO SIS_CUSTOMIZACAO VALUES (" & HSIS.NroModulo & ", 'CST9', 'Teste', '" & sScript & "')")
+        CR77LibView.CR_f77CarregaCustomizacoes()
+        Assert.Equal("Teste", mMDI.mnuCustomOpc(0).Text)
+        mMDI.mnuCustomOpc(0).PerformClick()
+        For i = 1 To 50
+            If IO.File.Exists(sMarca) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        HSIS.BDConexao.Execute("DELETE FROM SIS_CUSTOMIZACAO")
+        Assert.True(IO.File.Exists(sMarca))
+    End Sub
+
+    <Fact>
+    Public Sub Job10_GravadorDeTela()
+        mMDI.Toolbar_Button99.PerformClick()
+        Assert.Contains("Gravador de Tela", Dialogos)
+    End Sub
+
+End Class
