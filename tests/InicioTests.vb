@@ -169,12 +169,13 @@ Public Class InicioTests
     Public Sub Job7_CalculadoraAbre()
         Dim sPath = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs")) & ":" & sPath)
+        ' Mono names a process by its program's path; only the calculator this test starts is closed.
+        Dim lAntes = Process.GetProcesses().Select(Function(p) p.Id).ToList()
         Try
             mMDI.Toolbar_Button5.PerformClick()
-            ' Mono names a process by its program's path.
             Dim aCalc As New List(Of Process)
             For i = 1 To 50
-                aCalc = Process.GetProcesses().Where(Function(p) p.ProcessName.EndsWith("xcalc")).ToList()
+                aCalc = Process.GetProcesses().Where(Function(p) p.ProcessName.EndsWith("xcalc") And Not lAntes.Contains(p.Id)).ToList()
                 If aCalc.Count > 0 Then Exit For
                 Threading.Thread.Sleep(100)
             Next
