@@ -19,6 +19,15 @@ Public Module BaseTeste
         mAberta = True
     End Sub
 
+    ''' <summary>Runs pSql on the session's connection with pValores bound in order to its ? markers.</summary>
+    Public Function Consulta(ByVal pSql As String, ByVal ParamArray pValores() As Object) As ADODB.Recordset
+        Dim oCmd As New ADODB.Command With {.ActiveConnection = CR77LibLogin.HSIS.BDConexao, .CommandText = pSql}
+        For Each vValor In pValores
+            oCmd.Parameters.Append(oCmd.CreateParameter(, ADODB.DataTypeEnum.adVarChar, , , vValor))
+        Next
+        Return oCmd.Execute()
+    End Function
+
     ''' <summary>The captions of the dialogs answered since the last call of Responde.</summary>
     Public ReadOnly Dialogos As New List(Of String)
     ''' <summary>The texts of those dialogs' controls, one string a dialog.</summary>

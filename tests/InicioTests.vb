@@ -34,7 +34,7 @@ Public Class InicioTests
     End Sub
 
     Private Function fAuditado(ByVal pOcorrencia As String) As Boolean
-        Return HSIS.BDConexao.Execute("SELECT COUNT(*) FROM SIS_AUDITORIA WHERE Ocorrencia = '" & pOcorrencia & "'").Fields(0).Value > 0
+        Return Consulta("SELECT COUNT(*) FROM SIS_AUDITORIA WHERE Ocorrencia = ?", pOcorrencia).Fields(0).Value > 0
     End Function
 
     <Fact>
@@ -59,9 +59,11 @@ Public Class InicioTests
 
     <Fact>
     Public Sub Job1_OAcessoDoUsuarioDesabilitaOQueEleNaoPode()
-        Dim sModulo As String = HSIS.NroModulo
-        HSIS.BDConexao.Execute("DELETE FROM SIS_RECURSO_USUARIO WHERE CodUsuario = 'OPER'")
-        HSIS.BDConexao.Execute("INSERT INTO SIS_RECURSO_USUARIO VALUES ('OPER', " & sModulo & ", '', '1'), ('OPER', " & sModulo & ", 'ESPPAGTO', '0'), ('OPER', " & sModulo & ", 'APROP', '0')")
+        Dim sInsere As String = "INSERT INTO SIS_RECURSO_USUARIO VALUES (?, ?, ?, ?)"
+        Consulta("DELETE FROM SIS_RECURSO_USUARIO WHERE CodUsuario = ?", "OPER")
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "", "1")
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "ESPPAGTO", "0")
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "APROP", "0")
         HSIS.UsrNome = "OPER"
         HSIS.UsrNivel = 1
         HSIS.UsrPrivilegioNivel = "11111"
@@ -72,9 +74,9 @@ Public Class InicioTests
         Assert.False(mMDI.Toolbar_Button8.Enabled)
         Assert.True(mMDI.mnuContab.Enabled)
         ' A user refused the module has every menu disabled.
-        HSIS.BDConexao.Execute("UPDATE SIS_RECURSO_USUARIO SET Privilegio = '0' WHERE CodUsuario = 'OPER' AND CodRecurso = ''")
+        Consulta("UPDATE SIS_RECURSO_USUARIO SET Privilegio = ? WHERE CodUsuario = ? AND CodRecurso = ?", "0", "OPER", "")
         EscolheEmpresa()
-        HSIS.BDConexao.Execute("DELETE FROM SIS_RECURSO_USUARIO WHERE CodUsuario = 'OPER'")
+        Consulta("DELETE FROM SIS_RECURSO_USUARIO WHERE CodUsuario = ?", "OPER")
         Assert.False(mMDI.mnuCadastros.Enabled)
         Assert.False(mMDI.mnuContab.Enabled)
     End Sub
@@ -210,7 +212,7 @@ Public Class InicioTests
         IO.File.WriteAllText(sScript, "#!/bin/sh" & vbLf & "echo ok > " & sMarca & vbLf)
         Process.Start("chmod", "+x " & sScript).WaitForExit()
         HSIS.BDConexao.Execute("DELETE FROM SIS_CUSTOMIZACAO")
-        HSIS.BDConexao.Execute("INSERT INTO SIS_CUSTOMIZACAO VALUES (" & HSIS.NroModulo & ", 'CST9', 'Teste', '" & sScript & "')")
+        Consulta("INSERT INTO SIS_CUSTOMIZACAO VALUES (?, ?, ?, ?)", HSIS.NroModulo, "CST9", "Teste", sScript)
         CR77LibView.CR_f77CarregaCustomizacoes()
         Assert.Equal("Teste", mMDI.mnuCustomOpc(0).Text)
         mMDI.mnuCustomOpc(0).PerformClick()

@@ -55,7 +55,7 @@ Public Class Issue15Tests
         Assert.Equal(0, o.Retorno)
 
         ' The table holds the encoded password; the object gives it back in plain text.
-        Dim rs = CR77LibLogin.HSIS.BDConexao.Execute("SELECT Password FROM SIS_CONFIG_B1 WHERE Codigo = " & o.Codigo)
+        Dim rs = Consulta("SELECT Password FROM SIS_CONFIG_B1 WHERE Codigo = ?", o.Codigo)
         Assert.NotEqual("segredo", rs.Fields("Password").Value)
 
         Dim l As New ZentaRia.o77ConfigB1
