@@ -33,8 +33,8 @@ Public Class InicioTests
         Application.DoEvents()
     End Sub
 
-    Private Function fAuditado(ByVal pOcorrencia As String) As Boolean
-        Return Consulta("SELECT COUNT(*) FROM SIS_AUDITORIA WHERE Ocorrencia = ?", pOcorrencia).Fields(0).Value > 0
+    Private Function fAuditorias(ByVal pOcorrencia As String) As Integer
+        Return Consulta("SELECT COUNT(*) FROM SIS_AUDITORIA WHERE Ocorrencia = ?", pOcorrencia).Fields(0).Value
     End Function
 
     <Fact>
@@ -129,16 +129,24 @@ Public Class InicioTests
 
     <Fact>
     Public Sub Job3_InatividadeBloqueiaEOLoginDesbloqueia()
+        Const sBloqueio As String = "Módulo bloqueado por limite do tempo de inatividade"
+        Dim oTimer = mMDI.GetType().GetMethod("Timer1_Timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim iAntes As Integer = fAuditorias(sBloqueio)
         EscolheEmpresa()
-        CR77Lib.I_TempoMaxInatividade = 1
         ZentaRia.Inatividade.I_UltimaEntrada = Environment.TickCount - 61000
+        ' A limit of zero leaves the module alone; a limit of one minute locks it after 61 idle seconds.
+        CR77Lib.I_TempoMaxInatividade = 0
+        oTimer.Invoke(mMDI, Nothing)
+        Assert.Equal(iAntes, fAuditorias(sBloqueio))
+        CR77Lib.I_TempoMaxInatividade = 1
         Try
-            mMDI.GetType().GetMethod("Timer1_Timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mMDI, Nothing)
+            oTimer.Invoke(mMDI, Nothing)
         Finally
             CR77Lib.I_TempoMaxInatividade = 0
         End Try
-        Assert.True(fAuditado("Módulo bloqueado por limite do tempo de inatividade"))
-        Assert.True(fAuditado("Módulo desbloqueado"))
+        Assert.Equal(iAntes + 1, fAuditorias(sBloqueio))
+        ' The sign-in gives the user back at once, so the same tick unlocks it.
+        Assert.True(fAuditorias("Módulo desbloqueado") > 0)
         Assert.Equal("ATIVO", mMDI.stBar.Panels(3).Text)
     End Sub
 
