@@ -55,6 +55,12 @@ Public Class InicioTests
         Assert.False(mMDI.picSelEmp.Visible)
         Dim sArquivo = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "ZentaRia.reg.txt")
         Assert.Contains("UltimaSelecao\Empresa=001", IO.File.ReadAllText(sArquivo))
+        ' A company that does not start leaves the menus disabled and no company in the status bar.
+        mMDI.cbEmpresa.AddItem("999 - Inexistente")
+        mMDI.mnuArqOpc(0).PerformClick()
+        mMDI.cbEmpresa.ListIndex = mMDI.cbEmpresa.FindString("999 - ")
+        Assert.False(mMDI.mnuCadastros.Enabled)
+        Assert.Equal("", mMDI.stBar.Panels(2).Text)
     End Sub
 
     <Fact>
