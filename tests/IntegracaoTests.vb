@@ -1,0 +1,103 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports CR77LibLogin
+
+''' <summary>
+''' Integração Financeira: generating the accounts-payable titles from the allocated payroll.
+''' </summary>
+Public Class IntegracaoTests
+
+    ''' <summary>Runs a statement with its values bound to the ? markers.</summary>
+    Friend Shared Function Executa(ByVal pSql As String, ByVal ParamArray pValores() As Object) As ADODB.Recordset
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = HSIS.BDConexao
+        cmd.CommandText = pSql
+        For Each v As Object In pValores
+            cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, v))
+        Next
+        Return cmd.Execute()
+    End Function
+
+    Friend Shared Function Valor(ByVal pSql As String, ByVal ParamArray pValores() As Object) As Object
+        Dim rs As ADODB.Recordset = Executa(pSql, pValores)
+        If rs.EOF Then Return Nothing
+        Return rs.Fields(0).Value
+    End Function
+
+    ''' <summary>Calls one of the form's own handlers, as its control would.</summary>
+    Friend Shared Sub Chama(ByVal pForm As Object, ByVal pMetodo As String, ByVal ParamArray pArgs() As Object)
+        pForm.GetType().GetMethod(pMetodo, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(pForm, pArgs)
+    End Sub
+
+    ''' <summary>
+    ''' One company, branch 1, lotação L1 split 60/40 between CC1 and CC2, group 1 subgroup 1 on
+    ''' rubric 100 posted to account 2101 of plan PL1, the payroll FOL of 2024/03 and species ESP1.
+    ''' </summary>
+    Friend Shared Sub Cenario()
+        BaseTeste.AbreSessao()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New Form
+        For Each t As String In {"GRUPO", "GRUPAMENTO", "GRUPAMENTO_RUBRICA", "GRUPAMENTO_CONTABILIZACAO", "CONTA_ESTRUTURA", "CONTA_CONTABIL",
+                                 "FIN_ESPECIE_PAGTO", "FIN_ESPECIE_PAGTO_FOLHA", "LOTACAO", "MAPA_CUSTO", "CENTRO_CUSTO", "FICHAFINANC_HEADER",
+                                 "FICHAFINANC_DETALHE", "RATEIO_LOTAC", "TIPOFOLHA", "PARAMCALC", "TIPO_PLANO", "SIS_PARAM_GEF",
+                                 "MOV_FINANCEIRO_HEADER", "MOV_FINANCEIRO_DETALHE", "CONTABIL_TRAB_PROJ_ATIV_CPAG", "HIST_LOTACAO"}
+            HSIS.BDConexao.Execute("DELETE FROM " & t)
+        Next
+        Executa("INSERT INTO SIS_PARAM_GEF (TipoGEF, CodEmpresa, NroFilial, NroParam, Valor) VALUES (1, ?, 0, 49, ?), (1, ?, 0, 48, ?)", "001", "PL1", "001", "1")
+        Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplHabilitado) VALUES (?, ?, ?, 0)", "001", "PL1", "Plano Geral")
+        Executa("INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES (?, 1, ?)", "001", "Folha")
+        Executa("INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgCodGrupamento, gsgDenomGrupamento) VALUES (?, 1, 1, ?, ?)", "001", "N", "Salários")
+        Executa("INSERT INTO GRUPAMENTO_RUBRICA (grrCodEmpresa, grrCodGrupo, grrCodSubGrupo, grrCodigoRubrica, grrReferValor, grrFatorMultipl, grrFatorDivisao) VALUES (?, 1, 1, 100, 1, 1, 1)", "001")
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz, cstIdCaracFuncTipoSalar, cstIdCaracFuncCodReceb, cstIdCaracFuncTipoPessoa, cstIdCaracFuncCodMaoObra) VALUES (?, ?, ?, ?, ?, 1, 0, 0, 0, 0)", "001", "PL1", "2101", "Salários a pagar", "2")
+        Executa("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe, ccoCaracOrgEmpresa, ccoCodContabilExportado, ccoCodHistorico) VALUES (?, ?, ?, ?, ?, ?, 1)", "001", "PL1", "2101", "01", "000", "210101")
+        Executa("INSERT INTO GRUPAMENTO_CONTABILIZACAO (gcoCodEmpresa, gcoCodPlanoContas, gcoCodGrupo, gcoCodSubGrupo, gcoCodContaEstrutMestra, gcoPercentual, gcoReserva) VALUES (?, ?, 1, 1, ?, 100, '')", "001", "PL1", "2101")
+        Executa("INSERT INTO FIN_ESPECIE_PAGTO (CodEmpresa, CodEspecie, Denominacao, Habilitado, GeracaoTitulo, GeraHeader, CodEmpresaPlanoContas, CodPlanoContas, CodContaEstruturaMestra, UtilizaCalendario, FloutDtTitulo, NroDiasFlout, SinalFlout, PagtoTitulo, InicNroSeqTitulo, CodFornecedor) VALUES (?, ?, ?, 0, 1, 0, ?, ?, ?, 0, 0, 0, 0, 0, ?, ?)", "000", "ESP1", "Salários", "001", "PL1", "2101", "10", "F1")
+        Executa("INSERT INTO FIN_ESPECIE_PAGTO_FOLHA (CodEmpresa, CodEspecie, CodFolha) VALUES (?, ?, ?)", "000", "ESP1", "0101")
+        Executa("INSERT INTO TIPOFOLHA (tflCodEmpresa, tflCodFolha, tflDenominRotina, tflTipoFolha) VALUES (?, ?, ?, 1)", "001", "0101", "Mensal")
+        Executa("INSERT INTO PARAMCALC (pclCodEmpresa, pclCodFolha, pclDataCompetencia, pclDtInicVigencia, pclDtFimVigencia, pclCaracFolha, pclValidFolha, pclReserva) VALUES (?, ?, 202403, ?, ?, 0, 0, ?)", "001", "0101", "2024-03-01", "2024-03-31", "1")
+        Executa("INSERT INTO LOTACAO (lotCodEmpresa, lotCodLotacao, lotDenominacao) VALUES (?, ?, ?)", "001", "L1", "Administração")
+        Executa("INSERT INTO CENTRO_CUSTO (ccuCodEmpresa, ccuCodCentroCusto, ccuDenominacao) VALUES (?, ?, ?), (?, ?, ?)", "001", "CC1", "Centro 1", "001", "CC2", "Centro 2")
+        Executa("INSERT INTO MAPA_CUSTO (mapCodEmpresa, mapCodLotacao, mapCodCentroCusto, mapParticipacao) VALUES (?, ?, ?, 60), (?, ?, ?, 40)", "001", "L1", "CC1", "001", "L1", "CC2")
+        Executa("INSERT INTO FICHAFINANC_HEADER (fihCodEmpresa, fihNroFilial, fihCodLotacao, fihCodPessoa, fihDataCompet, fihTipoFolha, fihTipoFolhaSecund, fihDtInicVigencia, fihDtFimVigencia, fihCaracFolha, fihDataPagto, fihTipoSalario, fihCodRecebimento, fihTipoPessoa, fihCodMaoObra) VALUES (?, 1, ?, 7, 202403, ?, ?, ?, ?, 0, ?, ?, ?, ?, ?)", "001", "L1", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31", "M", "1", "E", "MO")
+        Executa("INSERT INTO FICHAFINANC_DETALHE (finCodPessoa, finDataCompet, finTipoFolha, finTipoFolhaSecund, finDtInicVigencia, finCaracFolha, finCodigoRubrica, finProcMovIntFin) VALUES (7, 202403, ?, ?, ?, 0, 100, 0)", "0101", "0101", "2024-03-01")
+        Executa("INSERT INTO RATEIO_LOTAC (rtlCodEmpresa, rtlNroFilial, rtlCodLotacao, rtlCodPessoa, rtlDataCompet, rtlTipoFolha, rtlTipoFolhaSecund, rtlDtInicVigencia, rtlDtFimVigencia, rtlCaracFolha, rtlCodigoRubrica, rtlValorMonetario, rtlValorReferencia, rtlDataPagto) VALUES (?, 1, ?, 7, 202403, ?, ?, ?, ?, 0, 100, 1000.01, 30, ?)", "001", "L1", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31")
+    End Sub
+
+    ''' <summary>Types the competence and marks the species row, as the user does.</summary>
+    Friend Shared Sub Seleciona(ByVal pForm As Object)
+        Chama(pForm, "txeCompet_GotFocus")
+        pForm.txeCompet.Text = "202403"
+        Chama(pForm, "txeCompet_LostFocus")
+        Chama(pForm, "txeCompetF_GotFocus")
+        pForm.txeCompetF.Text = "202403"
+        Chama(pForm, "txeCompetF_LostFocus")
+        Chama(pForm, "txeDtProcessamento_GotFocus")
+        pForm.txeDtProcessamento.Text = "31032024"
+        pForm.grEspPg.Row = 1
+        pForm.grEspPg.Col = 0
+        Chama(pForm, "grEspPg_DblClick")
+    End Sub
+
+    <Fact>
+    Public Sub GeraIntegracaoContasPagar()
+        Cenario()
+        Dim f As New ZentaRia.f77GeraIntegracaoCPagar
+        f.Show()
+        BaseTeste.Responde(DialogResult.OK)
+        Seleciona(f)
+        Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+
+        ' Phase 1: 1000.01 split 60/40, the share that closes 100 taking the remainder.
+        Assert.Equal(600.0, CDbl(Valor("SELECT cttValor FROM CONTABIL_TRAB_PROJ_ATIV_CPAG WHERE cttCodCentroCusto = ?", "CC1")))
+        Assert.Equal(400.01, CDbl(Valor("SELECT cttValor FROM CONTABIL_TRAB_PROJ_ATIV_CPAG WHERE cttCodCentroCusto = ?", "CC2")), 2)
+        ' Phase 2: one detail a cost centre under title 11, and the species now numbers from 11.
+        Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = ?", "11")))
+        Assert.Equal(1000.01, CDbl(Valor("SELECT ID_VALOR_TOTAL_TITULO FROM MOV_FINANCEIRO_HEADER WHERE ID_TITULO = ?", "11")), 2)
+        Assert.Equal("11", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = ?", "ESP1"))
+        ' Phase 3: the payroll detail is marked integrated.
+        Assert.Equal(1, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
+        Assert.Equal({f.Caption}, BaseTeste.Dialogos)
+    End Sub
+
+End Class
