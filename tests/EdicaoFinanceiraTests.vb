@@ -227,23 +227,28 @@ Public Class EdicaoFinanceiraTests
     <Fact>
     Public Sub IncluiEditaEExcluiUmMapeamento()
         Executa("DELETE FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO'")
+        Executa("DELETE FROM SINDICATO")
+        Executa("INSERT INTO SINDICATO (sinCodSindicato, sinNomeSindicato) VALUES ('S9', 'Sindicato 9'), ('S8', 'Sindicato 8')")
         Dim d As New ZentaRia.frmCadDePara
         d.Show()
         d.sSetaTabela("SINDICATO")
         d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_INCLUI)
-        d.txtCodHumanus(0).Text = "S9"
-        d.txtDenHumanus.Text = "Sindicato 9"
+        ' The Humanus code comes from the type's pick list (its first entry, in code order, is taken).
+        Responde(System.Windows.Forms.DialogResult.OK)
+        d.cmdPList(0).PerformClick()
+        Assert.Equal("S8", d.txtCodHumanus(0).Text)
+        Assert.Equal("Sindicato 8", d.txtDenHumanus.Text)
         d.txtCodDestino.Text = "X9"
         d.txtDenDestino.Text = "Destino 9"
         d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
-        Assert.Equal("X9", Le("SELECT CodDestino FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO' AND CodHumanus = 'S9'"))
-        Assert.Equal("S9", d.msfDados.get_TextMatrix(1, 0))
+        Assert.Equal("X9", Le("SELECT CodDestino FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO' AND CodHumanus = 'S8' AND DenHumanus = 'Sindicato 8'"))
+        Assert.Equal("S8", d.msfDados.get_TextMatrix(1, 0))
 
         ClicaLinha(d, d.msfDados, 1, "DblClick")
         d.txtCodDestino.Text = "Y9"
         d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
-        Assert.Equal("Y9", Le("SELECT CodDestino FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO' AND CodHumanus = 'S9'"))
-        Assert.Empty(Dialogos)
+        Assert.Equal("Y9", Le("SELECT CodDestino FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO' AND CodHumanus = 'S8'"))
+        Assert.Equal({"Sindicato"}, Dialogos.ToArray())
 
         ClicaLinha(d, d.msfDados, 1)
         Responde(System.Windows.Forms.DialogResult.Yes)

@@ -973,6 +973,7 @@ Namespace VBLibrary
 
         Private mPages As List(Of TabPage)
         Private mPrevious As Short
+        Private mByCode As Boolean
         Public Shadows Event Click(ByRef PreviousTab As Short)
 
         Public Property TabCaptionAlignment As StringAlignment
@@ -993,7 +994,9 @@ Namespace VBLibrary
                 Return CShort(Pages.IndexOf(SelectedTab))
             End Get
             Set(ByVal value As Short)
+                mByCode = True
                 If TabPages.Contains(Pages(value)) Then SelectedTab = Pages(value)
+                mByCode = False
             End Set
         End Property
 
@@ -1033,10 +1036,10 @@ Namespace VBLibrary
             End Set
         End Property
 
-        ''' <summary>A disabled tab can't be chosen, as in VB6.</summary>
+        ''' <summary>A disabled tab can't be chosen by the user, as in VB6; the code's Tab still selects it.</summary>
         Protected Overrides Sub OnSelecting(ByVal e As TabControlCancelEventArgs)
             MyBase.OnSelecting(e)
-            If e.TabPage IsNot Nothing AndAlso Not e.TabPage.Enabled Then e.Cancel = True
+            If Not mByCode AndAlso e.TabPage IsNot Nothing AndAlso Not e.TabPage.Enabled Then e.Cancel = True
         End Sub
 
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
