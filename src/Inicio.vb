@@ -8,6 +8,7 @@ Public Module Inicio
     Public Sub Main()
         System.Windows.Forms.Application.AddMessageFilter(New FiltroEntrada)
         If Not fAbreSessao() Then Exit Sub
+        System.Windows.Forms.Application.Run(My.Forms.MDIZentaRia)
     End Sub
 
     ''' <summary>
@@ -30,7 +31,6 @@ Public Module Inicio
         HSIS.UsrNome = oLgn.CR_UserID
         HSIS.UsrNomeNivel = oLgn.CR_UserNomeNivel
         HSIS.UsrPrivilegioNivel = oLgn.CR_UserPrivilegioNivel
-        oAudit.CR_aUserID = UCase(HSIS.UsrNome)
         Return True
 
 L0:
