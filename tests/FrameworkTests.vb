@@ -45,7 +45,7 @@ Public Class FrameworkTests
         Assert.Equal(0, oLib.CR_fValidaCompetencia("202403"))
         Assert.Equal(1, oLib.CR_fValidaCompetencia("13/2024"))
         Assert.Equal(1, oLib.CR_fValidaCompetencia("  /    "))
-        Assert.Equal(202403, oLib.CR_fExtendCompetencia("03/2024"))
+        Assert.Equal(New Date(2024, 3, 1), oLib.CR_fExtendCompetencia("03/2024"))
     End Sub
 
     <Fact>

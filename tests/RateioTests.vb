@@ -81,4 +81,49 @@ Public Class RateioTests
         f.Close()
     End Sub
 
+    Private WithEvents mGrava As Timer
+
+    ''' <summary>Accepts the file name that the save dialog offers, as the user does.</summary>
+    Private Sub mGrava_Tick() Handles mGrava.Tick
+        For Each d As Form In Application.OpenForms
+            If d.Modal And d.Text = "Gravar Arquivo em" Then d.AcceptButton.PerformClick() : Exit For
+        Next
+    End Sub
+
+    ''' <summary>The export screen with March chosen and grouping 1 (subgroup 1 "Proventos", rubric 10) picked through its list.</summary>
+    Private Function AbreExportacao() As f77ExpFichaFinancNewFlex
+        Executa("DELETE FROM GRUPO", "DELETE FROM GRUPAMENTO", "DELETE FROM GRUPAMENTO_RUBRICA", "DELETE FROM MATRICULA_EXTERNA", "DELETE FROM PESSOA_PESS",
+                "INSERT INTO GRUPO VALUES ('001', 1, 'Rateio')",
+                "INSERT INTO GRUPAMENTO VALUES ('001', 1, 1, 'V', 'Proventos')",
+                "INSERT INTO GRUPAMENTO_RUBRICA VALUES ('001', 1, 1, 10, 0, 1, 1)",
+                "INSERT INTO MATRICULA_EXTERNA (mteCodPessoa, mteCodEmpresa, mteNroFilial, mteNroMatrExterno, mteNomeExtenso, mteUltSituacao) VALUES (901, '001', 1, '901', 'Ana Teste', '01')",
+                "INSERT INTO PESSOA_PESS (pesCodPessoa, pesNomeReduzido) VALUES (901, 'Ana')",
+                "INSERT INTO RATEIO_LOTAC (rtlCodEmpresa, rtlNroFilial, rtlCodLotacao, rtlCodPessoa, rtlTipoFolha, rtlTipoFolhaSecund, rtlDataCompet, rtlDtInicVigencia, rtlDtFimVigencia, rtlCaracFolha, rtlCodigoRubrica, rtlValorReferencia, rtlValorMonetario) VALUES " &
+                "('001', 1, 'L1', 901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 10, 10, 250), ('001', 1, 'L2', 901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 10, 20, 750)")
+        Dim f As New f77ExpFichaFinancNewFlex
+        f.Show(0)
+        f.mskCompet.Text = "202403"
+        f.mskCompetFinal.Text = "202403"
+        Responde(DialogResult.OK)
+        f.cmdPLst(0).PerformClick()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub ExportaRateio()
+        Dim f = AbreExportacao()
+        f.SSTab1.Tab = 10
+        f.lstCampos(0).Selected(5) = True
+        f.lstCampos(0).Selected(7) = True
+        f.cmdAdicionaOuRemove(0).PerformClick()
+        Dim sArquivo = IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "ExpRateio.csv")
+        IO.File.Delete(sArquivo)
+        mGrava = New Timer With {.Interval = 50, .Enabled = True}
+        f.cmdGerar(0).PerformClick()
+        mGrava.Dispose()
+        ' The period's label, the columns, then one line per person and lotação with the subgroup's value.
+        Assert.Equal({";;Marco-2024;", "Matrícula;Código Lotação;Proventos", "901;L1               ;250.00", "901;L2               ;750.00"}, IO.File.ReadAllLines(sArquivo))
+        f.Close()
+    End Sub
+
 End Class

@@ -246,11 +246,11 @@ Namespace CR77Lib
             Return IIf(fCompetencia(pCompet, iMes, iAno), 0, 1)
         End Function
 
-        ''' <summary>A competence as the number yyyymm: "03/2024" gives 202403; 0 when invalid.</summary>
-        Public Function CR_fExtendCompetencia(ByVal pCompet As String) As Integer
+        ''' <summary>A competence as its first day, the date its callers take Month and Year of: "03/2024" gives 01/03/2024; Nothing (01/01/0001) when invalid.</summary>
+        Public Function CR_fExtendCompetencia(ByVal pCompet As String) As Date
             Dim iMes, iAno As Integer
-            If Not fCompetencia(pCompet, iMes, iAno) Then Return 0
-            Return iAno * 100 + iMes
+            If Not fCompetencia(pCompet, iMes, iAno) Then Return Nothing
+            Return DateSerial(iAno, iMes, 1)
         End Function
 
         ''' <summary>The value right-aligned in pTamanho characters, filled with pCaracter: 7, 4, "0" gives "0007".</summary>

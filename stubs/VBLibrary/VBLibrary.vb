@@ -754,8 +754,18 @@ Namespace VBLibrary
             mNewIndex = VB6Lists.AddItem(Items, Sorted, Item, Index)
         End Sub
 
+        ''' <summary>Removes the item; the others keep their selection, as in VB6 (Mono would leave it on the indexes).</summary>
         Public Sub RemoveItem(ByVal Index As Integer)
+            Dim oMarcados As New List(Of Object)
+            For Each o As Object In SelectedItems
+                oMarcados.Add(o)
+            Next
             Items.RemoveAt(Index)
+            If SelectionMode = SelectionMode.None Then Exit Sub
+            ClearSelected()
+            For Each o As Object In oMarcados
+                If Items.Contains(o) Then SetSelected(Items.IndexOf(o), True)
+            Next
         End Sub
 
         Public Sub Clear()
