@@ -1,0 +1,115 @@
+Imports System.Windows.Forms
+Imports CRToolBar80.crEnumTBBotoes
+Imports ZentaRia
+
+''' <summary>
+''' The register tests' session: the seed's company and a user holding every privilege of the
+''' module, as CT_fVerificaAcesso gives them when the company is chosen in the main window.
+''' </summary>
+Public Module Registros
+
+    ''' <summary>What the forms read from the main window, while no test has opened it.</summary>
+    Private Class JanelaPrincipal
+        Inherits Form
+        Public ImageList1 As New ImageList
+    End Class
+
+    Public Sub AbreRegistros()
+        AbreSessao()
+        If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New JanelaPrincipal
+        If CTLib.PE_Priv.PlConta <> "" Then Exit Sub
+        CR77LibLogin.HSIS.UsrNivel = 1
+        CR77LibLogin.HSIS.UsrPrivilegioNivel = "11111111"
+        Assert.True(CTLib.CT_fVerificaAcesso())
+    End Sub
+
+    Public Function Conta(ByVal pSql As String) As Integer
+        Return CInt(CR77LibLogin.HSIS.BDConexao.Execute(pSql).Fields(0).Value)
+    End Function
+
+    ''' <summary>Clicks the toolbar's button as the user does: only a shown, enabled button answers.</summary>
+    Public Sub Clica(ByVal pBarra As CRToolBar80.CRTBAR, ByVal pChave As String)
+        CType(pBarra.Controls(0), ToolStrip).Items(pChave).PerformClick()
+    End Sub
+
+    Public Function Relatorio(ByVal pNome As String) As String
+        Return IO.File.ReadAllText(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, pNome & ".txt"))
+    End Function
+
+End Module
+
+''' <summary>
+''' Cadastros menu: charts of accounts, accounting histories and history complements, typed in
+''' through their forms' toolbars and checked in the database.
+''' </summary>
+Public Class CadastrosTests
+    Implements IDisposable
+
+    Public Sub New()
+        AbreRegistros()
+        Responde(DialogResult.Yes)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        With CR77LibLogin.HSIS.BDConexao
+            .Execute("DELETE FROM TIPO_PLANO WHERE tplCodPlanoContas LIKE 'T%'")
+            .Execute("DELETE FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas LIKE 'T%'")
+            .Execute("DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas LIKE 'T%'")
+            .Execute("DELETE FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas LIKE 'T%'")
+            .Execute("DELETE FROM HISTORICO_CONTABIL WHERE hisCodHistorico > 900")
+            .Execute("DELETE FROM COMPL_HISTORICO WHERE cplCodComplHistorico > 900")
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub PlanoDeContasIncluiAlteraEExclui()
+        Dim f As f77TipoPlanoContaNew = Global.ZentaRia.My.MyProject.Forms.f77TipoPlanoContaNew
+        f.Show(0)
+        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        f.txCodTpPlano.Text = "T1"
+        f.txDenominacao.Text = "Plano de Teste"
+        f.opPlanoPermanente(1).Value = True
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM TIPO_PLANO WHERE tplCodEmpresa = '001' AND tplCodPlanoContas = 'T1' AND tplPlanoPermanente = 1"))
+        Assert.Equal("", String.Join("|", Dialogos) & f.grCot.Rows & f.grCot.Height)
+        Assert.Equal("Trabalho", f.grCot.get_TextMatrix(1, 2))
+
+        f.txCodTpPlano.Text = "T1"
+        f.CRTBAR1.CR_ClicaBotao(TB_EDITAR)
+        Assert.Equal("Plano de Teste", f.txDenominacao.Text)
+        f.txDenominacao.Text = "Plano Alterado"
+        f.chkHabilitado.Value = 1
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM TIPO_PLANO WHERE tplCodPlanoContas = 'T1' AND tplDenominacao = 'Plano Alterado' AND tplHabilitado = 1"))
+
+        f.txCodTpPlano.Text = "T1"
+        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM TIPO_PLANO WHERE tplCodPlanoContas = 'T1'"))
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
+    <Fact>
+    Public Sub HistoricoIncluiImprimeEExcluiSoSemUso()
+        Dim f As f77HistoricoContabil = Global.ZentaRia.My.MyProject.Forms.f77HistoricoContabil
+        f.Show(0)
+        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        f.txCodHistorico.Text = "901"
+        f.txDenominacao.Text = "Folha do mês"
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM HISTORICO_CONTABIL WHERE hisCodEmpresa = '001' AND hisCodHistorico = 901 AND hisDenominacao = 'Folha do mês'"))
+
+        Clica(f.CRTBAR1, "IMPRIME")
+        Assert.Contains("rrhsct", Relatorio("rrhsct"))
+
+        ' An account that uses the history keeps it from being deleted.
+        CR77LibLogin.HSIS.BDConexao.Execute("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodHistorico) VALUES ('001', 'T9', '1', 901)")
+        f.txCodHistorico.Text = "901"
+        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM HISTORICO_CONTABIL WHERE hisCodHistorico = 901"))
+        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T9'")
+        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM HISTORICO_CONTABIL WHERE hisCodHistorico = 901"))
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
+End Class
