@@ -119,6 +119,15 @@ Public Class VBLibraryTests
     End Sub
 
     <Fact>
+    Public Sub DateTextsReadDayFirst()
+        Assert.True(VB6Methods.IsDate6("31/01/2024"))
+        Assert.False(VB6Methods.IsDate6("__/__/____"))
+        Assert.Equal(New Date(2024, 3, 7), VB6Methods.CDate6("07/03/2024"))
+        Assert.Equal("20240307", VB6Methods.Format6("07/03/2024", "yyyymmdd"))
+        Assert.Equal(30L, VB6VariantMethods.DateDiff6("d", "01/01/2024", "31/01/2024"))
+    End Sub
+
+    <Fact>
     Public Sub GridAddItemSplitsTabsAndRemoveItemDropsTheRow()
         Using g As New VB6MSFlexGrid
             g.Cols = 3
@@ -133,6 +142,41 @@ Public Class VBLibraryTests
             g.RemoveItem(1)
             Assert.Equal("002", g.TextMatrix(1, 0))
             Assert.Equal(2, g.Rows)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ToolbarFindsButtonsByTheKeyInTheirTagAndRaisesButtonClick()
+        Dim strip As New ToolStrip
+        Dim bar As New VB6Toolbar With {.ToolStrip = strip}
+        strip.Items.Add(New ToolStripButton("Sai") With {.Tag = "Key" & vbCr & "SAI" & vbLf})
+        strip.Items.Add(New ToolStripButton("Empresa") With {.Tag = "Key" & vbCr & "EMPRESA" & vbLf})
+        Dim clicked As String = ""
+        AddHandler bar.ButtonClick, Sub(b) clicked = b.Key
+        bar.Buttons("EMPRESA").Enabled = False
+        Assert.False(strip.Items(1).Enabled)
+        Assert.Equal(2, bar.Buttons.Count)
+        strip.Items(0).PerformClick()
+        Assert.Equal("SAI", clicked)
+    End Sub
+
+    <Fact>
+    Public Sub ListsRaiseClickWhenCodeChoosesAnItemButNotWhenCleared()
+        Using f As New VB6Form
+            Dim cb As New VB6ComboBox
+            Dim lst As New VB6CheckedListBox
+            f.Controls.Add(cb)
+            f.Controls.Add(lst)
+            Dim clicks As New List(Of String)
+            AddHandler cb.Click, Sub() clicks.Add("cb " & cb.ListIndex & " " & cb.Text)
+            AddHandler lst.Click, Sub() clicks.Add("lst " & lst.SelCount)
+            cb.AddItem("001 - Matriz")
+            cb.ListIndex = 0
+            cb.Clear()
+            lst.AddItem("A")
+            lst.set_Selected(0, True)
+            lst.Selected(0) = True
+            Assert.Equal(New String() {"cb 0 001 - Matriz", "lst 1"}, clicks.ToArray())
         End Using
     End Sub
 

@@ -57,10 +57,12 @@ Namespace CR77Lib
         ''' <summary>
         ''' A user's privilege on a resource is a string of flags "1"/"0", one a privilege in the
         ''' order of CRSegMgr80.crEnumPrivilegios (position 1 is value 1). CR_PvNead asks for any
-        ''' privilege at all, CR_PvFull for all of them. pSilencioso 0 tells the user when refused.
+        ''' privilege at all, CR_PvFull for all of them. A user of level 0 has every privilege (his
+        ''' resources are never read: CTLib.CT_fVerificaAcesso). pSilencioso 0 tells the user when refused.
         ''' </summary>
         Public Function CR_f76ChecaUsrPriv(ByVal pPrivilegio As String, ByVal pNecessario As Integer, ByVal pSilencioso As Short) As Boolean
             Dim sPriv As String = Trim("" & pPrivilegio)
+            If HSIS.UsrNivel = 0 Then Return True
             Select Case pNecessario
                 Case CR_PvNead
                     CR_f76ChecaUsrPriv = InStr(sPriv, "1") > 0
@@ -221,11 +223,13 @@ Namespace CR77Lib
             Return Date.DaysInMonth(CInt(pAno), CInt(pMes))
         End Function
 
-        ' Month and year of a competence written "mm/yyyy", "yyyymm" or "mmyyyy"; False when it is none.
+        ' Month and year of a competence written "mm/yyyy", "yyyy/mm", "yyyymm" or "mmyyyy"; False when it is none.
         Private Function fCompetencia(ByVal pCompet As String, ByRef pMes As Integer, ByRef pAno As Integer) As Boolean
             Dim s As String = Trim("" & pCompet)
             If s Like "##/####" Then
                 pMes = CInt(Left(s, 2)) : pAno = CInt(Right(s, 4))
+            ElseIf s Like "####/##" Then
+                pAno = CInt(Left(s, 4)) : pMes = CInt(Right(s, 2))
             ElseIf s Like "######" AndAlso CInt(Right(s, 2)) <= 12 AndAlso CInt(Left(s, 4)) >= 1900 Then
                 pAno = CInt(Left(s, 4)) : pMes = CInt(Right(s, 2))
             ElseIf s Like "######" Then
@@ -358,7 +362,10 @@ Namespace CR77Lib
         End Function
 
         Public Function CR_fGetParametrosSistema(ByVal pTipo As CRLibFAD80.crEnumFAD_TipoGEF, ByVal pCodEmpresa As String, ByVal pNroFilial As Object, ByVal pParam As Integer, ByRef pValor As Object) As Boolean
-            Return CR_fGetParamGEF(pTipo, pCodEmpresa, pNroFilial, pParam, pValor)
+            ' The callers ask for a company's parameter: a row of PARAMETRO_EMPRESA, which they update themselves.
+            Dim rs As ADODB.Recordset = fConsulta("SELECT parEmpConteudoParam FROM PARAMETRO_EMPRESA WHERE parEmpCodEmpresa = ? AND parEmpNroSequencial = ?", pCodEmpresa, pParam)
+            pValor = If(rs.EOF, "", "" & rs.Fields(0).Value)
+            Return Not rs.EOF
         End Function
 
     End Module
@@ -457,9 +464,9 @@ Namespace CR77Lib
                               pCodEmpresa, pCompetencia, pModulo)) = 0
         End Function
 
-        ''' <summary>The external file of report pCodigo in layout pLayout (SIS_RELATORIO_EXT).</summary>
-        Public Function CR_f76GetNomeExtRel(ByVal pCodigo As String, ByVal pLayout As Object) As String
-            Return fValor("SELECT NomeArquivo FROM SIS_RELATORIO_EXT WHERE CodRelatorio = ? AND CodLayout = ?", pCodigo, pLayout)
+        ''' <summary>The report file of model pModelo of document pCodigo (RELDOC_DETAL.rldNomeExterno).</summary>
+        Public Function CR_f76GetNomeExtRel(ByVal pCodigo As String, ByVal pModelo As Object) As String
+            Return fValor("SELECT rldNomeExterno FROM RELDOC_DETAL WHERE rldCodIdent = ? AND rldCodDetal = ?", pCodigo, pModelo)
         End Function
 
         ''' <summary>True (and a message) when pSql finds rows that still use the record.</summary>
@@ -526,13 +533,13 @@ Namespace CR77Lib
             Return fValor("SELECT ccuDenominacao FROM CENTRO_CUSTO WHERE ccuCodEmpresa = ? AND ccuCodCentroCusto = ?", pEmp, Trim("" & pCod))
         End Function
 
-        ''' <summary>The result centre that a cost centre reports to (CENTRO_CUSTO.ccuCodCResultado).</summary>
+        ''' <summary>The result centre that a cost centre reports to (CENTRO_CUSTO.ccuCodCentroResultado).</summary>
         Public Function CR_fGetCResultado(ByVal pEmp As Object, ByVal pCod As Object) As String
-            Return fValor("SELECT ccuCodCResultado FROM CENTRO_CUSTO WHERE ccuCodEmpresa = ? AND ccuCodCentroCusto = ?", pEmp, Trim("" & pCod))
+            Return fValor("SELECT ccuCodCentroResultado FROM CENTRO_CUSTO WHERE ccuCodEmpresa = ? AND ccuCodCentroCusto = ?", pEmp, Trim("" & pCod))
         End Function
 
         Public Function CR_f77GetNomeCResultado(ByVal pEmp As Object, ByVal pCod As Object) As String
-            Return CR_fGetNomeCCusto(pEmp, pCod)
+            Return fValor("SELECT crsDenominacao FROM CENTRO_RESULTADO WHERE crsCodEmpresa = ? AND crsCodCentroResultado = ?", pEmp, Trim("" & pCod))
         End Function
 
         Public Function CR_fGetjPatrAfetacaoCCusto(ByVal pEmp As Object, ByVal pCod As Object) As String
@@ -602,7 +609,7 @@ Namespace CR77Lib
         End Function
 
         Public Function CR_fGetNomeGrupo(ByVal pEmp As Object, ByVal pGrupo As Object) As String
-            Return fValor("SELECT gsgDenomGrupamento FROM GRUPAMENTO WHERE gsgCodEmpresa = ? AND gsgCodGrupo = ? ORDER BY gsgCodSubGrupo", pEmp, pGrupo)
+            Return fValor("SELECT grpDenominacao FROM GRUPO WHERE grpCodEmpresa = ? AND grpCodGrupo = ?", pEmp, pGrupo)
         End Function
 
         Public Function CR_fGetNomeSubGrupo(ByVal pEmp As Object, ByVal pGrupo As Object, ByVal pSubGrupo As Object) As String
@@ -636,15 +643,15 @@ Namespace CR77Lib
             Return Val(fContaMDO("ccoCodHistorico", pEmp, pPlano, pConta, pMaoObra))
         End Function
 
-        ''' <summary>The description of a code of characteristic pAssunto (its own table: Codigo, Denominacao).</summary>
+        ''' <summary>The description of a code of characteristic pAssunto (its own table: cadCodDetAssunto, cadDenominacao).</summary>
         Public Function CR_fGetDescrCarac(ByVal pAssunto As String, ByVal pCod As Object) As String
-            Return fValor("SELECT Denominacao FROM " & fTabela(pAssunto) & " WHERE Codigo = ?", Trim("" & pCod))
+            Return fValor("SELECT cadDenominacao FROM " & fTabela(pAssunto) & " WHERE cadCodDetAssunto = ?", Trim("" & pCod))
         End Function
 
         ''' <summary>A financial register's name (pTipo 1) or e-mail (3); pTipo 2 an economic index's name.</summary>
         Public Function CR_f77GetDescrFinanc(ByVal pTipo As Short, ByVal pTabela As String, ByVal pCod As Object) As String
             If pTipo = 2 Then Return fValor("SELECT iecDenominacao FROM INDIC_ECONOMICO WHERE iecCodIndicEconomico = ?", Trim("" & pCod))
-            Return fValor("SELECT " & IIf(pTipo = 3, "Email", "Denominacao") & " FROM " & fTabela(pTabela) & " WHERE Codigo = ?", Trim("" & pCod))
+            Return fValor("SELECT " & IIf(pTipo = 3, "EmailAutorizador", "Denominacao") & " FROM " & fTabela(pTabela) & " WHERE Codigo = ?", Trim("" & pCod))
         End Function
 
         Public Function CR_fGetNomeProjeto(ByVal pCod As Object) As String
@@ -652,11 +659,11 @@ Namespace CR77Lib
         End Function
 
         Public Function CR_fGetNomeProjetoAtividade(ByVal pProjeto As Object, ByVal pAtividade As Object) As String
-            Return fValor("SELECT Denominacao FROM PROJETO_ATIVIDADE WHERE CodProjeto = ? AND Codigo = ?", Trim("" & pProjeto), Trim("" & pAtividade))
+            Return fValor("SELECT Denominacao FROM PROJETO_ATIVIDADE WHERE CodProjeto = ? AND CodAtividade = ?", Trim("" & pProjeto), Trim("" & pAtividade))
         End Function
 
         Public Function CR_fGetNomeProjetoTime(ByVal pCod As Object) As String
-            Return CR_fGetDescrCarac("PROJETO_TIME", pCod)
+            Return fValor("SELECT Denominacao FROM PROJETO_TIME WHERE CodTime = ?", Trim("" & pCod))
         End Function
 
         Public Function CR_fGetNomeTipoPessoa(ByVal pCod As Object) As String
@@ -676,14 +683,19 @@ Namespace CR77Lib
             Return CR_retNomePessoa
         End Function
 
-        ''' <summary>The name of a person of a company (the supervisor of a GPS report).</summary>
-        Public Function CR_fGetNomeGPS(ByVal pCodEmpresa As Object, ByVal pCodPessoa As Object) As String
-            Return fValor("SELECT mteNomeExtenso FROM MATRICULA_EXTERNA WHERE mteCodEmpresa = ? AND mteCodPessoa = ?", pCodEmpresa, pCodPessoa)
+        ''' <summary>The name of a company's GPS code (GPRS).</summary>
+        Public Function CR_fGetNomeGPS(ByVal pCodEmpresa As Object, ByVal pCodGRPS As Object) As String
+            Return fValor("SELECT grpDenominacao FROM GPRS WHERE grpCodEmpresa = ? AND grpCodGRPS = ?", pCodEmpresa, pCodGRPS)
         End Function
 
-        ''' <summary>The person of a registration number (pMatricula) in a company, or -1.</summary>
+        ''' <summary>
+        ''' The person of a registration number (pMatricula) of a company, in the branch pNroFilial (0:
+        ''' any) and registration grouping pAgrupMatr ("": any); -1 when there is none.
+        ''' </summary>
         Public Function CR_fGetMatrOuPessoa(ByVal pCodEmpresa As Object, ByVal pNroFilial As Object, ByVal pAgrupMatr As Object, ByVal pCodPessoa As Object, ByVal pMatricula As Object, ByVal pDe As Short, ByVal pPara As Short) As Integer
-            Dim s As String = fValor("SELECT mteCodPessoa FROM MATRICULA_EXTERNA WHERE mteCodEmpresa = ? AND mteNroMatrExterno = ?", pCodEmpresa, Trim("" & pMatricula))
+            Dim s As String = fValor("SELECT mteCodPessoa FROM MATRICULA_EXTERNA WHERE mteCodEmpresa = ? AND mteNroMatrExterno = ?" &
+                                     " AND (? = 0 OR mteNroFilial = ?) AND (? = '' OR mteCodAgrupMatr = ?)",
+                                     pCodEmpresa, Trim("" & pMatricula), Val("" & pNroFilial), Val("" & pNroFilial), Trim("" & pAgrupMatr), Trim("" & pAgrupMatr))
             Return IIf(s = "", -1, Val(s))
         End Function
 

@@ -19,6 +19,7 @@ Namespace VBLibrary
         Private mBorderStyle As Short
         Private mByCode As Boolean
         Private mUnloaded As Boolean
+        Private mLoading As Boolean
 
         Public Property HelpContextID As Integer
         Public Property MDIChild As Boolean
@@ -68,6 +69,43 @@ Namespace VBLibrary
                 Dim styles() As FormBorderStyle = {FormBorderStyle.None, FormBorderStyle.FixedSingle, FormBorderStyle.Sizable,
                     FormBorderStyle.FixedDialog, FormBorderStyle.FixedToolWindow, FormBorderStyle.SizableToolWindow}
                 FormBorderStyle = styles(value)
+            End Set
+        End Property
+
+        ''' <summary>VB6's position and size are in twips.</summary>
+        Public Shadows Property Left As Single
+            Get
+                Return MyBase.Left * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Left = CInt(value / TwipsPerPixel)
+            End Set
+        End Property
+
+        Public Shadows Property Top As Single
+            Get
+                Return MyBase.Top * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Top = CInt(value / TwipsPerPixel)
+            End Set
+        End Property
+
+        Public Shadows Property Width As Single
+            Get
+                Return MyBase.Width * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Width = CInt(value / TwipsPerPixel)
+            End Set
+        End Property
+
+        Public Shadows Property Height As Single
+            Get
+                Return MyBase.Height * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Height = CInt(value / TwipsPerPixel)
             End Set
         End Property
 
@@ -122,7 +160,12 @@ Namespace VBLibrary
 
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             VB6ControlArrayJoin.Join(Me)
-            MyBase.OnLoad(e)
+            mLoading = True
+            Try
+                MyBase.OnLoad(e)
+            Finally
+                mLoading = False
+            End Try
         End Sub
 
         Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
@@ -152,7 +195,10 @@ Namespace VBLibrary
         ''' <summary>VB6's Unload statement: closes a shown form, or unloads one that was never shown.</summary>
         Friend Sub Unload6()
             If IsDisposed Then Exit Sub
-            If IsHandleCreated Then
+            If mLoading Then
+                ' Unloaded from its own Load: the form is closed once the load is over.
+                BeginInvoke(New Action(AddressOf Unload6))
+            ElseIf IsHandleCreated Then
                 mByCode = True
                 Close()
             ElseIf RaiseUnload(1) Then
@@ -397,6 +443,9 @@ Namespace VBLibrary
 
     ''' <summary>Whether a control's VB6 events may be raised: not while its form is being built.</summary>
     Friend Module VB6Events
+        ''' <summary>VB6 measures in twips: 15 to a pixel on the 96 dpi screens it was drawn for.</summary>
+        Friend Const TwipsPerPixel As Integer = 15
+
         Friend Function Live(ByVal c As Control) As Boolean
             Dim f As Form = c.FindForm()
             If f Is Nothing Then Return False
@@ -432,6 +481,16 @@ Namespace VBLibrary
                 Dim back As Color = BackColor
                 [ReadOnly] = value
                 BackColor = back
+            End Set
+        End Property
+
+        ''' <summary>VB6's width is in twips.</summary>
+        Public Shadows Property Width As Single
+            Get
+                Return MyBase.Width * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Width = CInt(value / TwipsPerPixel)
             End Set
         End Property
 
@@ -611,14 +670,18 @@ Namespace VBLibrary
         Inherits ComboBox
 
         Private mNewIndex As Integer = -1
+        Private mClearing As Boolean
         Public Shadows Event Click()
 
         Public Sub AddItem(ByVal Item As Object, Optional ByVal Index As Integer = -1)
             mNewIndex = VB6Lists.AddItem(Items, Sorted, Item, Index)
         End Sub
 
+        ''' <summary>Empties the list without a Click, as VB6's Clear.</summary>
         Public Sub Clear()
+            mClearing = True
             Items.Clear()
+            mClearing = False
         End Sub
 
         Public Property ItemData(ByVal Index As Integer) As Integer
@@ -678,7 +741,7 @@ Namespace VBLibrary
 
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
-            If Live(Me) Then RaiseEvent Click()
+            If Not mClearing AndAlso Live(Me) Then RaiseEvent Click()
         End Sub
     End Class
 
@@ -798,24 +861,31 @@ Namespace VBLibrary
             End Get
         End Property
 
+        ''' <summary>A change made by code raises Click once the check has changed, as in VB6.</summary>
         Public Property Selected(ByVal Index As Integer) As Boolean
             Get
                 Return GetItemChecked(Index)
             End Get
             Set(ByVal value As Boolean)
+                If GetItemChecked(Index) = value Then Exit Property
+                mSetting = True
                 SetItemChecked(Index, value)
+                mSetting = False
+                If Live(Me) Then RaiseEvent Click()
             End Set
         End Property
+
+        Private mSetting As Boolean
 
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
             If Not CheckOnClick AndAlso Live(Me) Then RaiseEvent Click()
         End Sub
 
-        ''' <summary>VB6 raises Click once the check has changed; Windows Forms tells before.</summary>
+        ''' <summary>A user's check: Windows Forms tells before the change, so Click is raised after it.</summary>
         Protected Overrides Sub OnItemCheck(ByVal ice As ItemCheckEventArgs)
             MyBase.OnItemCheck(ice)
-            If Not Live(Me) Then Exit Sub
+            If mSetting OrElse Not Live(Me) Then Exit Sub
             If IsHandleCreated Then BeginInvoke(New Action(Sub() RaiseEvent Click()))
         End Sub
     End Class
@@ -845,6 +915,34 @@ Namespace VBLibrary
             End Get
             Set(ByVal value As String)
                 Text = value
+            End Set
+        End Property
+
+        ''' <summary>VB6's position and size are in twips.</summary>
+        Public Shadows Property Left As Single
+            Get
+                Return MyBase.Left * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Left = CInt(value / TwipsPerPixel)
+            End Set
+        End Property
+
+        Public Shadows Property Top As Single
+            Get
+                Return MyBase.Top * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Top = CInt(value / TwipsPerPixel)
+            End Set
+        End Property
+
+        Public Shadows Property Height As Single
+            Get
+                Return MyBase.Height * TwipsPerPixel
+            End Get
+            Set(ByVal value As Single)
+                MyBase.Height = CInt(value / TwipsPerPixel)
             End Set
         End Property
 
@@ -953,6 +1051,7 @@ Namespace VBLibrary
 
         Private mPages As List(Of TabPage)
         Private mPrevious As Short
+        Private mByCode As Boolean
         Public Shadows Event Click(ByRef PreviousTab As Short)
 
         Public Property TabCaptionAlignment As StringAlignment
@@ -973,7 +1072,9 @@ Namespace VBLibrary
                 Return CShort(Pages.IndexOf(SelectedTab))
             End Get
             Set(ByVal value As Short)
+                mByCode = True
                 If TabPages.Contains(Pages(value)) Then SelectedTab = Pages(value)
+                mByCode = False
             End Set
         End Property
 
@@ -1012,6 +1113,12 @@ Namespace VBLibrary
                 End If
             End Set
         End Property
+
+        ''' <summary>A disabled tab can't be chosen by the user, as in VB6; the code's Tab still selects it.</summary>
+        Protected Overrides Sub OnSelecting(ByVal e As TabControlCancelEventArgs)
+            MyBase.OnSelecting(e)
+            If Not mByCode AndAlso e.TabPage IsNot Nothing AndAlso Not e.TabPage.Enabled Then e.Cancel = True
+        End Sub
 
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
@@ -1280,9 +1387,11 @@ Namespace VBLibrary
                 Return mStrip
             End Get
             Set(ByVal value As ToolStrip)
-                If mStrip IsNot Nothing Then RemoveHandler mStrip.ItemClicked, AddressOf StripClicked
                 mStrip = value
-                If mStrip IsNot Nothing Then AddHandler mStrip.ItemClicked, AddressOf StripClicked
+                For Each item As ToolStripItem In mStrip.Items
+                    AddHandler item.Click, AddressOf ItemClick
+                Next
+                AddHandler mStrip.ItemAdded, Sub(s, e) AddHandler e.Item.Click, AddressOf ItemClick
             End Set
         End Property
 
@@ -1302,8 +1411,8 @@ Namespace VBLibrary
             End Get
         End Property
 
-        Private Sub StripClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs)
-            RaiseEvent ButtonClick(ButtonOf(e.ClickedItem))
+        Private Sub ItemClick(ByVal sender As Object, ByVal e As EventArgs)
+            RaiseEvent ButtonClick(ButtonOf(CType(sender, ToolStripItem)))
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -1654,10 +1763,22 @@ Namespace VBLibrary
 
         Public Property ColWidth(ByVal Index As Integer) As Integer
             Get
-                Return View.Columns(Index).Width * 15
+                Return If(View.Columns(Index).Visible, View.Columns(Index).Width * TwipsPerPixel, 0)
             End Get
             Set(ByVal value As Integer)
-                View.Columns(Index).Width = Math.Max(value \ 15, 2)
+                ' A width of 0 hides the column, as in VB6.
+                View.Columns(Index).Visible = value > 0
+                If value > 0 Then View.Columns(Index).Width = Math.Max(value \ TwipsPerPixel, View.Columns(Index).MinimumWidth)
+            End Set
+        End Property
+
+        ''' <summary>The height in twips, as the callers size their rows by it (Height / 230).</summary>
+        Public Shadows Property Height As Integer
+            Get
+                Return MyBase.Height * 15
+            End Get
+            Set(ByVal value As Integer)
+                MyBase.Height = value \ 15
             End Set
         End Property
 
@@ -1717,9 +1838,9 @@ Namespace VBLibrary
             End Set
         End Property
 
-        ''' <summary>Adds a row whose cells are the tab-separated parts of Item, at Index or at the end.</summary>
+        ''' <summary>Adds a row whose cells are the tab-separated parts of Item, at Index or (none or -1) at the end.</summary>
         Public Sub AddItem(ByVal Item As String, Optional ByVal Index As Object = Nothing)
-            Dim at As Integer = If(Index Is Nothing, View.Rows.Count, CInt(Index))
+            Dim at As Integer = If(Index Is Nothing OrElse CInt(Index) < 0, View.Rows.Count, CInt(Index))
             View.Rows.Insert(at, 1)
             Dim parts() As String = CStr(If(Item, "")).Split(ChrW(9))
             For c As Integer = 0 To Math.Min(parts.Length, Cols) - 1
@@ -1852,6 +1973,8 @@ Namespace VBLibrary
 
         Public Function Len6(ByVal Expression As Object) As Integer
             If Expression Is Nothing OrElse IsDBNull(Expression) Then Return 0
+            ' A user-defined type gives its size in bytes, as VB6's Len(udt).
+            If Expression.GetType().IsValueType AndAlso Not TypeOf Expression Is IConvertible Then Return Runtime.InteropServices.Marshal.SizeOf(Expression)
             Return Len(CStr(Expression))
         End Function
 
@@ -1863,7 +1986,12 @@ Namespace VBLibrary
             Return Split(Expression, Delimiter, Limit, Compare)
         End Function
 
+        ''' <summary>The program's dates are written day first (dd/mm/yyyy), as on the Brazilian systems it ran on.</summary>
+        Private ReadOnly DateCulture As New Globalization.CultureInfo("pt-BR")
+
         Public Function IsDate6(ByVal Expression As Object) As Boolean
+            Dim d As Date
+            If TypeOf Expression Is String Then Return Date.TryParse(CStr(Expression), DateCulture, Globalization.DateTimeStyles.None, d)
             Return IsDate(Expression)
         End Function
 
@@ -1872,6 +2000,7 @@ Namespace VBLibrary
         End Function
 
         Public Function CDate6(ByVal Expression As Object) As Date
+            If TypeOf Expression Is String Then Return Date.Parse(CStr(Expression), DateCulture)
             Return CDate(Expression)
         End Function
 
@@ -1908,8 +2037,8 @@ Namespace VBLibrary
             Dim dateStyle As Boolean = Style.IndexOfAny({"d"c, "y"c, "h"c, "n"c, "s"c}) >= 0 OrElse (Style.Contains("m") AndAlso Style.IndexOfAny({"0"c, "#"c}) < 0)
             If dateStyle Then
                 If TypeOf Expression Is String Then
-                    If Not IsDate(Expression) Then Return CStr(Expression)
-                    Expression = CDate(Expression)
+                    If Not IsDate6(Expression) Then Return CStr(Expression)
+                    Expression = CDate6(Expression)
                 End If
                 Return Format(Expression, DatePattern(Style))
             End If
@@ -2028,14 +2157,19 @@ Namespace VBLibrary
 
     Public Module VB6VariantMethods
 
+        ''' <summary>Date texts are read day first, as CDate6 reads them.</summary>
+        Private Function AsDate(ByVal value As Object) As Object
+            Return If(TypeOf value Is String, CDate6(value), value)
+        End Function
+
         Public Function DateAdd6(ByVal Interval As String, ByVal Number As Double, ByVal DateValue As Object) As Date
-            Return DateAdd(Interval, Number, DateValue)
+            Return DateAdd(Interval, Number, AsDate(DateValue))
         End Function
 
         Public Function DateDiff6(ByVal Interval As String, ByVal Date1 As Object, ByVal Date2 As Object,
                                   Optional ByVal DayOfWeek As FirstDayOfWeek = FirstDayOfWeek.Sunday,
                                   Optional ByVal WeekOfYear As FirstWeekOfYear = FirstWeekOfYear.Jan1) As Long
-            Return DateDiff(Interval, Date1, Date2, DayOfWeek, WeekOfYear)
+            Return DateDiff(Interval, AsDate(Date1), AsDate(Date2), DayOfWeek, WeekOfYear)
         End Function
     End Module
 
