@@ -3,24 +3,15 @@ Imports CRToolBar80.crEnumTBBotoes
 Imports ZentaRia
 
 ''' <summary>
-''' The register tests' session: the seed's company and a user holding every privilege of the
-''' module, as CT_fVerificaAcesso gives them when the company is chosen in the main window.
+''' The register tests' session: the seed's company and user, and the main window the forms take
+''' their icon and images from.
 ''' </summary>
 Public Module Registros
 
-    ''' <summary>What the forms read from the main window, while no test has opened it.</summary>
-    Private Class JanelaPrincipal
-        Inherits Form
-        Public ImageList1 As New ImageList
-    End Class
-
     Public Sub AbreRegistros()
         AbreSessao()
-        If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New JanelaPrincipal
-        If CTLib.PE_Priv.PlConta <> "" Then Exit Sub
-        CR77LibLogin.HSIS.UsrNivel = 1
-        CR77LibLogin.HSIS.UsrPrivilegioNivel = "11111111"
-        Assert.True(CTLib.CT_fVerificaAcesso())
+        If Not TypeOf CR77LibView.FMDI Is MDIZentaRia Then CR77LibView.CR_s76SetMDI(New MDIZentaRia)
+        Responde(DialogResult.Yes)
     End Sub
 
     Public Function Conta(ByVal pSql As String) As Integer
@@ -31,10 +22,6 @@ Public Module Registros
     Public Sub Clica(ByVal pBarra As CRToolBar80.CRTBAR, ByVal pChave As String)
         CType(pBarra.Controls(0), ToolStrip).Items(pChave).PerformClick()
     End Sub
-
-    Public Function Relatorio(ByVal pNome As String) As String
-        Return IO.File.ReadAllText(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, pNome & ".txt"))
-    End Function
 
 End Module
 
@@ -47,7 +34,6 @@ Public Class CadastrosTests
 
     Public Sub New()
         AbreRegistros()
-        Responde(DialogResult.Yes)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -71,7 +57,6 @@ Public Class CadastrosTests
         f.opPlanoPermanente(1).Value = True
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM TIPO_PLANO WHERE tplCodEmpresa = '001' AND tplCodPlanoContas = 'T1' AND tplPlanoPermanente = 1"))
-        Assert.Equal("", String.Join("|", Dialogos) & f.grCot.Rows & f.grCot.Height)
         Assert.Equal("Trabalho", f.grCot.get_TextMatrix(1, 2))
 
         f.txCodTpPlano.Text = "T1"
