@@ -37,14 +37,10 @@ Public Class CadastrosTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        With CR77LibLogin.HSIS.BDConexao
-            .Execute("DELETE FROM TIPO_PLANO WHERE tplCodPlanoContas LIKE 'T%'")
-            .Execute("DELETE FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas LIKE 'T%'")
-            .Execute("DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas LIKE 'T%'")
-            .Execute("DELETE FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas LIKE 'T%'")
-            .Execute("DELETE FROM HISTORICO_CONTABIL WHERE hisCodHistorico > 900")
-            .Execute("DELETE FROM COMPL_HISTORICO WHERE cplCodComplHistorico > 900")
-        End With
+        Executa("DELETE FROM TIPO_PLANO WHERE tplCodPlanoContas LIKE 'T%'", "DELETE FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas LIKE 'T%'",
+                "DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas LIKE 'T%'", "DELETE FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas LIKE 'T%'",
+                "DELETE FROM GRUPAMENTO WHERE gsgCodGrupo = 901", "DELETE FROM HISTORICO_CONTABIL WHERE hisCodHistorico > 900",
+                "DELETE FROM COMPL_HISTORICO WHERE cplCodComplHistorico > 900")
     End Sub
 
     <Fact>
@@ -74,6 +70,29 @@ Public Class CadastrosTests
     End Sub
 
     <Fact>
+    Public Sub PlanoDuplicadoComEstruturaContasEGrupamentos()
+        Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplPlanoPermanente, tplHabilitado) VALUES ('001', 'T2', 'Origem', 0, 0)",
+                "INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T2', '10', 'Salários', '1', 3)",
+                "INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe) VALUES ('001', 'T2', '10', '101')",
+                "INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgDenomGrupamento) VALUES ('001', 901, 1, 'Proventos')",
+                "INSERT INTO GRUPAMENTO_CONTABILIZACAO (gcoCodEmpresa, gcoCodGrupo, gcoCodSubGrupo, gcoCodPlanoContas, gcoCodContaEstrutMestra, gcoPercentual) VALUES ('001', 901, 1, 'T2', '10', 100)")
+        Dim f As f77TipoPlanoContaNew = Global.ZentaRia.My.MyProject.Forms.f77TipoPlanoContaNew
+        f.Show(0)
+        f.SSTab1.Tab = 1
+        f.txCodPlanoOrigem.Text = "T2"
+        f.txCodGrupoOrigem.Text = "901"
+        f.txCodPlanoDestino.Text = "T3"
+        f.txDenomPlanoDestino.Text = "Cópia"
+        ' Without a destination group the copy keeps the origin group (the question is answered Yes).
+        f.cmdDuplicacao.PerformClick()
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM TIPO_PLANO WHERE tplCodPlanoContas = 'T3' AND tplDenominacao = 'Cópia'"))
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T3' AND cstCodContaEstrutMestra = '10' AND cstCaractOrganiz = 3"))
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T3' AND ccoCodContaEstrutDetalhe = '101'"))
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T3' AND gcoCodGrupo = 901"))
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
+    <Fact>
     Public Sub HistoricoIncluiImprimeEExcluiSoSemUso()
         Dim f As f77HistoricoContabil = Global.ZentaRia.My.MyProject.Forms.f77HistoricoContabil
         f.Show(0)
@@ -87,13 +106,36 @@ Public Class CadastrosTests
         Assert.Contains("rrhsct", Relatorio("rrhsct"))
 
         ' An account that uses the history keeps it from being deleted.
-        CR77LibLogin.HSIS.BDConexao.Execute("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodHistorico) VALUES ('001', 'T9', '1', 901)")
+        Executa("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodHistorico) VALUES ('001', 'T9', '1', 901)")
         f.txCodHistorico.Text = "901"
         f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM HISTORICO_CONTABIL WHERE hisCodHistorico = 901"))
-        CR77LibLogin.HSIS.BDConexao.Execute("DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T9'")
+        Executa("DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T9'")
         f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM HISTORICO_CONTABIL WHERE hisCodHistorico = 901"))
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
+    <Fact>
+    Public Sub ComplementoIncluiImprimeEExcluiSoSemUso()
+        Dim f As f77HistoricoContabilComplemento = Global.ZentaRia.My.MyProject.Forms.f77HistoricoContabilComplemento
+        f.Show(0)
+        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        f.txCodCplHistorico.Text = "902"
+        f.txDenominacao.Text = "Ref. rateio"
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM COMPL_HISTORICO WHERE cplCodEmpresa = '001' AND cplCodComplHistorico = 902 AND cplComplemento = 'Ref. rateio'"))
+
+        Clica(f.CRTBAR1, "IMPRIME")
+        Assert.Contains("rrcphs", Relatorio("rrcphs"))
+
+        Executa("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodComplHistorico) VALUES ('001', 'T9', '1', 902)")
+        f.txCodCplHistorico.Text = "902"
+        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM COMPL_HISTORICO WHERE cplCodComplHistorico = 902"))
+        Executa("DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T9'")
+        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM COMPL_HISTORICO WHERE cplCodComplHistorico = 902"))
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
