@@ -1,0 +1,139 @@
+Imports CRToolBar80.crEnumTBBotoes
+Imports ZentaRia
+
+''' <summary>
+''' Contabilização menu's registers: the account structure with its detail accounts and its report,
+''' and the rubrics' accounting with its report, typed in through their forms.
+''' </summary>
+Public Class ContabilCadastrosTests
+    Implements IDisposable
+
+    Public Sub New()
+        AbreRegistros()
+        Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplPlanoPermanente, tplHabilitado) VALUES ('001', 'T5', 'Plano Contábil', 0, 0)")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Executa("DELETE FROM TIPO_PLANO WHERE tplCodPlanoContas = 'T5'", "DELETE FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T5'",
+                "DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'", "DELETE FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5'",
+                "DELETE FROM GRUPAMENTO WHERE gsgCodGrupo = 901", "DELETE FROM GRUPO WHERE grpCodGrupo = 901",
+                "DELETE FROM HISTORICO_CONTABIL WHERE hisCodHistorico = 903")
+    End Sub
+
+    ''' <summary>Chooses the chart of accounts as its pick list answers.</summary>
+    Private Sub EscolhePlano(ByVal f As f77EstruturaConta)
+        f.PL1.Retorno1 = "T5"
+        f.PL1.Retorno2 = "Plano Contábil"
+        Aciona(f, "PL1_Change", CShort(0), True)
+    End Sub
+
+    <Fact>
+    Public Sub EstruturaIncluiRecusaAbrangenciaEmUsoImprimeEExclui()
+        Dim f As f77EstruturaConta = Global.ZentaRia.My.MyProject.Forms.f77EstruturaConta
+        f.Show(0)
+        EscolhePlano(f)
+        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        f.txCodContaEstrutMestra.Text = "20"
+        f.txDenominacao.Text = "Encargos"
+        f.opNatureza(1).Value = True
+        f.cbCaractOrganiz.ListIndex = 3
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodEmpresa = '001' AND cstCodPlanoContas = 'T5' AND cstCodContaEstrutMestra = '20' AND cstNatureza = '2' AND cstCaractOrganiz = 4"))
+        Assert.Equal(2, f.LWConta.Nodes.Count)
+
+        ' With a detail account under it, the master account keeps its scope.
+        Executa("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe) VALUES ('001', 'T5', '20', '201')")
+        Aciona(f, "LWConta_NodeClick", f.LWConta.Nodes("P20"))
+        f.cbCaractOrganiz.ListIndex = 4
+        Assert.Equal(3, f.cbCaractOrganiz.ListIndex)
+
+        f.CRTBAR1.CR_ClicaBotao(TB_EDITAR)
+        f.txDenominacao.Text = "Encargos Sociais"
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T5' AND cstDenominacao = 'Encargos Sociais' AND cstCaractOrganiz = 4"))
+
+        ' The structure report of the current chart reaches the report manager.
+        Clica(f.CRTBAR1, "IMPRIME")
+        Dim r As f77EstruturaContaImprime = Global.ZentaRia.My.MyProject.Forms.f77EstruturaContaImprime
+        r.optOpc(1).Value = True
+        Clica(r.CRTBAR1, "IMPRIME")
+        Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'T5'", Relatorio("rrctes"))
+        VBLibrary.VB6Methods.Unload6(r)
+
+        Aciona(f, "LWConta_NodeClick", f.LWConta.Nodes("P20"))
+        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T5'"))
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
+    <Fact>
+    Public Sub ContaContabilAbertaDaEstruturaIncluiEExclui()
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
+                "INSERT INTO HISTORICO_CONTABIL (hisCodEmpresa, hisCodHistorico, hisDenominacao) VALUES ('001', 903, 'Provisão')")
+        Dim f As f77EstruturaConta = Global.ZentaRia.My.MyProject.Forms.f77EstruturaConta
+        f.Show(0)
+        EscolhePlano(f)
+        Aciona(f, "LWConta_NodeClick", f.LWConta.Nodes("P20"))
+        ' The detail accounts open modally (the test's dialog answer closes them) for this master.
+        f.cmdCtaDet.PerformClick()
+        Assert.Contains("Contas Contábeis", Dialogos)
+        Assert.Equal("20", CTLib.F_ctbCodContaEstrutMestra)
+        Assert.Equal(4, CTLib.F_ctbCaractOrganiz)
+        VBLibrary.VB6Methods.Unload6(f)
+
+        Dim c As f77ContaContabil = Global.ZentaRia.My.MyProject.Forms.f77ContaContabil
+        c.CodContaEstrutMestra = "20"
+        c.Denominacao = "Encargos"
+        c.Show(0)
+        c.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        c.txeCodContaEstrutDetalhe.Text = "201"
+        c.txeCodContabilExportado.Text = "3.1.01"
+        c.txCodHistorico.Text = "903"
+        c.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodEmpresa = '001' AND ccoCodPlanoContas = 'T5' AND ccoCodContaEstrutMestra = '20' AND ccoCodContaEstrutDetalhe = '201' AND ccoCodHistorico = 903 AND ccoCaracOrgEmpresa = '001'"))
+
+        c.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        c.txeCodContaEstrutDetalhe.Text = "201"
+        c.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'"))
+        VBLibrary.VB6Methods.Unload6(c)
+    End Sub
+
+    <Fact>
+    Public Sub ContabilizacaoDaRubricaIncluiImprimeEExclui()
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
+                "INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES ('001', 901, 'Contábil')",
+                "INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgDenomGrupamento) VALUES ('001', 901, 1, 'Proventos')")
+        Dim f As f77GrupoContabil = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabil
+        f.Show(0)
+        f.PL1.Retorno1 = "T5"
+        f.PL1.Retorno2 = "Plano Contábil"
+        Aciona(f, "PL1_Change", CShort(0), True)
+        f.PL1.Retorno1 = "901"
+        f.PL1.Retorno2 = "Contábil"
+        Aciona(f, "PL1_Change", CShort(1), True)
+        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        f.txSubGrupo.Text = "1"
+        Aciona(f, "txSubGrupo_LostFocus")
+        f.txContaMestra.Text = "20"
+        Aciona(f, "txContaMestra_LostFocus")
+        f.txPercentual.Text = ""
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodEmpresa = '001' AND gcoCodGrupo = 901 AND gcoCodSubGrupo = 1 AND gcoCodPlanoContas = 'T5' AND gcoCodContaEstrutMestra = '20' AND gcoPercentual = 100"))
+        Assert.Equal("Encargos", f.grCot.get_TextMatrix(1, 3))
+
+        Clica(f.CRTBAR1, "IMPRIME")
+        Dim r As f77GrupoContabilImprime = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabilImprime
+        r.optOpc(1).Value = True
+        Clica(r.CRTBAR1, "IMPRIME")
+        Assert.Contains("{GRUPAMENTO_CONTABILIZACAO.gcoCodGrupo} = 901", Relatorio("rrgrct"))
+        VBLibrary.VB6Methods.Unload6(r)
+
+        f.grCot.Row = 1
+        Aciona(f, "grCot_Click")
+        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5'"))
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
+End Class
