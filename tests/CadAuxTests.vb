@@ -97,8 +97,7 @@ Public Class CadAuxTests
     End Sub
 
     <Fact>
-    Public Sub EspecieIncluiVinculaFolhaEExclui()
-        Executa("INSERT INTO TIPOFOLHA (tflCodEmpresa, tflCodFolha, tflDenominRotina) VALUES ('000', 'T1', 'Folha de Teste')")
+    Public Sub EspecieIncluiMostraEExclui()
         Dim f As f77CadEspeciePagto = Global.ZentaRia.My.MyProject.Forms.f77CadEspeciePagto
         f.Show(0)
         Clica(f.CRTBAR1, "INCLUI")
@@ -110,19 +109,28 @@ Public Class CadAuxTests
         f.CRTBAR1.CR_ClicaBotao(cr_tb_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM FIN_ESPECIE_PAGTO WHERE CodEmpresa = '000' AND CodEspecie = 'T1' AND Denominacao = 'Boleto' AND NroDiasFlout = 5 AND SinalFlout = 1 AND FloutDtTitulo = 2 AND GeracaoTitulo = 0"))
 
-        ' The species is shown again from the list, and its payroll types are linked and unlinked.
         f.grEspPg.Row = 1
         Aciona(f, "grEspPg_Click")
         Assert.Equal("5", f.txDiasFlout.Text)
         Assert.True(f.opDtPagamento(2).Value)
+        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = 'T1'"))
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
+    <Fact>
+    Public Sub EspecieVinculaEDesvinculaFolha()
+        Executa("INSERT INTO TIPOFOLHA (tflCodEmpresa, tflCodFolha, tflDenominRotina) VALUES ('000', 'T1', 'Folha de Teste')",
+                "INSERT INTO FIN_ESPECIE_PAGTO (CodEmpresa, CodEspecie, Denominacao) VALUES ('000', 'T1', 'Boleto')")
+        Dim f As f77CadEspeciePagto = Global.ZentaRia.My.MyProject.Forms.f77CadEspeciePagto
+        f.Show(0)
+        f.grEspPg.Row = 1
+        Aciona(f, "grEspPg_Click")
         f.grFolha.Row = 1
         Aciona(f, "grFolha_DblClick")
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM FIN_ESPECIE_PAGTO_FOLHA WHERE CodEmpresa = '000' AND CodEspecie = 'T1' AND CodFolha = 'T1'"))
         Aciona(f, "grFolha_DblClick")
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM FIN_ESPECIE_PAGTO_FOLHA WHERE CodEspecie = 'T1'"))
-
-        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
-        Assert.Equal(0, Conta("SELECT COUNT(*) FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = 'T1'"))
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
