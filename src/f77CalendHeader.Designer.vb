@@ -45,23 +45,23 @@ Partial Class f77CalendHeader
         'txCodCalend
         '
         Me.txCodCalend.Enabled = False
-        Me.txCodCalend.Location = New System.Drawing.Point(84, 20)
+        Me.txCodCalend.Location = New System.Drawing.Point(100, 20)
         Me.txCodCalend.MaxLength = 20
         Me.txCodCalend.Name = "txCodCalend"
         Me.txCodCalend.Size = New System.Drawing.Size(83, 20)
         '
         'txDescricao
         '
-        Me.txDescricao.Location = New System.Drawing.Point(84, 48)
+        Me.txDescricao.Location = New System.Drawing.Point(100, 48)
         Me.txDescricao.MaxLength = 70
         Me.txDescricao.Name = "txDescricao"
-        Me.txDescricao.Size = New System.Drawing.Size(353, 20)
+        Me.txDescricao.Size = New System.Drawing.Size(337, 20)
         '
         'chkHabilitado
         '
-        Me.chkHabilitado.Location = New System.Drawing.Point(300, 20)
+        Me.chkHabilitado.Location = New System.Drawing.Point(250, 20)
         Me.chkHabilitado.Name = "chkHabilitado"
-        Me.chkHabilitado.Size = New System.Drawing.Size(137, 17)
+        Me.chkHabilitado.Size = New System.Drawing.Size(187, 17)
         Me.chkHabilitado.Text = "Calendário Desabilitado"
         '
         'Label1

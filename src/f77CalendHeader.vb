@@ -56,7 +56,7 @@ Partial Friend Class f77CalendHeader
                 liModoEdicao = 1
                 txCodCalend.Enabled = True
                 txCodCalend.SetFocus()
-                CRTBAR1.CR_SetBarra("2222102")
+                CRTBAR1.CR_SetBarra("2222100")
 
             Case "EDITA"
                 If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.PRIV_EDITA, 0) Then Exit Sub
@@ -64,7 +64,7 @@ Partial Friend Class f77CalendHeader
                 frEdicao.Caption = "Edição"
                 liModoEdicao = 0
                 txCodCalend.Enabled = False
-                CRTBAR1.CR_SetBarra("2222101")
+                CRTBAR1.CR_SetBarra("2222100")
 
             Case "EXCLUI"
                 If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
@@ -104,7 +104,7 @@ Partial Friend Class f77CalendHeader
                 frEdicao.Caption = "..."
                 frEdicao.Enabled = False
                 txCodCalend.Enabled = False
-                CRTBAR1.CR_SetBarra("1222201")
+                CRTBAR1.CR_SetBarra("1222200")
                 sMostraGrid()
         End Select
 
@@ -122,7 +122,7 @@ TrataErro:
 
         lsUsrPrivInd = PE_Priv.CalPagto
         CRTBAR1.CR_MostraTitulo(HSIS.MostraTituloTBar)
-        CRTBAR1.CR_SetBarra("1222201")
+        CRTBAR1.CR_SetBarra("1222200")
 
         Me.Left = 45
         Me.Top = 45
@@ -193,7 +193,7 @@ TrataErro:
         chkHabilitado.Value = If(grCot.Text = "Não", 1, 0)
         grCot.Col = 0
         lfLoading = False
-        CRTBAR1.CR_SetBarra("2112101")
+        CRTBAR1.CR_SetBarra("2112100")
     End Sub
 
     Private Sub grCot_DblClick() Handles grCot.DblClick
@@ -202,11 +202,11 @@ TrataErro:
     End Sub
 
     Private Sub txDescricao_Change() Handles txDescricao.Change
-        If Not lfLoading Then CRTBAR1.CR_SetBarra("2111101")
+        If Not lfLoading Then CRTBAR1.CR_SetBarra("2111100")
     End Sub
 
     Private Sub chkHabilitado_Click() Handles chkHabilitado.Click
-        If Not lfLoading Then CRTBAR1.CR_SetBarra("2111101")
+        If Not lfLoading Then CRTBAR1.CR_SetBarra("2111100")
     End Sub
 
 End Class
