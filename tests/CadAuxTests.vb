@@ -44,19 +44,18 @@ Public Class CadAuxTests
         f.txDenom.Text = "Série Um"
         f.CRTBAR1.CR_ClicaBotao(cr_tb_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM FIN_SERIEPAGTO WHERE CodEmpresa = '000' AND Codigo = 'T1' AND Denominacao = 'Série Um' AND Habilitado = 0"))
-        Assert.Equal("T1", f.grCot.get_TextMatrix(1, 0))
 
         ' A double click calls the entry up; disabling it is saved as Habilitado 1.
-        f.grCot.Row = 1
+        Linha(f.grCot, "T1")
         Aciona(f, "grCot_Click")
         Aciona(f, "grCot_DblClick")
         Assert.Equal("Série Um", f.txDenom.Text)
         f.chkDesabilitada.Value = 1
         f.CRTBAR1.CR_ClicaBotao(cr_tb_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM FIN_SERIEPAGTO WHERE Codigo = 'T1' AND Habilitado = 1"))
-        Assert.Equal("Não", f.grCot.get_TextMatrix(1, 3))
+        Assert.Equal("Não", f.grCot.get_TextMatrix(Linha(f.grCot, "T1"), 3))
 
-        f.grCot.Row = 1
+        Linha(f.grCot, "T1")
         Aciona(f, "grCot_Click")
         f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM FIN_SERIEPAGTO WHERE Codigo = 'T1'"))
@@ -72,7 +71,7 @@ Public Class CadAuxTests
         f.txDescricao.Text = "Mensal"
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM FIN_CALEND_HEADER WHERE CodEmpresa = '001' AND NroFilial = 0 AND CodCalend = 'T1' AND Descricao = 'Mensal' AND Habilitado = 0"))
-        Assert.Equal("Sim", f.grCot.get_TextMatrix(1, 2))
+        Assert.Equal("Sim", f.grCot.get_TextMatrix(Linha(f.grCot, "T1"), 2))
 
         f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
         f.txCodCalend.Text = "T1"
@@ -82,14 +81,14 @@ Public Class CadAuxTests
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM FIN_CALEND_HEADER WHERE CodCalend = 'T1'"))
 
         f.CRTBAR1.CR_ClicaBotao(crCancelar)
-        f.grCot.Row = 1
+        Linha(f.grCot, "T1")
         Aciona(f, "grCot_Click")
         Aciona(f, "grCot_DblClick")
         f.chkHabilitado.Value = 1
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM FIN_CALEND_HEADER WHERE CodCalend = 'T1' AND Descricao = 'Mensal' AND Habilitado = 1"))
 
-        f.grCot.Row = 1
+        Linha(f.grCot, "T1")
         Aciona(f, "grCot_Click")
         f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM FIN_CALEND_HEADER WHERE CodCalend = 'T1'"))
@@ -109,7 +108,7 @@ Public Class CadAuxTests
         f.CRTBAR1.CR_ClicaBotao(cr_tb_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM FIN_ESPECIE_PAGTO WHERE CodEmpresa = '000' AND CodEspecie = 'T1' AND Denominacao = 'Boleto' AND NroDiasFlout = 5 AND SinalFlout = 1 AND FloutDtTitulo = 2 AND GeracaoTitulo = 0"))
 
-        f.grEspPg.Row = 1
+        Linha(f.grEspPg, "T1")
         Aciona(f, "grEspPg_Click")
         Assert.Equal("5", f.txDiasFlout.Text)
         Assert.True(f.opDtPagamento(2).Value)
@@ -124,9 +123,9 @@ Public Class CadAuxTests
                 "INSERT INTO FIN_ESPECIE_PAGTO (CodEmpresa, CodEspecie, Denominacao) VALUES ('000', 'T1', 'Boleto')")
         Dim f As f77CadEspeciePagto = Global.ZentaRia.My.MyProject.Forms.f77CadEspeciePagto
         f.Show(0)
-        f.grEspPg.Row = 1
+        Linha(f.grEspPg, "T1")
         Aciona(f, "grEspPg_Click")
-        f.grFolha.Row = 1
+        Linha(f.grFolha, "T1")
         Aciona(f, "grFolha_DblClick")
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM FIN_ESPECIE_PAGTO_FOLHA WHERE CodEmpresa = '000' AND CodEspecie = 'T1' AND CodFolha = 'T1'"))
         Aciona(f, "grFolha_DblClick")

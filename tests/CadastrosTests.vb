@@ -18,6 +18,14 @@ Public Module Registros
         Return CInt(CR77LibLogin.HSIS.BDConexao.Execute(pSql).Fields(0).Value)
     End Function
 
+    ''' <summary>Makes current, and returns, the grid's row whose first column holds pCodigo.</summary>
+    Public Function Linha(ByVal pGrade As VBLibrary.VB6MSFlexGrid, ByVal pCodigo As String) As Integer
+        For i As Integer = 1 To pGrade.Rows - 1
+            If pGrade.get_TextMatrix(i, 0) = pCodigo Then pGrade.Row = i : Return i
+        Next
+        Throw New Xunit.Sdk.XunitException(pCodigo & " is not in the grid")
+    End Function
+
     ''' <summary>Clicks the toolbar's button as the user does: only a shown, enabled button answers.</summary>
     Public Sub Clica(ByVal pBarra As CRToolBar80.CRTBAR, ByVal pChave As String)
         CType(pBarra.Controls(0), ToolStrip).Items(pChave).PerformClick()
@@ -53,7 +61,7 @@ Public Class CadastrosTests
         f.opPlanoPermanente(1).Value = True
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM TIPO_PLANO WHERE tplCodEmpresa = '001' AND tplCodPlanoContas = 'T1' AND tplPlanoPermanente = 1"))
-        Assert.Equal("Trabalho", f.grCot.get_TextMatrix(1, 2))
+        Assert.Equal("Trabalho", f.grCot.get_TextMatrix(Linha(f.grCot, "T1"), 2))
 
         f.txCodTpPlano.Text = "T1"
         f.CRTBAR1.CR_ClicaBotao(TB_EDITAR)

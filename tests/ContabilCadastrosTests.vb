@@ -120,7 +120,7 @@ Public Class ContabilCadastrosTests
         f.txPercentual.Text = ""
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodEmpresa = '001' AND gcoCodGrupo = 901 AND gcoCodSubGrupo = 1 AND gcoCodPlanoContas = 'T5' AND gcoCodContaEstrutMestra = '20' AND gcoPercentual = 100"))
-        Assert.Equal("Encargos", f.grCot.get_TextMatrix(1, 3))
+        Assert.Equal("Encargos", f.grCot.get_TextMatrix(Linha(f.grCot, "1"), 3))
 
         Clica(f.CRTBAR1, "IMPRIME")
         Dim r As f77GrupoContabilImprime = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabilImprime
@@ -129,7 +129,7 @@ Public Class ContabilCadastrosTests
         Assert.Contains("{GRUPAMENTO_CONTABILIZACAO.gcoCodGrupo} = 901", Relatorio("rrgrct"))
         VBLibrary.VB6Methods.Unload6(r)
 
-        f.grCot.Row = 1
+        Linha(f.grCot, "1")
         Aciona(f, "grCot_Click")
         f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5'"))
