@@ -71,9 +71,12 @@ Public Class CadastrosTests
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM TIPO_PLANO WHERE tplCodPlanoContas = 'T1' AND tplDenominacao = 'Plano Alterado' AND tplHabilitado = 1"))
 
+        ' Deleting the chart deletes its structure accounts too.
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra) VALUES ('001', 'T1', '10')")
         f.txCodTpPlano.Text = "T1"
         f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM TIPO_PLANO WHERE tplCodPlanoContas = 'T1'"))
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T1'"))
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 

@@ -129,8 +129,16 @@ Public Class ContabilCadastrosTests
         Assert.Contains("{GRUPAMENTO_CONTABILIZACAO.gcoCodGrupo} = 901", Relatorio("rrgrct"))
         VBLibrary.VB6Methods.Unload6(r)
 
+        ' A sub-group whose shares do not total 100 keeps the form open.
+        Executa("UPDATE GRUPAMENTO_CONTABILIZACAO SET gcoPercentual = 60 WHERE gcoCodPlanoContas = 'T5'")
+        Responde(Windows.Forms.DialogResult.OK)
+        VBLibrary.VB6Methods.Unload6(f)
+        Assert.False(f.IsDisposed)
+        Assert.Contains("Crítica", Dialogos)
+
         Linha(f.grCot, "1")
         Aciona(f, "grCot_Click")
+        Responde(Windows.Forms.DialogResult.Yes)
         f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5'"))
         VBLibrary.VB6Methods.Unload6(f)
