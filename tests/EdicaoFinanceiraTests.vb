@@ -10,14 +10,6 @@ Public Class EdicaoFinanceiraTests
 
     Public Sub New()
         AbreSessao()
-        ' The main window that the forms take their icon from (MDIZentaRia is not in the build yet).
-        If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New System.Windows.Forms.Form
-        If ZentaRia.CTLib.PE_Priv.EdcIntegrFin = "" Then
-            ' A user holding every privilege of the module, as the main window's company choice gives them.
-            CR77LibLogin.HSIS.UsrNivel = 1
-            CR77LibLogin.HSIS.UsrPrivilegioNivel = "11111111"
-            Assert.True(ZentaRia.CTLib.CT_fVerificaAcesso())
-        End If
         ' The program's regional settings (pt-BR): its dates go into SQL as dd/mm/yyyy.
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
         CR77LibLogin.HSIS.CustomID = ""
@@ -60,18 +52,15 @@ Public Class EdicaoFinanceiraTests
     End Function
 
     ''' <summary>
-    ''' The header form that the main window's Edição menu opens for the customisation, with the
-    ''' generation of 03/2024 chosen in its list (job 70).
+    ''' The header form that the main window's Integração Financeira › Edição menu opens for the
+    ''' customisation, with the generation of 03/2024 chosen in its list (job 70).
     ''' </summary>
     Private Function fAbreGeracao() As Object
-        Dim f As Object
-        Select Case CR77LibLogin.HSIS.CustomID
-            Case "CST0060", "CST0121", "CST0124"
-                f = New ZentaRia.f77MovimentoFinHeaderNew
-            Case Else
-                f = New ZentaRia.f77MovimentoFinHeader
-        End Select
-        f.Show()
+        Dim m = ZentaRia.My.MyProject.Forms.MDIZentaRia
+        If Not m.Visible Then m.Show()
+        m.mnuIntFin(1).PerformClick()
+        Dim f As Object = m.ActiveMdiChild
+        Assert.Equal(If({"CST0060", "CST0121", "CST0124"}.Contains(CR77LibLogin.HSIS.CustomID), "f77MovimentoFinHeaderNew", "f77MovimentoFinHeader"), f.Name)
         f.MskCompet.Text = "032024"
         Assert.Equal(1, f.CbLista.ListCount)
         f.CbLista.ListIndex = 0
@@ -209,13 +198,22 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("", d.GridDet.get_TextMatrix(2, 28))
     End Sub
 
+    ''' <summary>The De-Para form as the titles' form opens it (job 74), on the type that the user chooses in its list.</summary>
+    Private Function fAbreDePara(ByVal pTipo As String) As ZentaRia.frmCadDePara
+        CR77LibLogin.HSIS.CustomID = "CST0083"
+        fAbreGeracao().cmdDePara.PerformClick()
+        Dim d = ZentaRia.My.MyProject.Forms.frmCadDePara
+        For i = 0 To d.cmbTipoDePara.ListCount - 1
+            If d.cmbTipoDePara.List(i).StartsWith(pTipo & " ") Then d.cmbTipoDePara.ListIndex = i
+        Next
+        Return d
+    End Function
+
     <Fact>
     Public Sub NavegaNosMapeamentosPorTipo()
         Executa("DELETE FROM CST_DEPARA WHERE TipoDePara IN ('SINDICATO', 'EMPRESA')")
         Executa("INSERT INTO CST_DEPARA (TipoDePara, CodHumanus, DenHumanus, CodDestino, DenDestino) VALUES ('SINDICATO', 'S1', 'Sindicato 1', 'DS1', 'Destino S1'), ('EMPRESA', '001', 'Empresa', 'DE1', 'Destino E')")
-        Dim d As New ZentaRia.frmCadDePara
-        d.Show()
-        d.sSetaTabela("sindicato")
+        Dim d = fAbreDePara("SINDICATO")
         Assert.Equal("S1", d.msfDados.get_TextMatrix(1, 0))
         Assert.Equal("", d.msfDados.get_TextMatrix(2, 0))
         ClicaLinha(d, d.msfDados, 1)
@@ -229,9 +227,7 @@ Public Class EdicaoFinanceiraTests
         Executa("DELETE FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO'")
         Executa("DELETE FROM SINDICATO")
         Executa("INSERT INTO SINDICATO (sinCodSindicato, sinNomeSindicato) VALUES ('S9', 'Sindicato 9'), ('S8', 'Sindicato 8')")
-        Dim d As New ZentaRia.frmCadDePara
-        d.Show()
-        d.sSetaTabela("SINDICATO")
+        Dim d = fAbreDePara("SINDICATO")
         d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_INCLUI)
         ' The Humanus code comes from the type's pick list (its first entry, in code order, is taken).
         Responde(System.Windows.Forms.DialogResult.OK)
