@@ -211,14 +211,18 @@ Public Class EdicaoFinanceiraTests
 
     <Fact>
     Public Sub NavegaNosMapeamentosPorTipo()
-        Executa("DELETE FROM CST_DEPARA WHERE TipoDePara IN ('SINDICATO', 'EMPRESA')")
-        Executa("INSERT INTO CST_DEPARA (TipoDePara, CodHumanus, DenHumanus, CodDestino, DenDestino) VALUES ('SINDICATO', 'S1', 'Sindicato 1', 'DS1', 'Destino S1'), ('EMPRESA', '001', 'Empresa', 'DE1', 'Destino E')")
-        Dim d = fAbreDePara("SINDICATO")
-        Assert.Equal("S1", d.msfDados.get_TextMatrix(1, 0))
+        ' Beside the fixed types, each characteristic of CARACTERISTICA_HEADER is a type of its own.
+        Executa("DELETE FROM CARACTERISTICA_HEADER WHERE cahCodAssunto = 'MAOOBRA'")
+        Executa("INSERT INTO CARACTERISTICA_HEADER (cahCodAssunto, cahDenominacao) VALUES ('MAOOBRA', 'Mão de Obra')")
+        Executa("DELETE FROM CST_DEPARA WHERE TipoDePara IN ('MAOOBRA', 'EMPRESA')")
+        Executa("INSERT INTO CST_DEPARA (TipoDePara, CodHumanus, DenHumanus, CodDestino, DenDestino) VALUES ('MAOOBRA', 'M1', 'Direta', 'DM1', 'Destino M1'), ('EMPRESA', '001', 'Empresa', 'DE1', 'Destino E')")
+        Dim d = fAbreDePara("MAOOBRA")
+        Assert.EndsWith(" - Mão de Obra", d.cmbTipoDePara.Text)
+        Assert.Equal("M1", d.msfDados.get_TextMatrix(1, 0))
         Assert.Equal("", d.msfDados.get_TextMatrix(2, 0))
         ClicaLinha(d, d.msfDados, 1)
-        Assert.Equal("DS1", d.txtCodDestino.Text)
-        Assert.Equal("Destino S1", d.txtDenDestino.Text)
+        Assert.Equal("DM1", d.txtCodDestino.Text)
+        Assert.Equal("Destino M1", d.txtDenDestino.Text)
         Assert.Empty(Dialogos)
     End Sub
 
