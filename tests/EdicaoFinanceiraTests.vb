@@ -118,6 +118,9 @@ Public Class EdicaoFinanceiraTests
     <InlineData("CST0060")>
     Public Sub ExcluiOTituloESeusDetalhes(ByVal pCustomID As String)
         CR77LibLogin.HSIS.CustomID = pCustomID
+        ' The title goes in every branch of the generation.
+        Executa("INSERT INTO MOV_FINANCEIRO_HEADER (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_TITULO) VALUES ('2024-03-15', '10:20:30', ?, '2', '03/2024', 'E1', 'T1')", CR77LibLogin.HSIS.CodEmpresa)
+        Executa("INSERT INTO MOV_FINANCEIRO_DETALHE (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_TITULO, ID_LINHA) VALUES ('2024-03-15', '10:20:30', ?, '2', '03/2024', 'E1', 'T1', '1')", CR77LibLogin.HSIS.CodEmpresa)
         Dim f = fAbreGeracao()
         ClicaLinha(f, f.GridHeader, 1)
         Responde(System.Windows.Forms.DialogResult.Yes)
@@ -126,6 +129,7 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal(0L, Le("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T1'"))
         Assert.Equal(2L, Le("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T2'"))
         Assert.Equal("T2", f.GridHeader.get_TextMatrix(1, 2))
+        Assert.Equal("", f.GridHeader.get_TextMatrix(2, 2))
     End Sub
 
     <Theory>
@@ -257,15 +261,16 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("", d.msfDados.get_TextMatrix(1, 0))
     End Sub
 
-    ''' <summary>Exports every title of the list (job 75) into an empty folder; the files written, by name.</summary>
-    Private Function fExporta(ByVal f As Object) As SortedDictionary(Of String, String())
+    ''' <summary>Exports every title of the list (job 75), or only the one marked, into an empty folder; the files written, by name.</summary>
+    Private Function fExporta(ByVal f As Object, Optional ByVal pSoOTitulo As Integer = -1) As SortedDictionary(Of String, String())
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "zentaria_exportacao")
         If IO.Directory.Exists(sDir) Then IO.Directory.Delete(sDir, True)
         IO.Directory.CreateDirectory(sDir)
         ' The folder chooser opens on the session's temporary folder; closing it keeps that folder.
         CR77LibLogin.HSIS.DiretorioTemp = sDir
         f.cmdExportacao.PerformClick()
-        f.cmdSelFilTodos.PerformClick()
+        Assert.Equal(2, f.lstTitulos.ListCount)
+        If pSoOTitulo < 0 Then f.cmdSelFilTodos.PerformClick() Else f.lstTitulos.Selected(pSoOTitulo) = True
         Responde(System.Windows.Forms.DialogResult.Cancel)
         f.cmdGeraExportacao.PerformClick()
         Assert.Equal({"Seleção de Diretório"}, Dialogos.ToArray())
@@ -275,6 +280,14 @@ Public Class EdicaoFinanceiraTests
         Next
         Return oArquivos
     End Function
+
+    <Fact>
+    Public Sub ExportaSoOsTitulosMarcados()
+        CR77LibLogin.HSIS.CustomID = "CST0083"
+        Dim oArquivos = fExporta(fAbreGeracao(), 1)
+        Assert.Equal({"001__F1_20032024.csv"}, oArquivos.Keys.ToArray())
+        Assert.Contains(";T2       ;", oArquivos.Values.First()(0))
+    End Sub
 
     ''' <summary>
     ''' Each customisation writes its files in its own layout: T1's lines are of individual
