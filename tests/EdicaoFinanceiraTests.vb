@@ -6,13 +6,15 @@
 Public Class EdicaoFinanceiraTests
     Implements IDisposable
 
+    ' The session's values that the tests change, given back when each test ends.
     Private ReadOnly mCultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+    Private ReadOnly mCustomID As String = CR77LibLogin.HSIS.CustomID
+    Private ReadOnly mDiretorioTemp As String = CR77LibLogin.HSIS.DiretorioTemp
 
     Public Sub New()
         AbreSessao()
         ' The program's regional settings (pt-BR): its dates go into SQL as dd/mm/yyyy.
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
-        CR77LibLogin.HSIS.CustomID = ""
         Executa("DELETE FROM MOV_FINANCEIRO_HEADER WHERE ID_COMPETENCIA = '03/2024'")
         Executa("DELETE FROM MOV_FINANCEIRO_DETALHE WHERE ID_COMPETENCIA = '03/2024'")
         Executa("DELETE FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = 'E1'")
@@ -26,10 +28,9 @@ Public Class EdicaoFinanceiraTests
         Next
     End Sub
 
-    Private ReadOnly mDiretorioTemp As String = CR77LibLogin.HSIS.DiretorioTemp
-
     Public Sub Dispose() Implements IDisposable.Dispose
         CR77LibLogin.HSIS.DiretorioTemp = mDiretorioTemp
+        CR77LibLogin.HSIS.CustomID = mCustomID
         For Each f As System.Windows.Forms.Form In New List(Of System.Windows.Forms.Form)(System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form))
             f.Dispose()
         Next
