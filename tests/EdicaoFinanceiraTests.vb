@@ -6,21 +6,15 @@
 Public Class EdicaoFinanceiraTests
     Implements IDisposable
 
+    ' The session's values that the tests change, given back when each test ends.
     Private ReadOnly mCultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+    Private ReadOnly mCustomID As String = CR77LibLogin.HSIS.CustomID
+    Private ReadOnly mDiretorioTemp As String = CR77LibLogin.HSIS.DiretorioTemp
 
     Public Sub New()
         AbreSessao()
-        ' The main window that the forms take their icon from (MDIZentaRia is not in the build yet).
-        If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New System.Windows.Forms.Form
-        If ZentaRia.CTLib.PE_Priv.EdcIntegrFin = "" Then
-            ' A user holding every privilege of the module, as the main window's company choice gives them.
-            CR77LibLogin.HSIS.UsrNivel = 1
-            CR77LibLogin.HSIS.UsrPrivilegioNivel = "11111111"
-            Assert.True(ZentaRia.CTLib.CT_fVerificaAcesso())
-        End If
         ' The program's regional settings (pt-BR): its dates go into SQL as dd/mm/yyyy.
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
-        CR77LibLogin.HSIS.CustomID = ""
         Executa("DELETE FROM MOV_FINANCEIRO_HEADER WHERE ID_COMPETENCIA = '03/2024'")
         Executa("DELETE FROM MOV_FINANCEIRO_DETALHE WHERE ID_COMPETENCIA = '03/2024'")
         Executa("DELETE FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = 'E1'")
@@ -34,10 +28,9 @@ Public Class EdicaoFinanceiraTests
         Next
     End Sub
 
-    Private ReadOnly mDiretorioTemp As String = CR77LibLogin.HSIS.DiretorioTemp
-
     Public Sub Dispose() Implements IDisposable.Dispose
         CR77LibLogin.HSIS.DiretorioTemp = mDiretorioTemp
+        CR77LibLogin.HSIS.CustomID = mCustomID
         For Each f As System.Windows.Forms.Form In New List(Of System.Windows.Forms.Form)(System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form))
             f.Dispose()
         Next
@@ -60,18 +53,15 @@ Public Class EdicaoFinanceiraTests
     End Function
 
     ''' <summary>
-    ''' The header form that the main window's Edição menu opens for the customisation, with the
-    ''' generation of 03/2024 chosen in its list (job 70).
+    ''' The header form that the main window's Integração Financeira › Edição menu opens for the
+    ''' customisation, with the generation of 03/2024 chosen in its list (job 70).
     ''' </summary>
     Private Function fAbreGeracao() As Object
-        Dim f As Object
-        Select Case CR77LibLogin.HSIS.CustomID
-            Case "CST0060", "CST0121", "CST0124"
-                f = New ZentaRia.f77MovimentoFinHeaderNew
-            Case Else
-                f = New ZentaRia.f77MovimentoFinHeader
-        End Select
-        f.Show()
+        Dim m = ZentaRia.My.MyProject.Forms.MDIZentaRia
+        If Not m.Visible Then m.Show()
+        m.mnuIntFin(1).PerformClick()
+        Dim f As Object = m.ActiveMdiChild
+        Assert.Equal(If({"CST0060", "CST0121", "CST0124"}.Contains(CR77LibLogin.HSIS.CustomID), "f77MovimentoFinHeaderNew", "f77MovimentoFinHeader"), f.Name)
         f.MskCompet.Text = "032024"
         Assert.Equal(1, f.CbLista.ListCount)
         f.CbLista.ListIndex = 0
@@ -129,6 +119,9 @@ Public Class EdicaoFinanceiraTests
     <InlineData("CST0060")>
     Public Sub ExcluiOTituloESeusDetalhes(ByVal pCustomID As String)
         CR77LibLogin.HSIS.CustomID = pCustomID
+        ' The title goes in every branch of the generation.
+        Executa("INSERT INTO MOV_FINANCEIRO_HEADER (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_TITULO) VALUES ('2024-03-15', '10:20:30', ?, '2', '03/2024', 'E1', 'T1')", CR77LibLogin.HSIS.CodEmpresa)
+        Executa("INSERT INTO MOV_FINANCEIRO_DETALHE (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_TITULO, ID_LINHA) VALUES ('2024-03-15', '10:20:30', ?, '2', '03/2024', 'E1', 'T1', '1')", CR77LibLogin.HSIS.CodEmpresa)
         Dim f = fAbreGeracao()
         ClicaLinha(f, f.GridHeader, 1)
         Responde(System.Windows.Forms.DialogResult.Yes)
@@ -137,6 +130,7 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal(0L, Le("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T1'"))
         Assert.Equal(2L, Le("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T2'"))
         Assert.Equal("T2", f.GridHeader.get_TextMatrix(1, 2))
+        Assert.Equal("", f.GridHeader.get_TextMatrix(2, 2))
     End Sub
 
     <Theory>
@@ -209,18 +203,31 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("", d.GridDet.get_TextMatrix(2, 28))
     End Sub
 
+    ''' <summary>The De-Para form as the titles' form opens it (job 74), on the type that the user chooses in its list.</summary>
+    Private Function fAbreDePara(ByVal pTipo As String) As ZentaRia.frmCadDePara
+        CR77LibLogin.HSIS.CustomID = "CST0083"
+        fAbreGeracao().cmdDePara.PerformClick()
+        Dim d = ZentaRia.My.MyProject.Forms.frmCadDePara
+        For i = 0 To d.cmbTipoDePara.ListCount - 1
+            If d.cmbTipoDePara.List(i).StartsWith(pTipo & " ") Then d.cmbTipoDePara.ListIndex = i
+        Next
+        Return d
+    End Function
+
     <Fact>
     Public Sub NavegaNosMapeamentosPorTipo()
-        Executa("DELETE FROM CST_DEPARA WHERE TipoDePara IN ('SINDICATO', 'EMPRESA')")
-        Executa("INSERT INTO CST_DEPARA (TipoDePara, CodHumanus, DenHumanus, CodDestino, DenDestino) VALUES ('SINDICATO', 'S1', 'Sindicato 1', 'DS1', 'Destino S1'), ('EMPRESA', '001', 'Empresa', 'DE1', 'Destino E')")
-        Dim d As New ZentaRia.frmCadDePara
-        d.Show()
-        d.sSetaTabela("sindicato")
-        Assert.Equal("S1", d.msfDados.get_TextMatrix(1, 0))
+        ' Beside the fixed types, each characteristic of CARACTERISTICA_HEADER is a type of its own.
+        Executa("DELETE FROM CARACTERISTICA_HEADER WHERE cahCodAssunto = 'MAOOBRA'")
+        Executa("INSERT INTO CARACTERISTICA_HEADER (cahCodAssunto, cahDenominacao) VALUES ('MAOOBRA', 'Mão de Obra')")
+        Executa("DELETE FROM CST_DEPARA WHERE TipoDePara IN ('MAOOBRA', 'EMPRESA')")
+        Executa("INSERT INTO CST_DEPARA (TipoDePara, CodHumanus, DenHumanus, CodDestino, DenDestino) VALUES ('MAOOBRA', 'M1', 'Direta', 'DM1', 'Destino M1'), ('EMPRESA', '001', 'Empresa', 'DE1', 'Destino E')")
+        Dim d = fAbreDePara("MAOOBRA")
+        Assert.EndsWith(" - Mão de Obra", d.cmbTipoDePara.Text)
+        Assert.Equal("M1", d.msfDados.get_TextMatrix(1, 0))
         Assert.Equal("", d.msfDados.get_TextMatrix(2, 0))
         ClicaLinha(d, d.msfDados, 1)
-        Assert.Equal("DS1", d.txtCodDestino.Text)
-        Assert.Equal("Destino S1", d.txtDenDestino.Text)
+        Assert.Equal("DM1", d.txtCodDestino.Text)
+        Assert.Equal("Destino M1", d.txtDenDestino.Text)
         Assert.Empty(Dialogos)
     End Sub
 
@@ -229,9 +236,7 @@ Public Class EdicaoFinanceiraTests
         Executa("DELETE FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO'")
         Executa("DELETE FROM SINDICATO")
         Executa("INSERT INTO SINDICATO (sinCodSindicato, sinNomeSindicato) VALUES ('S9', 'Sindicato 9'), ('S8', 'Sindicato 8')")
-        Dim d As New ZentaRia.frmCadDePara
-        d.Show()
-        d.sSetaTabela("SINDICATO")
+        Dim d = fAbreDePara("SINDICATO")
         d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_INCLUI)
         ' The Humanus code comes from the type's pick list (its first entry, in code order, is taken).
         Responde(System.Windows.Forms.DialogResult.OK)
@@ -257,15 +262,16 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("", d.msfDados.get_TextMatrix(1, 0))
     End Sub
 
-    ''' <summary>Exports every title of the list (job 75) into an empty folder; the files written, by name.</summary>
-    Private Function fExporta(ByVal f As Object) As SortedDictionary(Of String, String())
+    ''' <summary>Exports every title of the list (job 75), or only the one marked, into an empty folder; the files written, by name.</summary>
+    Private Function fExporta(ByVal f As Object, Optional ByVal pSoOTitulo As Integer = -1) As SortedDictionary(Of String, String())
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "zentaria_exportacao")
         If IO.Directory.Exists(sDir) Then IO.Directory.Delete(sDir, True)
         IO.Directory.CreateDirectory(sDir)
         ' The folder chooser opens on the session's temporary folder; closing it keeps that folder.
         CR77LibLogin.HSIS.DiretorioTemp = sDir
         f.cmdExportacao.PerformClick()
-        f.cmdSelFilTodos.PerformClick()
+        Assert.Equal(2, f.lstTitulos.ListCount)
+        If pSoOTitulo < 0 Then f.cmdSelFilTodos.PerformClick() Else f.lstTitulos.Selected(pSoOTitulo) = True
         Responde(System.Windows.Forms.DialogResult.Cancel)
         f.cmdGeraExportacao.PerformClick()
         Assert.Equal({"Seleção de Diretório"}, Dialogos.ToArray())
@@ -275,6 +281,14 @@ Public Class EdicaoFinanceiraTests
         Next
         Return oArquivos
     End Function
+
+    <Fact>
+    Public Sub ExportaSoOsTitulosMarcados()
+        CR77LibLogin.HSIS.CustomID = "CST0083"
+        Dim oArquivos = fExporta(fAbreGeracao(), 1)
+        Assert.Equal({"001__F1_20032024.csv"}, oArquivos.Keys.ToArray())
+        Assert.Contains(";T2       ;", oArquivos.Values.First()(0))
+    End Sub
 
     ''' <summary>
     ''' Each customisation writes its files in its own layout: T1's lines are of individual
