@@ -90,7 +90,7 @@ Public Class RateioTests
         Next
     End Sub
 
-    ''' <summary>The export screen with March chosen and grouping 1 (subgroup 1 "Proventos", rubric 10) picked through its list.</summary>
+    ''' <summary>The export screen with March chosen and grouping 1 (subgroup 1 "Proventos", rubric 10) picked through its list and the Matrícula field chosen.</summary>
     Private Function AbreExportacao() As f77ExpFichaFinancNewFlex
         Executa("DELETE FROM GRUPO", "DELETE FROM GRUPAMENTO", "DELETE FROM GRUPAMENTO_RUBRICA", "DELETE FROM MATRICULA_EXTERNA", "DELETE FROM PESSOA_PESS",
                 "INSERT INTO GRUPO VALUES ('001', 1, 'Rateio')",
@@ -106,15 +106,17 @@ Public Class RateioTests
         f.mskCompetFinal.Text = "202403"
         Responde(DialogResult.OK)
         f.cmdPLst(0).PerformClick()
+        f.SSTab1.Tab = 10
+        f.lstCampos(0).Selected(5) = True
+        f.cmdAdicionaOuRemove(0).PerformClick()
         Return f
     End Function
 
     <Fact>
     Public Sub ExportaRateio()
         Dim f = AbreExportacao()
-        f.SSTab1.Tab = 10
-        f.lstCampos(0).Selected(5) = True
-        f.lstCampos(0).Selected(7) = True
+        f.lstCampos(0).Selected(4) = True
+        f.lstCampos(0).Selected(6) = True
         f.cmdAdicionaOuRemove(0).PerformClick()
         Dim sArquivo = IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "ExpRateio.csv")
         IO.File.Delete(sArquivo)
@@ -122,7 +124,48 @@ Public Class RateioTests
         f.cmdGerar(0).PerformClick()
         mGrava.Dispose()
         ' The period's label, the columns, then one line per person and lotação with the subgroup's value.
-        Assert.Equal({";;Marco-2024;", "Matrícula;Código Lotação;Proventos", "901;L1               ;250.00", "901;L2               ;750.00"}, IO.File.ReadAllLines(sArquivo))
+        Assert.Equal({";;;Marco-2024;", "Matrícula;Código Pessoa;Código Lotação;Proventos", "901;901;L1               ;250.00", "901;901;L2               ;750.00"}, IO.File.ReadAllLines(sArquivo))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeFichaFinanceiraSoMontaFiltros()
+        Dim f = AbreExportacao()
+        ' The toolbar's print, "Imprime Ficha Financeira" (both hidden), validates and builds the
+        ' filters only: no save dialog, no message.
+        Responde(DialogResult.OK)
+        f.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Empty(Dialogos)
+        f.mskCompet.Text = ""
+        f.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Equal({"Crítica"}, Dialogos)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ConsultaSalvaRecuperaEExclui()
+        Executa("DELETE FROM GRL_INFOR_ALVO_N WHERE griTipoBanco = 55", "DELETE FROM GRL_INFOR_ALVO_CLAUS WHERE gicTipoBanco = 55")
+        Dim f = AbreExportacao()
+        f.lstEmpresa.Selected(0) = True
+        f.cmdSalvaCons.PerformClick()
+        f.CRTBAR2.CR_ClicaBotao(1)
+        Assert.Equal("0001", f.TxCodigo.Text)
+        f.TxNome.Text = "Rateio de março"
+        f.CRTBAR2.CR_ClicaBotao(6)
+        f.CRTBAR2.CR_ClicaBotao(10)
+
+        ' Back to the empty filters, then the saved query marks them again.
+        f.cmdInicializaFiltros.PerformClick()
+        Assert.Equal(0, f.lstCampos(1).ListCount)
+        f.cmdPLst(2).PerformClick()
+        Assert.Equal("Rateio de março", f.TxNomeConsulta.Text)
+        Assert.True(f.lstEmpresa.Selected(0))
+        Assert.Equal("006 - Matrícula", f.lstCampos(1).List(0))
+
+        f.cmdSalvaCons.PerformClick()
+        Responde(DialogResult.Yes)
+        f.CRTBAR2.CR_ClicaBotao(5)
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM GRL_INFOR_ALVO_N WHERE griTipoBanco = 55")))
         f.Close()
     End Sub
 
