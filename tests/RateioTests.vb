@@ -32,6 +32,62 @@ Public Class RateioTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub LotacaoCotacaoNaImpressao()
+        Executa("DELETE FROM INDIC_ECONOMICO", "DELETE FROM INDICE_FATOR",
+                "INSERT INTO INDIC_ECONOMICO VALUES ('USD', 'Dólar')", "INSERT INTO INDICE_FATOR VALUES ('USD', '2024-03-01', 5, 2, 4, '')")
+        Dim f = GeraRateio()
+        f.SSTab1.Tab = 1
+        Responde(DialogResult.OK)
+        f.cmdPLst(2).PerformClick()
+        Atende("Cotação", Sub(d)
+                              DirectCast(d, f77Cotacao).lstCotacao.SelectedIndex = 0
+                              DirectCast(d, f77Cotacao).cmdConfirma.PerformClick()
+                          End Sub)
+        f.cmdCotacao.PerformClick()
+        Assert.Equal("01/03/2024", f.txeDataCotac.Text)
+        ' The report's amounts are multiplied by value x multiplier / divisor.
+        f.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Contains("Cotacao= 2.5", Relatorio("rrrtfl"))
+        f.Close()
+    End Sub
+
+    ''' <summary>Rubric 10 split by the days of March in each lotação (HIST_LOTACAO) or GPS code (HIST_COD_GFIP).</summary>
+    <Fact>
+    Public Sub RateioPelosDiasDoHistorico()
+        Executa("UPDATE RUBRICA SET rubParticipaRateio = 3 WHERE rubCodigoRubrica = 10",
+                "INSERT INTO HIST_LOTACAO VALUES (901, '2020-01-01', '001', 1, 'L1'), (901, '2024-03-11', '001', 1, 'L2')",
+                "INSERT INTO HIST_COD_GFIP VALUES (901, '2020-01-01', '001', '10'), (901, '2024-03-11', '001', '20')")
+        ' 10 days of 31 (0.322581) and the rest, for the value and for the reference.
+        GeraRateio().Close()
+        Assert.Equal({322.58, 9.68}, Linha("L1"))
+        Assert.Equal({677.42, 20.32}, Linha("L2"))
+        Executa("UPDATE SIS_OPCAO_MODULO SET Valor = '2' WHERE NroModulo = 6 AND NroOpcao = 8")
+        GeraRateio().Close()
+        Assert.Equal({322.58, 9.68}, Linha("10"))
+        Assert.Equal({677.42, 20.32}, Linha("20"))
+    End Sub
+
+    ''' <summary>Second phase: INSS follows the lotações of its base (rubric 10) and the net pay is each lotação's pay less its deductions.</summary>
+    <Fact>
+    Public Sub RateioPelaBaseELiquido()
+        Executa("INSERT INTO MOVIMENTO VALUES (901, 202403, '0101', '2024-03-01', 10, 'L1', 1, 0), (901, 202403, '0101', '2024-03-01', 10, 'L2', 3, 0)",
+                "UPDATE RUBRICA SET rubParticipaRateio = 2, rubRateioRubrBase = 50 WHERE rubCodigoRubrica = 20",
+                "INSERT INTO RUBRICA (rubCodEmpresa, rubCodigoRubrica, rubDenominacao, rubTipo, rubParticipaRateio, rubRateioRubrBase, rubIndImpressao, rubPrioridade, rubVincGeral) VALUES ('001', 999, 'Líquido', 'L', 2, 50, 6, 9, 'Liquido')",
+                "INSERT INTO FICHAFINANC_DETALHE VALUES (901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 999, 0, 900, 0)",
+                "DELETE FROM BASE", "INSERT INTO BASE VALUES (50, 10, 1, 1)")
+        GeraRateio().Close()
+        Assert.Equal(25.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L1' AND rtlCodigoRubrica = 20"))
+        Assert.Equal(75.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L2' AND rtlCodigoRubrica = 20"))
+        Assert.Equal(225.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L1' AND rtlCodigoRubrica = 999"))
+        Assert.Equal(675.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L2' AND rtlCodigoRubrica = 999"))
+    End Sub
+
+    Private Function Linha(ByVal pLotacao As String) As Double()
+        Dim rs = Consulta("SELECT rtlValorMonetario, rtlValorReferencia FROM RATEIO_LOTAC WHERE rtlCodLotacao = ? AND rtlCodigoRubrica = 10", pLotacao)
+        Return {rs.Fields(0).Value, rs.Fields(1).Value}
+    End Function
+
     ''' <summary>Opens the allocation screen on the generated March run, ticked, as the user leaves it after job 37.</summary>
     Private Function GeraRateio() As f77RateioLotacao
         Dim f As New f77RateioLotacao
@@ -81,12 +137,26 @@ Public Class RateioTests
         f.Close()
     End Sub
 
-    Private WithEvents mGrava As Timer
+    Private WithEvents mDialogo As Timer
+    Private mTitulo As String
+    Private mAcao As Action(Of Object)
 
-    ''' <summary>Accepts the file name that the save dialog offers, as the user does.</summary>
-    Private Sub mGrava_Tick() Handles mGrava.Tick
+    ''' <summary>From now on, the modal dialog titled pTitulo gets pAcao, as the user's answer, before
+    ''' Responde's next turn closes it.</summary>
+    Private Sub Atende(ByVal pTitulo As String, ByVal pAcao As Action(Of Object))
+        Responde(DialogResult.OK)
+        mTitulo = pTitulo
+        mAcao = pAcao
+        mDialogo = New Timer With {.Interval = 20, .Enabled = True}
+    End Sub
+
+    Private Sub mDialogo_Tick() Handles mDialogo.Tick
         For Each d As Form In Application.OpenForms
-            If d.Modal And d.Text = "Gravar Arquivo em" Then d.AcceptButton.PerformClick() : Exit For
+            If d.Modal And d.Text = mTitulo Then
+                mDialogo.Stop()
+                mAcao(d)
+                Exit For
+            End If
         Next
     End Sub
 
@@ -120,9 +190,8 @@ Public Class RateioTests
         f.cmdAdicionaOuRemove(0).PerformClick()
         Dim sArquivo = IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "ExpRateio.csv")
         IO.File.Delete(sArquivo)
-        mGrava = New Timer With {.Interval = 50, .Enabled = True}
+        Atende("Gravar Arquivo em", Sub(d) d.AcceptButton.PerformClick())
         f.cmdGerar(0).PerformClick()
-        mGrava.Dispose()
         ' The period's label, the columns, then one line per person and lotação with the subgroup's value.
         Assert.Equal({";;;Marco-2024;", "Matrícula;Código Pessoa;Código Lotação;Proventos", "901;901;L1               ;250.00", "901;901;L2               ;750.00"}, IO.File.ReadAllLines(sArquivo))
         f.Close()
