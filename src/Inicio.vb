@@ -20,6 +20,10 @@ Public Module Inicio
         Dim oLgn As CRLgnMgr80.CRPerfil
 
         On Error GoTo L0
+        If oCfg("Cultura") <> "" Then
+            System.Globalization.CultureInfo.DefaultThreadCurrentCulture = New System.Globalization.CultureInfo(oCfg("Cultura"))
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.DefaultThreadCurrentCulture
+        End If
         If pBanco = "" Then pBanco = oCfg("BancoDados")
         HSIS.BDConexao = New ADODB.Connection
         HSIS.BDConexao.Open("Server=" & oCfg("Servidor") & ";Port=" & oCfg("Porta") & ";Database=" & pBanco & ";User ID=" & oCfg("Usuario") & ";Password=" & oCfg("Senha"))

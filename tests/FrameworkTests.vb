@@ -51,7 +51,7 @@ Public Class FrameworkTests
     <Fact>
     Public Sub ValuesAndTextsAreFormattedAndParsedBack()
         Assert.Equal("1,234.50", oLib.CR_fFormataValor(1234.5))
-        Assert.Equal(1234.5, oLib.CR_DesformatVlr("1,234.50"))
+        Assert.Equal("1234.5", oLib.CR_DesformatVlr("1,234.50"))
         Assert.Equal(0.02, oLib.CR_fTrunca(0.025, 2))
         Assert.Equal(-1.23, oLib.CR_fTrunca(-1.239, 2))
         Assert.Equal("0007", oLib.CR_fAjustaDireita(7, 4, "0"))

@@ -201,14 +201,17 @@ Namespace CR77Lib
             Return Format(CDbl(pValor), "#,##0.00")
         End Function
 
-        ''' <summary>The number in a formatted value: "1,234.50" gives 1234.5.</summary>
-        Public Function CR_DesformatVlr(ByVal pValor As Object) As Double
+        ''' <summary>
+        ''' The number in a value formatted in the user's regional settings, written as SQL and the
+        ''' reports take it (point decimals): "1.234,50" in pt-BR gives "1234.5"; "" gives "0".
+        ''' </summary>
+        Public Function CR_DesformatVlr(ByVal pValor As Object) As String
             Dim s As String = Trim("" & pValor)
-            If s = "" Then Return 0
-            Return Double.Parse(s, Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture)
+            If s = "" Then Return "0"
+            Return Double.Parse(s, Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture).ToString(Globalization.CultureInfo.InvariantCulture)
         End Function
 
-        Public Function CR_fDesformatVlr(ByVal pValor As Object) As Double
+        Public Function CR_fDesformatVlr(ByVal pValor As Object) As String
             Return CR_DesformatVlr(pValor)
         End Function
 

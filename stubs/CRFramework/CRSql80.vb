@@ -63,7 +63,13 @@ Namespace CRSql80
                     i += 1
                 End If
             Loop
-            mSQLGerado = sb.ToString()
+            ' "col NULL" marks the side of an outer join that may be missing; the joins are written
+            ' as LEFT JOIN already, so the mark is dropped (outside quoted text).
+            Dim vPartes() As String = sb.ToString().Split("'"c)
+            For p As Integer = 0 To vPartes.Length - 1 Step 2
+                vPartes(p) = Text.RegularExpressions.Regex.Replace(vPartes(p), "(?<![Ii][Ss])(?<![Nn][Oo][Tt])(?<=[\w\]])\s+NULL(?=\s*=|\s+AND\b|\s*\))", "")
+            Next
+            mSQLGerado = String.Join("'", vPartes)
             Return True
         End Function
 
