@@ -191,7 +191,7 @@ Public Class InicioTests
             mMDI.Toolbar_Button5.PerformClick()
             Dim aCalc As New List(Of Process)
             For i = 1 To 50
-                aCalc = Process.GetProcesses().Where(Function(p) p.ProcessName.EndsWith("xcalc") And Not lAntes.Contains(p.Id)).ToList()
+                aCalc = Process.GetProcesses().Where(Function(p) Not lAntes.Contains(p.Id) AndAlso fNome(p).EndsWith("xcalc")).ToList()
                 If aCalc.Count > 0 Then Exit For
                 Threading.Thread.Sleep(100)
             Next
@@ -203,6 +203,15 @@ Public Class InicioTests
             Environment.SetEnvironmentVariable("PATH", sPath)
         End Try
     End Sub
+
+    ''' <summary>The name of a process, "" when it ended meanwhile (other programs run on the machine).</summary>
+    Private Shared Function fNome(ByVal p As Process) As String
+        Try
+            Return p.ProcessName
+        Catch ex As InvalidOperationException
+            Return ""
+        End Try
+    End Function
 
     <Fact>
     Public Sub Job8_AjudaMostraOArquivo()
