@@ -9,7 +9,6 @@ Namespace CRToolBar80
     Public Enum crEnumTBBotoes
         TB_INCLUI = 1
         TB_NOVO = 1
-        crbtNovo = 1
         TB_ALTERAR = 4
         TB_EDITAR = 4
         tbbAltera = 4
@@ -19,6 +18,9 @@ Namespace CRToolBar80
         cr_tb_CHAMA_CONSULTA = 4
         tpBotExcluir = 5
         TB_SALVA = 6
+        ' Its one caller (f77EstruturaConta) reads it as "an edit waits to be saved": while it is
+        ' active the chart can't change, and closing asks to save and clicks it.
+        crbtNovo = 6
         cr_tb_SALVA = 6
         ' Cancel drops the edit and reloads the list: the forms also click it to refresh.
         crCancela = 7
