@@ -162,7 +162,8 @@ Public Class RateioTests
 
     ''' <summary>The export screen with March chosen and grouping 1 (subgroup 1 "Proventos", rubric 10) picked through its list and the Matrícula field chosen.</summary>
     Private Function AbreExportacao() As f77ExpFichaFinancNewFlex
-        Executa("DELETE FROM GRUPO", "DELETE FROM GRUPAMENTO", "DELETE FROM GRUPAMENTO_RUBRICA", "DELETE FROM MATRICULA_EXTERNA", "DELETE FROM PESSOA_PESS",
+        Executa("DELETE FROM GRUPO", "DELETE FROM GRUPAMENTO", "DELETE FROM GRUPAMENTO_RUBRICA", "DELETE FROM MATRICULA_EXTERNA", "DELETE FROM PESSOA_PESS", "DELETE FROM LOTACAO WHERE lotCodLotacao IN ('L1', 'L2')",
+                "INSERT INTO LOTACAO (lotCodEmpresa, lotCodLotacao, lotDenominacao, lotHabilitado) VALUES ('001', 'L1', 'Obra Norte', 0), ('001', 'L2', 'Obra Sul', 0)",
                 "INSERT INTO GRUPO VALUES ('001', 1, 'Rateio')",
                 "INSERT INTO GRUPAMENTO VALUES ('001', 1, 1, 'V', 'Proventos')",
                 "INSERT INTO GRUPAMENTO_RUBRICA VALUES ('001', 1, 1, 10, 0, 1, 1)",
@@ -194,6 +195,25 @@ Public Class RateioTests
         f.cmdGerar(0).PerformClick()
         ' The period's label, the columns, then one line per person and lotação with the subgroup's value.
         Assert.Equal({";;;Marco-2024;", "Matrícula;Código Pessoa;Código Lotação;Proventos", "901;901;L1               ;250.00", "901;901;L2               ;750.00"}, IO.File.ReadAllLines(sArquivo))
+        f.Close()
+    End Sub
+
+    ''' <summary>The synthetic model: one line per company, branch and lotação, its rubrics summed by subgroup.</summary>
+    <Fact>
+    Public Sub ExportaRateioSinteticoPorLotacao()
+        Dim f = AbreExportacao()
+        Executa("INSERT INTO GRUPAMENTO_RUBRICA VALUES ('001', 1, 1, 20, 0, 1, 1)",
+                "INSERT INTO RATEIO_LOTAC (rtlCodEmpresa, rtlNroFilial, rtlCodLotacao, rtlCodPessoa, rtlTipoFolha, rtlTipoFolhaSecund, rtlDataCompet, rtlDtInicVigencia, rtlDtFimVigencia, rtlCaracFolha, rtlCodigoRubrica, rtlValorReferencia, rtlValorMonetario) VALUES " &
+                "('001', 1, 'L1', 901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 20, 0, 100)")
+        f.SSTab1.Tab = 0
+        f.OptMod(1).PerformClick()
+        Assert.Equal(CheckState.Checked, f.chkQuebraEFL.CheckState)
+        Dim sArquivo = IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "ExpRateio.csv")
+        IO.File.Delete(sArquivo)
+        Atende("Gravar Arquivo em", Sub(d) d.AcceptButton.PerformClick())
+        f.cmdGerar(0).PerformClick()
+        Assert.Equal({";;;;Marco-2024;", "Empresa;Filial;CodLotacao;Lotacao;Proventos", "001;1;L1               ;OBRA NORTE                    ;350.00", "001;1;L2               ;OBRA SUL                      ;750.00"},
+                     IO.File.ReadAllLines(sArquivo))
         f.Close()
     End Sub
 
