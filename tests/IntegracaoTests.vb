@@ -35,15 +35,19 @@ Public Class IntegracaoTests
     ''' </summary>
     Friend Shared Sub Cenario()
         BaseTeste.AbreSessao()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        ' The program's regional dates (dd/mm/yyyy, as the grids show them) with its SQL's numbers.
+        Dim oCultura = CType(Globalization.CultureInfo.InvariantCulture.Clone(), Globalization.CultureInfo)
+        oCultura.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+        Threading.Thread.CurrentThread.CurrentCulture = oCultura
         If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New Form
         For Each t As String In {"GRUPO", "GRUPAMENTO", "GRUPAMENTO_RUBRICA", "GRUPAMENTO_CONTABILIZACAO", "CONTA_ESTRUTURA", "CONTA_CONTABIL",
                                  "FIN_ESPECIE_PAGTO", "FIN_ESPECIE_PAGTO_FOLHA", "LOTACAO", "MAPA_CUSTO", "CENTRO_CUSTO", "FICHAFINANC_HEADER",
                                  "FICHAFINANC_DETALHE", "RATEIO_LOTAC", "TIPOFOLHA", "PARAMCALC", "TIPO_PLANO", "SIS_PARAM_GEF",
-                                 "MOV_FINANCEIRO_HEADER", "MOV_FINANCEIRO_DETALHE", "CONTABIL_TRAB_PROJ_ATIV_CPAG", "HIST_LOTACAO"}
+                                 "MOV_FINANCEIRO_HEADER", "MOV_FINANCEIRO_DETALHE", "CONTABIL_TRAB_PROJ_ATIV_CPAG", "HIST_LOTACAO",
+                                 "CONTABIL_TRAB", "LANCAMENTO_CONTABIL"}
             HSIS.BDConexao.Execute("DELETE FROM " & t)
         Next
-        Executa("INSERT INTO SIS_PARAM_GEF (TipoGEF, CodEmpresa, NroFilial, NroParam, Valor) VALUES (1, ?, 0, 49, ?), (1, ?, 0, 48, ?)", "001", "PL1", "001", "1")
+        Executa("INSERT INTO SIS_PARAM_GEF (TipoGEF, CodEmpresa, NroFilial, NroParam, Valor) VALUES (1, ?, 0, 49, ?), (1, ?, 0, 48, ?), (1, ?, 0, 51, ?), (1, ?, 0, 50, ?)", "001", "PL1", "001", "1", "001", "PL1", "001", "1")
         Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplHabilitado) VALUES (?, ?, ?, 0)", "001", "PL1", "Plano Geral")
         Executa("INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES (?, 1, ?)", "001", "Folha")
         Executa("INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgCodGrupamento, gsgDenomGrupamento) VALUES (?, 1, 1, ?, ?)", "001", "N", "Salários")
