@@ -30,4 +30,44 @@ Public Class ContabilizacaoTests
         Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LANCAMENTO_CONTABIL WHERE lctCodContaEstrutMestra = ?", "2101")), 2)
     End Sub
 
+    ''' <summary>The report's job as the report stand-in received it.</summary>
+    Private Shared Function Relatorio(ByVal pNome As String) As String
+        Return IO.File.ReadAllText(IO.Path.Combine(HSIS.DiretorioTemp, pNome & ".txt"))
+    End Function
+
+    <Fact>
+    Public Sub ImprimeContabilizacao()
+        IntegracaoTests.Cenario()
+        IO.File.Delete(IO.Path.Combine(HSIS.DiretorioTemp, "rrctan.txt"))
+        Dim f As New ZentaRia.f77ContabilizacaoImprime
+        f.Show()
+        BaseTeste.Responde(DialogResult.OK)
+        f.txeCompet.Text = "202403"
+        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(0))
+        f.opRel(0).Value = True
+        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+        f.Close()
+
+        Dim sJob As String = Relatorio("rrctan")
+        Assert.Contains("{CONTA_CONTABIL.ccoCodPlanoContas} = 'PL1'", sJob)
+        Assert.Contains("{LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sJob)
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeMovimentoIndividual()
+        IntegracaoTests.Cenario()
+        IO.File.Delete(IO.Path.Combine(HSIS.DiretorioTemp, "rrprvs.txt"))
+        Dim f As New ZentaRia.f77MovimContabilImprime
+        f.Show()
+        BaseTeste.Responde(DialogResult.OK)
+        f.txeCompet.Text = "202403"
+        f.optOpc(0).Value = True
+        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+        f.Close()
+
+        Dim sJob As String = Relatorio("rrprvs")
+        Assert.Contains("{CONTABIL_TRAB.cttCodEmpresa} = '001'", sJob)
+        Assert.Contains("DtCompetAux= '202403'", sJob)
+    End Sub
+
 End Class
