@@ -70,4 +70,27 @@ Public Class ContabilizacaoTests
         Assert.Contains("DtCompetAux= '202403'", sJob)
     End Sub
 
+    <Fact>
+    Public Sub GeraContabilizacaoProjetos()
+        IntegracaoTests.Cenario()
+        Dim f As New ZentaRia.f77GeraContabilizacaoNew
+        f.Show()
+        BaseTeste.Responde(DialogResult.Yes)
+        f.lstEmpresa.Selected(0) = True
+        f.lstTpFolha.Selected(0) = True
+        f.txeCompet.Text = "202403"
+        IntegracaoTests.Chama(f, "txeCompet_LostFocus")
+        IntegracaoTests.Chama(f, "cmdBuscaFolhas_Click")
+        Assert.Equal("01.01", f.grCot.TextMatrix(1, 1))
+        f.grCot.Row = 1
+        IntegracaoTests.Chama(f, "grCot_Click")
+        f.opContbl(1).Value = True
+        f.opGeracao(0).Value = True
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB")), 2)
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LANCAMENTO_CONTABIL WHERE lctCodContaEstrutMestra = ?", "2101")), 2)
+    End Sub
+
 End Class
