@@ -93,4 +93,26 @@ Public Class ContabilizacaoTests
         Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LANCAMENTO_CONTABIL WHERE lctCodContaEstrutMestra = ?", "2101")), 2)
     End Sub
 
+    <Fact>
+    Public Sub ExportaContabilizacao()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("DELETE FROM RELDOC_DETAL")
+        IntegracaoTests.Executa("INSERT INTO RELDOC_DETAL (rldCodIdent, rldCodDetal, rldDenominacao, rldNomeExterno) VALUES (?, ?, ?, ?)", "EXPCTBL", "01", "Exportação contábil", "rrctex.rpt")
+        IO.File.Delete(IO.Path.Combine(HSIS.DiretorioTemp, "rrctex.txt"))
+        Dim f As New ZentaRia.f77ContabilizacaoImprime
+        f.Show()
+        BaseTeste.Responde(DialogResult.OK)
+        f.txeCompet.Text = "202403"
+        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(0))
+        f.opRel(2).Value = True
+        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(1))
+        f.chkDestExp.Value = CheckState.Checked
+        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+        f.Close()
+
+        ' The export layout chosen in the list is the report that receives the postings.
+        Dim sJob As String = Relatorio("rrctex")
+        Assert.Contains("{LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sJob)
+    End Sub
+
 End Class
