@@ -40,6 +40,11 @@ Public Class IntegracaoTests
         oCultura.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
         Threading.Thread.CurrentThread.CurrentCulture = oCultura
         If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New Form
+        ' No customisation and no project allocation, whatever an earlier test chose.
+        HSIS.CustomID = ""
+        CTLib.P_CstGlb = ""
+        CTLib.CT_TipoRateioProjeto = 0
+        CTLib.CT_TipoContabilização = 0
         For Each t As String In {"GRUPO", "GRUPAMENTO", "GRUPAMENTO_RUBRICA", "GRUPAMENTO_CONTABILIZACAO", "CONTA_ESTRUTURA", "CONTA_CONTABIL",
                                  "FIN_ESPECIE_PAGTO", "FIN_ESPECIE_PAGTO_FOLHA", "LOTACAO", "MAPA_CUSTO", "CENTRO_CUSTO", "FICHAFINANC_HEADER",
                                  "FICHAFINANC_DETALHE", "RATEIO_LOTAC", "TIPOFOLHA", "PARAMCALC", "TIPO_PLANO", "SIS_PARAM_GEF",
