@@ -74,13 +74,12 @@ Public Class IntegracaoTests
 
     ''' <summary>Types the competence and marks the species row, as the user does.</summary>
     Friend Shared Sub Seleciona(ByVal pForm As Object)
-        Chama(pForm, "txeCompet_GotFocus")
         pForm.txeCompet.Text = "202403"
         Chama(pForm, "txeCompet_LostFocus")
-        Chama(pForm, "txeCompetF_GotFocus")
         pForm.txeCompetF.Text = "202403"
         Chama(pForm, "txeCompetF_LostFocus")
-        Chama(pForm, "txeDtProcessamento_GotFocus")
+        ' The processing date takes its mask when it gets the focus.
+        If pForm.GetType().GetMethod("txeDtProcessamento_GotFocus", BindingFlags.Instance Or BindingFlags.NonPublic) IsNot Nothing Then Chama(pForm, "txeDtProcessamento_GotFocus")
         pForm.txeDtProcessamento.Text = "31032024"
         pForm.grEspPg.Row = 1
         pForm.grEspPg.Col = 0
@@ -107,6 +106,21 @@ Public Class IntegracaoTests
         ' Phase 3: the payroll detail is marked integrated.
         Assert.Equal(1, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
         Assert.Equal({f.Caption}, BaseTeste.Dialogos)
+    End Sub
+
+    <Fact>
+    Public Sub SelecionaFolhasDasEmpresas()
+        Cenario()
+        Dim f As New ZentaRia.f77GeraIntegracaoCPagarNew
+        f.Show()
+        BaseTeste.Responde(DialogResult.OK)
+        f.lstEmpresa.Selected(0) = True
+        Chama(f, "lstEmpresa_Click")
+        Seleciona(f)
+        ' The company's branch and the payroll linked to the chosen species are offered.
+        Assert.Equal(1, f.lstFilial.ListCount)
+        Assert.Equal("01.01", f.grCot.TextMatrix(1, 0))
+        f.Close()
     End Sub
 
 End Class
