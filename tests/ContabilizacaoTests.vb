@@ -115,4 +115,28 @@ Public Class ContabilizacaoTests
         Assert.Contains("{LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sJob)
     End Sub
 
+    <Fact>
+    Public Sub SomaLinhasDeMesmaChaveNoRateio()
+        IntegracaoTests.Cenario()
+        Dim o As New ZentaRia.oContabilTrab
+        o.BD = HSIS.BDConexao
+        o.TipoBanco = HSIS.BDClasse
+        o.CodEmpresa = "001"
+        o.NroFilial = 1
+        o.CodCentroCusto = "CC1"
+        o.CodLotacao = "L1"
+        o.CodPessoa = 7
+        o.CodGrupo = 1
+        o.CodSubGrupo = 1
+        o.CodContaEstrutMestra = "2101"
+        o.TipoRateio = 1
+        o.Valor = 100.5
+        o.Salva(1)
+        o.Valor = 20
+        o.Salva(1)
+        ' With TipoRateio 1 a second line of the same key is added to the first.
+        Assert.Equal(1, CInt(IntegracaoTests.Valor("SELECT COUNT(*) FROM CONTABIL_TRAB")))
+        Assert.Equal(120.5, CDbl(IntegracaoTests.Valor("SELECT cttValor FROM CONTABIL_TRAB")))
+    End Sub
+
 End Class

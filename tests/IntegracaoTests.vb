@@ -109,6 +109,22 @@ Public Class IntegracaoTests
     End Sub
 
     <Fact>
+    Public Sub NaoIntegraDuasVezesAMesmaFolha()
+        Cenario()
+        For i As Integer = 1 To 2
+            Dim f As New ZentaRia.f77GeraIntegracaoCPagar
+            f.Show()
+            BaseTeste.Responde(DialogResult.OK)
+            Seleciona(f)
+            Chama(f, "cmdGeraCtbl_Click")
+            f.Close()
+        Next
+        ' The second run finds the payroll already marked: no new title, the numbering stays.
+        Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_HEADER")))
+        Assert.Equal("11", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = ?", "ESP1"))
+    End Sub
+
+    <Fact>
     Public Sub SelecionaFolhasDasEmpresas()
         Cenario()
         Dim f As New ZentaRia.f77GeraIntegracaoCPagarNew
