@@ -503,7 +503,9 @@ TrataErro:
             Exit Sub
         End If
 
-        If fVerVincLot() = 0 Then
+        i = fVerVincLot()
+        If i = -1 Then Exit Sub
+        If i = 0 Then
             If VB6Methods.MsgBox6("Há Lotação sem vinculação com Centro de Custo. Você deseja cancelar e revisar as vinculações?", vbCritical + vbYesNo, "Crítica") = vbYes Then Exit Sub
         End If
         VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
