@@ -31,7 +31,7 @@ Public Class IntegracaoTests
 
     ''' <summary>
     ''' One company, branch 1, lotação L1 split 60/40 between CC1 and CC2, group 1 subgroup 1 on
-    ''' rubric 100 posted to account 2101 of plan PL1, the payroll FOL of 2024/03 and species ESP1.
+    ''' rubric 100 posted to account 2101 of plan PL1, the payroll 0101 of 2024/03 and species ESP1.
     ''' </summary>
     Friend Shared Sub Cenario()
         BaseTeste.AbreSessao()
