@@ -31,19 +31,28 @@ Public Class IntegracaoTests
 
     ''' <summary>
     ''' One company, branch 1, lotação L1 split 60/40 between CC1 and CC2, group 1 subgroup 1 on
-    ''' rubric 100 posted to account 2101 of plan PL1, the payroll FOL of 2024/03 and species ESP1.
+    ''' rubric 100 posted to account 2101 of plan PL1, the payroll 0101 of 2024/03 and species ESP1.
     ''' </summary>
     Friend Shared Sub Cenario()
         BaseTeste.AbreSessao()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        ' The program's regional dates (dd/mm/yyyy, as the grids show them) with its SQL's numbers.
+        Dim oCultura = CType(Globalization.CultureInfo.InvariantCulture.Clone(), Globalization.CultureInfo)
+        oCultura.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+        Threading.Thread.CurrentThread.CurrentCulture = oCultura
         If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New Form
+        ' No customisation and no project allocation, whatever an earlier test chose.
+        HSIS.CustomID = ""
+        CTLib.P_CstGlb = ""
+        CTLib.CT_TipoRateioProjeto = 0
+        CTLib.CT_TipoContabilização = 0
         For Each t As String In {"GRUPO", "GRUPAMENTO", "GRUPAMENTO_RUBRICA", "GRUPAMENTO_CONTABILIZACAO", "CONTA_ESTRUTURA", "CONTA_CONTABIL",
                                  "FIN_ESPECIE_PAGTO", "FIN_ESPECIE_PAGTO_FOLHA", "LOTACAO", "MAPA_CUSTO", "CENTRO_CUSTO", "FICHAFINANC_HEADER",
                                  "FICHAFINANC_DETALHE", "RATEIO_LOTAC", "TIPOFOLHA", "PARAMCALC", "TIPO_PLANO", "SIS_PARAM_GEF",
-                                 "MOV_FINANCEIRO_HEADER", "MOV_FINANCEIRO_DETALHE", "CONTABIL_TRAB_PROJ_ATIV_CPAG", "HIST_LOTACAO"}
+                                 "MOV_FINANCEIRO_HEADER", "MOV_FINANCEIRO_DETALHE", "CONTABIL_TRAB_PROJ_ATIV_CPAG", "HIST_LOTACAO",
+                                 "CONTABIL_TRAB", "LANCAMENTO_CONTABIL"}
             HSIS.BDConexao.Execute("DELETE FROM " & t)
         Next
-        Executa("INSERT INTO SIS_PARAM_GEF (TipoGEF, CodEmpresa, NroFilial, NroParam, Valor) VALUES (1, ?, 0, 49, ?), (1, ?, 0, 48, ?)", "001", "PL1", "001", "1")
+        Executa("INSERT INTO SIS_PARAM_GEF (TipoGEF, CodEmpresa, NroFilial, NroParam, Valor) VALUES (1, ?, 0, 49, ?), (1, ?, 0, 48, ?), (1, ?, 0, 51, ?), (1, ?, 0, 50, ?)", "001", "PL1", "001", "1", "001", "PL1", "001", "1")
         Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplHabilitado) VALUES (?, ?, ?, 0)", "001", "PL1", "Plano Geral")
         Executa("INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES (?, 1, ?)", "001", "Folha")
         Executa("INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgCodGrupamento, gsgDenomGrupamento) VALUES (?, 1, 1, ?, ?)", "001", "N", "Salários")
@@ -65,13 +74,12 @@ Public Class IntegracaoTests
 
     ''' <summary>Types the competence and marks the species row, as the user does.</summary>
     Friend Shared Sub Seleciona(ByVal pForm As Object)
-        Chama(pForm, "txeCompet_GotFocus")
         pForm.txeCompet.Text = "202403"
         Chama(pForm, "txeCompet_LostFocus")
-        Chama(pForm, "txeCompetF_GotFocus")
         pForm.txeCompetF.Text = "202403"
         Chama(pForm, "txeCompetF_LostFocus")
-        Chama(pForm, "txeDtProcessamento_GotFocus")
+        ' The processing date takes its mask when it gets the focus.
+        If pForm.GetType().GetMethod("txeDtProcessamento_GotFocus", BindingFlags.Instance Or BindingFlags.NonPublic) IsNot Nothing Then Chama(pForm, "txeDtProcessamento_GotFocus")
         pForm.txeDtProcessamento.Text = "31032024"
         pForm.grEspPg.Row = 1
         pForm.grEspPg.Col = 0
@@ -98,6 +106,37 @@ Public Class IntegracaoTests
         ' Phase 3: the payroll detail is marked integrated.
         Assert.Equal(1, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
         Assert.Equal({f.Caption}, BaseTeste.Dialogos)
+    End Sub
+
+    <Fact>
+    Public Sub NaoIntegraDuasVezesAMesmaFolha()
+        Cenario()
+        For i As Integer = 1 To 2
+            Dim f As New ZentaRia.f77GeraIntegracaoCPagar
+            f.Show()
+            BaseTeste.Responde(DialogResult.OK)
+            Seleciona(f)
+            Chama(f, "cmdGeraCtbl_Click")
+            f.Close()
+        Next
+        ' The second run finds the payroll already marked: no new title, the numbering stays.
+        Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_HEADER")))
+        Assert.Equal("11", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = ?", "ESP1"))
+    End Sub
+
+    <Fact>
+    Public Sub SelecionaFolhasDasEmpresas()
+        Cenario()
+        Dim f As New ZentaRia.f77GeraIntegracaoCPagarNew
+        f.Show()
+        BaseTeste.Responde(DialogResult.OK)
+        f.lstEmpresa.Selected(0) = True
+        Chama(f, "lstEmpresa_Click")
+        Seleciona(f)
+        ' The company's branch and the payroll linked to the chosen species are offered.
+        Assert.Equal(1, f.lstFilial.ListCount)
+        Assert.Equal("01.01", f.grCot.TextMatrix(1, 0))
+        f.Close()
     End Sub
 
 End Class
