@@ -58,7 +58,6 @@ Public Class ContabilCadastrosTests
         f.txCodContaEstrutMestra.Text = pCodigo
         f.txDenominacao.Text = pNome
         f.opNatureza(1).Value = True
-        f.ckIdCaracFuncTipoSalar.Value = 1
         f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
     End Sub
 
@@ -84,6 +83,81 @@ Public Class ContabilCadastrosTests
         Responde(DialogResult.Yes)
         f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
         Assert.Equal(0L, Le("SELECT COUNT(*) FROM CONTA_ESTRUTURA"))
+    End Sub
+
+    <Fact>
+    Public Sub UmaContaComContasContabeisNaoMudaDeCaracteristica()
+        Dim f = fAbreEstrutura()
+        sIncluiEstrutura(f, "100", "Salarios")
+        Consulta("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe) VALUES (?, 'P1', '100', '1101')", CR77Lib.P_EmpPlnContbl)
+        ClicaNo(f, "P100")
+        Responde(DialogResult.OK)
+        f.cbCaractOrganiz.ListIndex = 3
+        ' fNaoPodeAlterar refuses it and the stored characteristic comes back.
+        Assert.Equal({"Crítica"}, Dialogos.ToArray())
+        Assert.Equal(2, f.cbCaractOrganiz.ListIndex)
+        Consulta("DELETE FROM CONTA_CONTABIL")
+        f.cbCaractOrganiz.ListIndex = 3
+        Assert.Equal(3, f.cbCaractOrganiz.ListIndex)
+        Assert.Equal({"Crítica"}, Dialogos.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The detail accounts of structure account 100 (jobs 52-54): its form, opened from the structure
+    ''' form, runs pAcoes while it is shown.
+    ''' </summary>
+    Private Shared Sub sAbreContas(ByVal pAcoes As Action(Of ZentaRia.f77ContaContabil))
+        Dim f = fAbreEstrutura()
+        sIncluiEstrutura(f, "100", "Salarios")
+        ClicaNo(f, "P100")
+        Dim bRodou As Boolean, oErro As Exception = Nothing
+        Dim c = ZentaRia.My.MyProject.Forms.f77ContaContabil
+        ' The form's own error handling would hide a failed assertion: it is carried out.
+        AddHandler c.Load, Sub()
+                               Try
+                                   pAcoes(c)
+                                   bRodou = True
+                               Catch ex As Exception
+                                   oErro = ex
+                               End Try
+                               c.Close()
+                           End Sub
+        f.cmdCtaDet.PerformClick()
+        If oErro IsNot Nothing Then Throw oErro
+        Assert.True(bRodou)
+    End Sub
+
+    ''' <summary>Types detail account pDetalhe in, exported as pExportado, with history 5.</summary>
+    Private Shared Sub sIncluiConta(ByVal c As ZentaRia.f77ContaContabil, ByVal pDetalhe As String, ByVal pExportado As String)
+        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crbtNovo)
+        c.txeCodContaEstrutDetalhe.Text = pDetalhe
+        c.txeCodContabilExportado.Text = pExportado
+        c.txCodHistorico.Text = "5"
+        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+    End Sub
+
+    <Fact>
+    Public Sub IncluiEditaEExcluiUmaContaContabil()
+        Dim sExportado As String = "", sDepois As String = "", lDepoisDeExcluir As Long = -1
+        sAbreContas(Sub(c)
+                        Assert.Equal("100", c.txCodContaEstrutMestra.Text)
+                        Assert.Equal("P1", c.txCodPlanoContas.Text)
+                        sIncluiConta(c, "1101", "31101")
+                        sExportado = Le("SELECT ccoCodContabilExportado FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'P1' AND ccoCodContaEstrutMestra = '100' AND ccoCodContaEstrutDetalhe = '1101' AND ccoCodHistorico = 5")
+                        ' The tree lists it (job 53); a click shows it.
+                        ClicaNo(c, "P1101")
+                        Assert.Equal("31101", Trim(c.txeCodContabilExportado.Text))
+                        c.txeCodContabilExportado.Text = "31199"
+                        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+                        sDepois = Le("SELECT ccoCodContabilExportado FROM CONTA_CONTABIL WHERE ccoCodContaEstrutDetalhe = '1101'")
+                        ClicaNo(c, "P1101")
+                        Responde(DialogResult.Yes)
+                        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
+                        lDepoisDeExcluir = Le("SELECT COUNT(*) FROM CONTA_CONTABIL")
+                    End Sub)
+        Assert.Equal("31101", sExportado)
+        Assert.Equal("31199", sDepois)
+        Assert.Equal(0L, lDepoisDeExcluir)
     End Sub
 
 End Class

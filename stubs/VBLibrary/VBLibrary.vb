@@ -995,6 +995,18 @@ Namespace VBLibrary
         Public Property AutoTab As Boolean
         Public Property ClipMode As MSMask.ClipModeConstants
 
+        ''' <summary>As in Windows Forms, a new mask keeps the text already typed (Mono's drops it).</summary>
+        Public Shadows Property Mask As String
+            Get
+                Return MyBase.Mask
+            End Get
+            Set(ByVal value As String)
+                Dim sTexto As String = Text
+                MyBase.Mask = value
+                If Text = "" Then Text = sTexto
+            End Set
+        End Property
+
         ''' <summary>The text as shown, with its literals and prompts.</summary>
         Public ReadOnly Property FormattedText As String
             Get
