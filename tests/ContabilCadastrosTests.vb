@@ -25,6 +25,9 @@ Public Class ContabilCadastrosTests
         Responde(DialogResult.OK)
     End Sub
 
+    ''' <summary>The toolbar's Imprimir button (the toolbar's ninth), that no enum member names.</summary>
+    Private Const ImprimeBotao As CRToolBar80.crEnumTBBotoes = 9
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
             f.Dispose()
@@ -158,6 +161,123 @@ Public Class ContabilCadastrosTests
         Assert.Equal("31101", sExportado)
         Assert.Equal("31199", sDepois)
         Assert.Equal(0L, lDepoisDeExcluir)
+    End Sub
+
+    <Fact>
+    Public Sub ContaContabilIncompletaOuRepetidaNaoEGravada()
+        Dim lSemHistorico As Long = -1, lRepetida As Long = -1, sDialogos As String = ""
+        sAbreContas(Sub(c)
+                        Responde(DialogResult.OK)
+                        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crbtNovo)
+                        c.txeCodContaEstrutDetalhe.Text = "1101"
+                        c.txeCodContabilExportado.Text = "31101"
+                        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+                        lSemHistorico = Le("SELECT COUNT(*) FROM CONTA_CONTABIL")
+                        sIncluiConta(c, "1101", "31101")
+                        ' The same detail account a second time: Salva answers 15.
+                        sIncluiConta(c, "1101", "31102")
+                        lRepetida = Le("SELECT COUNT(*) FROM CONTA_CONTABIL")
+                        ' The messages, leaving out the accounts' own modal form.
+                        sDialogos = String.Join("/", Dialogos.Where(Function(d) d <> c.Text))
+                    End Sub)
+        Assert.Equal(0L, lSemHistorico)
+        Assert.Equal(1L, lRepetida)
+        Assert.Equal("Crítica/Atualização", sDialogos)
+    End Sub
+
+    ''' <summary>
+    ''' The rubric accounting form as the main window opens it, with plan P1 and rubric group 1 chosen
+    ''' in its pick lists; structure account 100 of P1 typed in through the structure form.
+    ''' </summary>
+    Private Shared Function fAbreGrupo() As ZentaRia.f77GrupoContabil
+        Dim e = fAbreEstrutura()
+        sIncluiEstrutura(e, "100", "Salarios")
+        e.Close()
+        Consulta("DELETE FROM GRUPO")
+        Consulta("DELETE FROM GRUPAMENTO")
+        Consulta("INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES (?, 1, 'Proventos')", CR77Lib.P_EmpRubrica)
+        Consulta("INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgDenomGrupamento) VALUES (?, 1, 1, 'Salario Base')", CR77Lib.P_EmpRubrica)
+        Dim f = ZentaRia.My.MyProject.Forms.f77GrupoContabil
+        f.Show()
+        f.cmdPLst(0).PerformClick()
+        f.cmdPLst(1).PerformClick()
+        Assert.Equal("1", f.txCodGrupo.Text)
+        Return f
+    End Function
+
+    ''' <summary>Links sub-group 1 to account 100 with share pPercentual, through the Inclusão tab (job 56).</summary>
+    Private Shared Sub sIncluiVinculo(ByVal f As ZentaRia.f77GrupoContabil, ByVal pPercentual As String)
+        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crbtNovo)
+        Assert.Equal(1, f.SSTab1.Tab)
+        f.cmdPList(0).PerformClick()
+        f.cmdPList(1).PerformClick()
+        f.txPercentual.Text = pPercentual
+        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+    End Sub
+
+    <Fact>
+    Public Sub IncluiEditaEExcluiAContaDeUmSubGrupo()
+        Dim f = fAbreGrupo()
+        sIncluiVinculo(f, "")
+        ' A blank share is the whole of it.
+        Assert.Equal(100.0, Le("SELECT gcoPercentual FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodGrupo = 1 AND gcoCodSubGrupo = 1 AND gcoCodPlanoContas = 'P1' AND gcoCodContaEstrutMestra = '100'"))
+        ' The list shows it (job 55); a double click edits it.
+        Assert.Equal("Salario Base", f.grCot.get_TextMatrix(1, 1))
+        Assert.Equal("Salarios", f.grCot.get_TextMatrix(1, 3))
+        f.grCot.Row = 1
+        f.GetType().GetMethod("grCot_DblClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+        Assert.Equal("Salarios", f.txDenomContaMestra.Text)
+        f.txCentroResultado.Text = "CR9"
+        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+        Assert.Equal("CR9", Le("SELECT gcoReserva FROM GRUPAMENTO_CONTABILIZACAO"))
+        f.grCot.Row = 1
+        f.GetType().GetMethod("grCot_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+        Responde(DialogResult.Yes)
+        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
+        Assert.Equal(0L, Le("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO"))
+        Assert.Equal("", Trim(f.grCot.get_TextMatrix(1, 0)))
+    End Sub
+
+    <Fact>
+    Public Sub SubGrupoQueNaoSomaCemNaoDeixaFechar()
+        Dim f = fAbreGrupo()
+        sIncluiVinculo(f, "60")
+        Responde(DialogResult.OK)
+        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crbtSair)
+        Assert.False(f.IsDisposed)
+        Assert.True(f.Visible)
+        Assert.Equal({"Crítica"}, Dialogos.ToArray())
+        Consulta("UPDATE GRUPAMENTO_CONTABILIZACAO SET gcoPercentual = 100")
+        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crbtSair)
+        Assert.False(f.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeAContabilizacaoDasRubricas()
+        Dim f = fAbreGrupo()
+        sIncluiVinculo(f, "100")
+        IO.File.Delete(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "rrgrct.txt"))
+        f.CRTBAR1.CR_ClicaBotao(ImprimeBotao)
+        Dim r = ZentaRia.My.MyProject.Forms.f77GrupoContabilImprime
+        Assert.True(r.Visible)
+        r.optOpc(1).Value = True
+        r.CRTBAR1.CR_ClicaBotao(ImprimeBotao)
+        Dim sRelatorio = Relatorio("rrgrct")
+        Assert.Contains("{GRUPAMENTO_CONTABILIZACAO.gcoCodPlanoContas} = 'P1' and {GRUPAMENTO_CONTABILIZACAO.gcoCodGrupo} = 1", sRelatorio)
+        Assert.Contains("maskImpCtaEstrut= 'XXXXXX'", sRelatorio)
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeAEstruturaDoPlano()
+        Dim f = fAbreEstrutura()
+        IO.File.Delete(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "rrctrs.txt"))
+        f.CRTBAR1.CR_ClicaBotao(ImprimeBotao)
+        Dim r = ZentaRia.My.MyProject.Forms.f77EstruturaContaImprime
+        Assert.True(r.Visible)
+        r.optOpc(1).Value = True
+        r.opRel(1).Value = True
+        r.CRTBAR1.CR_ClicaBotao(ImprimeBotao)
+        Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'P1'", Relatorio("rrctrs"))
     End Sub
 
 End Class
