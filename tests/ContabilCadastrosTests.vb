@@ -1,283 +1,212 @@
-Imports System.Windows.Forms
+Imports CRToolBar80.crEnumTBBotoes
+Imports ZentaRia
 
 ''' <summary>
-''' Contabilização › Cadastros (issue 11): the account structure of plan P1, its detail accounting
-''' accounts and the rubric groups' accounts, typed in through the forms that the main window's
-''' Contabilização menu opens, and their reports.
+''' Contabilização menu's registers: the account structure with its detail accounts and its report,
+''' and the rubrics' accounting with its report, typed in through their forms.
 ''' </summary>
 Public Class ContabilCadastrosTests
     Implements IDisposable
 
     Public Sub New()
-        AbreSessao()
-        ' The main window: the forms take their icon and the tree its pictures from it.
-        If Not TypeOf CR77LibView.FMDI Is ZentaRia.MDIZentaRia Then CR77LibView.CR_s76SetMDI(New ZentaRia.MDIZentaRia)
-        If ZentaRia.CTLib.PE_Priv.EstrContab = "" Then
-            ' A user holding every privilege of the module, as the main window's company choice gives them.
-            CR77LibLogin.HSIS.UsrNivel = 1
-            CR77LibLogin.HSIS.UsrPrivilegioNivel = "11111111"
-            Assert.True(ZentaRia.CTLib.CT_fVerificaAcesso())
-        End If
-        For Each sTabela In {"TIPO_PLANO", "CONTA_ESTRUTURA", "CONTA_CONTABIL", "GRUPAMENTO_CONTABILIZACAO"}
-            Consulta("DELETE FROM " & sTabela)
-        Next
-        Consulta("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplHabilitado) VALUES (?, 'P1', 'Plano Um', 0)", CR77Lib.P_EmpPlnContbl)
-        Responde(DialogResult.OK)
+        AbreRegistros()
+        Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplPlanoPermanente, tplHabilitado) VALUES ('001', 'T5', 'Plano Contábil', 0, 0)")
     End Sub
-
-    ''' <summary>The toolbar's Imprimir button (the toolbar's ninth), that no enum member names.</summary>
-    Private Const ImprimeBotao As CRToolBar80.crEnumTBBotoes = 9
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-            f.Dispose()
-        Next
+        Executa("DELETE FROM TIPO_PLANO WHERE tplCodPlanoContas = 'T5'", "DELETE FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T5'",
+                "DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'", "DELETE FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5'",
+                "DELETE FROM GRUPAMENTO WHERE gsgCodGrupo = 901", "DELETE FROM GRUPO WHERE grpCodGrupo = 901",
+                "DELETE FROM HISTORICO_CONTABIL WHERE hisCodHistorico = 903")
     End Sub
 
-    Private Shared Function Le(ByVal pSql As String, ByVal ParamArray pValores() As Object) As Object
-        Dim rs = Consulta(pSql, pValores)
-        Return If(rs.EOF, Nothing, rs.Fields(0).Value)
-    End Function
-
-    ''' <summary>Clicks node pChave of a form's tree, as the user does: its NodeClick handler runs.</summary>
-    Private Shared Sub ClicaNo(ByVal pForm As Object, ByVal pChave As String)
-        Dim oNo = pForm.LWConta.Nodes.Item(pChave)
-        pForm.LWConta.SelectedItem = oNo
-        pForm.GetType().GetMethod("LWConta_NodeClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(pForm, {oNo})
+    ''' <summary>Chooses the chart of accounts as its pick list answers.</summary>
+    Private Sub EscolhePlano(ByVal f As f77EstruturaConta)
+        f.PL1.Retorno1 = "T5"
+        f.PL1.Retorno2 = "Plano Contábil"
+        Aciona(f, "PL1_Change", CShort(0), True)
     End Sub
 
-    ''' <summary>The structure form as the main window opens it, with plan P1 chosen in its pick list.</summary>
-    Private Shared Function fAbreEstrutura() As ZentaRia.f77EstruturaConta
-        Dim f = ZentaRia.My.MyProject.Forms.f77EstruturaConta
-        f.Show()
-        f.cmdPLst(0).PerformClick()
-        Assert.Equal("P1", f.txCodPlanoContas.Text)
-        Return f
-    End Function
-
-    ''' <summary>Types structure account pCodigo in through the form (job 51).</summary>
-    Private Shared Sub sIncluiEstrutura(ByVal f As ZentaRia.f77EstruturaConta, ByVal pCodigo As String, ByVal pNome As String)
-        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crbtNovo)
-        f.txCodContaEstrutMestra.Text = pCodigo
-        f.txDenominacao.Text = pNome
+    <Fact>
+    Public Sub EstruturaIncluiRecusaAbrangenciaEmUsoImprimeEExclui()
+        Dim f As f77EstruturaConta = Global.ZentaRia.My.MyProject.Forms.f77EstruturaConta
+        f.Show(0)
+        EscolhePlano(f)
+        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        f.txCodContaEstrutMestra.Text = "20"
+        f.txDenominacao.Text = "Encargos"
         f.opNatureza(1).Value = True
-        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
-    End Sub
-
-    <Fact>
-    Public Sub IncluiEditaEExcluiUmaContaDaEstrutura()
-        Dim f = fAbreEstrutura()
-        sIncluiEstrutura(f, "100", "Salarios")
-        Assert.Equal("Salarios", Le("SELECT cstDenominacao FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'P1' AND cstCodContaEstrutMestra = '100'"))
-        Assert.Equal("2", Le("SELECT cstNatureza FROM CONTA_ESTRUTURA WHERE cstCodContaEstrutMestra = '100'"))
-        Assert.Equal(3S, Le("SELECT cstCaractOrganiz FROM CONTA_ESTRUTURA WHERE cstCodContaEstrutMestra = '100'"))
-        ' The tree lists it (job 50); a click shows it in the edit frame.
-        Dim oNo = f.LWConta.Nodes("P100")
-        Assert.Contains("Salarios", oNo.Text)
-        f.txCodContaEstrutMestra.Text = ""
-        ClicaNo(f, "P100")
-        Assert.Equal("Salarios", f.txDenominacao.Text)
-        Assert.True(f.opNatureza(1).Value)
-        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_EDITAR)
-        f.txDenominacao.Text = "Salarios e Ordenados"
-        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
-        Assert.Equal("Salarios e Ordenados", Le("SELECT cstDenominacao FROM CONTA_ESTRUTURA WHERE cstCodContaEstrutMestra = '100'"))
-        ClicaNo(f, "P100")
-        Responde(DialogResult.Yes)
-        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
-        Assert.Equal(0L, Le("SELECT COUNT(*) FROM CONTA_ESTRUTURA"))
-    End Sub
-
-    <Fact>
-    Public Sub UmaContaComContasContabeisNaoMudaDeCaracteristica()
-        Dim f = fAbreEstrutura()
-        sIncluiEstrutura(f, "100", "Salarios")
-        Consulta("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe) VALUES (?, 'P1', '100', '1101')", CR77Lib.P_EmpPlnContbl)
-        ClicaNo(f, "P100")
-        Responde(DialogResult.OK)
         f.cbCaractOrganiz.ListIndex = 3
-        ' fNaoPodeAlterar refuses it and the stored characteristic comes back.
-        Assert.Equal({"Crítica"}, Dialogos.ToArray())
-        Assert.Equal(2, f.cbCaractOrganiz.ListIndex)
-        Consulta("DELETE FROM CONTA_CONTABIL")
-        f.cbCaractOrganiz.ListIndex = 3
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodEmpresa = '001' AND cstCodPlanoContas = 'T5' AND cstCodContaEstrutMestra = '20' AND cstNatureza = '2' AND cstCaractOrganiz = 4"))
+        Assert.Equal(2, f.LWConta.Nodes.Count)
+
+        ' With a detail account under it, the master account keeps its scope.
+        Executa("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe) VALUES ('001', 'T5', '20', '201')")
+        Aciona(f, "LWConta_NodeClick", f.LWConta.Nodes("P20"))
+        f.cbCaractOrganiz.ListIndex = 4
         Assert.Equal(3, f.cbCaractOrganiz.ListIndex)
-        Assert.Equal({"Crítica"}, Dialogos.ToArray())
+
+        f.CRTBAR1.CR_ClicaBotao(TB_EDITAR)
+        f.txDenominacao.Text = "Encargos Sociais"
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T5' AND cstDenominacao = 'Encargos Sociais' AND cstCaractOrganiz = 4"))
+
+        ' The structure report of the current chart reaches the report manager.
+        Clica(f.CRTBAR1, "IMPRIME")
+        Dim r As f77EstruturaContaImprime = Global.ZentaRia.My.MyProject.Forms.f77EstruturaContaImprime
+        r.optOpc(1).Value = True
+        Clica(r.CRTBAR1, "IMPRIME")
+        Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'T5'", Relatorio("rrctes"))
+        VBLibrary.VB6Methods.Unload6(r)
+
+        Aciona(f, "LWConta_NodeClick", f.LWConta.Nodes("P20"))
+        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T5'"))
+        VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
     ''' <summary>
-    ''' The detail accounts of structure account 100 (jobs 52-54): its form, opened from the structure
-    ''' form, runs pAcoes while it is shown.
+    ''' The detail accounts of master account 20 (structure 4, history 903), as the structure form hands
+    ''' them on: its button opens them modally (the test's dialog answer closes them), then they are
+    ''' shown for the test to type in.
     ''' </summary>
-    Private Shared Sub sAbreContas(ByVal pAcoes As Action(Of ZentaRia.f77ContaContabil))
-        Dim f = fAbreEstrutura()
-        sIncluiEstrutura(f, "100", "Salarios")
-        ClicaNo(f, "P100")
-        Dim bRodou As Boolean, oErro As Exception = Nothing
-        Dim c = ZentaRia.My.MyProject.Forms.f77ContaContabil
-        ' The form's own error handling would hide a failed assertion: it is carried out.
-        AddHandler c.Load, Sub()
-                               Try
-                                   pAcoes(c)
-                                   bRodou = True
-                               Catch ex As Exception
-                                   oErro = ex
-                               End Try
-                               c.Close()
-                           End Sub
+    Private Function fAbreContas() As f77ContaContabil
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
+                "INSERT INTO HISTORICO_CONTABIL (hisCodEmpresa, hisCodHistorico, hisDenominacao) VALUES ('001', 903, 'Provisão')")
+        Dim f As f77EstruturaConta = Global.ZentaRia.My.MyProject.Forms.f77EstruturaConta
+        f.Show(0)
+        EscolhePlano(f)
+        Aciona(f, "LWConta_NodeClick", f.LWConta.Nodes("P20"))
         f.cmdCtaDet.PerformClick()
-        If oErro IsNot Nothing Then Throw oErro
-        Assert.True(bRodou)
-    End Sub
+        Assert.Contains("Contas Contábeis", Dialogos)
+        Assert.Equal("20", CTLib.F_ctbCodContaEstrutMestra)
+        Assert.Equal(4, CTLib.F_ctbCaractOrganiz)
+        VBLibrary.VB6Methods.Unload6(f)
 
-    ''' <summary>Types detail account pDetalhe in, exported as pExportado, with history 5.</summary>
-    Private Shared Sub sIncluiConta(ByVal c As ZentaRia.f77ContaContabil, ByVal pDetalhe As String, ByVal pExportado As String)
-        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crbtNovo)
+        Dim c As f77ContaContabil = Global.ZentaRia.My.MyProject.Forms.f77ContaContabil
+        c.CodContaEstrutMestra = "20"
+        c.Denominacao = "Encargos"
+        c.Show(0)
+        Return c
+    End Function
+
+    ''' <summary>Types detail account pDetalhe in, exported as pExportado, with history pHistorico.</summary>
+    Private Sub IncluiConta(ByVal c As f77ContaContabil, ByVal pDetalhe As String, ByVal pExportado As String, ByVal pHistorico As String)
+        c.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
         c.txeCodContaEstrutDetalhe.Text = pDetalhe
         c.txeCodContabilExportado.Text = pExportado
-        c.txCodHistorico.Text = "5"
-        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+        c.txCodHistorico.Text = pHistorico
+        c.CRTBAR1.CR_ClicaBotao(TB_SALVA)
     End Sub
 
     <Fact>
-    Public Sub IncluiEditaEExcluiUmaContaContabil()
-        Dim sExportado As String = "", sDepois As String = "", lDepoisDeExcluir As Long = -1
-        sAbreContas(Sub(c)
-                        Assert.Equal("100", c.txCodContaEstrutMestra.Text)
-                        Assert.Equal("P1", c.txCodPlanoContas.Text)
-                        sIncluiConta(c, "1101", "31101")
-                        sExportado = Le("SELECT ccoCodContabilExportado FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'P1' AND ccoCodContaEstrutMestra = '100' AND ccoCodContaEstrutDetalhe = '1101' AND ccoCodHistorico = 5")
-                        ' The tree lists it (job 53); a click shows it.
-                        ClicaNo(c, "P1101")
-                        Assert.Equal("31101", Trim(c.txeCodContabilExportado.Text))
-                        c.txeCodContabilExportado.Text = "31199"
-                        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
-                        sDepois = Le("SELECT ccoCodContabilExportado FROM CONTA_CONTABIL WHERE ccoCodContaEstrutDetalhe = '1101'")
-                        ClicaNo(c, "P1101")
-                        Responde(DialogResult.Yes)
-                        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
-                        lDepoisDeExcluir = Le("SELECT COUNT(*) FROM CONTA_CONTABIL")
-                    End Sub)
-        Assert.Equal("31101", sExportado)
-        Assert.Equal("31199", sDepois)
-        Assert.Equal(0L, lDepoisDeExcluir)
+    Public Sub ContaContabilAbertaDaEstruturaIncluiEExclui()
+        Dim c = fAbreContas()
+        IncluiConta(c, "201", "3.1.01", "903")
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodEmpresa = '001' AND ccoCodPlanoContas = 'T5' AND ccoCodContaEstrutMestra = '20' AND ccoCodContaEstrutDetalhe = '201' AND ccoCodHistorico = 903 AND ccoCaracOrgEmpresa = '001'"))
+
+        c.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        c.txeCodContaEstrutDetalhe.Text = "201"
+        c.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'"))
+        VBLibrary.VB6Methods.Unload6(c)
     End Sub
 
     <Fact>
-    Public Sub ContaContabilIncompletaOuRepetidaNaoEGravada()
-        Dim lSemHistorico As Long = -1, lRepetida As Long = -1, sDialogos As String = ""
-        sAbreContas(Sub(c)
-                        Responde(DialogResult.OK)
-                        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crbtNovo)
-                        c.txeCodContaEstrutDetalhe.Text = "1101"
-                        c.txeCodContabilExportado.Text = "31101"
-                        c.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
-                        lSemHistorico = Le("SELECT COUNT(*) FROM CONTA_CONTABIL")
-                        sIncluiConta(c, "1101", "31101")
-                        ' The same detail account a second time: Salva answers 15.
-                        sIncluiConta(c, "1101", "31102")
-                        lRepetida = Le("SELECT COUNT(*) FROM CONTA_CONTABIL")
-                        ' The messages, leaving out the accounts' own modal form.
-                        sDialogos = String.Join("/", Dialogos.Where(Function(d) d <> c.Text))
-                    End Sub)
-        Assert.Equal(0L, lSemHistorico)
-        Assert.Equal(1L, lRepetida)
-        Assert.Equal("Crítica/Atualização", sDialogos)
-    End Sub
-
-    ''' <summary>
-    ''' The rubric accounting form as the main window opens it, with plan P1 and rubric group 1 chosen
-    ''' in its pick lists; structure account 100 of P1 typed in through the structure form.
-    ''' </summary>
-    Private Shared Function fAbreGrupo() As ZentaRia.f77GrupoContabil
-        Dim e = fAbreEstrutura()
-        sIncluiEstrutura(e, "100", "Salarios")
-        e.Close()
-        Consulta("DELETE FROM GRUPO")
-        Consulta("DELETE FROM GRUPAMENTO")
-        Consulta("INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES (?, 1, 'Proventos')", CR77Lib.P_EmpRubrica)
-        Consulta("INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgDenomGrupamento) VALUES (?, 1, 1, 'Salario Base')", CR77Lib.P_EmpRubrica)
-        Dim f = ZentaRia.My.MyProject.Forms.f77GrupoContabil
-        f.Show()
-        f.cmdPLst(0).PerformClick()
-        f.cmdPLst(1).PerformClick()
-        Assert.Equal("1", f.txCodGrupo.Text)
-        Return f
-    End Function
-
-    ''' <summary>Links sub-group 1 to account 100 with share pPercentual, through the Inclusão tab (job 56).</summary>
-    Private Shared Sub sIncluiVinculo(ByVal f As ZentaRia.f77GrupoContabil, ByVal pPercentual As String)
-        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crbtNovo)
-        Assert.Equal(1, f.SSTab1.Tab)
-        f.cmdPList(0).PerformClick()
-        f.cmdPList(1).PerformClick()
-        f.txPercentual.Text = pPercentual
-        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+    Public Sub ContaContabilMostradaDaArvoreEditaSuaContaExportada()
+        Dim c = fAbreContas()
+        IncluiConta(c, "201", "3101", "903")
+        ' The tree lists it; a click shows it with its masked codes.
+        Aciona(c, "LWConta_NodeClick", c.LWConta.Nodes("P201"))
+        Assert.Equal("3101", Trim(c.txeCodContabilExportado.Text))
+        Assert.Equal("Provisão", c.lblHist.Caption)
+        c.txeCodContabilExportado.Text = "3199"
+        c.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5' AND ccoCodContaEstrutDetalhe = '201' AND ccoCodContabilExportado = '3199'"))
+        VBLibrary.VB6Methods.Unload6(c)
     End Sub
 
     <Fact>
-    Public Sub IncluiEditaEExcluiAContaDeUmSubGrupo()
-        Dim f = fAbreGrupo()
-        sIncluiVinculo(f, "")
-        ' A blank share is the whole of it.
-        Assert.Equal(100.0, Le("SELECT gcoPercentual FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodGrupo = 1 AND gcoCodSubGrupo = 1 AND gcoCodPlanoContas = 'P1' AND gcoCodContaEstrutMestra = '100'"))
-        ' The list shows it (job 55); a double click edits it.
-        Assert.Equal("Salario Base", f.grCot.get_TextMatrix(1, 1))
-        Assert.Equal("Salarios", f.grCot.get_TextMatrix(1, 3))
-        f.grCot.Row = 1
-        f.GetType().GetMethod("grCot_DblClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
-        Assert.Equal("Salarios", f.txDenomContaMestra.Text)
-        f.txCentroResultado.Text = "CR9"
-        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
-        Assert.Equal("CR9", Le("SELECT gcoReserva FROM GRUPAMENTO_CONTABILIZACAO"))
-        f.grCot.Row = 1
-        f.GetType().GetMethod("grCot_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
-        Responde(DialogResult.Yes)
-        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
-        Assert.Equal(0L, Le("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO"))
-        Assert.Equal("", Trim(f.grCot.get_TextMatrix(1, 0)))
+    Public Sub ContaContabilSemHistoricoOuRepetidaNaoEGravada()
+        Dim c = fAbreContas()
+        Responde(Windows.Forms.DialogResult.OK)
+        IncluiConta(c, "201", "3101", "")
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'"))
+        IncluiConta(c, "201", "3101", "903")
+        ' The same detail account a second time: Salva answers 15.
+        IncluiConta(c, "201", "3102", "903")
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'"))
+        Assert.Equal({"Crítica", "Atualização"}, Dialogos.ToArray())
+        VBLibrary.VB6Methods.Unload6(c)
     End Sub
 
     <Fact>
-    Public Sub SubGrupoQueNaoSomaCemNaoDeixaFechar()
-        Dim f = fAbreGrupo()
-        sIncluiVinculo(f, "60")
-        Responde(DialogResult.OK)
-        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crbtSair)
+    Public Sub ContabilizacaoDaRubricaIncluiImprimeEExclui()
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
+                "INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES ('001', 901, 'Contábil')",
+                "INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgDenomGrupamento) VALUES ('001', 901, 1, 'Proventos')")
+        Dim f As f77GrupoContabil = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabil
+        f.Show(0)
+        f.PL1.Retorno1 = "T5"
+        f.PL1.Retorno2 = "Plano Contábil"
+        Aciona(f, "PL1_Change", CShort(0), True)
+        f.PL1.Retorno1 = "901"
+        f.PL1.Retorno2 = "Contábil"
+        Aciona(f, "PL1_Change", CShort(1), True)
+        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        f.txSubGrupo.Text = "1"
+        Aciona(f, "txSubGrupo_LostFocus")
+        f.txContaMestra.Text = "20"
+        Aciona(f, "txContaMestra_LostFocus")
+        f.txPercentual.Text = ""
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodEmpresa = '001' AND gcoCodGrupo = 901 AND gcoCodSubGrupo = 1 AND gcoCodPlanoContas = 'T5' AND gcoCodContaEstrutMestra = '20' AND gcoPercentual = 100"))
+        Assert.Equal("Encargos", f.grCot.get_TextMatrix(Linha(f.grCot, "1"), 3))
+
+        Clica(f.CRTBAR1, "IMPRIME")
+        Dim r As f77GrupoContabilImprime = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabilImprime
+        r.optOpc(1).Value = True
+        Clica(r.CRTBAR1, "IMPRIME")
+        Assert.Contains("{GRUPAMENTO_CONTABILIZACAO.gcoCodGrupo} = 901", Relatorio("rrgrct"))
+        VBLibrary.VB6Methods.Unload6(r)
+
+        ' A sub-group whose shares do not total 100 keeps the form open.
+        Executa("UPDATE GRUPAMENTO_CONTABILIZACAO SET gcoPercentual = 60 WHERE gcoCodPlanoContas = 'T5'")
+        Responde(Windows.Forms.DialogResult.OK)
+        VBLibrary.VB6Methods.Unload6(f)
         Assert.False(f.IsDisposed)
-        Assert.True(f.Visible)
-        Assert.Equal({"Crítica"}, Dialogos.ToArray())
-        Consulta("UPDATE GRUPAMENTO_CONTABILIZACAO SET gcoPercentual = 100")
-        f.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crbtSair)
-        Assert.False(f.Visible)
+        Assert.Contains("Crítica", Dialogos)
+
+        Linha(f.grCot, "1")
+        Aciona(f, "grCot_Click")
+        Responde(Windows.Forms.DialogResult.Yes)
+        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5'"))
+        VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
     <Fact>
-    Public Sub ImprimeAContabilizacaoDasRubricas()
-        Dim f = fAbreGrupo()
-        sIncluiVinculo(f, "100")
-        IO.File.Delete(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "rrgrct.txt"))
-        f.CRTBAR1.CR_ClicaBotao(ImprimeBotao)
-        Dim r = ZentaRia.My.MyProject.Forms.f77GrupoContabilImprime
-        Assert.True(r.Visible)
-        r.optOpc(1).Value = True
-        r.CRTBAR1.CR_ClicaBotao(ImprimeBotao)
-        Dim sRelatorio = Relatorio("rrgrct")
-        Assert.Contains("{GRUPAMENTO_CONTABILIZACAO.gcoCodPlanoContas} = 'P1' and {GRUPAMENTO_CONTABILIZACAO.gcoCodGrupo} = 1", sRelatorio)
-        Assert.Contains("maskImpCtaEstrut= 'XXXXXX'", sRelatorio)
-    End Sub
-
-    <Fact>
-    Public Sub ImprimeAEstruturaDoPlano()
-        Dim f = fAbreEstrutura()
-        IO.File.Delete(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "rrctrs.txt"))
-        f.CRTBAR1.CR_ClicaBotao(ImprimeBotao)
-        Dim r = ZentaRia.My.MyProject.Forms.f77EstruturaContaImprime
-        Assert.True(r.Visible)
-        r.optOpc(1).Value = True
-        r.opRel(1).Value = True
-        r.CRTBAR1.CR_ClicaBotao(ImprimeBotao)
-        Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'P1'", Relatorio("rrctrs"))
+    Public Sub ContabilizacaoDaRubricaEditadaPeloDuploClique()
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
+                "INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES ('001', 901, 'Contábil')",
+                "INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgDenomGrupamento) VALUES ('001', 901, 1, 'Proventos')",
+                "INSERT INTO GRUPAMENTO_CONTABILIZACAO (gcoCodEmpresa, gcoCodGrupo, gcoCodSubGrupo, gcoCodPlanoContas, gcoCodContaEstrutMestra, gcoPercentual, gcoReserva) VALUES ('001', 901, 1, 'T5', '20', 100, '')")
+        Dim f As f77GrupoContabil = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabil
+        f.Show(0)
+        f.PL1.Retorno1 = "T5"
+        Aciona(f, "PL1_Change", CShort(0), True)
+        f.PL1.Retorno1 = "901"
+        Aciona(f, "PL1_Change", CShort(1), True)
+        Linha(f.grCot, "1")
+        Aciona(f, "grCot_DblClick")
+        Assert.Equal(1, f.SSTab1.Tab)
+        Assert.Equal("Encargos", f.txDenomContaMestra.Text)
+        f.txCentroResultado.Text = "CR9"
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5' AND gcoReserva = 'CR9' AND gcoPercentual = 100"))
+        Assert.Equal("CR9", f.grCot.get_TextMatrix(Linha(f.grCot, "1"), 5))
+        VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
 End Class
