@@ -66,15 +66,18 @@ Public Class ContabilCadastrosTests
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
-    <Fact>
-    Public Sub ContaContabilAbertaDaEstruturaIncluiEExclui()
+    ''' <summary>
+    ''' The detail accounts of master account 20 (structure 4, history 903), as the structure form hands
+    ''' them on: its button opens them modally (the test's dialog answer closes them), then they are
+    ''' shown for the test to type in.
+    ''' </summary>
+    Private Function fAbreContas() As f77ContaContabil
         Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
                 "INSERT INTO HISTORICO_CONTABIL (hisCodEmpresa, hisCodHistorico, hisDenominacao) VALUES ('001', 903, 'Provisão')")
         Dim f As f77EstruturaConta = Global.ZentaRia.My.MyProject.Forms.f77EstruturaConta
         f.Show(0)
         EscolhePlano(f)
         Aciona(f, "LWConta_NodeClick", f.LWConta.Nodes("P20"))
-        ' The detail accounts open modally (the test's dialog answer closes them) for this master.
         f.cmdCtaDet.PerformClick()
         Assert.Contains("Contas Contábeis", Dialogos)
         Assert.Equal("20", CTLib.F_ctbCodContaEstrutMestra)
@@ -85,17 +88,56 @@ Public Class ContabilCadastrosTests
         c.CodContaEstrutMestra = "20"
         c.Denominacao = "Encargos"
         c.Show(0)
+        Return c
+    End Function
+
+    ''' <summary>Types detail account pDetalhe in, exported as pExportado, with history pHistorico.</summary>
+    Private Sub IncluiConta(ByVal c As f77ContaContabil, ByVal pDetalhe As String, ByVal pExportado As String, ByVal pHistorico As String)
         c.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
-        c.txeCodContaEstrutDetalhe.Text = "201"
-        c.txeCodContabilExportado.Text = "3.1.01"
-        c.txCodHistorico.Text = "903"
+        c.txeCodContaEstrutDetalhe.Text = pDetalhe
+        c.txeCodContabilExportado.Text = pExportado
+        c.txCodHistorico.Text = pHistorico
         c.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+    End Sub
+
+    <Fact>
+    Public Sub ContaContabilAbertaDaEstruturaIncluiEExclui()
+        Dim c = fAbreContas()
+        IncluiConta(c, "201", "3.1.01", "903")
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodEmpresa = '001' AND ccoCodPlanoContas = 'T5' AND ccoCodContaEstrutMestra = '20' AND ccoCodContaEstrutDetalhe = '201' AND ccoCodHistorico = 903 AND ccoCaracOrgEmpresa = '001'"))
 
         c.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
         c.txeCodContaEstrutDetalhe.Text = "201"
         c.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'"))
+        VBLibrary.VB6Methods.Unload6(c)
+    End Sub
+
+    <Fact>
+    Public Sub ContaContabilMostradaDaArvoreEditaSuaContaExportada()
+        Dim c = fAbreContas()
+        IncluiConta(c, "201", "3101", "903")
+        ' The tree lists it; a click shows it with its masked codes.
+        Aciona(c, "LWConta_NodeClick", c.LWConta.Nodes("P201"))
+        Assert.Equal("3101", Trim(c.txeCodContabilExportado.Text))
+        Assert.Equal("Provisão", c.lblHist.Caption)
+        c.txeCodContabilExportado.Text = "3199"
+        c.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5' AND ccoCodContaEstrutDetalhe = '201' AND ccoCodContabilExportado = '3199'"))
+        VBLibrary.VB6Methods.Unload6(c)
+    End Sub
+
+    <Fact>
+    Public Sub ContaContabilSemHistoricoOuRepetidaNaoEGravada()
+        Dim c = fAbreContas()
+        Responde(Windows.Forms.DialogResult.OK)
+        IncluiConta(c, "201", "3101", "")
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'"))
+        IncluiConta(c, "201", "3101", "903")
+        ' The same detail account a second time: Salva answers 15.
+        IncluiConta(c, "201", "3102", "903")
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'"))
+        Assert.Equal({"Crítica", "Atualização"}, Dialogos.ToArray())
         VBLibrary.VB6Methods.Unload6(c)
     End Sub
 
@@ -141,6 +183,29 @@ Public Class ContabilCadastrosTests
         Responde(Windows.Forms.DialogResult.Yes)
         f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5'"))
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
+    <Fact>
+    Public Sub ContabilizacaoDaRubricaEditadaPeloDuploClique()
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
+                "INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES ('001', 901, 'Contábil')",
+                "INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgDenomGrupamento) VALUES ('001', 901, 1, 'Proventos')",
+                "INSERT INTO GRUPAMENTO_CONTABILIZACAO (gcoCodEmpresa, gcoCodGrupo, gcoCodSubGrupo, gcoCodPlanoContas, gcoCodContaEstrutMestra, gcoPercentual, gcoReserva) VALUES ('001', 901, 1, 'T5', '20', 100, '')")
+        Dim f As f77GrupoContabil = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabil
+        f.Show(0)
+        f.PL1.Retorno1 = "T5"
+        Aciona(f, "PL1_Change", CShort(0), True)
+        f.PL1.Retorno1 = "901"
+        Aciona(f, "PL1_Change", CShort(1), True)
+        Linha(f.grCot, "1")
+        Aciona(f, "grCot_DblClick")
+        Assert.Equal(1, f.SSTab1.Tab)
+        Assert.Equal("Encargos", f.txDenomContaMestra.Text)
+        f.txCentroResultado.Text = "CR9"
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5' AND gcoReserva = 'CR9' AND gcoPercentual = 100"))
+        Assert.Equal("CR9", f.grCot.get_TextMatrix(Linha(f.grCot, "1"), 5))
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
