@@ -112,4 +112,27 @@ Public Class ContabilizacaoTests
         Assert.Contains("{LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sRelatorio)
     End Sub
 
+    <Fact>
+    Public Sub GeraContabilizacaoPorProjetoEAtividade()
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 1
+        Consulta("INSERT INTO RATEIO_PROJETO_ATIV (rtpCodEmpresa, rtpCodProjeto, rtpCodAtividade, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorReferencia, rtpValorMonetario, rtpCodLotacao) VALUES (?, ?, ?, 7, ?, ?, 202403, ?, ?, 0, 100, 0, 700.01, ?), (?, ?, ?, 7, ?, ?, 202403, ?, ?, 0, 100, 0, 300, ?)",
+                 "001", "P1", "A1", "0101", "0101", "2024-03-01", "2024-03-31", "L1", "001", "P2", "A2", "0101", "0101", "2024-03-01", "2024-03-31", "L1")
+        Dim f As Object = AbreMenu(3)
+        Assert.IsType(Of ZentaRia.f77GeraContabilizacaoNew)(f)
+        f.lstEmpresa.Selected(f.lstEmpresa.FindString("001")) = True
+        f.opContbl(2).Checked = True
+        f.txeCompet.Text = "202403"
+        Chama(f, "txeCompet_LostFocus")
+        Chama(f, "cmdBuscaFolhas_Click")
+        Assert.Equal("01.01", f.grCot.get_TextMatrix(1, 1))
+        f.grCot.Row = 1
+        Chama(f, "grCot_Click")
+        Responde(DialogResult.No)
+        Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+        Assert.Equal({f.Caption}, Dialogos)
+        Assert.Equal(1000.01, CDbl(Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB_PROJ_ATIV")), 2)
+        Assert.Equal(1000.01, CDbl(Valor("SELECT SUM(lctValorLancamento) FROM LCTO_CONTABIL_PROJ_ATIV")), 2)
+    End Sub
+
 End Class
