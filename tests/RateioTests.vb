@@ -32,12 +32,10 @@ Public Class RateioTests
         f.Close()
     End Sub
 
-    <Fact>
-    Public Sub LotacaoCotacaoNaImpressao()
+    ''' <summary>Picks the dollar through the form's list (cmdPLst(2)) and its March quotation, 5 x 2 / 4, through the quotation screen.</summary>
+    Private Sub EscolheCotacao(ByVal f As Object)
         Executa("DELETE FROM INDIC_ECONOMICO", "DELETE FROM INDICE_FATOR",
                 "INSERT INTO INDIC_ECONOMICO VALUES ('USD', 'Dólar')", "INSERT INTO INDICE_FATOR VALUES ('USD', '2024-03-01', 5, 2, 4, '')")
-        Dim f = GeraRateio()
-        f.SSTab1.Tab = 1
         Responde(DialogResult.OK)
         f.cmdPLst(2).PerformClick()
         Atende("Cotação", Sub(d)
@@ -46,9 +44,28 @@ Public Class RateioTests
                           End Sub)
         f.cmdCotacao.PerformClick()
         Assert.Equal("01/03/2024", f.txeDataCotac.Text)
+    End Sub
+
+    <Fact>
+    Public Sub LotacaoCotacaoNaImpressao()
+        Dim f = GeraRateio()
+        f.SSTab1.Tab = 1
+        EscolheCotacao(f)
         ' The report's amounts are multiplied by value x multiplier / divisor.
         f.CRTBAR1.CR_ClicaBotao(9)
         Assert.Contains("Cotacao= 2.5", Relatorio("rrrtfl"))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub FolhaResumoComCotacao()
+        Dim f = GeraRateio()
+        Aciona(f, "cmdFolhaResumo_Click")
+        Dim r = ZentaRia.My.MyProject.Forms.f77RateioPagResumoNvImp
+        EscolheCotacao(r)
+        r.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Equal(2500.0, Valor("SELECT Valor1 FROM FOLHA_RESUMO WHERE CodRelatorio = 'FOLRAT' AND TipoSecao = 5 AND CodRubrica1 = 10"))
+        r.Close()
         f.Close()
     End Sub
 
@@ -189,12 +206,15 @@ Public Class RateioTests
         f.lstCampos(0).Selected(4) = True
         f.lstCampos(0).Selected(6) = True
         f.cmdAdicionaOuRemove(0).PerformClick()
+        ' Código Lotação goes up one place, before Código Pessoa.
+        f.lstCampos(1).Selected(2) = True
+        f.cmdCimaOuBaixo(0).PerformClick()
         Dim sArquivo = IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "ExpRateio.csv")
         IO.File.Delete(sArquivo)
         Atende("Gravar Arquivo em", Sub(d) d.AcceptButton.PerformClick())
         f.cmdGerar(0).PerformClick()
         ' The period's label, the columns, then one line per person and lotação with the subgroup's value.
-        Assert.Equal({";;;Marco-2024;", "Matrícula;Código Pessoa;Código Lotação;Proventos", "901;901;L1               ;250.00", "901;901;L2               ;750.00"}, IO.File.ReadAllLines(sArquivo))
+        Assert.Equal({";;;Marco-2024;", "Matrícula;Código Lotação;Código Pessoa;Proventos", "901;L1               ;901;250.00", "901;L2               ;901;750.00"}, IO.File.ReadAllLines(sArquivo))
         f.Close()
     End Sub
 
