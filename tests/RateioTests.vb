@@ -139,8 +139,8 @@ Public Class RateioTests
         f.Close()
     End Sub
 
-    <Fact>
-    Public Sub LotacaoReciboPagto()
+    ''' <summary>Prints the receipts of the generated run with the model chosen in the form's list.</summary>
+    Private Function ImprimeRecibos() As String
         Executa("DELETE FROM RELDOC_DETAL WHERE rldCodIdent = 'RECPAGTO'",
                 "INSERT INTO RELDOC_DETAL (rldCodIdent, rldCodDetal, rldDenominacao, rldNomeExterno) VALUES ('RECPAGTO', '01', 'Recibo', 'rrrecp01')")
         Dim f = GeraRateio()
@@ -149,8 +149,43 @@ Public Class RateioTests
         Responde(DialogResult.OK)
         r.cmdPLst(1).PerformClick()
         r.CRTBAR1.CR_ClicaBotao(9)
-        Assert.Contains("{FICHAFINANC_HEADER.fihTipoFolhaSecund} = '0101'", Relatorio("rrrecp01"))
         r.Close()
+        f.Close()
+        Return Relatorio("rrrecp01")
+    End Function
+
+    <Fact>
+    Public Sub LotacaoReciboPagto()
+        Dim sRel = ImprimeRecibos()
+        Assert.Contains("{FICHAFINANC_HEADER.fihTipoFolhaSecund} = '0101'", sRel)
+        Assert.DoesNotContain("Not ({FICHAFINANC_HEADER.fihCodPessoa} IN", sRel)
+    End Sub
+
+    ''' <summary>A run whose type leaves out zero net pay prints no receipt for the person whose net (rubric 999) is zero.</summary>
+    <Fact>
+    Public Sub ReciboDeixaDeForaLiquidoZero()
+        Executa("UPDATE TIPOFOLHA SET tflLiqZero = 1",
+                "INSERT INTO RUBRICA (rubCodEmpresa, rubCodigoRubrica, rubDenominacao, rubTipo, rubParticipaRateio, rubIndImpressao, rubPrioridade) VALUES ('001', 999, 'Líquido', 'L', 1, 6, 9)",
+                "INSERT INTO FICHAFINANC_DETALHE VALUES (901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 999, 0, 0, 0)")
+        Assert.Contains("Not ({FICHAFINANC_HEADER.fihCodPessoa} IN [901])", ImprimeRecibos())
+    End Sub
+
+    ''' <summary>The generation's checks: no run ticked, and a run not flagged for the allocation that the user declines.</summary>
+    <Fact>
+    Public Sub GeracaoRecusada()
+        Dim f As New f77RateioLotacao
+        f.Show(0)
+        BuscaEMarca(f)
+        Aciona(f, "grCot_Click")
+        Responde(DialogResult.OK)
+        Aciona(f, "cmdGeraRateio_Click")
+        Assert.Equal({"Crítica"}, Dialogos)
+        f.grCot.Row = 1
+        Aciona(f, "grCot_Click")
+        Responde(DialogResult.No)
+        Aciona(f, "cmdGeraRateio_Click")
+        Assert.Equal({"Aviso"}, Dialogos)
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM RATEIO_LOTAC")))
         f.Close()
     End Sub
 
