@@ -85,6 +85,20 @@ Public Class RateioTests
         Assert.Equal({677.42, 20.32}, Linha("20"))
     End Sub
 
+    ''' <summary>The other windows of days, up to the termination on 20/03: from the contract's start (type 4), from the
+    ''' year's start (5, thirteenth salary) and from the acquisition period's start (7, termination).</summary>
+    <Fact>
+    Public Sub RateioPelasJanelasDoContrato()
+        Executa("UPDATE PESSOA_FUNC SET pfuDtInicioContrato = '2023-07-01'",
+                "UPDATE PESSOA_FIS_FUNC SET pffDtRescisao = '2024-03-20', pffPerAquisitivo = '2024-01-15'",
+                "INSERT INTO HIST_LOTACAO VALUES (901, '2020-01-01', '001', 1, 'L1'), (901, '2024-03-11', '001', 1, 'L2')")
+        For Each vCaso In {({4, 962.12, 37.88}), ({5, 875.0, 125.0}), ({7, 848.49, 151.51})}
+            Executa("UPDATE RUBRICA SET rubParticipaRateio = " & vCaso(0) & " WHERE rubCodigoRubrica = 10")
+            GeraRateio().Close()
+            Assert.Equal({vCaso(1), vCaso(2)}, {Linha("L1")(0), Linha("L2")(0)})
+        Next
+    End Sub
+
     ''' <summary>Second phase: INSS follows the lotações of its base (rubric 10) and the net pay is each lotação's pay less its deductions.</summary>
     <Fact>
     Public Sub RateioPelaBaseELiquido()
