@@ -17,7 +17,8 @@ Public Class ContabilCadastrosTests
         Executa("DELETE FROM TIPO_PLANO WHERE tplCodPlanoContas = 'T5'", "DELETE FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T5'",
                 "DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'", "DELETE FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5'",
                 "DELETE FROM GRUPAMENTO WHERE gsgCodGrupo = 901", "DELETE FROM GRUPO WHERE grpCodGrupo = 901",
-                "DELETE FROM HISTORICO_CONTABIL WHERE hisCodHistorico = 903")
+                "DELETE FROM HISTORICO_CONTABIL WHERE hisCodHistorico = 903", "DELETE FROM TIPOSAL WHERE cadCodDetAssunto = 'T9'",
+                "DELETE FROM CENTRO_CUSTO WHERE ccuCodCentroCusto = 'CC9'")
     End Sub
 
     ''' <summary>Chooses the chart of accounts as its pick list answers.</summary>
@@ -67,12 +68,12 @@ Public Class ContabilCadastrosTests
     End Sub
 
     ''' <summary>
-    ''' The detail accounts of master account 20 (structure 4, history 903), as the structure form hands
-    ''' them on: its button opens them modally (the test's dialog answer closes them), then they are
+    ''' The detail accounts of master account 20 (characteristic pCaract, by salary type when pTipoSalar
+    ''' is 1; history 903), as the structure form hands them on: its button opens them modally (the test's dialog answer closes them), then they are
     ''' shown for the test to type in.
     ''' </summary>
-    Private Function fAbreContas() As f77ContaContabil
-        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
+    Private Function fAbreContas(Optional ByVal pCaract As Short = 4, Optional ByVal pTipoSalar As Short = 0) As f77ContaContabil
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz, cstIdCaracFuncTipoSalar) VALUES ('001', 'T5', '20', 'Encargos', '1', " & pCaract & ", " & pTipoSalar & ")",
                 "INSERT INTO HISTORICO_CONTABIL (hisCodEmpresa, hisCodHistorico, hisDenominacao) VALUES ('001', 903, 'Provisão')")
         Dim f As f77EstruturaConta = Global.ZentaRia.My.MyProject.Forms.f77EstruturaConta
         f.Show(0)
@@ -81,7 +82,7 @@ Public Class ContabilCadastrosTests
         f.cmdCtaDet.PerformClick()
         Assert.Contains("Contas Contábeis", Dialogos)
         Assert.Equal("20", CTLib.F_ctbCodContaEstrutMestra)
-        Assert.Equal(4, CTLib.F_ctbCaractOrganiz)
+        Assert.Equal(pCaract, CTLib.F_ctbCaractOrganiz)
         VBLibrary.VB6Methods.Unload6(f)
 
         Dim c As f77ContaContabil = Global.ZentaRia.My.MyProject.Forms.f77ContaContabil
@@ -138,6 +139,34 @@ Public Class ContabilCadastrosTests
         IncluiConta(c, "201", "3102", "903")
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'"))
         Assert.Equal({"Crítica", "Atualização"}, Dialogos.ToArray())
+        VBLibrary.VB6Methods.Unload6(c)
+    End Sub
+
+    <Fact>
+    Public Sub ContaContabilPorFilialECentroDeCustoGuardaSuasCaracteristicas()
+        Executa("INSERT INTO TIPOSAL VALUES ('T9', 'Mensalista')")
+        Consulta("INSERT INTO CENTRO_CUSTO (ccuCodEmpresa, ccuCodCentroCusto, ccuDenominacao) VALUES (?, 'CC9', 'Centro Nove')", CR77Lib.P_EmpCCusto)
+        Dim c = fAbreContas(7, 1)
+        Responde(Windows.Forms.DialogResult.OK)
+        c.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        c.txeCodContaEstrutDetalhe.Text = "201"
+        c.txeCodContabilExportado.Text = "3101"
+        c.txCodHistorico.Text = "903"
+        ' The branch and the salary type come from their pick lists (the first entry is taken).
+        c.cmdPLst(0).PerformClick()
+        Assert.Equal("1", c.txCaracOrgFilial.Text)
+        c.cmdPLst(1).PerformClick()
+        Assert.Equal("Mensalista", c.txCaracFuncTipoSalar.Text)
+        ' An unknown cost centre is refused.
+        c.txCaracOrgCentroCusto.Text = "CCX"
+        Aciona(c, "txCaracOrgCentroCusto_LostFocus")
+        c.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(0, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'"))
+        c.txCaracOrgCentroCusto.Text = "CC9"
+        Aciona(c, "txCaracOrgCentroCusto_LostFocus")
+        c.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5' AND ccoCaracOrgEmpresa = '001' AND ccoCaracOrgFilial = 1 AND ccoCaracOrgCentroCusto = 'CC9' AND ccoCaracFuncTipoSalar = 'T9' AND ccoCaracFuncCodReceb = 'X'"))
+        Assert.Contains("Crítica", Dialogos)
         VBLibrary.VB6Methods.Unload6(c)
     End Sub
 
