@@ -201,14 +201,17 @@ Namespace CR77Lib
             Return Format(CDbl(pValor), "#,##0.00")
         End Function
 
-        ''' <summary>The number in a formatted value: "1,234.50" gives 1234.5.</summary>
-        Public Function CR_DesformatVlr(ByVal pValor As Object) As Double
+        ''' <summary>
+        ''' The number in a value formatted in the user's regional settings, written as SQL and the
+        ''' reports take it (point decimals): "1.234,50" in pt-BR gives "1234.5"; "" gives "0".
+        ''' </summary>
+        Public Function CR_DesformatVlr(ByVal pValor As Object) As String
             Dim s As String = Trim("" & pValor)
-            If s = "" Then Return 0
-            Return Double.Parse(s, Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture)
+            If s = "" Then Return "0"
+            Return Double.Parse(s, Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture).ToString(Globalization.CultureInfo.InvariantCulture)
         End Function
 
-        Public Function CR_fDesformatVlr(ByVal pValor As Object) As Double
+        Public Function CR_fDesformatVlr(ByVal pValor As Object) As String
             Return CR_DesformatVlr(pValor)
         End Function
 
@@ -246,11 +249,11 @@ Namespace CR77Lib
             Return IIf(fCompetencia(pCompet, iMes, iAno), 0, 1)
         End Function
 
-        ''' <summary>A competence as the number yyyymm: "03/2024" gives 202403; 0 when invalid.</summary>
-        Public Function CR_fExtendCompetencia(ByVal pCompet As String) As Integer
+        ''' <summary>A competence as its first day, the date its callers take Month and Year of: "03/2024" gives 01/03/2024; Nothing (01/01/0001) when invalid.</summary>
+        Public Function CR_fExtendCompetencia(ByVal pCompet As String) As Date
             Dim iMes, iAno As Integer
-            If Not fCompetencia(pCompet, iMes, iAno) Then Return 0
-            Return iAno * 100 + iMes
+            If Not fCompetencia(pCompet, iMes, iAno) Then Return Nothing
+            Return DateSerial(iAno, iMes, 1)
         End Function
 
         ''' <summary>The value right-aligned in pTamanho characters, filled with pCaracter: 7, 4, "0" gives "0007".</summary>

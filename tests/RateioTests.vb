@@ -1,0 +1,241 @@
+Imports System.Windows.Forms
+Imports ZentaRia
+
+''' <summary>
+''' Issue 10, Rateio Movimento Variável: the allocation by lotação or GPS (f77RateioLotacao), its
+''' pay summary (f77RateioPagResumoNvImp), payment receipts (f77ReciboPagtoImp) and export
+''' (f77ExpFichaFinancNewFlex), on the payroll of Folhas.CriaFolha.
+''' </summary>
+Public Class RateioTests
+
+    Public Sub New()
+        ' The receipts take their icon from the main window as the VB6 form it is.
+        If Not TypeOf CR77LibView.FMDI Is VBLibrary.VB6Form Then CR77LibView.FMDI = New VBLibrary.VB6Form
+        CriaFolha()
+        Executa("DELETE FROM SIS_OPCAO_MODULO WHERE NroModulo = 6 AND NroOpcao = 8",
+                "INSERT INTO SIS_OPCAO_MODULO VALUES (6, 8, '1')",
+                "DELETE FROM HIST_COD_GFIP")
+    End Sub
+
+    <Fact>
+    Public Sub LotacaoBuscaFolhasEGeraRateio()
+        Executa("INSERT INTO MOVIMENTO VALUES (901, 202403, '0101', '2024-03-01', 10, 'L1', 1, 0), (901, 202403, '0101', '2024-03-01', 10, 'L2', 3, 0)")
+        Dim f As New f77RateioLotacao
+        f.Show(0)
+        BuscaEMarca(f)
+        Assert.Equal("01.01", f.grCot.get_TextMatrix(1, 0))
+        Responde(DialogResult.Yes)
+        Aciona(f, "cmdGeraRateio_Click")
+        ' The salary splits by the movements' shares, the last lotação taking the rest.
+        Assert.Equal(250.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L1' AND rtlCodigoRubrica = 10"))
+        Assert.Equal(750.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L2' AND rtlCodigoRubrica = 10"))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LotacaoCotacaoNaImpressao()
+        Executa("DELETE FROM INDIC_ECONOMICO", "DELETE FROM INDICE_FATOR",
+                "INSERT INTO INDIC_ECONOMICO VALUES ('USD', 'Dólar')", "INSERT INTO INDICE_FATOR VALUES ('USD', '2024-03-01', 5, 2, 4, '')")
+        Dim f = GeraRateio()
+        f.SSTab1.Tab = 1
+        Responde(DialogResult.OK)
+        f.cmdPLst(2).PerformClick()
+        Atende("Cotação", Sub(d)
+                              DirectCast(d, f77Cotacao).lstCotacao.SelectedIndex = 0
+                              DirectCast(d, f77Cotacao).cmdConfirma.PerformClick()
+                          End Sub)
+        f.cmdCotacao.PerformClick()
+        Assert.Equal("01/03/2024", f.txeDataCotac.Text)
+        ' The report's amounts are multiplied by value x multiplier / divisor.
+        f.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Contains("Cotacao= 2.5", Relatorio("rrrtfl"))
+        f.Close()
+    End Sub
+
+    ''' <summary>Rubric 10 split by the days of March in each lotação (HIST_LOTACAO) or GPS code (HIST_COD_GFIP).</summary>
+    <Fact>
+    Public Sub RateioPelosDiasDoHistorico()
+        Executa("UPDATE RUBRICA SET rubParticipaRateio = 3 WHERE rubCodigoRubrica = 10",
+                "INSERT INTO HIST_LOTACAO VALUES (901, '2020-01-01', '001', 1, 'L1'), (901, '2024-03-11', '001', 1, 'L2')",
+                "INSERT INTO HIST_COD_GFIP VALUES (901, '2020-01-01', '001', '10'), (901, '2024-03-11', '001', '20')")
+        ' 10 days of 31 (0.322581) and the rest, for the value and for the reference.
+        GeraRateio().Close()
+        Assert.Equal({322.58, 9.68}, Linha("L1"))
+        Assert.Equal({677.42, 20.32}, Linha("L2"))
+        Executa("UPDATE SIS_OPCAO_MODULO SET Valor = '2' WHERE NroModulo = 6 AND NroOpcao = 8")
+        GeraRateio().Close()
+        Assert.Equal({322.58, 9.68}, Linha("10"))
+        Assert.Equal({677.42, 20.32}, Linha("20"))
+    End Sub
+
+    ''' <summary>Second phase: INSS follows the lotações of its base (rubric 10) and the net pay is each lotação's pay less its deductions.</summary>
+    <Fact>
+    Public Sub RateioPelaBaseELiquido()
+        Executa("INSERT INTO MOVIMENTO VALUES (901, 202403, '0101', '2024-03-01', 10, 'L1', 1, 0), (901, 202403, '0101', '2024-03-01', 10, 'L2', 3, 0)",
+                "UPDATE RUBRICA SET rubParticipaRateio = 2, rubRateioRubrBase = 50 WHERE rubCodigoRubrica = 20",
+                "INSERT INTO RUBRICA (rubCodEmpresa, rubCodigoRubrica, rubDenominacao, rubTipo, rubParticipaRateio, rubRateioRubrBase, rubIndImpressao, rubPrioridade, rubVincGeral) VALUES ('001', 999, 'Líquido', 'L', 2, 50, 6, 9, 'Liquido')",
+                "INSERT INTO FICHAFINANC_DETALHE VALUES (901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 999, 0, 900, 0)",
+                "DELETE FROM BASE", "INSERT INTO BASE VALUES (50, 10, 1, 1)")
+        GeraRateio().Close()
+        Assert.Equal(25.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L1' AND rtlCodigoRubrica = 20"))
+        Assert.Equal(75.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L2' AND rtlCodigoRubrica = 20"))
+        Assert.Equal(225.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L1' AND rtlCodigoRubrica = 999"))
+        Assert.Equal(675.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L2' AND rtlCodigoRubrica = 999"))
+    End Sub
+
+    Private Function Linha(ByVal pLotacao As String) As Double()
+        Dim rs = Consulta("SELECT rtlValorMonetario, rtlValorReferencia FROM RATEIO_LOTAC WHERE rtlCodLotacao = ? AND rtlCodigoRubrica = 10", pLotacao)
+        Return {rs.Fields(0).Value, rs.Fields(1).Value}
+    End Function
+
+    ''' <summary>Opens the allocation screen on the generated March run, ticked, as the user leaves it after job 37.</summary>
+    Private Function GeraRateio() As f77RateioLotacao
+        Dim f As New f77RateioLotacao
+        f.Show(0)
+        BuscaEMarca(f)
+        Responde(DialogResult.Yes)
+        Aciona(f, "cmdGeraRateio_Click")
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub LotacaoImprimeRateio()
+        Dim f = GeraRateio()
+        f.opRes(2).Checked = True
+        f.CRTBAR1.CR_ClicaBotao(9)
+        Dim sRel = Relatorio("rrrtlt")
+        Assert.Contains("{RATEIO_LOTAC.rtlDataCompet} = 202403 AND (({RATEIO_LOTAC.rtlTipoFolhaSecund} = '0101'", sRel)
+        Assert.Contains("EstrLot= 1", sRel)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LotacaoFolhaResumo()
+        Dim f = GeraRateio()
+        Aciona(f, "cmdFolhaResumo_Click")
+        Dim r = ZentaRia.My.MyProject.Forms.f77RateioPagResumoNvImp
+        r.opRes(2).Checked = True
+        r.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Contains("{FOLHA_RESUMO.CodRelatorio} = 'FOLRAT'", Relatorio("rrfrlt"))
+        Assert.Equal(1000.0, Valor("SELECT Valor1 FROM FOLHA_RESUMO WHERE CodRelatorio = 'FOLRAT' AND TipoSecao = 5 AND CodRubrica1 = 10"))
+        r.Close()
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LotacaoReciboPagto()
+        Executa("DELETE FROM RELDOC_DETAL WHERE rldCodIdent = 'RECPAGTO'",
+                "INSERT INTO RELDOC_DETAL (rldCodIdent, rldCodDetal, rldDenominacao, rldNomeExterno) VALUES ('RECPAGTO', '01', 'Recibo', 'rrrecp01')")
+        Dim f = GeraRateio()
+        Aciona(f, "cmdReciboPagto_Click")
+        Dim r = ZentaRia.My.MyProject.Forms.f77ReciboPagtoImp
+        Responde(DialogResult.OK)
+        r.cmdPLst(1).PerformClick()
+        r.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Contains("{FICHAFINANC_HEADER.fihTipoFolhaSecund} = '0101'", Relatorio("rrrecp01"))
+        r.Close()
+        f.Close()
+    End Sub
+
+    Private WithEvents mDialogo As Timer
+    Private mTitulo As String
+    Private mAcao As Action(Of Object)
+
+    ''' <summary>From now on, the modal dialog titled pTitulo gets pAcao, as the user's answer, before
+    ''' Responde's next turn closes it.</summary>
+    Private Sub Atende(ByVal pTitulo As String, ByVal pAcao As Action(Of Object))
+        Responde(DialogResult.OK)
+        mTitulo = pTitulo
+        mAcao = pAcao
+        mDialogo = New Timer With {.Interval = 20, .Enabled = True}
+    End Sub
+
+    Private Sub mDialogo_Tick() Handles mDialogo.Tick
+        For Each d As Form In Application.OpenForms
+            If d.Modal And d.Text = mTitulo Then
+                mDialogo.Stop()
+                mAcao(d)
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The export screen with March chosen and grouping 1 (subgroup 1 "Proventos", rubric 10) picked through its list and the Matrícula field chosen.</summary>
+    Private Function AbreExportacao() As f77ExpFichaFinancNewFlex
+        Executa("DELETE FROM GRUPO", "DELETE FROM GRUPAMENTO", "DELETE FROM GRUPAMENTO_RUBRICA", "DELETE FROM MATRICULA_EXTERNA", "DELETE FROM PESSOA_PESS",
+                "INSERT INTO GRUPO VALUES ('001', 1, 'Rateio')",
+                "INSERT INTO GRUPAMENTO VALUES ('001', 1, 1, 'V', 'Proventos')",
+                "INSERT INTO GRUPAMENTO_RUBRICA VALUES ('001', 1, 1, 10, 0, 1, 1)",
+                "INSERT INTO MATRICULA_EXTERNA (mteCodPessoa, mteCodEmpresa, mteNroFilial, mteNroMatrExterno, mteNomeExtenso, mteUltSituacao) VALUES (901, '001', 1, '901', 'Ana Teste', '01')",
+                "INSERT INTO PESSOA_PESS (pesCodPessoa, pesNomeReduzido) VALUES (901, 'Ana')",
+                "INSERT INTO RATEIO_LOTAC (rtlCodEmpresa, rtlNroFilial, rtlCodLotacao, rtlCodPessoa, rtlTipoFolha, rtlTipoFolhaSecund, rtlDataCompet, rtlDtInicVigencia, rtlDtFimVigencia, rtlCaracFolha, rtlCodigoRubrica, rtlValorReferencia, rtlValorMonetario) VALUES " &
+                "('001', 1, 'L1', 901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 10, 10, 250), ('001', 1, 'L2', 901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 10, 20, 750)")
+        Dim f As New f77ExpFichaFinancNewFlex
+        f.Show(0)
+        f.mskCompet.Text = "202403"
+        f.mskCompetFinal.Text = "202403"
+        Responde(DialogResult.OK)
+        f.cmdPLst(0).PerformClick()
+        f.SSTab1.Tab = 10
+        f.lstCampos(0).Selected(5) = True
+        f.cmdAdicionaOuRemove(0).PerformClick()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub ExportaRateio()
+        Dim f = AbreExportacao()
+        f.lstCampos(0).Selected(4) = True
+        f.lstCampos(0).Selected(6) = True
+        f.cmdAdicionaOuRemove(0).PerformClick()
+        Dim sArquivo = IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "ExpRateio.csv")
+        IO.File.Delete(sArquivo)
+        Atende("Gravar Arquivo em", Sub(d) d.AcceptButton.PerformClick())
+        f.cmdGerar(0).PerformClick()
+        ' The period's label, the columns, then one line per person and lotação with the subgroup's value.
+        Assert.Equal({";;;Marco-2024;", "Matrícula;Código Pessoa;Código Lotação;Proventos", "901;901;L1               ;250.00", "901;901;L2               ;750.00"}, IO.File.ReadAllLines(sArquivo))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeFichaFinanceiraSoMontaFiltros()
+        Dim f = AbreExportacao()
+        ' The toolbar's print, "Imprime Ficha Financeira" (both hidden), validates and builds the
+        ' filters only: no save dialog, no message.
+        Responde(DialogResult.OK)
+        f.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Empty(Dialogos)
+        f.mskCompet.Text = ""
+        f.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Equal({"Crítica"}, Dialogos)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ConsultaSalvaRecuperaEExclui()
+        Executa("DELETE FROM GRL_INFOR_ALVO_N WHERE griTipoBanco = 55", "DELETE FROM GRL_INFOR_ALVO_CLAUS WHERE gicTipoBanco = 55")
+        Dim f = AbreExportacao()
+        f.lstEmpresa.Selected(0) = True
+        f.cmdSalvaCons.PerformClick()
+        f.CRTBAR2.CR_ClicaBotao(1)
+        Assert.Equal("0001", f.TxCodigo.Text)
+        f.TxNome.Text = "Rateio de março"
+        f.CRTBAR2.CR_ClicaBotao(6)
+        f.CRTBAR2.CR_ClicaBotao(10)
+
+        ' Back to the empty filters, then the saved query marks them again.
+        f.cmdInicializaFiltros.PerformClick()
+        Assert.Equal(0, f.lstCampos(1).ListCount)
+        f.cmdPLst(2).PerformClick()
+        Assert.Equal("Rateio de março", f.TxNomeConsulta.Text)
+        Assert.True(f.lstEmpresa.Selected(0))
+        Assert.Equal("006 - Matrícula", f.lstCampos(1).List(0))
+
+        f.cmdSalvaCons.PerformClick()
+        Responde(DialogResult.Yes)
+        f.CRTBAR2.CR_ClicaBotao(5)
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM GRL_INFOR_ALVO_N WHERE griTipoBanco = 55")))
+        f.Close()
+    End Sub
+
+End Class
