@@ -59,6 +59,10 @@ Public Class ContabilCadastrosTests
         r.optOpc(1).Value = True
         Clica(r.CRTBAR1, "IMPRIME")
         Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'T5'", Relatorio("rrctes"))
+        ' The summary report keeps the accounts without a cost centre.
+        r.opRel(1).Value = True
+        Clica(r.CRTBAR1, "IMPRIME")
+        Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'T5' AND {CONTA_CONTABIL.ccoCaracOrgEmpresa} IN ['000', '001'] AND (IsNull({CENTRO_CUSTO.CCUCODEMPRESA})", Relatorio("rrctrs"))
         VBLibrary.VB6Methods.Unload6(r)
 
         Aciona(f, "LWConta_NodeClick", f.LWConta.Nodes("P20"))
