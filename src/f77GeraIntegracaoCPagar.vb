@@ -109,9 +109,9 @@ Erro:
                 If lstFilial.Selected(j) = True Then
                     i = i + 1
                     ReDim Preserve vFilial(i)
-                    ' Each list item must read "code-name". The number before the first "-" is
-                    ' taken, so "12-Matriz" gives 12.
-                    vFilial(i) = CShort(Mid(lstFilial.List(j), 1, InStr(lstFilial.List(j), "-") - 1))
+                    ' Each list item reads "company - branch - name". The number between the first
+                    ' two "-" is taken, so "001 - 12 - Matriz" gives 12.
+                    vFilial(i) = CShort(Split(lstFilial.List(j), "-")(1))
                 End If
             Next
         End If

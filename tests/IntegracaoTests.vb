@@ -49,7 +49,7 @@ Public Class IntegracaoTests
                                  "FIN_ESPECIE_PAGTO", "FIN_ESPECIE_PAGTO_FOLHA", "LOTACAO", "MAPA_CUSTO", "CENTRO_CUSTO", "FICHAFINANC_HEADER",
                                  "FICHAFINANC_DETALHE", "RATEIO_LOTAC", "TIPOFOLHA", "PARAMCALC", "TIPO_PLANO", "SIS_PARAM_GEF",
                                  "MOV_FINANCEIRO_HEADER", "MOV_FINANCEIRO_DETALHE", "CONTABIL_TRAB_PROJ_ATIV_CPAG", "HIST_LOTACAO",
-                                 "CONTABIL_TRAB", "LANCAMENTO_CONTABIL"}
+                                 "CONTABIL_TRAB", "LANCAMENTO_CONTABIL", "RATEIO_PROJETO_ATIV"}
             HSIS.BDConexao.Execute("DELETE FROM " & t)
         Next
         Executa("INSERT INTO SIS_PARAM_GEF (TipoGEF, CodEmpresa, NroFilial, NroParam, Valor) VALUES (1, ?, 0, 49, ?), (1, ?, 0, 48, ?), (1, ?, 0, 51, ?), (1, ?, 0, 50, ?)", "001", "PL1", "001", "1", "001", "PL1", "001", "1")
@@ -137,6 +137,43 @@ Public Class IntegracaoTests
         Assert.Equal(1, f.lstFilial.ListCount)
         Assert.Equal("01.01", f.grCot.TextMatrix(1, 0))
         f.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Job 69: with customisation CST0060 the main window's Integração Financeira › Geração opens
+    ''' f77GeraIntegracaoCPagarNew, which titles the payroll allocated to project P1 and activity A1
+    ''' on an account of characteristic 21 (by project and activity).
+    ''' </summary>
+    <Fact>
+    Public Sub GeraIntegracaoContasPagarPorProjeto()
+        Cenario()
+        Executa("INSERT INTO RATEIO_PROJETO_ATIV (rtpCodEmpresa, rtpCodProjeto, rtpCodAtividade, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorReferencia, rtpValorMonetario, rtpDataPagto, rtpCodLotacao) VALUES (?, ?, ?, 7, ?, ?, 202403, ?, ?, 0, 100, 30, 1000.01, ?, ?)", "001", "P1", "A1", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31", "L1")
+        Executa("UPDATE CONTA_ESTRUTURA SET cstCaractOrganiz = 21")
+        Executa("UPDATE FIN_ESPECIE_PAGTO SET CodNatDespesa = ?", "ND1")
+        HSIS.CustomID = "CST0060"
+        Dim m = ZentaRia.My.MyProject.Forms.MDIZentaRia
+        If Not m.Visible Then m.Show()
+        m.mnuIntFin(0).PerformClick()
+        HSIS.CustomID = ""
+        Dim f As Object = m.ActiveMdiChild
+        Assert.Equal("f77GeraIntegracaoCPagarNew", f.Name)
+        BaseTeste.Responde(DialogResult.OK)
+        f.lstEmpresa.Selected(0) = True
+        Chama(f, "lstEmpresa_Click")
+        Seleciona(f)
+        Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+
+        ' Phase 1: the work lines keep the project and activity.
+        Assert.Equal(400.01, CDbl(Valor("SELECT cttValor FROM CONTABIL_TRAB_PROJ_ATIV_CPAG WHERE cttCodCentroCusto = ? AND cttCodProjeto = ? AND cttCodAtividade = ?", "CC2", "P1", "A1")), 2)
+        ' Phase 2: title 11 with a detail a cost centre that carries them, and the species now numbers from 11.
+        Assert.Equal(600.0, CDbl(Valor("SELECT ID_VALOR FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = ? AND ID_LINHA = 1 AND ID_CENTRO_CUSTO_CODIGO = ? AND ID_PROJETO_CODIGO = ? AND ID_PROJETO_ATIVIDADE_CODIGO = ?", "11", "CC1", "P1", "A1")))
+        Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = ?", "11")))
+        Assert.Equal(1000.01, CDbl(Valor("SELECT ID_VALOR_TOTAL_TITULO FROM MOV_FINANCEIRO_HEADER WHERE ID_TITULO = ?", "11")), 2)
+        Assert.Equal("11", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = ?", "ESP1"))
+        ' Phase 3: the payroll detail is marked integrated.
+        Assert.Equal(1, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
+        Assert.Equal({f.Caption}, BaseTeste.Dialogos)
     End Sub
 
 End Class

@@ -15,24 +15,30 @@ Public Module CRObsoletas
         sCarrega(pLista, rs, pCodEmpresa)
     End Sub
 
-    ''' <summary>Lists "number - name" of the company's enabled branches; a user of level above 0 whose
-    ''' profiles name branches of the company sees only those.</summary>
+    ''' <summary>Lists "company - branch - name" of the enabled branches of pCodEmpresa, one code or a
+    ''' quoted list such as '001','002'; a user of level above 0 whose profiles name branches of a
+    ''' company sees only those of that company.</summary>
     Public Sub CR_sCarregaFiliaisLstBox(ByVal pLista As Object, ByVal pUsuario As String, ByVal pNivel As Short, ByVal pCodEmpresa As String)
-        Dim sSql As String = "SELECT filNroFilial, filNomeFilial FROM FILIAL WHERE filCodEmpresa = ? AND (filHabilitado = 0 OR filHabilitado IS NULL)"
-        Dim sPerfis As String = " FROM SIS_PERFIL_FILIAL PF, SIS_USUARIO_PERFIL UP WHERE PF.CodPerfil = UP.CodPerfil AND UP.CodUsuario = ? AND PF.CodEmpresa = ?"
-        Dim rs As ADODB.Recordset
-        If pNivel > 0 AndAlso Val(CR77Lib.fValor("SELECT COUNT(*)" & sPerfis, UCase(pUsuario), pCodEmpresa)) > 0 Then
-            rs = CR77Lib.fConsulta(sSql & " AND filNroFilial IN (SELECT PF.NroFilial" & sPerfis & ") ORDER BY filNroFilial", pCodEmpresa, UCase(pUsuario), pCodEmpresa)
-        Else
-            rs = CR77Lib.fConsulta(sSql & " ORDER BY filNroFilial", pCodEmpresa)
+        Dim vValores As New List(Of Object)(Split(Replace(pCodEmpresa, "'", ""), ","))
+        Dim sSql As String = "SELECT filCodEmpresa, filNroFilial, filNomeFilial FROM FILIAL F WHERE filCodEmpresa IN (" &
+                             Mid(Replace(Space(vValores.Count), " ", ",?"), 2) & ") AND (filHabilitado = 0 OR filHabilitado IS NULL)"
+        If pNivel > 0 Then
+            Dim sPerfis As String = " FROM SIS_PERFIL_FILIAL PF, SIS_USUARIO_PERFIL UP WHERE PF.CodPerfil = UP.CodPerfil AND UP.CodUsuario = ? AND PF.CodEmpresa = F.filCodEmpresa"
+            sSql &= " AND (NOT EXISTS (SELECT 1" & sPerfis & ") OR filNroFilial IN (SELECT PF.NroFilial" & sPerfis & "))"
+            vValores.Add(UCase(pUsuario))
+            vValores.Add(UCase(pUsuario))
         End If
-        sCarrega(pLista, rs, Nothing)
+        sCarrega(pLista, CR77Lib.fConsulta(sSql & " ORDER BY filCodEmpresa, filNroFilial", vValores.ToArray()), Nothing)
     End Sub
 
     Private Sub sCarrega(ByVal pLista As Object, ByVal rs As ADODB.Recordset, ByVal pSelecionado As String)
         pLista.Clear()
         Do While Not rs.EOF
-            pLista.AddItem(rs.Fields(0).Value & " - " & rs.Fields(1).Value)
+            Dim sItem As String = "" & rs.Fields(0).Value
+            For i As Integer = 1 To rs.Fields.Count - 1
+                sItem &= " - " & rs.Fields(i).Value
+            Next
+            pLista.AddItem(sItem)
             If pSelecionado IsNot Nothing AndAlso "" & rs.Fields(0).Value = pSelecionado Then pLista.Selected(pLista.ListCount - 1) = True
             rs.MoveNext()
         Loop
