@@ -31,7 +31,8 @@ Public Class IntegracaoTests
 
     ''' <summary>
     ''' One company, branch 1, lotação L1 split 60/40 between CC1 and CC2, group 1 subgroup 1 on
-    ''' rubric 100 posted to account 2101 of plan PL1, the payroll 0101 of 2024/03 and species ESP1.
+    ''' rubric 100 posted to account 2101 of plan PL1, the payroll 0101 of 2024/03 (allocated by
+    ''' lotação and to project P1, activity A1) and species ESP1 (titles from 10).
     ''' </summary>
     Friend Shared Sub Cenario()
         BaseTeste.AbreSessao()
@@ -70,6 +71,7 @@ Public Class IntegracaoTests
         Executa("INSERT INTO FICHAFINANC_HEADER (fihCodEmpresa, fihNroFilial, fihCodLotacao, fihCodPessoa, fihDataCompet, fihTipoFolha, fihTipoFolhaSecund, fihDtInicVigencia, fihDtFimVigencia, fihCaracFolha, fihDataPagto, fihTipoSalario, fihCodRecebimento, fihTipoPessoa, fihCodMaoObra) VALUES (?, 1, ?, 7, 202403, ?, ?, ?, ?, 0, ?, ?, ?, ?, ?)", "001", "L1", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31", "M", "1", "E", "MO")
         Executa("INSERT INTO FICHAFINANC_DETALHE (finCodPessoa, finDataCompet, finTipoFolha, finTipoFolhaSecund, finDtInicVigencia, finCaracFolha, finCodigoRubrica, finProcMovIntFin) VALUES (7, 202403, ?, ?, ?, 0, 100, 0)", "0101", "0101", "2024-03-01")
         Executa("INSERT INTO RATEIO_LOTAC (rtlCodEmpresa, rtlNroFilial, rtlCodLotacao, rtlCodPessoa, rtlDataCompet, rtlTipoFolha, rtlTipoFolhaSecund, rtlDtInicVigencia, rtlDtFimVigencia, rtlCaracFolha, rtlCodigoRubrica, rtlValorMonetario, rtlValorReferencia, rtlDataPagto) VALUES (?, 1, ?, 7, 202403, ?, ?, ?, ?, 0, 100, 1000.01, 30, ?)", "001", "L1", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31")
+        Executa("INSERT INTO RATEIO_PROJETO_ATIV (rtpCodEmpresa, rtpCodProjeto, rtpCodAtividade, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorReferencia, rtpValorMonetario, rtpDataPagto, rtpCodLotacao) VALUES (?, ?, ?, 7, ?, ?, 202403, ?, ?, 0, 100, 30, 1000.01, ?, ?)", "001", "P1", "A1", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31", "L1")
     End Sub
 
     ''' <summary>Types the competence and marks the species row, as the user does.</summary>
@@ -140,16 +142,16 @@ Public Class IntegracaoTests
     End Sub
 
     ''' <summary>
-    ''' Job 69: with customisation CST0060 the main window's Integração Financeira › Geração opens
-    ''' f77GeraIntegracaoCPagarNew, which titles the payroll allocated to project P1 and activity A1
-    ''' on an account of characteristic 21 (by project and activity).
+    ''' Runs f77GeraIntegracaoCPagarNew as the main window's Integração Financeira › Geração opens it
+    ''' under customisation CST0060, on the payroll allocated to project P1 and activity A1 and an
+    ''' account of characteristic 21 (by project and activity); the species' expense nature when given.
     ''' </summary>
-    <Fact>
-    Public Sub GeraIntegracaoContasPagarPorProjeto()
+    Private Shared Function GeraPorProjeto(ByVal pCodNatDespesa As String) As Object
         Cenario()
-        Executa("INSERT INTO RATEIO_PROJETO_ATIV (rtpCodEmpresa, rtpCodProjeto, rtpCodAtividade, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorReferencia, rtpValorMonetario, rtpDataPagto, rtpCodLotacao) VALUES (?, ?, ?, 7, ?, ?, 202403, ?, ?, 0, 100, 30, 1000.01, ?, ?)", "001", "P1", "A1", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31", "L1")
+        ' The allocation by project that the seed's module option 6/13 sets and the menu needs.
+        CTLib.CT_TipoRateioProjeto = 1
         Executa("UPDATE CONTA_ESTRUTURA SET cstCaractOrganiz = 21")
-        Executa("UPDATE FIN_ESPECIE_PAGTO SET CodNatDespesa = ?", "ND1")
+        If pCodNatDespesa IsNot Nothing Then Executa("UPDATE FIN_ESPECIE_PAGTO SET CodNatDespesa = ?", pCodNatDespesa)
         HSIS.CustomID = "CST0060"
         Dim m = ZentaRia.My.MyProject.Forms.MDIZentaRia
         If Not m.Visible Then m.Show()
@@ -163,7 +165,12 @@ Public Class IntegracaoTests
         Seleciona(f)
         Chama(f, "cmdGeraCtbl_Click")
         f.Close()
+        Return f
+    End Function
 
+    <Fact>
+    Public Sub GeraIntegracaoContasPagarPorProjeto()
+        Dim f As Object = GeraPorProjeto("ND1")
         ' Phase 1: the work lines keep the project and activity.
         Assert.Equal(400.01, CDbl(Valor("SELECT cttValor FROM CONTABIL_TRAB_PROJ_ATIV_CPAG WHERE cttCodCentroCusto = ? AND cttCodProjeto = ? AND cttCodAtividade = ?", "CC2", "P1", "A1")), 2)
         ' Phase 2: title 11 with a detail a cost centre that carries them, and the species now numbers from 11.
@@ -174,6 +181,42 @@ Public Class IntegracaoTests
         ' Phase 3: the payroll detail is marked integrated.
         Assert.Equal(1, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
         Assert.Equal({f.Caption}, BaseTeste.Dialogos)
+    End Sub
+
+    ''' <summary>
+    ''' An error before the first species is done (its header: the species has no expense nature)
+    ''' undoes the run: the details already written go, the payroll stays unmarked, the numbering stays.
+    ''' </summary>
+    <Fact>
+    Public Sub ErroNaGeracaoDesfazOsTitulos()
+        GeraPorProjeto(Nothing)
+        Assert.Equal({"Erro", "Exclusão Geração Parcial"}, BaseTeste.Dialogos)
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE")))
+        Assert.Equal(0, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
+        Assert.Equal("10", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = ?", "ESP1"))
+    End Sub
+
+    ''' <summary>Both forms integrate only the branches chosen in their list: with branch 2 chosen, branch 1's payroll is left.</summary>
+    <Fact>
+    Public Sub IntegraSoAsFiliaisEscolhidas()
+        Cenario()
+        Executa("DELETE FROM FILIAL WHERE filNroFilial = 2")
+        Executa("INSERT INTO FILIAL (filCodEmpresa, filNroFilial, filNomeFilial, filHabilitado) VALUES (?, 2, ?, 0)", "001", "Filial 2")
+        For Each f As Object In New Object() {New ZentaRia.f77GeraIntegracaoCPagarNew, New ZentaRia.f77GeraIntegracaoCPagar}
+            f.Show()
+            BaseTeste.Responde(DialogResult.OK)
+            If TypeOf f Is ZentaRia.f77GeraIntegracaoCPagarNew Then
+                f.lstEmpresa.Selected(0) = True
+                Chama(f, "lstEmpresa_Click")
+            End If
+            f.lstFilial.Selected(1) = True
+            Seleciona(f)
+            Chama(f, "cmdGeraCtbl_Click")
+            f.Close()
+        Next
+        Executa("DELETE FROM FILIAL WHERE filNroFilial = 2")
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM CONTABIL_TRAB_PROJ_ATIV_CPAG")))
+        Assert.Equal(0, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
     End Sub
 
 End Class
