@@ -22,8 +22,8 @@ Public Module Folhas
 
     Public Sub CriaFolha()
         AbreSessao()
-        ' The forms take their icon from the main window.
-        If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New Form
+        ' The forms take their icon from the main window, a VB6 form.
+        If Not TypeOf CR77LibView.FMDI Is VBLibrary.VB6Form Then CR77LibView.FMDI = New VBLibrary.VB6MdiForm
         ' The program's regional dates (dd/mm/yyyy, as the grids show them) with its SQL's numbers.
         Dim oCultura = CType(Globalization.CultureInfo.InvariantCulture.Clone(), Globalization.CultureInfo)
         oCultura.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
@@ -90,6 +90,41 @@ Public Class ApropriacaoTests
         Assert.Equal(400.0, Valor("SELECT rtpValorMonetario FROM RATEIO_PROJETO WHERE rtpCodProjeto = 'P2' AND rtpCodigoRubrica = 10"))
         Assert.Equal(100.0, Valor("SELECT SUM(rtpValorMonetario) FROM RATEIO_PROJETO WHERE rtpCodProjeto = 'P1' AND rtpCodigoRubrica = 20"))
         Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM RATEIO_PROJETO WHERE rtpCodProjeto = 'P2' AND rtpCodigoRubrica = 20")))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ProjetoImprimePorEmpresa()
+        Dim f As New f77ApropriaProjetoLotac
+        f.Show(0)
+        f.lstTpFolha.set_Selected(0, True)
+        BuscaEMarca(f)
+        f.optOpc(0).Value = True
+        f.opRes(0).Value = True
+        f.CRTBAR1.CR_ClicaBotao(9)
+        Dim sRel = Relatorio("rrrpem")
+        Assert.Contains("{RATEIO_PROJETO.rtpCodEmpresa} In ['001']", sRel)
+        Assert.Contains("{RATEIO_PROJETO.rtpTipoFolhaSecund} = '0101' AND {RATEIO_PROJETO.rtpDtInicVigencia} = Date(2024,3,1)", sRel)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CentroCustoGeraRateioEImprime()
+        Executa("DELETE FROM MAPA_CUSTO", "DELETE FROM LOTACAO", "DELETE FROM RATEIO_CCUSTO",
+                "INSERT INTO LOTACAO (lotCodEmpresa, lotCodLotacao, lotDenominacao, lotHabilitado) VALUES ('001', 'L1', 'Lotação 1', 0)",
+                "INSERT INTO MAPA_CUSTO VALUES ('001', 'L1', 'C1', 70), ('001', 'L1', 'C2', 30)")
+        Dim f As New f77ApropriaCCusto
+        Responde(DialogResult.Yes)
+        f.Show(0)
+        BuscaEMarca(f)
+        Aciona(f, "cmdGeraRateio_Click")
+        Assert.Equal(700.0, Valor("SELECT rtcValorMonetario FROM RATEIO_CCUSTO WHERE rtcCodCentroCusto = 'C1' AND rtcCodigoRubrica = 10"))
+        Assert.Equal(300.0, Valor("SELECT rtcValorMonetario FROM RATEIO_CCUSTO WHERE rtcCodCentroCusto = 'C2' AND rtcCodigoRubrica = 10"))
+        Assert.Equal(30.0, Valor("SELECT rtcValorMonetario FROM RATEIO_CCUSTO WHERE rtcCodCentroCusto = 'C2' AND rtcCodigoRubrica = 20"))
+
+        f.opRes(0).Value = True
+        f.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Contains("RATEIO_CCUSTO", Relatorio("rrrcem"))
         f.Close()
     End Sub
 

@@ -1680,6 +1680,16 @@ Namespace VBLibrary
             End Set
         End Property
 
+        ''' <summary>The height in twips, as the forms size their rows by it (Height / 235 rows).</summary>
+        Public Shadows Property Height As Integer
+            Get
+                Return MyBase.Height * 15
+            End Get
+            Set(ByVal value As Integer)
+                MyBase.Height = value \ 15
+            End Set
+        End Property
+
         Public Property ColWidth(ByVal Index As Integer) As Integer
             Get
                 Return View.Columns(Index).Width * 15
