@@ -32,4 +32,27 @@ Public Class RateioTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub LotacaoResumoDaFolhaImprime()
+        Executa("INSERT INTO RATEIO_LOTAC (rtlCodEmpresa, rtlNroFilial, rtlCodLotacao, rtlCodPessoa, rtlTipoFolha, rtlTipoFolhaSecund, rtlDataCompet, rtlDtInicVigencia, rtlDtFimVigencia, rtlCaracFolha, rtlCodigoRubrica, rtlValorReferencia, rtlValorMonetario) VALUES ('001', 1, 'L1', 901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 10, 30, 1000)",
+                "DELETE FROM FOLHA_RESUMO")
+        Dim f As New f77RateioLotacao
+        Responde(DialogResult.OK)
+        f.Show(0)
+        BuscaEMarca(f)
+        ' The summary opens modal on the marked run, handed over in the RT_ globals.
+        Aciona(f, "cmdFolhaResumo_Click")
+        Assert.Equal("0101", CTLib.RT_sTpFolha)
+        Assert.Equal(202403, CTLib.RT_lCompetencia)
+
+        Dim r As New f77RateioPagResumoNvImp
+        r.Show(0)
+        r.opRes(2).Value = True
+        r.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Contains("rrfrlt", Relatorio("rrfrlt"))
+        Assert.Equal(1000.0, Val(Valor("SELECT Valor1 FROM FOLHA_RESUMO WHERE TipoSecao = 0 AND CodRubrica1 = '10'")))
+        r.Close()
+        f.Close()
+    End Sub
+
 End Class
