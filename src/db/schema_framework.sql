@@ -2,9 +2,10 @@
 -- CR77LibView) read and the program's own SQL does not name. Loaded after schema.sql: a project
 -- table that schema.sql already holds keeps its columns, and gets only the ones added here.
 
--- Users of the module (the sign-in stand-in and the lookups on the session's user).
+-- Users of the module (the sign-in stand-in, the lookups on the session's user, and the user pick
+-- list of f77MovimentoFinDet: Codigo, Nome, Situacao 0 or Null active).
 CREATE TABLE SIS_USUARIO (
-  CodUsuario VARCHAR(20) NOT NULL PRIMARY KEY,
+  Codigo VARCHAR(20) NOT NULL PRIMARY KEY, Situacao SMALLINT,
   Nome VARCHAR(70), Email VARCHAR(70),
   Nivel SMALLINT NOT NULL DEFAULT 0, NomeNivel VARCHAR(40), PrivilegioNivel VARCHAR(40),
   TempoMaxInatividade INT DEFAULT 0, RestricaoHorario SMALLINT DEFAULT 0,

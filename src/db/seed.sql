@@ -4,7 +4,7 @@
 INSERT INTO EMPRESA (empCodEmpresa, empRazaoSocial) VALUES ('001', 'Empresa Modelo');
 INSERT INTO EMPRESA_DESCRITOR (dcrCodEmpresa) VALUES ('001');
 INSERT INTO FILIAL (filCodEmpresa, filNroFilial, filNomeFilial, filHabilitado) VALUES ('001', 1, 'Matriz', 0);
-INSERT INTO SIS_USUARIO (CodUsuario, Nome, Nivel, NomeNivel, PrivilegioNivel) VALUES ('ADMIN', 'Administrador', 0, 'Administrador', '11111111');
+INSERT INTO SIS_USUARIO (Codigo, Nome, Nivel, NomeNivel, PrivilegioNivel) VALUES ('ADMIN', 'Administrador', 0, 'Administrador', '11111111');
 INSERT INTO SIS_USUARIO_PERFIL (CodUsuario, CodPerfil) VALUES ('ADMIN', 'ADM');
 INSERT INTO SIS_PERFIL_FILIAL (CodPerfil, CodEmpresa, NroFilial) VALUES ('ADM', '001', 1);
 -- 9/26 hides toolbar button 99 when 1; 6/13 project allocation (0 none, 1 normal, 2 hierarchy);

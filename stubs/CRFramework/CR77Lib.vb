@@ -403,7 +403,7 @@ Namespace CR77Lib
         Public ReadOnly Property CR_fSistemaInicializado As Boolean
             Get
                 If HSIS.BDConexao Is Nothing Then Return False
-                Return Val(fValor("SELECT COUNT(*) FROM SIS_USUARIO WHERE CodUsuario = ?", UCase(HSIS.UsrNome))) > 0
+                Return Val(fValor("SELECT COUNT(*) FROM SIS_USUARIO WHERE Codigo = ?", UCase(HSIS.UsrNome))) > 0
             End Get
         End Property
 
@@ -420,7 +420,7 @@ Namespace CR77Lib
 
         ''' <summary>True when the user may work now: he has no hour limits or the hour is within them.</summary>
         Public Function CR_f77VerificaRestrHorario(ByVal pUsuario As String, ByVal pProcAtivo As Short) As Boolean
-            Dim rs As ADODB.Recordset = fConsulta("SELECT HoraInicial, HoraFinal FROM SIS_USUARIO WHERE CodUsuario = ?", UCase(pUsuario))
+            Dim rs As ADODB.Recordset = fConsulta("SELECT HoraInicial, HoraFinal FROM SIS_USUARIO WHERE Codigo = ?", UCase(pUsuario))
             If rs.EOF OrElse Trim("" & rs.Fields(0).Value) = "" Then Return True
             Dim sAgora As String = Format(Now, "HH:mm")
             Return sAgora >= Trim("" & rs.Fields(0).Value) And sAgora <= Trim("" & rs.Fields(1).Value)
@@ -428,7 +428,7 @@ Namespace CR77Lib
 
         ''' <summary>The name and e-mail of a user of the system.</summary>
         Public Function CR_f77BuscaNomeUsr(ByVal pUsuario As String, ByRef pNome As Object, ByRef pEmail As Object) As Boolean
-            Dim rs As ADODB.Recordset = fConsulta("SELECT Nome, Email FROM SIS_USUARIO WHERE CodUsuario = ?", UCase(pUsuario))
+            Dim rs As ADODB.Recordset = fConsulta("SELECT Nome, Email FROM SIS_USUARIO WHERE Codigo = ?", UCase(pUsuario))
             pNome = If(rs.EOF, "", "" & rs.Fields(0).Value)
             pEmail = If(rs.EOF, "", "" & rs.Fields(1).Value)
             Return Not rs.EOF
@@ -851,7 +851,7 @@ Namespace CR77Lib
     Public Module oLogin
 
         Public Function CR_LoginInterno(ByVal pUsuario As String) As CRLgnMgr80.CRPerfil
-            Dim rs As ADODB.Recordset = fConsulta("SELECT CodUsuario, Nivel, NomeNivel, PrivilegioNivel FROM SIS_USUARIO WHERE CodUsuario = ?", UCase(pUsuario))
+            Dim rs As ADODB.Recordset = fConsulta("SELECT Codigo, Nivel, NomeNivel, PrivilegioNivel FROM SIS_USUARIO WHERE Codigo = ?", UCase(pUsuario))
             If rs.EOF Then Return Nothing
             Return New CRLgnMgr80.CRPerfil With {.CR_UserID = "" & rs.Fields(0).Value, .CR_UserNivel = Val("" & rs.Fields(1).Value),
                                                  .CR_UserNomeNivel = "" & rs.Fields(2).Value, .CR_UserPrivilegioNivel = "" & rs.Fields(3).Value}

@@ -50,7 +50,7 @@ Namespace CR77LibView
                 MsgBox("O módulo já está em execução.", MsgBoxStyle.Critical, "Inicialização")
                 Return False
             End If
-            Dim rs As ADODB.Recordset = fConsulta("SELECT TempoMaxInatividade, RestricaoHorario FROM SIS_USUARIO WHERE CodUsuario = ?", UCase(HSIS.UsrNome))
+            Dim rs As ADODB.Recordset = fConsulta("SELECT TempoMaxInatividade, RestricaoHorario FROM SIS_USUARIO WHERE Codigo = ?", UCase(HSIS.UsrNome))
             If rs.EOF Then Return False
             I_TempoMaxInatividade = Val("" & rs.Fields(0).Value)
             I_RestricaoHorario = Val("" & rs.Fields(1).Value)
@@ -158,12 +158,19 @@ Namespace CR77LibView
             mCustomizacoes.Clear()
         End Sub
 
-        ''' <summary>Centres a form in the main window (or the screen before there is one).</summary>
+        ''' <summary>
+        ''' Centres a form in the main window's client area (an MDI child), on the main window (another
+        ''' form), or on the screen before there is one. In pixels: a VB6Form's own Left/Top/Width/Height are twips.
+        ''' </summary>
         Public Sub CR_s76CenterForm(ByVal pForm As Object)
-            Dim rArea As Rectangle = IIf(FMDI Is Nothing, Screen.PrimaryScreen.WorkingArea, New Rectangle(0, 0, 0, 0))
-            If Not FMDI Is Nothing Then rArea = New Rectangle(0, 0, FMDI.ClientSize.Width, FMDI.ClientSize.Height)
-            pForm.Left = rArea.Left + Math.Max(0, (rArea.Width - pForm.Width) \ 2)
-            pForm.Top = rArea.Top + Math.Max(0, (rArea.Height - pForm.Height) \ 2)
+            Dim f As Form = pForm
+            Dim rArea As Rectangle = Screen.PrimaryScreen.WorkingArea
+            If f.IsMdiChild Then
+                rArea = New Rectangle(Point.Empty, f.Parent.ClientSize)
+            ElseIf Not FMDI Is Nothing Then
+                rArea = CType(FMDI, Form).Bounds
+            End If
+            f.Location = New Point(rArea.Left + Math.Max(0, (rArea.Width - f.Width) \ 2), rArea.Top + Math.Max(0, (rArea.Height - f.Height) \ 2))
         End Sub
 
         ''' <summary>Places a form as it opens: centred in the main window.</summary>
