@@ -754,8 +754,18 @@ Namespace VBLibrary
             mNewIndex = VB6Lists.AddItem(Items, Sorted, Item, Index)
         End Sub
 
+        ''' <summary>Removes the item; the others keep their selection, as in VB6 (Mono would leave it on the indexes).</summary>
         Public Sub RemoveItem(ByVal Index As Integer)
+            Dim oMarcados As New List(Of Object)
+            For Each o As Object In SelectedItems
+                oMarcados.Add(o)
+            Next
             Items.RemoveAt(Index)
+            If SelectionMode = SelectionMode.None Then Exit Sub
+            ClearSelected()
+            For Each o As Object In oMarcados
+                If Items.Contains(o) Then SetSelected(Items.IndexOf(o), True)
+            Next
         End Sub
 
         Public Sub Clear()
@@ -995,6 +1005,18 @@ Namespace VBLibrary
         Public Property AutoTab As Boolean
         Public Property ClipMode As MSMask.ClipModeConstants
 
+        ''' <summary>As in Windows Forms, a new mask keeps the text already typed (Mono's drops it).</summary>
+        Public Shadows Property Mask As String
+            Get
+                Return MyBase.Mask
+            End Get
+            Set(ByVal value As String)
+                Dim sTexto As String = Text
+                MyBase.Mask = value
+                If Text = "" Then Text = sTexto
+            End Set
+        End Property
+
         ''' <summary>The text as shown, with its literals and prompts.</summary>
         Public ReadOnly Property FormattedText As String
             Get
@@ -1051,6 +1073,7 @@ Namespace VBLibrary
 
         Private mPages As List(Of TabPage)
         Private mPrevious As Short
+        Private mByCode As Boolean
         Public Shadows Event Click(ByRef PreviousTab As Short)
 
         Public Property TabCaptionAlignment As StringAlignment
@@ -1071,7 +1094,9 @@ Namespace VBLibrary
                 Return CShort(Pages.IndexOf(SelectedTab))
             End Get
             Set(ByVal value As Short)
+                mByCode = True
                 If TabPages.Contains(Pages(value)) Then SelectedTab = Pages(value)
+                mByCode = False
             End Set
         End Property
 
@@ -1111,10 +1136,10 @@ Namespace VBLibrary
             End Set
         End Property
 
-        ''' <summary>A disabled tab can't be chosen, as in VB6.</summary>
+        ''' <summary>A disabled tab can't be chosen by the user, as in VB6; the code's Tab still selects it.</summary>
         Protected Overrides Sub OnSelecting(ByVal e As TabControlCancelEventArgs)
             MyBase.OnSelecting(e)
-            If e.TabPage IsNot Nothing AndAlso Not e.TabPage.Enabled Then e.Cancel = True
+            If Not mByCode AndAlso e.TabPage IsNot Nothing AndAlso Not e.TabPage.Enabled Then e.Cancel = True
         End Sub
 
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
