@@ -264,7 +264,7 @@ Public Class EdicaoFinanceiraTests
 
     ''' <summary>Exports every title of the list (job 75), or only the one marked, into an empty folder; the files written, by name.</summary>
     Private Function fExporta(ByVal f As Object, Optional ByVal pSoOTitulo As Integer = -1) As SortedDictionary(Of String, String())
-        Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "zentaria_exportacao")
+        Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "zentaria_exportacao_" & Diagnostics.Process.GetCurrentProcess().Id)
         If IO.Directory.Exists(sDir) Then IO.Directory.Delete(sDir, True)
         IO.Directory.CreateDirectory(sDir)
         ' The folder chooser opens on the session's temporary folder; closing it keeps that folder.
