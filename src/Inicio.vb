@@ -8,6 +8,7 @@ Public Module Inicio
     Public Sub Main()
         System.Windows.Forms.Application.AddMessageFilter(New FiltroEntrada)
         If Not fAbreSessao() Then Exit Sub
+        System.Windows.Forms.Application.Run(My.Forms.MDIZentaRia)
     End Sub
 
     ''' <summary>
@@ -19,6 +20,10 @@ Public Module Inicio
         Dim oLgn As CRLgnMgr80.CRPerfil
 
         On Error GoTo L0
+        If oCfg("Cultura") <> "" Then
+            System.Globalization.CultureInfo.DefaultThreadCurrentCulture = New System.Globalization.CultureInfo(oCfg("Cultura"))
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.DefaultThreadCurrentCulture
+        End If
         If pBanco = "" Then pBanco = oCfg("BancoDados")
         HSIS.BDConexao = New ADODB.Connection
         HSIS.BDConexao.Open("Server=" & oCfg("Servidor") & ";Port=" & oCfg("Porta") & ";Database=" & pBanco & ";User ID=" & oCfg("Usuario") & ";Password=" & oCfg("Senha"))
@@ -30,7 +35,6 @@ Public Module Inicio
         HSIS.UsrNome = oLgn.CR_UserID
         HSIS.UsrNomeNivel = oLgn.CR_UserNomeNivel
         HSIS.UsrPrivilegioNivel = oLgn.CR_UserPrivilegioNivel
-        oAudit.CR_aUserID = UCase(HSIS.UsrNome)
         Return True
 
 L0:

@@ -45,13 +45,13 @@ Public Class FrameworkTests
         Assert.Equal(0, oLib.CR_fValidaCompetencia("202403"))
         Assert.Equal(1, oLib.CR_fValidaCompetencia("13/2024"))
         Assert.Equal(1, oLib.CR_fValidaCompetencia("  /    "))
-        Assert.Equal(202403, oLib.CR_fExtendCompetencia("03/2024"))
+        Assert.Equal(New Date(2024, 3, 1), oLib.CR_fExtendCompetencia("03/2024"))
     End Sub
 
     <Fact>
     Public Sub ValuesAndTextsAreFormattedAndParsedBack()
         Assert.Equal("1,234.50", oLib.CR_fFormataValor(1234.5))
-        Assert.Equal(1234.5, oLib.CR_DesformatVlr("1,234.50"))
+        Assert.Equal("1234.5", oLib.CR_DesformatVlr("1,234.50"))
         Assert.Equal(0.02, oLib.CR_fTrunca(0.025, 2))
         Assert.Equal(-1.23, oLib.CR_fTrunca(-1.239, 2))
         Assert.Equal("0007", oLib.CR_fAjustaDireita(7, 4, "0"))
@@ -75,6 +75,9 @@ Public Class FrameworkTests
 
     <Fact>
     Public Sub PrivilegesFollowTheUsersFlags()
+        CR77LibLogin.HSIS.UsrNivel = 0
+        Assert.True(CR_f76ChecaUsrPriv("", 1, 1))
+        CR77LibLogin.HSIS.UsrNivel = 1
         Assert.True(CR_f76ChecaUsrPriv("0100", CR_PvNead, 1))
         Assert.False(CR_f76ChecaUsrPriv("0000", CR_PvNead, 1))
         Assert.False(CR_f76ChecaUsrPriv("", CR_PvNead, 1))

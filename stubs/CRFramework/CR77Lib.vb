@@ -57,10 +57,12 @@ Namespace CR77Lib
         ''' <summary>
         ''' A user's privilege on a resource is a string of flags "1"/"0", one a privilege in the
         ''' order of CRSegMgr80.crEnumPrivilegios (position 1 is value 1). CR_PvNead asks for any
-        ''' privilege at all, CR_PvFull for all of them. pSilencioso 0 tells the user when refused.
+        ''' privilege at all, CR_PvFull for all of them. A user of level 0 has every privilege (his
+        ''' resources are never read: CTLib.CT_fVerificaAcesso). pSilencioso 0 tells the user when refused.
         ''' </summary>
         Public Function CR_f76ChecaUsrPriv(ByVal pPrivilegio As String, ByVal pNecessario As Integer, ByVal pSilencioso As Short) As Boolean
             Dim sPriv As String = Trim("" & pPrivilegio)
+            If HSIS.UsrNivel = 0 Then Return True
             Select Case pNecessario
                 Case CR_PvNead
                     CR_f76ChecaUsrPriv = InStr(sPriv, "1") > 0
@@ -199,14 +201,17 @@ Namespace CR77Lib
             Return Format(CDbl(pValor), "#,##0.00")
         End Function
 
-        ''' <summary>The number in a formatted value: "1,234.50" gives 1234.5.</summary>
-        Public Function CR_DesformatVlr(ByVal pValor As Object) As Double
+        ''' <summary>
+        ''' The number in a value formatted in the user's regional settings, written as SQL and the
+        ''' reports take it (point decimals): "1.234,50" in pt-BR gives "1234.5"; "" gives "0".
+        ''' </summary>
+        Public Function CR_DesformatVlr(ByVal pValor As Object) As String
             Dim s As String = Trim("" & pValor)
-            If s = "" Then Return 0
-            Return Double.Parse(s, Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture)
+            If s = "" Then Return "0"
+            Return Double.Parse(s, Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture).ToString(Globalization.CultureInfo.InvariantCulture)
         End Function
 
-        Public Function CR_fDesformatVlr(ByVal pValor As Object) As Double
+        Public Function CR_fDesformatVlr(ByVal pValor As Object) As String
             Return CR_DesformatVlr(pValor)
         End Function
 
@@ -244,11 +249,11 @@ Namespace CR77Lib
             Return IIf(fCompetencia(pCompet, iMes, iAno), 0, 1)
         End Function
 
-        ''' <summary>A competence as the number yyyymm: "03/2024" gives 202403; 0 when invalid.</summary>
-        Public Function CR_fExtendCompetencia(ByVal pCompet As String) As Integer
+        ''' <summary>A competence as its first day, the date its callers take Month and Year of: "03/2024" gives 01/03/2024; Nothing (01/01/0001) when invalid.</summary>
+        Public Function CR_fExtendCompetencia(ByVal pCompet As String) As Date
             Dim iMes, iAno As Integer
-            If Not fCompetencia(pCompet, iMes, iAno) Then Return 0
-            Return iAno * 100 + iMes
+            If Not fCompetencia(pCompet, iMes, iAno) Then Return Nothing
+            Return DateSerial(iAno, iMes, 1)
         End Function
 
         ''' <summary>The value right-aligned in pTamanho characters, filled with pCaracter: 7, 4, "0" gives "0007".</summary>
@@ -360,7 +365,10 @@ Namespace CR77Lib
         End Function
 
         Public Function CR_fGetParametrosSistema(ByVal pTipo As CRLibFAD80.crEnumFAD_TipoGEF, ByVal pCodEmpresa As String, ByVal pNroFilial As Object, ByVal pParam As Integer, ByRef pValor As Object) As Boolean
-            Return CR_fGetParamGEF(pTipo, pCodEmpresa, pNroFilial, pParam, pValor)
+            ' The callers ask for a company's parameter: a row of PARAMETRO_EMPRESA, which they update themselves.
+            Dim rs As ADODB.Recordset = fConsulta("SELECT parEmpConteudoParam FROM PARAMETRO_EMPRESA WHERE parEmpCodEmpresa = ? AND parEmpNroSequencial = ?", pCodEmpresa, pParam)
+            pValor = If(rs.EOF, "", "" & rs.Fields(0).Value)
+            Return Not rs.EOF
         End Function
 
     End Module
@@ -398,7 +406,7 @@ Namespace CR77Lib
         Public ReadOnly Property CR_fSistemaInicializado As Boolean
             Get
                 If HSIS.BDConexao Is Nothing Then Return False
-                Return Val(fValor("SELECT COUNT(*) FROM SIS_USUARIO WHERE CodUsuario = ?", UCase(HSIS.UsrNome))) > 0
+                Return Val(fValor("SELECT COUNT(*) FROM SIS_USUARIO WHERE Codigo = ?", UCase(HSIS.UsrNome))) > 0
             End Get
         End Property
 
@@ -415,7 +423,7 @@ Namespace CR77Lib
 
         ''' <summary>True when the user may work now: he has no hour limits or the hour is within them.</summary>
         Public Function CR_f77VerificaRestrHorario(ByVal pUsuario As String, ByVal pProcAtivo As Short) As Boolean
-            Dim rs As ADODB.Recordset = fConsulta("SELECT HoraInicial, HoraFinal FROM SIS_USUARIO WHERE CodUsuario = ?", UCase(pUsuario))
+            Dim rs As ADODB.Recordset = fConsulta("SELECT HoraInicial, HoraFinal FROM SIS_USUARIO WHERE Codigo = ?", UCase(pUsuario))
             If rs.EOF OrElse Trim("" & rs.Fields(0).Value) = "" Then Return True
             Dim sAgora As String = Format(Now, "HH:mm")
             Return sAgora >= Trim("" & rs.Fields(0).Value) And sAgora <= Trim("" & rs.Fields(1).Value)
@@ -423,7 +431,7 @@ Namespace CR77Lib
 
         ''' <summary>The name and e-mail of a user of the system.</summary>
         Public Function CR_f77BuscaNomeUsr(ByVal pUsuario As String, ByRef pNome As Object, ByRef pEmail As Object) As Boolean
-            Dim rs As ADODB.Recordset = fConsulta("SELECT Nome, Email FROM SIS_USUARIO WHERE CodUsuario = ?", UCase(pUsuario))
+            Dim rs As ADODB.Recordset = fConsulta("SELECT Nome, Email FROM SIS_USUARIO WHERE Codigo = ?", UCase(pUsuario))
             pNome = If(rs.EOF, "", "" & rs.Fields(0).Value)
             pEmail = If(rs.EOF, "", "" & rs.Fields(1).Value)
             Return Not rs.EOF
@@ -846,7 +854,7 @@ Namespace CR77Lib
     Public Module oLogin
 
         Public Function CR_LoginInterno(ByVal pUsuario As String) As CRLgnMgr80.CRPerfil
-            Dim rs As ADODB.Recordset = fConsulta("SELECT CodUsuario, Nivel, NomeNivel, PrivilegioNivel FROM SIS_USUARIO WHERE CodUsuario = ?", UCase(pUsuario))
+            Dim rs As ADODB.Recordset = fConsulta("SELECT Codigo, Nivel, NomeNivel, PrivilegioNivel FROM SIS_USUARIO WHERE Codigo = ?", UCase(pUsuario))
             If rs.EOF Then Return Nothing
             Return New CRLgnMgr80.CRPerfil With {.CR_UserID = "" & rs.Fields(0).Value, .CR_UserNivel = Val("" & rs.Fields(1).Value),
                                                  .CR_UserNomeNivel = "" & rs.Fields(2).Value, .CR_UserPrivilegioNivel = "" & rs.Fields(3).Value}
