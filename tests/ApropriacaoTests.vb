@@ -24,10 +24,6 @@ Public Module Folhas
         AbreSessao()
         ' The forms take their icon from the main window, a VB6 form.
         If Not TypeOf CR77LibView.FMDI Is VBLibrary.VB6Form Then CR77LibView.FMDI = New VBLibrary.VB6MdiForm
-        ' The program's regional dates (dd/mm/yyyy, as the grids show them) with its SQL's numbers.
-        Dim oCultura = CType(Globalization.CultureInfo.InvariantCulture.Clone(), Globalization.CultureInfo)
-        oCultura.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
-        Threading.Thread.CurrentThread.CurrentCulture = oCultura
         Executa("DELETE FROM TIPOFOLHA", "DELETE FROM PARAMCALC", "DELETE FROM RUBRICA", "DELETE FROM FICHAFINANC_HEADER",
                 "DELETE FROM FICHAFINANC_DETALHE", "DELETE FROM PROJETO_PESSOA", "DELETE FROM RATEIO_PROJETO", "DELETE FROM RATEIO_LOTAC",
                 "DELETE FROM HIST_LOTACAO", "DELETE FROM MOVIMENTO", "DELETE FROM PESSOA_FUNC", "DELETE FROM PESSOA_FIS_FUNC",

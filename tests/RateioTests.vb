@@ -263,7 +263,7 @@ Public Class RateioTests
         Atende("Gravar Arquivo em", Sub(d) d.AcceptButton.PerformClick())
         f.cmdGerar(0).PerformClick()
         ' The period's label, the columns, then one line per person and lotação with the subgroup's value.
-        Assert.Equal({";;;Marco-2024;", "Matrícula;Código Lotação;Código Pessoa;Proventos", "901;L1               ;901;250.00", "901;L2               ;901;750.00"}, IO.File.ReadAllLines(sArquivo))
+        Assert.Equal({";;;Marco-2024;", "Matrícula;Código Lotação;Código Pessoa;Proventos", "901;L1               ;901;250,00", "901;L2               ;901;750,00"}, IO.File.ReadAllLines(sArquivo))
         f.Close()
     End Sub
 
@@ -281,7 +281,7 @@ Public Class RateioTests
         IO.File.Delete(sArquivo)
         Atende("Gravar Arquivo em", Sub(d) d.AcceptButton.PerformClick())
         f.cmdGerar(0).PerformClick()
-        Assert.Equal({";;;;Marco-2024;", "Empresa;Filial;CodLotacao;Lotacao;Proventos", "001;1;L1               ;OBRA NORTE                    ;350.00", "001;1;L2               ;OBRA SUL                      ;750.00"},
+        Assert.Equal({";;;;Marco-2024;", "Empresa;Filial;CodLotacao;Lotacao;Proventos", "001;1;L1               ;OBRA NORTE                    ;350,00", "001;1;L2               ;OBRA SUL                      ;750,00"},
                      IO.File.ReadAllLines(sArquivo))
         f.Close()
     End Sub
