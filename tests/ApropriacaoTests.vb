@@ -30,7 +30,7 @@ Public Module Folhas
                 "INSERT INTO TIPOFOLHA (tflCodEmpresa, tflCodFolha, tflDenominFolha, tflDenominRotina, tflTipoFolha, tflFolhaConsolidadora) VALUES ('001', '0101', 'Mensal', 'Folha Mensal', 1, 0)",
                 "INSERT INTO PARAMCALC VALUES ('001', '0101', 202403, '2024-03-01', '2024-03-31', 0, 0, '2024-04-05', 0, '')",
                 "INSERT INTO RUBRICA (rubCodEmpresa, rubCodigoRubrica, rubDenominacao, rubTipo, rubParticipaRateio, rubIndImpressao, rubPrioridade) VALUES ('001', 10, 'Salário', 'P', 1, 6, 1), ('001', 20, 'INSS', 'D', 0, 6, 2)",
-                "INSERT INTO FICHAFINANC_HEADER (fihCodPessoa, fihTipoFolha, fihTipoFolhaSecund, fihDataCompet, fihDtInicVigencia, fihDtFimVigencia, fihCaracFolha, fihCodEmpresa, fihNroFilial, fihCodLotacao, fihDataPagto, fihCodGRPS, fihNroMatrExterno, fihNomeExtenso) VALUES (901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, '001', 1, 'L1', '2024-04-05', 'G1', '901', 'Ana Teste')",
+                "INSERT INTO FICHAFINANC_HEADER (fihCodPessoa, fihTipoFolha, fihTipoFolhaSecund, fihDataCompet, fihDtInicVigencia, fihDtFimVigencia, fihCaracFolha, fihCodEmpresa, fihNroFilial, fihCodLotacao, fihDataPagto, fihCodGRPS, fihNroMatrExterno, fihNomeExtenso, fihCodCargo, fihSalario, fihDepIRRF, fihDepSalFamilia) VALUES (901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, '001', 1, 'L1', '2024-04-05', 'G1', '901', 'Ana Teste', 'C1', 1000, 0, 0)",
                 "INSERT INTO FICHAFINANC_DETALHE VALUES (901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 10, 30, 1000, 0), (901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 20, 0, 100, 0)",
                 "INSERT INTO PESSOA_FUNC (pfuCodPessoa, pfuDtInicioContrato) VALUES (901, '2020-01-01')",
                 "INSERT INTO PESSOA_FIS_FUNC (pffCodPessoa) VALUES (901)")
@@ -101,6 +101,27 @@ Public Class ApropriacaoTests
         Dim sRel = Relatorio("rrrpem")
         Assert.Contains("{RATEIO_PROJETO.rtpCodEmpresa} In ['001']", sRel)
         Assert.Contains("{RATEIO_PROJETO.rtpTipoFolhaSecund} = '0101' AND {RATEIO_PROJETO.rtpDtInicVigencia} = Date(2024,3,1)", sRel)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ProjetoResumoDaFolhaImprime()
+        Executa("DELETE FROM RATEIO_PROJETO_ATIV", "DELETE FROM FOLHA_RESUMO",
+                "INSERT INTO RATEIO_PROJETO_ATIV (rtpCodEmpresa, rtpCodProjeto, rtpCodAtividade, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorReferencia, rtpValorMonetario, rtpCodLotacao) VALUES ('001', 'P1', 'A1', 901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 10, 30, 1000, 'L1')")
+        Dim f As New f77ApropriaProjetoLotac
+        Responde(DialogResult.OK)
+        f.Show(0)
+        f.lstTpFolha.set_Selected(0, True)
+        BuscaEMarca(f)
+        ' The summary opens modal on the marked run, handed over in the RT_ globals.
+        Aciona(f, "cmdFolhaResumo_Click")
+        Assert.Equal("0101", CTLib.RT_sTpFolha)
+        Dim r = ZentaRia.My.MyProject.Forms.f77RateioProjPagResumoNvImp
+        r.Show(0)
+        r.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Contains("{FOLHA_RESUMO.CodRelatorio} = 'FRTPRJ'", Relatorio("rrfrpr"))
+        Assert.Equal(1000.0, Valor("SELECT SUM(Valor1) FROM FOLHA_RESUMO WHERE CodRelatorio = 'FRTPRJ' AND TipoSecao = 0 AND CodRubrica1 = 10"))
+        r.Close()
         f.Close()
     End Sub
 
