@@ -90,6 +90,23 @@ Public Class ApropriacaoTests
     End Sub
 
     <Fact>
+    Public Sub ProjetoSemUnicoPreponderanteVaiAoResumo()
+        Executa("UPDATE PROJETO_PESSOA SET pjpPreponderante = 1")
+        Dim f As New f77ApropriaProjetoLotac
+        f.Show(0)
+        f.lstTpFolha.set_Selected(0, True)
+        BuscaEMarca(f)
+        Responde(DialogResult.Yes)
+        Aciona(f, "cmdGeraRateio_Click")
+        ' Nothing is allocated to a person with two main projects; the summary window lists the person.
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM RATEIO_PROJETO")))
+        Assert.Contains("Ocorrências no Cálculo da Apropriação por Projeto", Dialogos)
+        Dim sLog = IO.File.ReadAllText(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "APJ" & Format(CR77LibLogin.HSIS.NroEstacao, "00000") & ".LOG"))
+        Assert.Contains("Colaborador com mais de um projeto preponderante nesta competência!(901 - Ana Teste)", sLog)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub ProjetoImprimePorEmpresa()
         Dim f As New f77ApropriaProjetoLotac
         f.Show(0)
