@@ -90,6 +90,27 @@ Public Class ApropriacaoTests
     End Sub
 
     <Fact>
+    Public Sub ProjetoAtividadePorLotacao()
+        Executa("DELETE FROM PROJETO_PESSOA_ATIV", "DELETE FROM RATEIO_PROJETO_ATIV", "DELETE FROM HIST_COD_GFIP",
+                "INSERT INTO PROJETO_PESSOA_ATIV VALUES (901, 'P1', 'A1', 202401, 0, 100, 1)",
+                "INSERT INTO MOVIMENTO VALUES (901, 202403, '0101', '2024-03-01', 10, 'L1', 1, 0), (901, 202403, '0101', '2024-03-01', 10, 'L2', 3, 0)",
+                "INSERT INTO SIS_OPCAO_MODULO (NroModulo, NroOpcao, Valor) VALUES (6, 8, '1') ON DUPLICATE KEY UPDATE Valor = '1'")
+        CTLib.CT_TipoRateioProjeto = 1
+        CTLib.CT_RateioProjetoLotac = 1
+        Dim f As New f77ApropriaProjetoLotac
+        f.Show(0)
+        f.lstTpFolha.set_Selected(0, True)
+        BuscaEMarca(f)
+        Responde(DialogResult.Yes)
+        Aciona(f, "cmdGeraRateio_Click")
+        ' The lotação split (by the movements' shares) comes first; each lotação's share then goes to the activity.
+        Assert.Equal(750.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L2' AND rtlCodigoRubrica = 10"))
+        Assert.Equal(250.0, Valor("SELECT rtpValorMonetario FROM RATEIO_PROJETO_ATIV WHERE rtpCodProjeto = 'P1' AND rtpCodAtividade = 'A1' AND rtpCodLotacao = 'L1'"))
+        Assert.Equal(750.0, Valor("SELECT rtpValorMonetario FROM RATEIO_PROJETO_ATIV WHERE rtpCodProjeto = 'P1' AND rtpCodAtividade = 'A1' AND rtpCodLotacao = 'L2'"))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub ProjetoSemUnicoPreponderanteVaiAoResumo()
         Executa("UPDATE PROJETO_PESSOA SET pjpPreponderante = 1")
         Dim f As New f77ApropriaProjetoLotac
