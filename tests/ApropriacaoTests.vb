@@ -51,6 +51,43 @@ Public Module Folhas
         Aciona(f, "grCot_Click")
     End Sub
 
+    Private WithEvents mDialogo As Timer
+    Private mTitulo As String
+    Private mAcao As Action(Of Object)
+
+    ''' <summary>From now on, the modal dialog titled pTitulo gets pAcao, as the user's answer, before
+    ''' Responde's next turn closes it.</summary>
+    Public Sub Atende(ByVal pTitulo As String, ByVal pAcao As Action(Of Object))
+        Responde(DialogResult.OK)
+        mTitulo = pTitulo
+        mAcao = pAcao
+        mDialogo = New Timer With {.Interval = 20, .Enabled = True}
+    End Sub
+
+    Private Sub mDialogo_Tick() Handles mDialogo.Tick
+        For Each d As Form In Application.OpenForms
+            If d.Modal And d.Text = mTitulo Then
+                mDialogo.Stop()
+                mAcao(d)
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Picks the dollar through the form's list (cmdPLst(pLista)) and its March quotation, 5 x 2 / 4, through the quotation screen.</summary>
+    Public Sub EscolheCotacao(ByVal f As Object, Optional ByVal pLista As Short = 2)
+        Executa("DELETE FROM INDIC_ECONOMICO", "DELETE FROM INDICE_FATOR",
+                "INSERT INTO INDIC_ECONOMICO VALUES ('USD', 'Dólar')", "INSERT INTO INDICE_FATOR VALUES ('USD', '2024-03-01', 5, 2, 4, '')")
+        Responde(DialogResult.OK)
+        f.cmdPLst(pLista).PerformClick()
+        Atende("Cotação", Sub(d)
+                              DirectCast(d, f77Cotacao).lstCotacao.SelectedIndex = 0
+                              DirectCast(d, f77Cotacao).cmdConfirma.PerformClick()
+                          End Sub)
+        f.cmdCotacao.PerformClick()
+        Assert.Equal("01/03/2024", f.txeDataCotac.Text)
+    End Sub
+
     Public Function Relatorio(ByVal pNome As String) As String
         Return IO.File.ReadAllText(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, pNome & ".txt"))
     End Function
@@ -128,17 +165,21 @@ Public Class ApropriacaoTests
     End Sub
 
     <Fact>
-    Public Sub ProjetoImprimePorEmpresa()
+    Public Sub ProjetoImprimePorEmpresaComCotacao()
         Dim f As New f77ApropriaProjetoLotac
         f.Show(0)
         f.lstTpFolha.set_Selected(0, True)
         BuscaEMarca(f)
+        f.SSTab1.Tab = 3
         f.optOpc(0).Value = True
         f.opRes(0).Value = True
+        ' The amounts are converted by the indicator's quotation: 5 x 2 / 4.
+        EscolheCotacao(f, 1)
         f.CRTBAR1.CR_ClicaBotao(9)
         Dim sRel = Relatorio("rrrpem")
         Assert.Contains("{RATEIO_PROJETO.rtpCodEmpresa} In ['001']", sRel)
         Assert.Contains("{RATEIO_PROJETO.rtpTipoFolhaSecund} = '0101' AND {RATEIO_PROJETO.rtpDtInicVigencia} = Date(2024,3,1)", sRel)
+        Assert.Contains("Cotacao= 2.5", sRel)
         f.Close()
     End Sub
 

@@ -32,20 +32,6 @@ Public Class RateioTests
         f.Close()
     End Sub
 
-    ''' <summary>Picks the dollar through the form's list (cmdPLst(2)) and its March quotation, 5 x 2 / 4, through the quotation screen.</summary>
-    Private Sub EscolheCotacao(ByVal f As Object)
-        Executa("DELETE FROM INDIC_ECONOMICO", "DELETE FROM INDICE_FATOR",
-                "INSERT INTO INDIC_ECONOMICO VALUES ('USD', 'Dólar')", "INSERT INTO INDICE_FATOR VALUES ('USD', '2024-03-01', 5, 2, 4, '')")
-        Responde(DialogResult.OK)
-        f.cmdPLst(2).PerformClick()
-        Atende("Cotação", Sub(d)
-                              DirectCast(d, f77Cotacao).lstCotacao.SelectedIndex = 0
-                              DirectCast(d, f77Cotacao).cmdConfirma.PerformClick()
-                          End Sub)
-        f.cmdCotacao.PerformClick()
-        Assert.Equal("01/03/2024", f.txeDataCotac.Text)
-    End Sub
-
     <Fact>
     Public Sub LotacaoCotacaoNaImpressao()
         Dim f = GeraRateio()
@@ -201,29 +187,6 @@ Public Class RateioTests
         Assert.Equal({"Aviso"}, Dialogos)
         Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM RATEIO_LOTAC")))
         f.Close()
-    End Sub
-
-    Private WithEvents mDialogo As Timer
-    Private mTitulo As String
-    Private mAcao As Action(Of Object)
-
-    ''' <summary>From now on, the modal dialog titled pTitulo gets pAcao, as the user's answer, before
-    ''' Responde's next turn closes it.</summary>
-    Private Sub Atende(ByVal pTitulo As String, ByVal pAcao As Action(Of Object))
-        Responde(DialogResult.OK)
-        mTitulo = pTitulo
-        mAcao = pAcao
-        mDialogo = New Timer With {.Interval = 20, .Enabled = True}
-    End Sub
-
-    Private Sub mDialogo_Tick() Handles mDialogo.Tick
-        For Each d As Form In Application.OpenForms
-            If d.Modal And d.Text = mTitulo Then
-                mDialogo.Stop()
-                mAcao(d)
-                Exit For
-            End If
-        Next
     End Sub
 
     ''' <summary>The export screen with March chosen and grouping 1 (subgroup 1 "Proventos", rubric 10) picked through its list and the Matrícula field chosen.</summary>
