@@ -224,4 +224,26 @@ Public Class ApropriacaoTests
         f.Close()
     End Sub
 
+    ''' <summary>A quotation typed for a date the indicator has none of is saved, and comes back to the form.</summary>
+    <Fact>
+    Public Sub CotacaoNovaEGravada()
+        Dim f As New f77ApropriaCCusto
+        f.Show(0)
+        BuscaEMarca(f)
+        f.SSTab1.Tab = 1
+        EscolheCotacao(f, 2)
+        Atende("Cotação", Sub(d)
+                              Dim c As f77Cotacao = d
+                              c.txeData.Text = "15/03/2024"
+                              c.txValor.Text = "6"
+                              c.txMult.Text = "1"
+                              c.txDiv.Text = "3"
+                              c.cmdConfirma.PerformClick()
+                          End Sub)
+        f.cmdCotacao.PerformClick()
+        Assert.Equal("15/03/2024", f.txeDataCotac.Text)
+        Assert.Equal(3.0, Valor("SELECT ifaFatorDivisao FROM INDICE_FATOR WHERE ifaCodIndicEconomico = 'USD' AND ifaDtInicVigencia = '2024-03-15'"))
+        f.Close()
+    End Sub
+
 End Class
