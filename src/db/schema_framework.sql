@@ -2,9 +2,10 @@
 -- CR77LibView) read and the program's own SQL does not name. Loaded after schema.sql: a project
 -- table that schema.sql already holds keeps its columns, and gets only the ones added here.
 
--- Users of the module (the sign-in stand-in and the lookups on the session's user).
+-- Users of the module (the sign-in stand-in, the lookups on the session's user, and the user pick
+-- list of f77MovimentoFinDet: Codigo, Nome, Situacao 0 or Null active).
 CREATE TABLE SIS_USUARIO (
-  CodUsuario VARCHAR(20) NOT NULL PRIMARY KEY,
+  Codigo VARCHAR(20) NOT NULL PRIMARY KEY, Situacao SMALLINT,
   Nome VARCHAR(70), Email VARCHAR(70),
   Nivel SMALLINT NOT NULL DEFAULT 0, NomeNivel VARCHAR(40), PrivilegioNivel VARCHAR(40),
   TempoMaxInatividade INT DEFAULT 0, RestricaoHorario SMALLINT DEFAULT 0,
@@ -80,6 +81,8 @@ CREATE TABLE IF NOT EXISTS RUBRICA (rubCodEmpresa VARCHAR(3) NOT NULL, rubCodigo
 ALTER TABLE RUBRICA ADD COLUMN IF NOT EXISTS rubDenominacao VARCHAR(70), ADD COLUMN IF NOT EXISTS rubVincGeral VARCHAR(20);
 CREATE TABLE IF NOT EXISTS CONTA_CONTABIL (ccoCodEmpresa VARCHAR(3) NOT NULL, ccoCodPlanoContas VARCHAR(10) NOT NULL, ccoCodContaEstrutMestra VARCHAR(20) NOT NULL, ccoCaracFuncCodMaoObra VARCHAR(5), ccoCodContabilExportado VARCHAR(20), ccoCodHistorico INT);
 ALTER TABLE CONTA_CONTABIL ADD COLUMN IF NOT EXISTS ccoClasseFinanceira VARCHAR(20);
+-- Activities of a project: oModObj.CR_fGetNomeProjetoAtividade, and f77MovimentoFinDet's activity list.
+CREATE TABLE IF NOT EXISTS PROJETO_ATIVIDADE (CodProjeto VARCHAR(20) NOT NULL, CodAtividade VARCHAR(20) NOT NULL, Denominacao VARCHAR(70), Habilitado SMALLINT, PRIMARY KEY (CodProjeto, CodAtividade));
 CREATE TABLE IF NOT EXISTS TIPO_PESSOA (tppCodTipoPessoa VARCHAR(5) NOT NULL PRIMARY KEY, tppDenominacao VARCHAR(70));
 ALTER TABLE TIPO_PESSOA ADD COLUMN IF NOT EXISTS tppCodAgrupMatr VARCHAR(20);
 CREATE TABLE IF NOT EXISTS MATRICULA_EXTERNA (mteCodEmpresa VARCHAR(3), mteNroFilial INT, mteCodPessoa INT NOT NULL, mteNroMatrExterno VARCHAR(20), mteNomeExtenso VARCHAR(70), mteUltSituacao VARCHAR(2), mteCodAgrupMatr VARCHAR(20), mteCandidato SMALLINT);
