@@ -2,7 +2,3 @@
 ALTER TABLE CONTABIL_TRAB_PROJ_ATIV_CPAG ADD COLUMN IF NOT EXISTS cttDataHora VARCHAR(40);
 -- Payroll codes have four digits (the grids show them as 01.01).
 ALTER TABLE FIN_ESPECIE_PAGTO_FOLHA MODIFY CodFolha VARCHAR(4) NOT NULL;
--- The projects' activities, whose names oModObj.CR_fGetNomeProjetoAtividade reads.
-CREATE TABLE IF NOT EXISTS PROJETO_ATIVIDADE (
-  CodProjeto VARCHAR(20) NOT NULL, CodAtividade VARCHAR(20) NOT NULL, Denominacao VARCHAR(70), PRIMARY KEY (CodProjeto, CodAtividade)
-);
