@@ -135,4 +135,68 @@ Public Class ContabilizacaoTests
         Assert.Equal(1000.01, CDbl(Valor("SELECT SUM(lctValorLancamento) FROM LCTO_CONTABIL_PROJ_ATIV")), 2)
     End Sub
 
+    Private Shared Function Relatorio(ByVal pArquivo As String) As String
+        Return IO.File.ReadAllText(IO.Path.Combine(HSIS.DiretorioTemp, pArquivo))
+    End Function
+
+    ''' <summary>Opens the reports form on plan PL1 (the pick list's first row) and competence 2024/03.</summary>
+    Private Shared Function AbreRelatorios() As Object
+        Consulta("DELETE FROM TIPO_PLANO WHERE tplCodPlanoContas = ?", "PA")
+        Dim f As Object = AbreMenu(5)
+        Assert.IsType(Of ZentaRia.f77ContabilizacaoImprime)(f)
+        f.txeCompet.Text = "202403"
+        Responde(DialogResult.OK)
+        Chama(f, "cmdPlst_Click", CShort(0))
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub ImprimeRelatoriosContabeis()
+        Dim f As Object = AbreRelatorios()
+        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+        ' The analytic report is the default choice; the synthetic one is the second option.
+        Dim sRelatorio As String = Relatorio("rrctan.txt")
+        Assert.Contains("{CONTA_CONTABIL.ccoCodPlanoContas} = 'PL1' AND {LANCAMENTO_CONTABIL.lctCodEmpresa} = '001' AND  {LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sRelatorio)
+        f.opRel(1).Checked = True
+        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+        Assert.Contains("Formula5=DtCompetAux= '202403'", Relatorio("rrctst.txt"))
+        f.Close()
+        Assert.Equal({"Tipos de Plano de Contas"}, Dialogos)
+    End Sub
+
+    <Fact>
+    Public Sub ExportaArquivoContabil()
+        Consulta("DELETE FROM RELDOC_DETAL WHERE rldCodIdent = ?", "EXPCTBL")
+        Consulta("INSERT INTO RELDOC_DETAL (rldCodIdent, rldCodDetal, rldDenominacao, rldNomeExterno) VALUES (?, ?, ?, ?)", "EXPCTBL", "1", "Padrão", "rrexpc.rpt")
+        Dim f As Object = AbreRelatorios()
+        f.opRel(2).Checked = True
+        Chama(f, "cmdPlst_Click", CShort(1))
+        Assert.Equal("Padrão", f.txNmRel.Text)
+        ' The export's layout is shown on screen rather than saved to a file.
+        f.chkDestExp.Checked = True
+        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+        f.Close()
+        Assert.Equal({"Tipos de Plano de Contas", "Formatos Exp. Contabilização"}, Dialogos)
+        Dim sExporta As String = Relatorio("rrexpc.txt")
+        Assert.Contains("Relatorio=rrexpc.rpt", sExporta)
+        Assert.Contains("{LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sExporta)
+        Assert.Contains("Destino=crDestinationPreview", sExporta)
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeMovimentoContabilIndividual()
+        Consulta("DELETE FROM MATRICULA_EXTERNA WHERE mteCodPessoa = 7")
+        Consulta("INSERT INTO MATRICULA_EXTERNA (mteCodPessoa, mteCodEmpresa, mteNroFilial, mteCodAgrupMatr, mteNroMatrExterno, mteNomeExtenso, mteCandidato) VALUES (7, ?, 1, ?, ?, ?, 0)", "001", "A", "0007", "Ana Teste")
+        Dim f As Object = AbreMenu(7)
+        Assert.IsType(Of ZentaRia.f77MovimContabilImprime)(f)
+        f.txeCompet.Text = "202403"
+        Responde(DialogResult.OK)
+        CType(f.CRMATR1.Controls(0).Controls(1), Button).PerformClick()
+        Assert.True(f.optOpc(3).Value)
+        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+        f.Close()
+        Assert.Contains("Selecao={CONTABIL_TRAB.cttCodEmpresa} = '001'", Relatorio("rrprvs.txt"))
+        Assert.Contains("{CONTABIL_TRAB.cttCodPessoa} =7", Relatorio("rrprvs.txt"))
+    End Sub
+
 End Class
