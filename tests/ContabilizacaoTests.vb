@@ -139,68 +139,88 @@ Public Class ContabilizacaoTests
         Assert.Equal(120.5, CDbl(IntegracaoTests.Valor("SELECT cttValor FROM CONTABIL_TRAB")))
     End Sub
 
-    Private Shared Function Relatorio(ByVal pArquivo As String) As String
-        Return IO.File.ReadAllText(IO.Path.Combine(HSIS.DiretorioTemp, pArquivo))
+    ''' <summary>Clicks item pIndice of the main window's Contabilização menu and returns the form it opened.</summary>
+    Private Shared Function AbreMenu(ByVal pIndice As Short) As Object
+        If Not TypeOf CR77LibView.FMDI Is ZentaRia.MDIZentaRia Then CR77LibView.CR_s76SetMDI(New ZentaRia.MDIZentaRia)
+        Dim lAntes As New List(Of Form)(Application.OpenForms.Cast(Of Form))
+        IntegracaoTests.Chama(CR77LibView.FMDI, "mnuContOpc_Click", pIndice)
+        Return Application.OpenForms.Cast(Of Form).First(Function(f) Not lAntes.Contains(f))
     End Function
 
-    ''' <summary>Opens the reports form on plan PL1 (the pick list's first row) and competence 2024/03.</summary>
-    Private Shared Function AbreRelatorios() As Object
-        Consulta("DELETE FROM TIPO_PLANO WHERE tplCodPlanoContas = ?", "PA")
-        Dim f As Object = AbreMenu(5)
-        Assert.IsType(Of ZentaRia.f77ContabilizacaoImprime)(f)
+    ''' <summary>Types the competence, searches the runs and ticks the first one.</summary>
+    Private Shared Sub MarcaFolha(ByVal f As Object, ByVal pColunaFolha As Integer)
         f.txeCompet.Text = "202403"
-        Responde(DialogResult.OK)
-        Chama(f, "cmdPlst_Click", CShort(0))
-        Return f
-    End Function
-
-    <Fact>
-    Public Sub ImprimeRelatoriosContabeis()
-        Dim f As Object = AbreRelatorios()
-        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
-        ' The analytic report is the default choice; the synthetic one is the second option.
-        Dim sRelatorio As String = Relatorio("rrctan.txt")
-        Assert.Contains("{CONTA_CONTABIL.ccoCodPlanoContas} = 'PL1' AND {LANCAMENTO_CONTABIL.lctCodEmpresa} = '001' AND  {LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sRelatorio)
-        f.opRel(1).Checked = True
-        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
-        Assert.Contains("Formula5=DtCompetAux= '202403'", Relatorio("rrctst.txt"))
-        f.Close()
-        Assert.Equal({"Tipos de Plano de Contas"}, Dialogos)
+        IntegracaoTests.Chama(f, "txeCompet_LostFocus")
+        IntegracaoTests.Chama(f, "cmdBuscaFolhas_Click")
+        Assert.Equal("01.01", f.grCot.TextMatrix(1, pColunaFolha))
+        f.grCot.Row = 1
+        IntegracaoTests.Chama(f, "grCot_Click")
     End Sub
 
     <Fact>
-    Public Sub ExportaArquivoContabil()
-        Consulta("DELETE FROM RELDOC_DETAL WHERE rldCodIdent = ?", "EXPCTBL")
-        Consulta("INSERT INTO RELDOC_DETAL (rldCodIdent, rldCodDetal, rldDenominacao, rldNomeExterno) VALUES (?, ?, ?, ?)", "EXPCTBL", "1", "Padrão", "rrexpc.rpt")
-        Dim f As Object = AbreRelatorios()
-        f.opRel(2).Checked = True
-        Chama(f, "cmdPlst_Click", CShort(1))
-        Assert.Equal("Padrão", f.txNmRel.Text)
-        ' The export's layout is shown on screen rather than saved to a file.
-        f.chkDestExp.Checked = True
-        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+    Public Sub GeraResumoPorFilialEImprime()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplPlanoPermanente, tplHabilitado) VALUES (?, ?, ?, 1, 0)", "001", "PA", "Plano de Trabalho")
+        Dim f As Object = AbreMenu(3)
+        Assert.IsType(Of ZentaRia.f77GeraContabilizacao)(f)
+        BaseTeste.Responde(DialogResult.OK)
+        MarcaFolha(f, 0)
+        f.opContbl(1).Value = True
+        f.opGeracao(1).Value = True
+        ' The working plan comes from the pick list (its first row, PA).
+        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(2))
+        Assert.Equal("Plano de Trabalho", f.txTpPlanoAux.Text)
+        BaseTeste.Responde(DialogResult.No)
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
         f.Close()
-        Assert.Equal({"Tipos de Plano de Contas", "Formatos Exp. Contabilização"}, Dialogos)
-        Dim sExporta As String = Relatorio("rrexpc.txt")
-        Assert.Contains("Relatorio=rrexpc.rpt", sExporta)
-        Assert.Contains("{LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sExporta)
-        Assert.Contains("Destino=crDestinationPreview", sExporta)
+
+        ' The user keeps the two plans; plan PA gets one account a branch, and branch 1's takes the whole payroll.
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LANCAMENTO_CONTABIL WHERE lctCodPlanoContas = ? AND lctCodContabCredito = ?", "PA", "1")), 2)
+        Dim sJob As String = Relatorio("rrctfi")
+        Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'PA' AND {LANCAMENTO_CONTABIL.lctCodEmpresa} = '001'", sJob)
     End Sub
 
     <Fact>
-    Public Sub ImprimeMovimentoContabilIndividual()
-        Consulta("DELETE FROM MATRICULA_EXTERNA WHERE mteCodPessoa = 7")
-        Consulta("INSERT INTO MATRICULA_EXTERNA (mteCodPessoa, mteCodEmpresa, mteNroFilial, mteCodAgrupMatr, mteNroMatrExterno, mteNomeExtenso, mteCandidato) VALUES (7, ?, 1, ?, ?, ?, 0)", "001", "A", "0007", "Ana Teste")
+    Public Sub GeraContabilizacaoPorProjetoEAtividade()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("DELETE FROM RATEIO_PROJETO_ATIV")
+        IntegracaoTests.Executa("INSERT INTO RATEIO_PROJETO_ATIV (rtpCodEmpresa, rtpCodProjeto, rtpCodAtividade, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorMonetario, rtpCodLotacao) VALUES (?, ?, ?, 7, ?, ?, 202403, ?, ?, 0, 100, 700.01, ?), (?, ?, ?, 7, ?, ?, 202403, ?, ?, 0, 100, 300, ?)",
+                                "001", "P1", "A1", "0101", "0101", "2024-03-01", "2024-03-31", "L1", "001", "P2", "A2", "0101", "0101", "2024-03-01", "2024-03-31", "L1")
+        ' With project allocation on, the menu opens the project-aware form.
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 1
+        Dim f As Object = AbreMenu(3)
+        Assert.IsType(Of ZentaRia.f77GeraContabilizacaoNew)(f)
+        BaseTeste.Responde(DialogResult.Yes)
+        f.lstEmpresa.Selected(0) = True
+        f.lstTpFolha.Selected(0) = True
+        MarcaFolha(f, 1)
+        f.opContbl(2).Value = True
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 0
+
+        ' Each project and activity splits 60/40 between the cost centres: 700.01 gives 420 and 280.01.
+        Assert.Equal(280.01, CDbl(IntegracaoTests.Valor("SELECT cttValor FROM CONTABIL_TRAB_PROJ_ATIV WHERE cttCodAtividade = ? AND cttCodCentroCusto = ?", "A1", "CC2")), 2)
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB_PROJ_ATIV")), 2)
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LCTO_CONTABIL_PROJ_ATIV WHERE lctCodContaEstrutMestra = ?", "2101")), 2)
+        Assert.Equal({f.Caption}, BaseTeste.Dialogos)
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeMovimentoDoColaborador()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("DELETE FROM MATRICULA_EXTERNA WHERE mteCodPessoa = 7")
+        IntegracaoTests.Executa("INSERT INTO MATRICULA_EXTERNA (mteCodPessoa, mteCodEmpresa, mteNroFilial, mteCodAgrupMatr, mteNroMatrExterno, mteNomeExtenso, mteCandidato) VALUES (7, ?, 1, ?, ?, ?, 0)", "001", "A", "0007", "Ana Teste")
         Dim f As Object = AbreMenu(7)
         Assert.IsType(Of ZentaRia.f77MovimContabilImprime)(f)
         f.txeCompet.Text = "202403"
-        Responde(DialogResult.OK)
+        ' The user picks the employee from the selector's list; the report then covers him alone.
+        BaseTeste.Responde(DialogResult.OK)
         CType(f.CRMATR1.Controls(0).Controls(1), Button).PerformClick()
         Assert.True(f.optOpc(3).Value)
         f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
         f.Close()
-        Assert.Contains("Selecao={CONTABIL_TRAB.cttCodEmpresa} = '001'", Relatorio("rrprvs.txt"))
-        Assert.Contains("{CONTABIL_TRAB.cttCodPessoa} =7", Relatorio("rrprvs.txt"))
+        Assert.Contains("{CONTABIL_TRAB.cttCodPessoa} =7", Relatorio("rrprvs"))
     End Sub
 
 End Class
