@@ -147,8 +147,9 @@ Public Class ContabilizacaoTests
         Return Application.OpenForms.Cast(Of Form).First(Function(f) Not lAntes.Contains(f))
     End Function
 
-    ''' <summary>Types the competence, searches the runs and ticks the first one.</summary>
+    ''' <summary>Types the competence, searches the runs and ticks the first one, a run that takes part in the accounting.</summary>
     Private Shared Sub MarcaFolha(ByVal f As Object, ByVal pColunaFolha As Integer)
+        IntegracaoTests.Executa("INSERT IGNORE INTO SIS_FOLHA_PROCESSO (NroProcesso, CodEmpresa, CodFolha) VALUES (4, ?, ?)", "000", "0101")
         f.txeCompet.Text = "202403"
         IntegracaoTests.Chama(f, "txeCompet_LostFocus")
         IntegracaoTests.Chama(f, "cmdBuscaFolhas_Click")
@@ -221,6 +222,34 @@ Public Class ContabilizacaoTests
         f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
         f.Close()
         Assert.Contains("{CONTABIL_TRAB.cttCodPessoa} =7", Relatorio("rrprvs"))
+    End Sub
+
+    <Fact>
+    Public Sub GeraResumoPorCentroDeCustoComEspelho()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplPlanoPermanente, tplHabilitado) VALUES (?, ?, ?, 1, 0)", "001", "PA", "Plano de Trabalho")
+        Dim sCustom As String = HSIS.CustomID
+        HSIS.CustomID = "CST0116"
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 1
+        Dim f As Object = AbreMenu(3)
+        BaseTeste.Responde(DialogResult.OK)
+        f.lstEmpresa.Selected(0) = True
+        f.lstTpFolha.Selected(0) = True
+        MarcaFolha(f, 1)
+        f.opContbl(1).Value = True
+        f.opGeracao(2).Value = True
+        f.chkCtblDet.Value = CheckState.Checked
+        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(2))
+        BaseTeste.Responde(DialogResult.No)
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+        HSIS.CustomID = sCustom
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 0
+
+        ' Plan PA gets one account a cost centre; the mirror lists the payroll rubric behind each work line.
+        Assert.Equal(400.01, CDbl(IntegracaoTests.Valor("SELECT lctValorLancamento FROM LANCAMENTO_CONTABIL WHERE lctCodPlanoContas = ? AND lctCentroCustoCredito = ?", "PA", "CC2")), 2)
+        Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'PA'", Relatorio("rrctcc"))
+        Assert.Equal("0101", IntegracaoTests.Valor("SELECT MIN(TipoFolhaSecund) FROM CONTABIL_TRAB_DETALHE WHERE CodCentroCusto = ? AND CodigoRubrica = 100", "CC2"))
     End Sub
 
 End Class
