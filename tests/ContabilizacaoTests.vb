@@ -252,4 +252,24 @@ Public Class ContabilizacaoTests
         Assert.Equal("0101", IntegracaoTests.Valor("SELECT MIN(TipoFolhaSecund) FROM CONTABIL_TRAB_DETALHE WHERE CodCentroCusto = ? AND CodigoRubrica = 100", "CC2"))
     End Sub
 
+    <Fact>
+    Public Sub ImprimeColunarPorProjetoSoDasFiliaisECentrosEscolhidos()
+        IntegracaoTests.Cenario()
+        ' With project allocation on, the form lists the branches and cost centres to filter by.
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 1
+        Dim f As Object = AbreMenu(5)
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 0
+        BaseTeste.Responde(DialogResult.OK)
+        f.txeCompet.Text = "202403"
+        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(0))
+        f.opRel(0).Value = True
+        f.chkColunar.Value = CheckState.Checked
+        f.chkRatProjAtividade.Value = CheckState.Checked
+        f.lstFilial.Selected(0) = True
+        f.lstCCusto.Selected(1) = True
+        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+        f.Close()
+        Assert.Contains("{LCTO_CONTABIL_PROJ_ATIV.lctNroFilial} In [1] AND (({LCTO_CONTABIL_PROJ_ATIV.lctCentroCustoDebito} = 'CC2' OR {LCTO_CONTABIL_PROJ_ATIV.lctCentroCustoCredito} = 'CC2'))", Relatorio("rrctab"))
+    End Sub
+
 End Class
