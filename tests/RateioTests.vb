@@ -32,20 +32,6 @@ Public Class RateioTests
         f.Close()
     End Sub
 
-    ''' <summary>Picks the dollar through the form's list (cmdPLst(2)) and its March quotation, 5 x 2 / 4, through the quotation screen.</summary>
-    Private Sub EscolheCotacao(ByVal f As Object)
-        Executa("DELETE FROM INDIC_ECONOMICO", "DELETE FROM INDICE_FATOR",
-                "INSERT INTO INDIC_ECONOMICO VALUES ('USD', 'Dólar')", "INSERT INTO INDICE_FATOR VALUES ('USD', '2024-03-01', 5, 2, 4, '')")
-        Responde(DialogResult.OK)
-        f.cmdPLst(2).PerformClick()
-        Atende("Cotação", Sub(d)
-                              DirectCast(d, f77Cotacao).lstCotacao.SelectedIndex = 0
-                              DirectCast(d, f77Cotacao).cmdConfirma.PerformClick()
-                          End Sub)
-        f.cmdCotacao.PerformClick()
-        Assert.Equal("01/03/2024", f.txeDataCotac.Text)
-    End Sub
-
     <Fact>
     Public Sub LotacaoCotacaoNaImpressao()
         Dim f = GeraRateio()
@@ -203,29 +189,6 @@ Public Class RateioTests
         f.Close()
     End Sub
 
-    Private WithEvents mDialogo As Timer
-    Private mTitulo As String
-    Private mAcao As Action(Of Object)
-
-    ''' <summary>From now on, the modal dialog titled pTitulo gets pAcao, as the user's answer, before
-    ''' Responde's next turn closes it.</summary>
-    Private Sub Atende(ByVal pTitulo As String, ByVal pAcao As Action(Of Object))
-        Responde(DialogResult.OK)
-        mTitulo = pTitulo
-        mAcao = pAcao
-        mDialogo = New Timer With {.Interval = 20, .Enabled = True}
-    End Sub
-
-    Private Sub mDialogo_Tick() Handles mDialogo.Tick
-        For Each d As Form In Application.OpenForms
-            If d.Modal And d.Text = mTitulo Then
-                mDialogo.Stop()
-                mAcao(d)
-                Exit For
-            End If
-        Next
-    End Sub
-
     ''' <summary>The export screen with March chosen and grouping 1 (subgroup 1 "Proventos", rubric 10) picked through its list and the Matrícula field chosen.</summary>
     Private Function AbreExportacao() As f77ExpFichaFinancNewFlex
         Executa("DELETE FROM GRUPO", "DELETE FROM GRUPAMENTO", "DELETE FROM GRUPAMENTO_RUBRICA", "DELETE FROM MATRICULA_EXTERNA", "DELETE FROM PESSOA_PESS", "DELETE FROM LOTACAO WHERE lotCodLotacao IN ('L1', 'L2')",
@@ -263,7 +226,7 @@ Public Class RateioTests
         Atende("Gravar Arquivo em", Sub(d) d.AcceptButton.PerformClick())
         f.cmdGerar(0).PerformClick()
         ' The period's label, the columns, then one line per person and lotação with the subgroup's value.
-        Assert.Equal({";;;Marco-2024;", "Matrícula;Código Lotação;Código Pessoa;Proventos", "901;L1               ;901;250.00", "901;L2               ;901;750.00"}, IO.File.ReadAllLines(sArquivo))
+        Assert.Equal({";;;Marco-2024;", "Matrícula;Código Lotação;Código Pessoa;Proventos", "901;L1               ;901;250,00", "901;L2               ;901;750,00"}, IO.File.ReadAllLines(sArquivo))
         f.Close()
     End Sub
 
@@ -281,7 +244,7 @@ Public Class RateioTests
         IO.File.Delete(sArquivo)
         Atende("Gravar Arquivo em", Sub(d) d.AcceptButton.PerformClick())
         f.cmdGerar(0).PerformClick()
-        Assert.Equal({";;;;Marco-2024;", "Empresa;Filial;CodLotacao;Lotacao;Proventos", "001;1;L1               ;OBRA NORTE                    ;350.00", "001;1;L2               ;OBRA SUL                      ;750.00"},
+        Assert.Equal({";;;;Marco-2024;", "Empresa;Filial;CodLotacao;Lotacao;Proventos", "001;1;L1               ;OBRA NORTE                    ;350,00", "001;1;L2               ;OBRA SUL                      ;750,00"},
                      IO.File.ReadAllLines(sArquivo))
         f.Close()
     End Sub
