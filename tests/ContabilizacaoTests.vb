@@ -322,4 +322,23 @@ Public Class ContabilizacaoTests
         Assert.Contains("Formato=crFormatReport", sArquivo)
     End Sub
 
+    <Fact>
+    Public Sub FolhaAindaAbertaSoGeraSeConfirmada()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("UPDATE PARAMCALC SET pclReserva = ?", "0")
+        IntegracaoTests.Executa("DELETE FROM CONTABIL_TRAB")
+        Dim f As Object = AbreMenu(3)
+        BaseTeste.Responde(DialogResult.Yes)
+        MarcaFolha(f, 0)
+        f.opContbl(1).Value = True
+        ' Yes to "the payroll is still open: cancel?" leaves the work table untouched.
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        Assert.Equal({"Crítica"}, BaseTeste.Dialogos)
+        Assert.Equal(0, CInt(IntegracaoTests.Valor("SELECT COUNT(*) FROM CONTABIL_TRAB")))
+        BaseTeste.Responde(DialogResult.No)
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB")), 2)
+    End Sub
+
 End Class
