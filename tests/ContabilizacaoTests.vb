@@ -139,4 +139,206 @@ Public Class ContabilizacaoTests
         Assert.Equal(120.5, CDbl(IntegracaoTests.Valor("SELECT cttValor FROM CONTABIL_TRAB")))
     End Sub
 
+    ''' <summary>Clicks item pIndice of the main window's Contabilização menu and returns the form it opened.</summary>
+    Private Shared Function AbreMenu(ByVal pIndice As Short) As Object
+        If Not TypeOf CR77LibView.FMDI Is ZentaRia.MDIZentaRia Then CR77LibView.CR_s76SetMDI(New ZentaRia.MDIZentaRia)
+        Dim lAntes As New List(Of Form)(Application.OpenForms.Cast(Of Form))
+        IntegracaoTests.Chama(CR77LibView.FMDI, "mnuContOpc_Click", pIndice)
+        Return Application.OpenForms.Cast(Of Form).First(Function(f) Not lAntes.Contains(f))
+    End Function
+
+    ''' <summary>Types the competence, searches the runs and ticks the first one, a run that takes part in the accounting.</summary>
+    Private Shared Sub MarcaFolha(ByVal f As Object, ByVal pColunaFolha As Integer)
+        IntegracaoTests.Executa("INSERT IGNORE INTO SIS_FOLHA_PROCESSO (NroProcesso, CodEmpresa, CodFolha) VALUES (4, ?, ?)", "000", "0101")
+        f.txeCompet.Text = "202403"
+        IntegracaoTests.Chama(f, "txeCompet_LostFocus")
+        IntegracaoTests.Chama(f, "cmdBuscaFolhas_Click")
+        Assert.Equal("01.01", f.grCot.TextMatrix(1, pColunaFolha))
+        f.grCot.Row = 1
+        IntegracaoTests.Chama(f, "grCot_Click")
+    End Sub
+
+    <Fact>
+    Public Sub GeraResumoPorFilialEImprime()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplPlanoPermanente, tplHabilitado) VALUES (?, ?, ?, 1, 0)", "001", "PA", "Plano de Trabalho")
+        Dim f As Object = AbreMenu(3)
+        Assert.IsType(Of ZentaRia.f77GeraContabilizacao)(f)
+        BaseTeste.Responde(DialogResult.OK)
+        MarcaFolha(f, 0)
+        f.opContbl(1).Value = True
+        f.opGeracao(1).Value = True
+        ' The working plan comes from the pick list (its first row, PA).
+        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(2))
+        Assert.Equal("Plano de Trabalho", f.txTpPlanoAux.Text)
+        BaseTeste.Responde(DialogResult.No)
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+
+        ' The user keeps the two plans; plan PA gets one account a branch, and branch 1's takes the whole payroll.
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LANCAMENTO_CONTABIL WHERE lctCodPlanoContas = ? AND lctCodContabCredito = ?", "PA", "1")), 2)
+        Dim sJob As String = Relatorio("rrctfi")
+        Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'PA' AND {LANCAMENTO_CONTABIL.lctCodEmpresa} = '001'", sJob)
+    End Sub
+
+    <Fact>
+    Public Sub GeraContabilizacaoPorProjetoEAtividade()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("DELETE FROM RATEIO_PROJETO_ATIV")
+        IntegracaoTests.Executa("INSERT INTO RATEIO_PROJETO_ATIV (rtpCodEmpresa, rtpCodProjeto, rtpCodAtividade, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorMonetario, rtpCodLotacao) VALUES (?, ?, ?, 7, ?, ?, 202403, ?, ?, 0, 100, 700.01, ?), (?, ?, ?, 7, ?, ?, 202403, ?, ?, 0, 100, 300, ?)",
+                                "001", "P1", "A1", "0101", "0101", "2024-03-01", "2024-03-31", "L1", "001", "P2", "A2", "0101", "0101", "2024-03-01", "2024-03-31", "L1")
+        ' With project allocation on, the menu opens the project-aware form.
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 1
+        Dim f As Object = AbreMenu(3)
+        Assert.IsType(Of ZentaRia.f77GeraContabilizacaoNew)(f)
+        BaseTeste.Responde(DialogResult.Yes)
+        f.lstEmpresa.Selected(0) = True
+        f.lstTpFolha.Selected(0) = True
+        MarcaFolha(f, 1)
+        f.opContbl(2).Value = True
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 0
+
+        ' Each project and activity splits 60/40 between the cost centres: 700.01 gives 420 and 280.01.
+        Assert.Equal(280.01, CDbl(IntegracaoTests.Valor("SELECT cttValor FROM CONTABIL_TRAB_PROJ_ATIV WHERE cttCodAtividade = ? AND cttCodCentroCusto = ?", "A1", "CC2")), 2)
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB_PROJ_ATIV")), 2)
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LCTO_CONTABIL_PROJ_ATIV WHERE lctCodContaEstrutMestra = ?", "2101")), 2)
+        Assert.Equal({f.Caption}, BaseTeste.Dialogos)
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeMovimentoDoColaborador()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("DELETE FROM MATRICULA_EXTERNA WHERE mteCodPessoa = 7")
+        IntegracaoTests.Executa("INSERT INTO MATRICULA_EXTERNA (mteCodPessoa, mteCodEmpresa, mteNroFilial, mteCodAgrupMatr, mteNroMatrExterno, mteNomeExtenso, mteCandidato) VALUES (7, ?, 1, ?, ?, ?, 0)", "001", "A", "0007", "Ana Teste")
+        Dim f As Object = AbreMenu(7)
+        Assert.IsType(Of ZentaRia.f77MovimContabilImprime)(f)
+        f.txeCompet.Text = "202403"
+        ' The user picks the employee from the selector's list; the report then covers him alone.
+        BaseTeste.Responde(DialogResult.OK)
+        CType(f.CRMATR1.Controls(0).Controls(1), Button).PerformClick()
+        Assert.True(f.optOpc(3).Value)
+        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+        f.Close()
+        Assert.Contains("{CONTABIL_TRAB.cttCodPessoa} =7", Relatorio("rrprvs"))
+    End Sub
+
+    <Fact>
+    Public Sub GeraResumoPorCentroDeCustoComEspelho()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplPlanoPermanente, tplHabilitado) VALUES (?, ?, ?, 1, 0)", "001", "PA", "Plano de Trabalho")
+        Dim sCustom As String = HSIS.CustomID
+        HSIS.CustomID = "CST0116"
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 1
+        Dim f As Object = AbreMenu(3)
+        BaseTeste.Responde(DialogResult.OK)
+        f.lstEmpresa.Selected(0) = True
+        f.lstTpFolha.Selected(0) = True
+        MarcaFolha(f, 1)
+        f.opContbl(1).Value = True
+        f.opGeracao(2).Value = True
+        f.chkCtblDet.Value = CheckState.Checked
+        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(2))
+        BaseTeste.Responde(DialogResult.No)
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+        HSIS.CustomID = sCustom
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 0
+
+        ' Plan PA gets one account a cost centre; the mirror lists the payroll rubric behind each work line.
+        Assert.Equal(400.01, CDbl(IntegracaoTests.Valor("SELECT lctValorLancamento FROM LANCAMENTO_CONTABIL WHERE lctCodPlanoContas = ? AND lctCentroCustoCredito = ?", "PA", "CC2")), 2)
+        Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'PA'", Relatorio("rrctcc"))
+        Assert.Equal("0101", IntegracaoTests.Valor("SELECT MIN(TipoFolhaSecund) FROM CONTABIL_TRAB_DETALHE WHERE CodCentroCusto = ? AND CodigoRubrica = 100", "CC2"))
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeColunarPorProjetoSoDasFiliaisECentrosEscolhidos()
+        IntegracaoTests.Cenario()
+        ' With project allocation on, the form lists the branches and cost centres to filter by.
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 1
+        Dim f As Object = AbreMenu(5)
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 0
+        BaseTeste.Responde(DialogResult.OK)
+        f.txeCompet.Text = "202403"
+        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(0))
+        f.opRel(0).Value = True
+        f.chkColunar.Value = CheckState.Checked
+        f.chkRatProjAtividade.Value = CheckState.Checked
+        f.lstFilial.Selected(0) = True
+        f.lstCCusto.Selected(1) = True
+        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+        f.Close()
+        Assert.Contains("{LCTO_CONTABIL_PROJ_ATIV.lctNroFilial} In [1] AND (({LCTO_CONTABIL_PROJ_ATIV.lctCentroCustoDebito} = 'CC2' OR {LCTO_CONTABIL_PROJ_ATIV.lctCentroCustoCredito} = 'CC2'))", Relatorio("rrctab"))
+    End Sub
+
+    Private Shared Function BotaoSalvar(ByVal pControle As Control) As Button
+        For Each c As Control In pControle.Controls
+            If TypeOf c Is Button AndAlso c.Text = "Save" Then Return c
+            BotaoSalvar = BotaoSalvar(c)
+            If BotaoSalvar IsNot Nothing Then Exit Function
+        Next
+    End Function
+
+    <Fact>
+    Public Sub ExportaArquivoNaPastaEscolhida()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("DELETE FROM RELDOC_DETAL")
+        IntegracaoTests.Executa("INSERT INTO RELDOC_DETAL (rldCodIdent, rldCodDetal, rldDenominacao, rldNomeExterno) VALUES (?, ?, ?, ?)", "EXPCTBL", "01", "Exportação contábil", "rrctex.rpt")
+        Dim f As Object = AbreMenu(5)
+        BaseTeste.Responde(DialogResult.OK)
+        f.txeCompet.Text = "202403"
+        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(0))
+        f.opRel(2).Value = True
+        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(1))
+        ' The user saves under the name offered (CTBL + month and year, .txt for format 03) in the
+        ' folder the dialog opens on, replacing an earlier file; the dialog answers only to its buttons.
+        Dim oResponde As Timer = GetType(BaseTeste).GetField("_mTimer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        oResponde.Stop()
+        Dim bSalvou As Boolean = False
+        Dim oTimer As New Timer With {.Interval = 200}
+        AddHandler oTimer.Tick, Sub()
+                                    For Each d As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                        If BotaoSalvar(d) Is Nothing Then
+                                            d.DialogResult = DialogResult.Yes
+                                            d.Close()
+                                        ElseIf Not bSalvou Then
+                                            bSalvou = True
+                                            d.BeginInvoke(New Action(AddressOf BotaoSalvar(d).PerformClick))
+                                        End If
+                                    Next
+                                End Sub
+        oTimer.Start()
+        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
+        oTimer.Dispose()
+        oResponde.Start()
+        Dim sCaminho As String = f.GetType().GetField("oCmDialog", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f).FileName
+        f.Close()
+
+        Assert.Equal("CTBL0324.txt", IO.Path.GetFileName(sCaminho))
+        Dim sArquivo As String = IO.File.ReadAllText(sCaminho)
+        Assert.Contains("Relatorio=rrctex.rpt", sArquivo)
+        Assert.Contains("{LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sArquivo)
+        Assert.Contains("Formato=crFormatReport", sArquivo)
+    End Sub
+
+    <Fact>
+    Public Sub FolhaAindaAbertaSoGeraSeConfirmada()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("UPDATE PARAMCALC SET pclReserva = ?", "0")
+        IntegracaoTests.Executa("DELETE FROM CONTABIL_TRAB")
+        Dim f As Object = AbreMenu(3)
+        BaseTeste.Responde(DialogResult.Yes)
+        MarcaFolha(f, 0)
+        f.opContbl(1).Value = True
+        ' Yes to "the payroll is still open: cancel?" leaves the work table untouched.
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        Assert.Equal({"Crítica"}, BaseTeste.Dialogos)
+        Assert.Equal(0, CInt(IntegracaoTests.Valor("SELECT COUNT(*) FROM CONTABIL_TRAB")))
+        BaseTeste.Responde(DialogResult.No)
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB")), 2)
+    End Sub
+
 End Class
