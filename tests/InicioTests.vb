@@ -102,8 +102,9 @@ Public Class InicioTests
             aMenus(i).PerformClick()
             Application.DoEvents()
             Dim lAbertas As New List(Of Form)
+            ' Only the screens: a main window another test left open stays (closing it ends the session).
             For Each f As Form In Application.OpenForms
-                If f IsNot mMDI Then lAbertas.Add(f)
+                If Not TypeOf f Is ZentaRia.MDIZentaRia Then lAbertas.Add(f)
             Next
             Assert.Contains(aTelas(i), lAbertas.Select(Function(f) f.GetType().Name))
             For Each f In lAbertas
