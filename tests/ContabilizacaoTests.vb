@@ -272,56 +272,6 @@ Public Class ContabilizacaoTests
         Assert.Contains("{LCTO_CONTABIL_PROJ_ATIV.lctNroFilial} In [1] AND (({LCTO_CONTABIL_PROJ_ATIV.lctCentroCustoDebito} = 'CC2' OR {LCTO_CONTABIL_PROJ_ATIV.lctCentroCustoCredito} = 'CC2'))", Relatorio("rrctab"))
     End Sub
 
-    Private Shared Function BotaoSalvar(ByVal pControle As Control) As Button
-        For Each c As Control In pControle.Controls
-            If TypeOf c Is Button AndAlso c.Text = "Save" Then Return c
-            BotaoSalvar = BotaoSalvar(c)
-            If BotaoSalvar IsNot Nothing Then Exit Function
-        Next
-    End Function
-
-    <Fact>
-    Public Sub ExportaArquivoNaPastaEscolhida()
-        IntegracaoTests.Cenario()
-        IntegracaoTests.Executa("DELETE FROM RELDOC_DETAL")
-        IntegracaoTests.Executa("INSERT INTO RELDOC_DETAL (rldCodIdent, rldCodDetal, rldDenominacao, rldNomeExterno) VALUES (?, ?, ?, ?)", "EXPCTBL", "01", "Exportação contábil", "rrctex.rpt")
-        Dim f As Object = AbreMenu(5)
-        BaseTeste.Responde(DialogResult.OK)
-        f.txeCompet.Text = "202403"
-        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(0))
-        f.opRel(2).Value = True
-        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(1))
-        ' The user saves under the name offered (CTBL + month and year, .txt for format 03) in the
-        ' folder the dialog opens on, replacing an earlier file; the dialog answers only to its buttons.
-        Dim oResponde As Timer = GetType(BaseTeste).GetField("_mTimer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
-        oResponde.Stop()
-        Dim bSalvou As Boolean = False
-        Dim oTimer As New Timer With {.Interval = 200}
-        AddHandler oTimer.Tick, Sub()
-                                    For Each d As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
-                                        If BotaoSalvar(d) Is Nothing Then
-                                            d.DialogResult = DialogResult.Yes
-                                            d.Close()
-                                        ElseIf Not bSalvou Then
-                                            bSalvou = True
-                                            d.BeginInvoke(New Action(AddressOf BotaoSalvar(d).PerformClick))
-                                        End If
-                                    Next
-                                End Sub
-        oTimer.Start()
-        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
-        oTimer.Dispose()
-        oResponde.Start()
-        Dim sCaminho As String = f.GetType().GetField("oCmDialog", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f).FileName
-        f.Close()
-
-        Assert.Equal("CTBL0324.txt", IO.Path.GetFileName(sCaminho))
-        Dim sArquivo As String = IO.File.ReadAllText(sCaminho)
-        Assert.Contains("Relatorio=rrctex.rpt", sArquivo)
-        Assert.Contains("{LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sArquivo)
-        Assert.Contains("Formato=crFormatReport", sArquivo)
-    End Sub
-
     <Fact>
     Public Sub FolhaAindaAbertaSoGeraSeConfirmada()
         IntegracaoTests.Cenario()

@@ -293,16 +293,8 @@ Namespace VBLibrary
             End Get
         End Property
 
-        Public Function LBound() As Integer
-            Return mItems.Keys.First()
-        End Function
-
         Public Function UBound() As Integer
             Return mItems.Keys.Last()
-        End Function
-
-        Public Function GetIndex(ByVal member As T) As Short
-            Return IndexOf(member)
         End Function
 
         Public Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
@@ -1693,15 +1685,6 @@ Namespace VBLibrary
             End Set
         End Property
 
-        Public Property FixedRows As Integer
-            Get
-                Return mFixedRows
-            End Get
-            Set(ByVal value As Integer)
-                mFixedRows = value
-                View.Invalidate()
-            End Set
-        End Property
 
         Public Property FixedCols As Integer
             Get
