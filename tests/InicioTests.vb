@@ -135,10 +135,26 @@ Public Class InicioTests
     End Sub
 
     <Fact>
+    Public Sub Job1_Job3_EmpresaEBloqueioRecusadosComUmaTelaAberta()
+        EscolheEmpresa()
+        mMDI.mnuCadOpc(1).PerformClick()
+        Application.DoEvents()
+        mMDI.mnuArqOpc(0).PerformClick()
+        mMDI.mnuArqOpc(3).PerformClick()
+        For Each f As Form In mMDI.MdiChildren
+            f.Close()
+        Next
+        Assert.Equal({"Seleção", "Seleção"}, Dialogos)
+        Assert.False(mMDI.picSelEmp.Visible)
+        Assert.Equal("ATIVO", mMDI.stBar.Panels(3).Text)
+    End Sub
+
+    <Fact>
     Public Sub Job3_InatividadeBloqueiaEOLoginDesbloqueia()
         Const sBloqueio As String = "Módulo bloqueado por limite do tempo de inatividade"
         Dim oTimer = mMDI.GetType().GetMethod("Timer1_Timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim iAntes As Integer = fAuditorias(sBloqueio)
+        Dim iDesbloqueios As Integer = fAuditorias("Módulo desbloqueado")
         EscolheEmpresa()
         ZentaRia.Inatividade.I_UltimaEntrada = Environment.TickCount - 61000
         ' A limit of zero leaves the module alone; a limit of one minute locks it after 61 idle seconds.
@@ -147,14 +163,19 @@ Public Class InicioTests
         Assert.Equal(iAntes, fAuditorias(sBloqueio))
         CR77Lib.I_TempoMaxInatividade = 1
         Try
+            ' The sign-in waits for the user: Cancel leaves the module locked, OK unlocks it.
+            Responde(DialogResult.Cancel)
+            oTimer.Invoke(mMDI, Nothing)
+            Assert.Contains(Textos, Function(s) s.Contains("ADMIN"))
+            Assert.Equal("BLOQUEADO", mMDI.stBar.Panels(3).Text)
+            Responde(DialogResult.OK)
             oTimer.Invoke(mMDI, Nothing)
         Finally
             CR77Lib.I_TempoMaxInatividade = 0
         End Try
-        Assert.Equal(iAntes + 1, fAuditorias(sBloqueio))
-        ' The sign-in gives the user back at once, so the same tick unlocks it.
-        Assert.True(fAuditorias("Módulo desbloqueado") > 0)
         Assert.Equal("ATIVO", mMDI.stBar.Panels(3).Text)
+        Assert.Equal(iAntes + 1, fAuditorias(sBloqueio))
+        Assert.Equal(iDesbloqueios + 1, fAuditorias("Módulo desbloqueado"))
     End Sub
 
     <Fact>

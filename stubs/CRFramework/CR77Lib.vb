@@ -849,7 +849,8 @@ Namespace CR77Lib
 
     ''' <summary>
     ''' Sign-in stand-in: there is no password server. The user is the one signed in from the
-    ''' settings, read again from SIS_USUARIO; changing the password is not offered.
+    ''' settings, read again from SIS_USUARIO (after a lock, once he answers a prompt); changing the
+    ''' password is not offered.
     ''' </summary>
     Public Module oLogin
 
@@ -860,7 +861,30 @@ Namespace CR77Lib
                                                  .CR_UserNomeNivel = "" & rs.Fields(2).Value, .CR_UserPrivilegioNivel = "" & rs.Fields(3).Value}
         End Function
 
+        Private mPedindo As Boolean
+
+        ''' <summary>
+        ''' The sign-in after a lock: a modal prompt naming the user; OK signs him in as CR_LoginInterno
+        ''' does, Cancel returns Nothing. A call while the prompt is open (the lock's timer keeps
+        ''' ticking) returns Nothing.
+        ''' </summary>
         Public Function CR_LoginInternoFlexivel(ByVal pUsuario As String) As CRLgnMgr80.CRPerfil
+            If mPedindo Then Return Nothing
+            mPedindo = True
+            Try
+                Using f As New Form With {.Text = "Desbloqueio do Módulo", .FormBorderStyle = FormBorderStyle.FixedDialog, .StartPosition = FormStartPosition.CenterScreen,
+                                          .MinimizeBox = False, .MaximizeBox = False, .AutoSize = True}
+                    Dim lbl As New Label With {.Text = "Usuário: " & UCase(pUsuario), .AutoSize = True, .Left = 8, .Top = 8}
+                    Dim ok As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Left = 8, .Top = 36}
+                    Dim cancela As New Button With {.Text = "Cancelar", .DialogResult = DialogResult.Cancel, .Left = ok.Right + 8, .Top = 36}
+                    f.Controls.AddRange({lbl, ok, cancela})
+                    f.AcceptButton = ok
+                    f.CancelButton = cancela
+                    If f.ShowDialog() <> DialogResult.OK Then Return Nothing
+                End Using
+            Finally
+                mPedindo = False
+            End Try
             Return CR_LoginInterno(pUsuario)
         End Function
 

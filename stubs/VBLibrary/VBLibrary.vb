@@ -226,6 +226,13 @@ Namespace VBLibrary
             MyBase.New()
             IsMdiContainer = True
         End Sub
+
+        ''' <summary>The active MDI child, Nothing when none is open.</summary>
+        Public Shadows ReadOnly Property ActiveForm As Form
+            Get
+                Return ActiveMdiChild
+            End Get
+        End Property
     End Class
 
     ''' <summary>A VB6 user control (the vendor controls derive from it).</summary>
