@@ -873,7 +873,7 @@ Namespace CR77Lib
             mPedindo = True
             Try
                 Using f As New Form With {.Text = "Desbloqueio do Módulo", .FormBorderStyle = FormBorderStyle.FixedDialog, .StartPosition = FormStartPosition.CenterScreen,
-                                          .MinimizeBox = False, .MaximizeBox = False, .AutoSize = True}
+                                          .MinimizeBox = False, .MaximizeBox = False, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
                     Dim lbl As New Label With {.Text = "Usuário: " & UCase(pUsuario), .AutoSize = True, .Left = 8, .Top = 8}
                     Dim ok As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Left = 8, .Top = 36}
                     Dim cancela As New Button With {.Text = "Cancelar", .DialogResult = DialogResult.Cancel, .Left = ok.Right + 8, .Top = 36}
