@@ -403,9 +403,11 @@ TrataErro:
     ''' splits the grouped allocation values of the selected payrolls by cost center and by the
     ''' subgroup configuration rows into CONTABIL_TRAB_PROJ_ATIV_CPAG under the run key DataChave
     ''' and HoraChave. Phase 2 sums those rows per account of each selected payment species into
-    ''' detail lines and one title header with the species' next title number. Phase 3 sets
-    ''' finProcMovIntFin = 1 on the payroll detail rows of the run. An error before a species is
-    ''' finished undoes the run's titles, numbers and marks.
+    ''' detail lines, grouped and filtered by the account's scope, and one title header with the
+    ''' species' next title number. Phase 3 sets finProcMovIntFin = 1 on the payroll detail rows of
+    ''' the run. An error after phase 1 and before the first species is finished removes the run's
+    ''' titles, sets the species' numbers back and sets finProcMovIntFin = 0 on the payroll detail
+    ''' rows of the run's filter; after that, an error skips the failing statement.
     ''' </summary>
     Private Sub cmdGeraCtbl_Click() Handles cmdGeraCtbl.Click
         Dim i, x, s, y, byFilial As Short
@@ -425,6 +427,18 @@ TrataErro:
         Dim wEMAIL As String = ""
         Dim wDtTitulo As Object = Nothing
         Dim wgaux As Object = Nothing
+        Dim sMascara As String = ""
+        Dim sMask As String = ""
+        Dim sCtNatureza As String = ""
+        Dim sCtResumo As String = ""
+        Dim sCodContaEstru As String = ""
+        Dim sGrupo As String = ""
+        Dim sAgrupa As String = ""
+        Dim sFlout As String = ""
+        Dim sFloutSinal As String = ""
+        Dim sFloutAP As String = ""
+        Dim iCaract As Short
+        Dim iCodHistorico As Short
 
         On Error GoTo erro_Renamed
 
@@ -523,17 +537,29 @@ TrataErro:
         End If
         compet_ant = Year(DateAdd("m", -1, dtInicio)) * 100 + Month(DateAdd("m", -1, dtInicio))
         vrTpPlanoUtl = vrTpPlano
-        If fCargaCtaEstr() = -1 Then
-            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
-            Exit Sub
+        If oModObj.CR_fGetMascEdicao(16, "global", sMascara, sMask) > 0 Then
+            i = oErr.CR_Msg(33, 64, "Crítica")
+            GoTo fim
         End If
+        If oModObj.CR_fGetMascEdicao(10, "global", sCtNatureza, sCtResumo) > 0 Then
+            i = oErr.CR_Msg(36, 64, "Crítica")
+            GoTo fim
+        End If
+        If fCargaCtaEstr() = -1 Then GoTo fim
 
-        DataChave = Today
-        HoraChave = VB6Methods.Format6(TimeOfDay, "hh:mm:ss", 0, 0)
-        oCtTrab.DataGeracao = DataChave
-        oCtTrab.HoraGeracao = HoraChave
-        oCtTrab.CodEmpresa = HSIS.CodEmpresa
-        If oCtTrab.VerifChavePrinc() Then GoTo fim
+        ' The run key: a date and time that the work lines or the titles already hold is waited
+        ' out until the clock gives a free one.
+        Do
+            DataChave = Today
+            HoraChave = VB6Methods.Format6(TimeOfDay, "hh:mm:ss", 0, 0)
+            oCtTrab.DataGeracao = DataChave
+            oCtTrab.HoraGeracao = HoraChave
+            oCtTrab.CodEmpresa = HSIS.CodEmpresa
+            oMovFHea.ID_DATA_GERACAO = DataChave
+            oMovFHea.ID_HORA_GERACAO = HoraChave
+            oMovFHea.ID_EMP_CODIGO_HUMANUS = HSIS.CodEmpresa
+            If Not oCtTrab.VerifChavePrinc() And Not oMovFHea.VerifChavePrinc() Then Exit Do
+        Loop
 
         ' Phase 1
         Sql = "SELECT rtlCodEmpresa, rtlNroFilial, rtlCodLotacao, rtlCodPessoa, grrCodGrupo, grrCodSubGrupo,"
@@ -638,6 +664,10 @@ TrataErro:
                     .CodPessoa = lCodPessoaPsq
                     .CodGrupo = dset.Fields("grrCodGrupo").Value
                     .CodSubGrupo = dset.Fields("grrCodSubGrupo").Value
+                    If Trim(vtCodContaEstrutMestra(byFilial)) = "" Then
+                        VB6Methods.MsgBox6("Subgrupo contábil sem conta definida! (" & .CodSubGrupo & ")", vbCritical, "Crítica")
+                        GoTo fim
+                    End If
                     .CodContaEstrutMestra = vtCodContaEstrutMestra(byFilial)
                     .TipoSalar = sTipoSalario
                     .CodReceb = sCodRecebimento
@@ -688,18 +718,29 @@ ProxFilial:
         End If
         TipoFile = 1
 
-        ' Phase 2: one detail line per cost center of each account, under one title per species.
+        ' Phase 2: one title a species. Its lines sum the run's work lines of each account of the
+        ' species, grouped and filtered by the account's scope (cstCaractOrganiz).
         Sql = "SELECT * FROM FIN_ESPECIE_PAGTO WHERE CodEmpresa ='000'"
         For x = 1 To UBound(vtCodEspecie)
             Sql = Sql & IIf(x = 1, " AND (", " OR ") & "CodEspecie = '" & vtCodEspecie(x) & "'"
         Next x
         Sql = Sql & ") ORDER BY CodEspecie ASC"
         dsetEP = HSIS.BDConexao.Execute(Sql, , 0)
+        sCodContaEstru = ""
         Do While Not dsetEP.EOF
             NroSeqTitulo = Val("" & dsetEP.Fields("InicNroSeqTitulo").Value)
             NroSeqTituloOriginal = NroSeqTitulo
             y = 0
             dTotCredito = 0
+            ' The float as the titles show it: its days, "+" for SinalFlout 0 and "-" otherwise,
+            ' "A" (Antecipa) for PagtoTitulo 0 and "P" (Posterga) otherwise.
+            sFlout = ""
+            sFloutSinal = ""
+            If Val("" & dsetEP.Fields("NroDiasFlout").Value) <> 0 Then
+                sFlout = dsetEP.Fields("NroDiasFlout").Value
+                sFloutSinal = IIf(dsetEP.Fields("SinalFlout").Value = 0, "+", "-")
+            End If
+            sFloutAP = IIf(Val("" & dsetEP.Fields("PagtoTitulo").Value) = 0, "A", "P")
             Sql = "SELECT * FROM CONTA_ESTRUTURA, CONTA_CONTABIL"
             Sql = Sql & " WHERE cstCodEmpresa = ccoCodEmpresa AND cstCodPlanoContas = ccoCodPlanoContas"
             Sql = Sql & " AND cstCodContaEstrutMestra = ccoCodContaEstrutMestra"
@@ -710,19 +751,54 @@ ProxFilial:
             Sql = Sql & " ORDER BY ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe ASC"
             dset = HSIS.BDConexao.Execute(Sql, , 0)
             Do While Not dset.EOF
-                Sql = "SELECT sum(cttValor) AS VLR, cttNroFilial, cttCodCentroCusto, cttCodPatrAfetado, cttCodMaoObra, cttDataPagto"
-                Sql = Sql & IIf(dsetEP.Fields("GeracaoTitulo").Value = 0, ", cttCodPessoa, cttTipoPessoa", "")
+                ' Scopes 19, 20, 22 and 23 give no lines. Of 25 and 26 only the first row of each
+                ' master account is read: its lines take the account of their labour type.
+                iCaract = dset.Fields("cstCaractOrganiz").Value
+                If iCaract = 19 Or iCaract = 20 Or iCaract = 22 Or iCaract = 23 Then GoTo ProxConta
+                If iCaract = 25 Or iCaract = 26 Then
+                    If dset.Fields("cstCodContaEstrutMestra").Value = sCodContaEstru Then GoTo ProxConta
+                    sCodContaEstru = dset.Fields("cstCodContaEstrutMestra").Value
+                End If
+                ' The scope's grouping, selected for the lines to read back. The due date that
+                ' phase 1 gave each work line, and the person of individual titles, split it too.
+                Select Case iCaract
+                    Case 1, 3, 14, 15
+                        sGrupo = ", cttCodPatrAfetado, cttCodCentroCusto"
+                    Case 5, 7, 9, 16, 20
+                        sGrupo = ", cttNroFilial, cttCodPatrAfetado, cttCodCentroCusto"
+                    Case 6, 8
+                        sGrupo = ", cttNroFilial"
+                    Case 10, 12
+                        sGrupo = ", cttCodPatrAfetado, cttCodCentroCusto, cttCodMaoObra"
+                    Case 11, 13
+                        sGrupo = ", cttCodMaoObra"
+                    Case 17, 18
+                        sGrupo = ", cttCodPessoa"
+                    Case 21, 24, 25, 26
+                        sGrupo = ", cttNroFilial, cttCodPatrAfetado, cttCodCentroCusto, cttCodMaoObra, cttCodTime"
+                    Case Else
+                        sGrupo = ""
+                End Select
+                If dsetEP.Fields("GeracaoTitulo").Value = 0 Then sGrupo = sGrupo & ", cttCodPessoa, cttTipoPessoa"
+                sAgrupa = "cttCodEmpresa" & sGrupo & ", cttDataPagto"
+                Sql = "SELECT sum(cttValor) AS VLR, " & sAgrupa
                 Sql = Sql & " FROM CONTABIL_TRAB_PROJ_ATIV_CPAG"
                 Sql = Sql & " WHERE cttCodEmpresa = '" & HSIS.CodEmpresa & "'"
                 Sql = Sql & " AND cttDataGeracao = " & oLib.CR_FormatData(DataChave, HSIS.BDClasse)
                 Sql = Sql & " AND cttHoraGeracao = '" & HoraChave & "'"
                 Sql = Sql & " AND cttCodContaEstrutMestra = '" & dset.Fields("cstCodContaEstrutMestra").Value & "'"
+                Select Case iCaract
+                    Case 5, 6, 16
+                        Sql = Sql & " AND cttNroFilial =" & dset.Fields("ccoCaracOrgFilial").Value
+                    Case 7, 20
+                        Sql = Sql & " AND cttNroFilial =" & dset.Fields("ccoCaracOrgFilial").Value & _
+                          " AND cttCodCentroCusto ='" & dset.Fields("ccoCaracOrgCentroCusto").Value & "'"
+                End Select
                 If dset.Fields("cstIdCaracFuncTipoSalar").Value = 1 Then Sql = Sql & " AND cttTipoSalar = '" & dset.Fields("ccoCaracFuncTipoSalar").Value & "'"
                 If dset.Fields("cstIdCaracFuncCodReceb").Value = 1 Then Sql = Sql & " AND cttCodReceb = '" & dset.Fields("ccoCaracFuncCodReceb").Value & "'"
                 If dset.Fields("cstIdCaracFuncTipoPessoa").Value = 1 Then Sql = Sql & " AND cttTipoPessoa = '" & dset.Fields("ccoCaracFuncTipoPessoa").Value & "'"
                 If dset.Fields("cstIdCaracFuncCodMaoObra").Value = 1 Then Sql = Sql & " AND cttCodMaoObra = '" & dset.Fields("ccoCaracFuncCodMaoObra").Value & "'"
-                Sql = Sql & " GROUP BY cttNroFilial, cttCodCentroCusto, cttCodPatrAfetado, cttCodMaoObra, cttDataPagto"
-                Sql = Sql & IIf(dsetEP.Fields("GeracaoTitulo").Value = 0, ", cttCodPessoa, cttTipoPessoa", "")
+                Sql = Sql & " GROUP BY " & sAgrupa & " ORDER BY " & sAgrupa
                 dsettrb = HSIS.BDConexao.Execute(Sql, , 0)
                 Do While Not dsettrb.EOF
                     If oLib.CR_fFormataValor(dsettrb.Fields("VLR").Value) <> 0 Then
@@ -732,6 +808,12 @@ ProxFilial:
                             .ID_HORA_GERACAO = HoraChave
                             .ID_EMP_CODIGO_HUMANUS = HSIS.CodEmpresa
                             .ID_EMP_RAZAO_SOC_HUMANUS = HSIS.NomeEmpresa
+                            oFAD.CR_fGetParamGEF(1, HSIS.CodEmpresa, 0, 40, sCampoAux)
+                            .ID_EMP_COD_FIN_CONTABIL = VB.Left(sCampoAux, 4)
+                            oFAD.CR_fGetParamGEF(1, HSIS.CodEmpresa, 0, 42, sCampoAux)
+                            .ID_EMP_RAZAO_SOC_FIN_CONT = VB.Left(sCampoAux, 70)
+                            oFAD.CR_fGetParamGEF(1, HSIS.CodEmpresa, 0, 41, sCampoAux)
+                            .ID_EMP_SUP_FIN_CONTABIL = VB.Left(sCampoAux, 30)
                             .ID_COMPETENCIA = VB.Mid(lsDtCompet, 5, 2) & "/" & VB.Mid(lsDtCompet, 1, 4)
                             .ID_ESPECIE_PAGAMENTO = dsetEP.Fields("CodEspecie").Value
                             .ID_ESPECIE_PAGAMENTO_DENOM = dsetEP.Fields("Denominacao").Value
@@ -740,20 +822,54 @@ ProxFilial:
                             .ID_TITULO = NroSeqTitulo + 1
                             .ID_INVOICE = .ID_TITULO
                             .ID_SERIE = "" & dsetEP.Fields("CodSeriePagto").Value
+                            .ID_FLOUT = sFlout
+                            .ID_FLOUT_SINAL = sFloutSinal
+                            .ID_FLOUT_A_P = sFloutAP
                             .ID_NATUREZA_DESPESA = "" & dsetEP.Fields("CodNatDespesa").Value
+                            .ID_NATUREZA_DESPESA_DENOM = oModObj.CR_f77GetDescrFinanc(1, "FIN_NATDESPESA", "" & dsetEP.Fields("CodNatDespesa").Value) & ""
                             .ID_DATA_EMISSAO = DataChave
                             .ID_STATUS_TITULO = "" & dsetEP.Fields("CodStatusPagto").Value
+                            .ID_STATUS_TITULO_DENOMINACAO = oModObj.CR_f77GetDescrFinanc(1, "FIN_STATUSTIT", "" & dsetEP.Fields("CodStatusPagto").Value) & ""
                             .ID_LINHA = y
                             .ID_NATUREZA_LANCAMENTO = IIf(dset.Fields("cstNatureza").Value = "1", "1", "2")
-                            .ID_CONTA_CONTABIL = "" & dset.Fields("ccoCodContabilExportado").Value
-                            .ID_CLASSE_FINANCEIRA_CODIGO = "" & dset.Fields("ccoReserva").Value
-                            .ID_HISTORICO_CONTABIL = fGetDescrHist("" & dset.Fields("ccoCodHistorico").Value)
-                            .ID_FILIAL_CODIGO_HUMANUS = "" & dsettrb.Fields("cttNroFilial").Value
-                            oModObj.CR_CodEmpresa = HSIS.CodEmpresa
-                            .ID_FILIAL_DENOMINACAO_HUMANUS = oModObj.CR_fGetNomeFilial("" & dsettrb.Fields("cttNroFilial").Value)
+                            If iCaract = 25 Or iCaract = 26 Then
+                                .ID_CONTA_CONTABIL = oModObj.CR_fGetContaMDO(dset.Fields("CstCodEmpresa").Value, dset.Fields("cstCodPlanoContas").Value, dset.Fields("cstCodContaEstrutMestra").Value, dsettrb.Fields("cttCodMaoObra").Value)
+                                .ID_CLASSE_FINANCEIRA_CODIGO = oModObj.CR_fGetClasseMDO(dset.Fields("CstCodEmpresa").Value, dset.Fields("cstCodPlanoContas").Value, dset.Fields("cstCodContaEstrutMestra").Value, dsettrb.Fields("cttCodMaoObra").Value)
+                                iCodHistorico = oModObj.CR_fGetCodHistMDO(dset.Fields("CstCodEmpresa").Value, dset.Fields("cstCodPlanoContas").Value, dset.Fields("cstCodContaEstrutMestra").Value, dsettrb.Fields("cttCodMaoObra").Value)
+                                .ID_HISTORICO_CONTABIL = fGetDescrHist(iCodHistorico)
+                            Else
+                                .ID_CONTA_CONTABIL = "" & dset.Fields("ccoCodContabilExportado").Value
+                                .ID_CLASSE_FINANCEIRA_CODIGO = "" & dset.Fields("ccoReserva").Value
+                                .ID_HISTORICO_CONTABIL = fGetDescrHist("" & dset.Fields("ccoCodHistorico").Value)
+                            End If
+                            ' Branch, cost centre, labour type and team come from the scope's
+                            ' grouping; a scope that has none of them leaves them blank (branch "0").
+                            If InStr(sGrupo, "cttNroFilial") > 0 Then
+                                .ID_FILIAL_CODIGO_HUMANUS = "" & dsettrb.Fields("cttNroFilial").Value
+                                oModObj.CR_CodEmpresa = HSIS.CodEmpresa
+                                .ID_FILIAL_DENOMINACAO_HUMANUS = oModObj.CR_fGetNomeFilial("" & dsettrb.Fields("cttNroFilial").Value)
+                                oFAD.CR_fGetParamGEF(2, HSIS.CodEmpresa, dsettrb.Fields("cttNroFilial").Value, 80, sCampoAux)
+                                .ID_FILIAL_COD_FIN_CONTABIL = VB.Left(sCampoAux, 17)
+                                oFAD.CR_fGetParamGEF(2, HSIS.CodEmpresa, dsettrb.Fields("cttNroFilial").Value, 81, sCampoAux)
+                                .ID_FILIAL_SUP_FIN_CONTABIL = VB.Left(sCampoAux, 30)
+                            Else
+                                .ID_FILIAL_CODIGO_HUMANUS = "0"
+                                .ID_FILIAL_DENOMINACAO_HUMANUS = ""
+                                .ID_FILIAL_COD_FIN_CONTABIL = ""
+                                .ID_FILIAL_SUP_FIN_CONTABIL = ""
+                            End If
+                            sCalend_Cod = ""
+                            sCalend_Den = ""
+                            If Val("" & dsetEP.Fields("UtilizaCalendario").Value) = 1 Then
+                                fBuscaCalendario(HSIS.CodEmpresa, Val(.ID_FILIAL_CODIGO_HUMANUS), sCalend_Cod, sCalend_Den)
+                            End If
+                            .ID_CALENDARIO = sCalend_Cod
+                            .ID_CALENDARIO_DENOMINACAO = sCalend_Den
                             .ID_DATA_VENCIMENTO = dsettrb.Fields("cttDataPagto").Value
                             If dsetEP.Fields("GeracaoTitulo").Value = 0 Then
                                 .ID_TIPO_FORNECEDOR = "I"
+                                i = oModObj.CR_fGetCampoUsuario(VB6SpecialMethods.ByVal6(dsettrb.Fields("cttCodPessoa").Value), 9901, sCampoAux)
+                                .ID_FORNECEDOR_CODIGO = VB.Left(sCampoAux, 17)
                                 .ID_TIPO_PESSOA_COLABORADOR = dsettrb.Fields("cttTipoPessoa").Value
                                 oModObj.CR_fGetNomePessoa(dsettrb.Fields("cttCodPessoa").Value)
                                 .ID_MATRICULA_COLABORADOR = oModObj.CR_retMatricula
@@ -765,15 +881,45 @@ ProxFilial:
                             Else
                                 .ID_TIPO_FORNECEDOR = "G"
                                 .ID_FORNECEDOR_CODIGO = "" & dsetEP.Fields("CodFornecedor").Value
+                                .ID_TIPO_PESSOA_COLABORADOR = ""
+                                .ID_MATRICULA_COLABORADOR = ""
+                                .ID_CPF_COLABORADOR = ""
+                                .ID_SITUACAO_COLABORADOR = ""
+                                .ID_SIT_COLAB_DENOMINACAO = ""
+                                sCampoAux = oModObj.CR_f77GetDescrFinanc(1, "FIN_FORNECFIN", "" & dsetEP.Fields("CodFornecedor").Value)
+                                .ID_RAZAO_SOCIAL_FORNECEDOR = VB.Left(sCampoAux, 70)
                             End If
-                            .ID_CENTRO_CUSTO_CODIGO = dsettrb.Fields("cttCodCentroCusto").Value
-                            .ID_CENTRO_CUSTO_DENOMINACAO = VB.Left(oModObj.CR_fGetNomeCCusto(P_EmpCCusto, dsettrb.Fields("cttCodCentroCusto").Value), 70)
-                            .ID_PATR_AFETACAO_CODIGO = "" & dsettrb.Fields("cttCodPatrAfetado").Value
-                            .ID_MAOOBRA_CODIGO = "" & dsettrb.Fields("cttCodMaoObra").Value
+                            If InStr(sGrupo, "cttCodCentroCusto") > 0 Then
+                                .ID_CENTRO_CUSTO_CODIGO = dsettrb.Fields("cttCodCentroCusto").Value
+                                .ID_CENTRO_CUSTO_DENOMINACAO = VB.Left(oModObj.CR_fGetNomeCCusto(P_EmpCCusto, dsettrb.Fields("cttCodCentroCusto").Value), 70)
+                                .ID_PATR_AFETACAO_CODIGO = "" & dsettrb.Fields("cttCodPatrAfetado").Value
+                            Else
+                                .ID_CENTRO_CUSTO_CODIGO = ""
+                                .ID_CENTRO_CUSTO_DENOMINACAO = ""
+                                .ID_PATR_AFETACAO_CODIGO = ""
+                            End If
+                            If InStr(sGrupo, "cttCodMaoObra") > 0 Then
+                                .ID_MAOOBRA_CODIGO = "" & dsettrb.Fields("cttCodMaoObra").Value
+                                .ID_MAOOBRA_DENOMINACAO = VB.Left(oModObj.CR_fGetDescrCarac("MAOOBRA", dsettrb.Fields("cttCodMaoObra").Value), 50)
+                            Else
+                                .ID_MAOOBRA_CODIGO = ""
+                                .ID_MAOOBRA_DENOMINACAO = ""
+                            End If
+                            If InStr(sGrupo, "cttCodTime") > 0 Then
+                                .ID_TIME_CODIGO = "" & dsettrb.Fields("cttCodTime").Value
+                                .ID_TIME_DENOMINACAO = VB.Left(oModObj.CR_fGetNomeProjetoTime(dsettrb.Fields("cttCodTime").Value), 70)
+                            Else
+                                .ID_TIME_CODIGO = ""
+                                .ID_TIME_DENOMINACAO = ""
+                            End If
                             .ID_VALOR = oLib.CR_fFormataValor(dsettrb.Fields("VLR").Value)
                             dTotCredito = dTotCredito + dsettrb.Fields("VLR").Value
                             .ID_MOEDA = VB.Left("" & dsetEP.Fields("CodMoeda").Value, 3)
                             .ID_APROVADOR_CODIGO = VB.Left("" & dsetEP.Fields("CodAutPagto").Value, 17)
+                            sCampoAux = oModObj.CR_f77GetDescrFinanc(1, "FIN_AUTPAGTIT", "" & dsetEP.Fields("CodAutPagto").Value)
+                            .ID_APROVADOR_DENOMINACAO = VB.Left(sCampoAux, 70)
+                            sCampoAux = oModObj.CR_f77GetDescrFinanc(3, "FIN_AUTPAGTIT", "" & dsetEP.Fields("CodAutPagto").Value)
+                            .ID_APROVADOR_EMAIL = VB.Left(sCampoAux, 70)
                             .ID_USR_HUMANUS_GERADOR = HSIS.UsrNome
                             oModObj.CR_f77BuscaNomeUsr(HSIS.UsrNome, wUsrNome, wEMAIL)
                             .ID_USR_HUMANUS_GERADOR_DENOM = VB.Left(wUsrNome, 70)
@@ -786,6 +932,7 @@ ProxFilial:
                     End If
                     dsettrb.MoveNext()
                 Loop
+ProxConta:
                 dset.MoveNext()
             Loop
             ' A species with no lines gets no title and keeps its number.
@@ -795,6 +942,12 @@ ProxFilial:
                     .ID_HORA_GERACAO = HoraChave
                     .ID_EMP_CODIGO_HUMANUS = HSIS.CodEmpresa
                     .ID_EMP_RAZAO_SOC_HUMANUS = HSIS.NomeEmpresa
+                    oFAD.CR_fGetParamGEF(1, HSIS.CodEmpresa, 0, 40, sCampoAux)
+                    .ID_EMP_COD_FIN_CONTABIL = VB.Left(sCampoAux, 4)
+                    oFAD.CR_fGetParamGEF(1, HSIS.CodEmpresa, 0, 42, sCampoAux)
+                    .ID_EMP_RAZAO_SOC_FIN_CONT = VB.Left(sCampoAux, 70)
+                    oFAD.CR_fGetParamGEF(1, HSIS.CodEmpresa, 0, 41, sCampoAux)
+                    .ID_EMP_SUP_FIN_CONTABIL = VB.Left(sCampoAux, 30)
                     .ID_FILIAL_CODIGO_HUMANUS = "0"
                     .ID_COMPETENCIA = VB.Mid(lsDtCompet, 5, 2) & "/" & VB.Mid(lsDtCompet, 1, 4)
                     .ID_ESPECIE_PAGAMENTO = dsetEP.Fields("CodEspecie").Value
@@ -804,7 +957,11 @@ ProxFilial:
                     .ID_TITULO = NroSeqTitulo + 1
                     .ID_INVOICE = .ID_TITULO
                     .ID_SERIE = "" & dsetEP.Fields("CodSeriePagto").Value
+                    .ID_FLOUT = sFlout
+                    .ID_FLOUT_SINAL = sFloutSinal
+                    .ID_FLOUT_A_P = sFloutAP
                     .ID_NATUREZA_DESPESA = "" & dsetEP.Fields("CodNatDespesa").Value
+                    .ID_NATUREZA_DESPESA_DENOM = oModObj.CR_f77GetDescrFinanc(1, "FIN_NATDESPESA", dsetEP.Fields("CodNatDespesa").Value)
                     .ID_DATA_EMISSAO = DataChave
                     .ID_STATUS_TITULO = "" & dsetEP.Fields("CodStatusPagto").Value
                     .ID_VALOR_TOTAL_TITULO = oLib.CR_fFormataValor(dTotCredito)
@@ -863,7 +1020,8 @@ erro_Renamed:
         End Select
         If TipoFile = 2 Then Resume Next
         If TipoFile = 0 Then Resume fim
-        ' Undo: the run's titles, the species' numbers and the payroll marks.
+        ' Undo: the run's titles go, the species' numbers go back, and the payroll detail rows of
+        ' the run's filter get finProcMovIntFin = 0.
         VB6Methods.MsgBox6("Aguarde, removendo geração parcial em função do erro!", vbCritical, "Exclusão Geração Parcial")
         oMovFHea.ID_DATA_GERACAO = DataChave
         oMovFHea.ID_HORA_GERACAO = HoraChave
@@ -882,6 +1040,19 @@ erro_Renamed:
                 End If
             End With
         Next x
+        dset = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & wFrom & wControleSituacao, , 0)
+        Do While Not dset.EOF
+            Sql = "UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = 0"
+            Sql = Sql & " WHERE finCodPessoa = " & dset.Fields("finCodPessoa").Value
+            Sql = Sql & " AND finTipoFolha ='" & dset.Fields("finTipoFolha").Value & "'"
+            Sql = Sql & " AND finTipoFolhaSecund ='" & dset.Fields("finTipoFolhaSecund").Value & "'"
+            Sql = Sql & " AND finDataCompet = " & dset.Fields("finDataCompet").Value
+            Sql = Sql & " AND finDtInicVigencia = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").Value, HSIS.BDClasse)
+            Sql = Sql & " AND finCaracFolha = " & dset.Fields("finCaracFolha").Value
+            Sql = Sql & " AND finCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
+            HSIS.BDConexao.Execute(Sql, , -1)
+            dset.MoveNext()
+        Loop
         Resume fim
     End Sub
 

@@ -800,11 +800,15 @@ Namespace CR77Lib
             Return True
         End Function
 
-        ''' <summary>The due date of a title: the date moved by its days of float, onto a weekday (back when pPagto is 1).</summary>
+        ''' <summary>
+        ''' The due date of a title: the date moved by its days of float, back when pSinal is 1 (the
+        ''' species' "- (Negativo)"), then off a weekend: forward to Monday when pPagto is 1
+        ''' ("Posterga"), back to Friday when it is 0 ("Antecipa").
+        ''' </summary>
         Public Sub CR_f77AjustaVectoTitulo(ByVal pCalend As Object, ByVal pData As Object, ByVal pDias As Object, ByVal pSinal As Object, ByVal pPagto As Object, ByRef pVencto As Object)
-            Dim d As Date = oLib.fData(pData).AddDays(IIf(Trim("" & pSinal) = "-", -1, 1) * Val("" & pDias))
+            Dim d As Date = oLib.fData(pData).AddDays(IIf(Val("" & pSinal) = 1, -1, 1) * Val("" & pDias))
             Do While d.DayOfWeek = DayOfWeek.Saturday Or d.DayOfWeek = DayOfWeek.Sunday
-                d = d.AddDays(IIf(Val("" & pPagto) = 1, -1, 1))
+                d = d.AddDays(IIf(Val("" & pPagto) = 1, 1, -1))
             Loop
             pVencto = Format(d, "dd/MM/yyyy")
         End Sub
