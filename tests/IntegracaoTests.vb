@@ -219,4 +219,74 @@ Public Class IntegracaoTests
         Assert.Equal(0, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
     End Sub
 
+    ''' <summary>
+    ''' Runs f77GeraIntegracaoCPagar on the scenario for the payroll lines of option pRegAlvo (0 not
+    ''' yet integrated, 1 already integrated), with the species rows given ticked too.
+    ''' </summary>
+    Private Shared Sub GeraPadrao(ByVal pRegAlvo As Short, ByVal ParamArray pOutrasEspecies() As Integer)
+        Dim f As New ZentaRia.f77GeraIntegracaoCPagar
+        f.Show()
+        BaseTeste.Responde(DialogResult.OK)
+        Seleciona(f)
+        For Each iLinha In pOutrasEspecies
+            f.grEspPg.Row = iLinha
+            Chama(f, "grEspPg_DblClick")
+        Next
+        f.opRegAlvo(pRegAlvo).Value = True
+        Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Species PEN (one global title, supplier F900) and SAL (a title a person, on account 2102),
+    ''' both ticked: PEN's lines carry F900 and its name, SAL's the person's own supplier code.
+    ''' </summary>
+    <Fact>
+    Public Sub CadaEspecieLevaSeuFornecedor()
+        Cenario()
+        Executa("UPDATE FIN_ESPECIE_PAGTO SET CodEspecie = ?, CodFornecedor = ?", "PEN", "F900")
+        Executa("UPDATE FIN_ESPECIE_PAGTO_FOLHA SET CodEspecie = ?", "PEN")
+        Executa("INSERT INTO FIN_ESPECIE_PAGTO (CodEmpresa, CodEspecie, Denominacao, Habilitado, GeracaoTitulo, GeraHeader, CodEmpresaPlanoContas, CodPlanoContas, CodContaEstruturaMestra, UtilizaCalendario, FloutDtTitulo, NroDiasFlout, SinalFlout, PagtoTitulo, InicNroSeqTitulo) VALUES (?, ?, ?, 0, 0, 0, ?, ?, ?, 0, 0, 0, 0, 0, ?)", "000", "SAL", "Salários", "001", "PL1", "2102", "20")
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz, cstIdCaracFuncTipoSalar, cstIdCaracFuncCodReceb, cstIdCaracFuncTipoPessoa, cstIdCaracFuncCodMaoObra) VALUES (?, ?, ?, ?, ?, 1, 0, 0, 0, 0)", "001", "PL1", "2102", "Salários líquidos", "2")
+        Executa("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe, ccoCaracOrgEmpresa, ccoCodContabilExportado, ccoCodHistorico) VALUES (?, ?, ?, ?, ?, ?, 1)", "001", "PL1", "2102", "01", "000", "210201")
+        Executa("INSERT INTO GRUPAMENTO_CONTABILIZACAO (gcoCodEmpresa, gcoCodPlanoContas, gcoCodGrupo, gcoCodSubGrupo, gcoCodContaEstrutMestra, gcoPercentual, gcoReserva) VALUES (?, ?, 1, 1, ?, 100, '')", "001", "PL1", "2102")
+        Executa("DELETE FROM FIN_FORNECFIN WHERE Codigo = ?", "F900")
+        Executa("INSERT INTO FIN_FORNECFIN (CodEmpresa, Codigo, Denominacao) VALUES (?, ?, ?)", "000", "F900", "Instituto de Previdência")
+        Executa("REPLACE INTO SIS_CAMPO_USUARIO (CodPessoa, NroCampo, Valor) VALUES (7, 9901, ?)", "C0007")
+        GeraPadrao(0, 2)
+        Assert.Equal("F900 Instituto de Previdência", Valor("SELECT DISTINCT CONCAT(ID_FORNECEDOR_CODIGO, ' ', ID_RAZAO_SOCIAL_FORNECEDOR) FROM MOV_FINANCEIRO_DETALHE WHERE ID_ESPECIE_PAGAMENTO = ?", "PEN"))
+        Assert.Equal("C0007", Valor("SELECT DISTINCT ID_FORNECEDOR_CODIGO FROM MOV_FINANCEIRO_DETALHE WHERE ID_ESPECIE_PAGAMENTO = ?", "SAL"))
+    End Sub
+
+    ''' <summary>
+    ''' A species on the calendar with 7 days of float, sign 1 ("- (Negativo)") and "Posterga":
+    ''' the competence's last day, Sunday 31/03/2024, less 7 days is Sunday 24/03, moved forward to
+    ''' Monday 25/03. The title shows the float as "7", "-", "P".
+    ''' </summary>
+    <Fact>
+    Public Sub VencimentoSegueAEspecie()
+        Cenario()
+        Executa("UPDATE FIN_ESPECIE_PAGTO SET UtilizaCalendario = 1, NroDiasFlout = 7, SinalFlout = 1, PagtoTitulo = 1")
+        GeraPadrao(0)
+        Assert.Equal(#3/25/2024#, CDate(Valor("SELECT DISTINCT ID_DATA_VENCIMENTO FROM MOV_FINANCEIRO_DETALHE")))
+        Assert.Equal("7-P", Valor("SELECT CONCAT(ID_FLOUT, ID_FLOUT_SINAL, ID_FLOUT_A_P) FROM MOV_FINANCEIRO_HEADER"))
+    End Sub
+
+    ''' <summary>
+    ''' Generating again the payroll already integrated ("Somente Registros já Processados"), an
+    ''' error before the species is done (it has no name) undoes the run: no title, the numbering
+    ''' stays, and the run's payroll lines are left unmarked.
+    ''' </summary>
+    <Fact>
+    Public Sub ErroNaGeracaoDesmarcaAFolha()
+        Cenario()
+        Executa("UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = 1")
+        Executa("UPDATE FIN_ESPECIE_PAGTO SET Denominacao = NULL")
+        GeraPadrao(1)
+        Assert.Equal({"Erro", "Exclusão Geração Parcial"}, BaseTeste.Dialogos)
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE")))
+        Assert.Equal(0, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
+        Assert.Equal("10", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO"))
+    End Sub
+
 End Class
