@@ -139,6 +139,38 @@ Public Class RateioTests
         f.Close()
     End Sub
 
+    ''' <summary>Branch 0002 chosen by its number: the summary totals only lotação L2's share, moved to branch 2, and the receipts select branch 2.</summary>
+    <Fact>
+    Public Sub FilialEspecificaNaFolhaResumoENoRecibo()
+        Executa("DELETE FROM FILIAL WHERE filNroFilial = 2", "INSERT INTO FILIAL (filCodEmpresa, filNroFilial, filNomeFilial) VALUES ('001', 2, 'Filial 2')", "DELETE FROM RELDOC_DETAL WHERE rldCodIdent = 'RECPAGTO'",
+                "INSERT INTO RELDOC_DETAL (rldCodIdent, rldCodDetal, rldDenominacao, rldNomeExterno) VALUES ('RECPAGTO', '01', 'Recibo', 'rrrecp01')",
+                "INSERT INTO MOVIMENTO VALUES (901, 202403, '0101', '2024-03-01', 10, 'L1', 1, 0), (901, 202403, '0101', '2024-03-01', 10, 'L2', 3, 0)")
+        Try
+            Dim f = GeraRateio()
+            Executa("UPDATE RATEIO_LOTAC SET rtlNroFilial = 2 WHERE rtlCodLotacao = 'L2'")
+            Aciona(f, "cmdFolhaResumo_Click")
+            Dim r = ZentaRia.My.MyProject.Forms.f77RateioPagResumoNvImp
+            r.optOpc(1).Checked = True
+            r.cbFilial.ListIndex = 2
+            r.cbFilialF.ListIndex = 2
+            r.CRTBAR1.CR_ClicaBotao(9)
+            Assert.Equal(750.0, Valor("SELECT Valor1 FROM FOLHA_RESUMO WHERE CodRelatorio = 'FOLRAT' AND TipoSecao = 5 AND CodRubrica1 = 10"))
+            r.Close()
+            Aciona(f, "cmdReciboPagto_Click")
+            Dim p = ZentaRia.My.MyProject.Forms.f77ReciboPagtoImp
+            Responde(DialogResult.OK)
+            p.cmdPLst(1).PerformClick()
+            p.optOpc(1).Checked = True
+            p.cbFilial.ListIndex = 2
+            p.CRTBAR1.CR_ClicaBotao(9)
+            Assert.Contains("{FICHAFINANC_HEADER.fihNroFilial} = 2", Relatorio("rrrecp01"))
+            p.Close()
+            f.Close()
+        Finally
+            Executa("DELETE FROM FILIAL WHERE filNroFilial = 2")
+        End Try
+    End Sub
+
     ''' <summary>Prints the receipts of the generated run with the model chosen in the form's list.</summary>
     Private Function ImprimeRecibos() As String
         Executa("DELETE FROM RELDOC_DETAL WHERE rldCodIdent = 'RECPAGTO'",

@@ -487,6 +487,7 @@ Namespace CR77Lib
             If pTipo = 2 Then pLista.AddItem("0000 - Todas")
             Do While Not rs.EOF
                 pLista.AddItem(oLib.CR_fAjustaDireita(rs.Fields(0).Value, 4, "0") & " - " & rs.Fields(1).Value)
+                pLista.ItemData(pLista.NewIndex) = CInt(rs.Fields(0).Value)
                 rs.MoveNext()
             Loop
         End Sub
