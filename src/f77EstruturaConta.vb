@@ -60,6 +60,17 @@ L1:
 		Resume L0
 
 	End Function
+
+    ''' <summary>The detail accounts of CONTA_CONTABIL that use the master account on screen.</summary>
+    Private Function fSqlContasVinculadas() As String
+        Dim SQL As String
+        ' Quotes are doubled in every value placed into the SQL text.
+        SQL = "SELECT ccoCodPlanoContas FROM CONTA_CONTABIL"
+        SQL = SQL & " WHERE ccoCodEmpresa='" & Replace(P_EmpPlnContbl, "'", "''") & "'"
+        SQL = SQL & " AND ccoCodPlanoContas='" & Replace(txCodPlanoContas.Text, "'", "''") & "'"
+        SQL = SQL & " AND ccoCodContaEstrutMestra='" & Replace(txCodContaEstrutMestra.Text, "'", "''") & "'"
+        Return SQL
+    End Function
 	
 	''' <summary>
 	''' Rebuilds the tree from scratch for the plan in txCodPlanoContas. If MontaSet finds nothing,
@@ -157,12 +168,7 @@ L1:
             ' CONTA_CONTABIL uses this master account. Otherwise the stored scope is put back.
             If lfModoEdicao <> 1 Then
                 If cbCaractOrganiz.ListIndex <> oCtaEstr.CaractOrganiz - 1 Then
-                    ' Quotes are doubled in every value placed into the SQL text.
-                    SQL = "SELECT ccoCodPlanoContas FROM CONTA_CONTABIL"
-                    SQL = SQL & " WHERE ccoCodEmpresa='" & Replace(P_EmpPlnContbl, "'", "''") & "'"
-                    SQL = SQL & " AND ccoCodPlanoContas='" & Replace(txCodPlanoContas.Text, "'", "''") & "'"
-                    SQL = SQL & " AND ccoCodContaEstrutMestra='" & Replace(txCodContaEstrutMestra.Text, "'", "''") & "'"
-                    If fNaoPodeAlterar(SQL) Then
+                    If fNaoPodeAlterar(fSqlContasVinculadas()) Then
                         IdPlC = True
                         cbCaractOrganiz.ListIndex = oCtaEstr.CaractOrganiz - 1
                     End If
@@ -538,6 +544,7 @@ L0:
                 CRTBAR1.CR_SetBarra("2021102")
             Case "EXCLUI"
                 If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
+                If fNaoPodeAlterar(fSqlContasVinculadas()) Then Exit Sub
                 If oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
                     Me.MousePointer = 11
                     With oCtaEstr

@@ -65,9 +65,25 @@ Public Class ContabilCadastrosTests
         Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'T5' AND {CONTA_CONTABIL.ccoCaracOrgEmpresa} IN ['000', '001'] AND (IsNull({CENTRO_CUSTO.CCUCODEMPRESA})", Relatorio("rrctrs"))
         VBLibrary.VB6Methods.Unload6(r)
 
+        Executa("DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T5'")
         Aciona(f, "LWConta_NodeClick", f.LWConta.Nodes("P20"))
         f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T5'"))
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
+    ''' <summary>A master account that a detail account uses is not deleted.</summary>
+    <Fact>
+    Public Sub EstruturaEmUsoNaoEExcluida()
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
+                "INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe) VALUES ('001', 'T5', '20', '201')")
+        Dim f As f77EstruturaConta = Global.ZentaRia.My.MyProject.Forms.f77EstruturaConta
+        f.Show(0)
+        EscolhePlano(f)
+        Aciona(f, "LWConta_NodeClick", f.LWConta.Nodes("P20"))
+        f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T5'"))
+        Assert.Equal({"Crítica"}, Dialogos.ToArray())
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
@@ -239,6 +255,30 @@ Public Class ContabilCadastrosTests
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5' AND gcoReserva = 'CR9' AND gcoPercentual = 100"))
         Assert.Equal("CR9", f.grCot.get_TextMatrix(Linha(f.grCot, "1"), 5))
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
+    ''' <summary>Two subgroups on one master account: editing the second's row loads and saves that row.</summary>
+    <Fact>
+    Public Sub ContabilizacaoDaRubricaEditaOSubgrupoEscolhido()
+        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
+                "INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES ('001', 901, 'Contábil')",
+                "INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgDenomGrupamento) VALUES ('001', 901, 1, 'Proventos'), ('001', 901, 2, 'Horas extras')",
+                "INSERT INTO GRUPAMENTO_CONTABILIZACAO (gcoCodEmpresa, gcoCodGrupo, gcoCodSubGrupo, gcoCodPlanoContas, gcoCodContaEstrutMestra, gcoPercentual, gcoReserva) VALUES ('001', 901, 1, 'T5', '20', 100, ''), ('001', 901, 2, 'T5', '20', 60, '')")
+        Dim f As f77GrupoContabil = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabil
+        f.Show(0)
+        f.PL1.Retorno1 = "T5"
+        Aciona(f, "PL1_Change", CShort(0), True)
+        f.PL1.Retorno1 = "901"
+        Aciona(f, "PL1_Change", CShort(1), True)
+        Linha(f.grCot, "2")
+        Aciona(f, "grCot_Click")
+        f.CRTBAR1.CR_ClicaBotao(TB_EDITAR)
+        Assert.Equal("Horas extras", f.txDenomSubGrupo.Text)
+        f.txCentroResultado.Text = "CR9"
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5' AND gcoCodSubGrupo = 2 AND gcoReserva = 'CR9' AND gcoPercentual = 60"))
+        Executa("UPDATE GRUPAMENTO_CONTABILIZACAO SET gcoPercentual = 100 WHERE gcoCodPlanoContas = 'T5'")
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
