@@ -144,8 +144,8 @@ Class o77GrupoContabil
     fSqlTexto = Replace(pTexto, "'", "''")
   End Function
   ''' <summary>
-  ''' Opens the rows for company, group and chart of accounts across all subgroups, since
-  ''' CodSubGrupo is not in the filter.
+  ''' Opens the rows for company, group and chart of accounts across all subgroups, or with
+  ''' TotalSet False the one row of CodSubGrupo and the master account.
   ''' </summary>
   Public Sub MontaSet()
     On Error GoTo TrataErro
@@ -176,9 +176,9 @@ Class o77GrupoContabil
     strSql = strSql & " AND gcoCodPlanoContas = '" & fSqlTexto(mgcoCodPlanoContas) & "'"
 
     ' In listing mode the master account filter is dropped and rows are ordered by subgroup,
-    ' nature and account, otherwise only the one account is matched.
+    ' nature and account, otherwise only the subgroup's one account is matched.
     If mvarTotalSet = False Then
-      strSql = strSql & " AND gcoCodContaEstrutMestra ='" & fSqlTexto(mgcoCodContaEstrutMestra) & "'"
+      strSql = strSql & " AND gcoCodSubGrupo = " & CStr(mgcoCodSubGrupo) & " AND gcoCodContaEstrutMestra ='" & fSqlTexto(mgcoCodContaEstrutMestra) & "'"
     Else
       strSql = strSql & " ORDER BY gcoCodSubGrupo, cstNatureza, gcoCodContaEstrutMestra ASC"
     End If
