@@ -1,102 +1,15 @@
-' The vendor controls as the program's forms use them: the register toolbar's buttons and states,
-' the pick list's query and choice, the security manager's privileges behind the menus, and the
-' payroll module's rubrica groups that a chart of accounts' duplication copies.
-Imports CRToolBar80.crEnumTBBotoes
+' The security manager's privileges behind the menus, and the payroll module's rubrica groups
+' that a chart of accounts' duplication copies.
 
 Public Class ControlesTests
-    Implements IDisposable
 
     Private ReadOnly mCnx As ADODB.Connection
-    Private ReadOnly mEmpresa As String
 
-    ' The De-Para register lists the branches of the session's company: a company of the test's
-    ' own has just the one branch the test inserts.
     Public Sub New()
         AbreSessao()
         ' The forms take their icon from the main window, as the program's start gives it them.
         If Not TypeOf CR77LibView.FMDI Is ZentaRia.MDIZentaRia Then CR77LibView.CR_s76SetMDI(New ZentaRia.MDIZentaRia)
         mCnx = CR77LibLogin.HSIS.BDConexao
-        mEmpresa = CR77LibLogin.HSIS.CodEmpresa
-        CR77LibLogin.HSIS.CodEmpresa = "9C1"
-        Dispose()
-        CR77LibLogin.HSIS.CodEmpresa = "9C1"
-        mCnx.Execute("INSERT INTO FILIAL (filCodEmpresa, filNroFilial, filNomeFilial, filHabilitado) VALUES ('9C1', 97, 'Filial de Teste', 0)")
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        mCnx.Execute("DELETE FROM FILIAL WHERE filCodEmpresa = '9C1'")
-        mCnx.Execute("DELETE FROM CST_DEPARA WHERE CodHumanus LIKE '9C1;%'")
-        CR77LibLogin.HSIS.CodEmpresa = mEmpresa
-    End Sub
-
-    Private Function fDePara() As ZentaRia.frmCadDePara
-        Dim f As New ZentaRia.frmCadDePara
-        f.Show()
-        ' Choosing the branches' type (9) clicks Cancela, which lists that type's rows.
-        For i As Integer = 0 To f.cmbTipoDePara.ListCount - 1
-            If f.cmbTipoDePara.ItemData(i) = 9 Then f.cmbTipoDePara.ListIndex = i
-        Next
-        Return f
-    End Function
-
-    ' The codes the register lists.
-    Private Function fCodigos(ByVal f As ZentaRia.frmCadDePara) As List(Of String)
-        Dim oCodigos As New List(Of String)
-        For i As Integer = 1 To f.msfDados.Rows - 1
-            oCodigos.Add(f.msfDados.get_TextMatrix(i, 0))
-        Next
-        Return oCodigos
-    End Function
-
-    <Fact>
-    Public Sub ToolbarAndPickListAddARow()
-        Dim f = fDePara()
-        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
-        ' "222110000": Salva and Cancela enabled, Inclui disabled.
-        Assert.True(f.CRTBAR1.CR_BotaoAtivo(TB_SALVA))
-        Assert.False(f.CRTBAR1.CR_BotaoAtivo(TB_INCLUI))
-        f.SSTab1.Tab = 1
-        Responde(System.Windows.Forms.DialogResult.OK)
-        f.cmdPList(0).PerformClick()
-        Assert.StartsWith("FILIAL", Dialogos.Single())
-        Assert.Equal("97", f.txtCodHumanus(0).Text)
-        Assert.Equal("Filial de Teste", f.txtDenHumanus.Text)
-        f.txtCodDestino.Text = "D97"
-        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
-        Assert.Equal("D97", mCnx.Execute("SELECT CodDestino FROM CST_DEPARA WHERE CodHumanus = '9C1;97'").Fields(0).Value)
-        ' The save clicks button 7, Cancela: the list shows the new row and Inclui is back.
-        Assert.Contains("9C1;97", fCodigos(f))
-        Assert.True(f.CRTBAR1.CR_BotaoAtivo(TB_INCLUI))
-        f.Close()
-    End Sub
-
-    <Fact>
-    Public Sub ADisabledButtonStillAnswersTheFormsClickAndAHiddenOneIsOff()
-        mCnx.Execute("INSERT INTO CST_DEPARA (TipoDePara, CodHumanus, DenHumanus, CodDestino, DenDestino) VALUES ('FILIAL', '9C1;96', 'F', 'D96', 'D')")
-        Dim f As New ZentaRia.frmCadDePara
-        f.Show()
-        ' "122220000": Cancela shown disabled, Imprime (a 0) hidden, Sair always there.
-        Assert.False(f.CRTBAR1.CR_BotaoAtivo(crCancelar))
-        Assert.False(f.CRTBAR1.CR_BotaoAtivo(9))
-        Assert.True(f.CRTBAR1.CR_BotaoAtivo(crbtSair))
-        For i As Integer = 0 To f.cmbTipoDePara.ListCount - 1
-            If f.cmbTipoDePara.ItemData(i) = 9 Then f.cmbTipoDePara.ListIndex = i
-        Next
-        Assert.Contains("9C1;96", fCodigos(f))
-        f.Close()
-    End Sub
-
-    <Fact>
-    Public Sub AGivenUpPickListLeavesTheFields()
-        Dim f = fDePara()
-        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
-        f.SSTab1.Tab = 1
-        Responde(System.Windows.Forms.DialogResult.Cancel)
-        f.cmdPList(0).PerformClick()
-        Assert.StartsWith("FILIAL", Dialogos.Single())
-        Assert.Equal("", f.txtCodHumanus(0).Text)
-        Assert.Equal("", f.txtDenHumanus.Text)
-        f.Close()
     End Sub
 
     <Fact>

@@ -262,6 +262,18 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("", d.msfDados.get_TextMatrix(1, 0))
     End Sub
 
+    ''' <summary>A branch picked from its list is saved under the session's company and the branch, the key the exports look up.</summary>
+    <Fact>
+    Public Sub IncluiUmaFilialComAEmpresaNaChave()
+        Executa("DELETE FROM CST_DEPARA WHERE TipoDePara = 'FILIAL'")
+        Dim d = fAbreDePara("FILIAL")
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_INCLUI)
+        d.cmdPList(0).PerformClick()
+        d.txtCodDestino.Text = "DF1"
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+        Assert.Equal("DF1", Le("SELECT CodDestino FROM CST_DEPARA WHERE TipoDePara = 'FILIAL' AND CodHumanus = '" & CR77LibLogin.HSIS.CodEmpresa & ";1'"))
+    End Sub
+
     ''' <summary>Exports every title of the list (job 75), or only the one marked, into an empty folder; the files written, by name.</summary>
     Private Function fExporta(ByVal f As Object, Optional ByVal pSoOTitulo As Integer = -1) As SortedDictionary(Of String, String())
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "zentaria_exportacao_" & Diagnostics.Process.GetCurrentProcess().Id)
