@@ -47,7 +47,8 @@ Public Class CadastrosTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Executa("DELETE FROM TIPO_PLANO WHERE tplCodPlanoContas LIKE 'T%'", "DELETE FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas LIKE 'T%'",
                 "DELETE FROM CONTA_CONTABIL WHERE ccoCodPlanoContas LIKE 'T%'", "DELETE FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas LIKE 'T%'",
-                "DELETE FROM GRUPAMENTO WHERE gsgCodGrupo = 901", "DELETE FROM HISTORICO_CONTABIL WHERE hisCodHistorico > 900",
+                "DELETE FROM GRUPO WHERE grpCodGrupo IN (901, 902)", "DELETE FROM GRUPAMENTO WHERE gsgCodGrupo IN (901, 902)",
+                "DELETE FROM GRUPAMENTO_RUBRICA WHERE grrCodGrupo IN (901, 902)", "DELETE FROM HISTORICO_CONTABIL WHERE hisCodHistorico > 900",
                 "DELETE FROM COMPL_HISTORICO WHERE cplCodComplHistorico > 900")
     End Sub
 
@@ -100,6 +101,27 @@ Public Class CadastrosTests
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T3' AND cstCodContaEstrutMestra = '10' AND cstCaractOrganiz = 3"))
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_CONTABIL WHERE ccoCodPlanoContas = 'T3' AND ccoCodContaEstrutDetalhe = '101'"))
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T3' AND gcoCodGrupo = 901"))
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
+    ''' <summary>With a destination group, the rubric group, its groupings and their rubrics stand again under the new group.</summary>
+    <Fact>
+    Public Sub PlanoDuplicadoComNovoGrupoDeRubricas()
+        Dim e As String = CR77Lib.P_EmpRubrica
+        Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplHabilitado, tplPlanoPermanente) VALUES ('" & CR77Lib.P_EmpPlnContbl & "', 'T8', 'Origem', 0, 0)",
+                "INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES ('" & e & "', 901, 'Grupo Origem')",
+                "INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgCodGrupamento, gsgDenomGrupamento) VALUES ('" & e & "', 901, 1, 'A', 'Sub A'), ('" & e & "', 901, 2, 'B', 'Sub B')",
+                "INSERT INTO GRUPAMENTO_RUBRICA (grrCodEmpresa, grrCodGrupo, grrCodSubGrupo, grrCodigoRubrica, grrReferValor, grrFatorMultipl, grrFatorDivisao) VALUES ('" & e & "', 901, 1, 100, 1, 1.5, 2), ('" & e & "', 901, 2, 200, 0, 1, 1)")
+        Dim f As f77TipoPlanoContaNew = Global.ZentaRia.My.MyProject.Forms.f77TipoPlanoContaNew
+        f.Show(0)
+        f.SSTab1.Tab = 1
+        f.txCodPlanoOrigem.Text = "T8" : f.txCodPlanoDestino.Text = "T9" : f.txDenomPlanoDestino.Text = "Destino"
+        f.txCodGrupoOrigem.Text = "901" : f.txCodGrupoDestino.Text = "902" : f.txDenomGrupoDestino.Text = "Grupo Destino"
+        f.cmdDuplicacao.PerformClick()
+        Assert.Equal({"Confirmação Operação"}, Dialogos)
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPO WHERE grpCodGrupo = 902 AND grpDenominacao = 'Grupo Destino'"))
+        Assert.Equal(2, Conta("SELECT COUNT(*) FROM GRUPAMENTO WHERE gsgCodGrupo = 902 AND gsgDenomGrupamento LIKE 'Sub %'"))
+        Assert.Equal(2.5, CDbl(Valor("SELECT SUM(grrFatorMultipl) FROM GRUPAMENTO_RUBRICA WHERE grrCodGrupo = 902")))
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 

@@ -6,30 +6,6 @@ Imports CR77LibLogin
 ''' </summary>
 Public Class ContabilizacaoTests
 
-    <Fact>
-    Public Sub GeraContabilizacao()
-        IntegracaoTests.Cenario()
-        Dim f As New ZentaRia.f77GeraContabilizacao
-        f.Show()
-        BaseTeste.Responde(DialogResult.Yes)
-        f.txeCompet.Text = "202403"
-        IntegracaoTests.Chama(f, "txeCompet_LostFocus")
-        IntegracaoTests.Chama(f, "cmdBuscaFolhas_Click")
-        Assert.Equal("01.01", f.grCot.TextMatrix(1, 0))
-        f.grCot.Row = 1
-        IntegracaoTests.Chama(f, "grCot_Click")
-        f.opContbl(1).Value = True
-        f.opGeracao(0).Value = True
-        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
-        f.Close()
-
-        ' The work lines split 1000.01 by the lotação's 60/40 cost centres.
-        Assert.Equal(600.0, CDbl(IntegracaoTests.Valor("SELECT cttValor FROM CONTABIL_TRAB WHERE cttCodCentroCusto = ?", "CC1")))
-        Assert.Equal(400.01, CDbl(IntegracaoTests.Valor("SELECT cttValor FROM CONTABIL_TRAB WHERE cttCodCentroCusto = ?", "CC2")), 2)
-        ' The postings of account 2101 add up to the payroll value.
-        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LANCAMENTO_CONTABIL WHERE lctCodContaEstrutMestra = ?", "2101")), 2)
-    End Sub
-
     ''' <summary>The report's job as the report stand-in received it.</summary>
     Private Shared Function Relatorio(ByVal pNome As String) As String
         Return IO.File.ReadAllText(IO.Path.Combine(HSIS.DiretorioTemp, pNome & ".txt"))
@@ -51,46 +27,6 @@ Public Class ContabilizacaoTests
         Dim sJob As String = Relatorio("rrctan")
         Assert.Contains("{CONTA_CONTABIL.ccoCodPlanoContas} = 'PL1'", sJob)
         Assert.Contains("{LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sJob)
-    End Sub
-
-    <Fact>
-    Public Sub ImprimeMovimentoIndividual()
-        IntegracaoTests.Cenario()
-        IO.File.Delete(IO.Path.Combine(HSIS.DiretorioTemp, "rrprvs.txt"))
-        Dim f As New ZentaRia.f77MovimContabilImprime
-        f.Show()
-        BaseTeste.Responde(DialogResult.OK)
-        f.txeCompet.Text = "202403"
-        f.optOpc(0).Value = True
-        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
-        f.Close()
-
-        Dim sJob As String = Relatorio("rrprvs")
-        Assert.Contains("{CONTABIL_TRAB.cttCodEmpresa} = '001'", sJob)
-        Assert.Contains("DtCompetAux= '202403'", sJob)
-    End Sub
-
-    <Fact>
-    Public Sub GeraContabilizacaoProjetos()
-        IntegracaoTests.Cenario()
-        Dim f As New ZentaRia.f77GeraContabilizacaoNew
-        f.Show()
-        BaseTeste.Responde(DialogResult.Yes)
-        f.lstEmpresa.Selected(0) = True
-        f.lstTpFolha.Selected(0) = True
-        f.txeCompet.Text = "202403"
-        IntegracaoTests.Chama(f, "txeCompet_LostFocus")
-        IntegracaoTests.Chama(f, "cmdBuscaFolhas_Click")
-        Assert.Equal("01.01", f.grCot.TextMatrix(1, 1))
-        f.grCot.Row = 1
-        IntegracaoTests.Chama(f, "grCot_Click")
-        f.opContbl(1).Value = True
-        f.opGeracao(0).Value = True
-        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
-        f.Close()
-
-        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB")), 2)
-        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LANCAMENTO_CONTABIL WHERE lctCodContaEstrutMestra = ?", "2101")), 2)
     End Sub
 
     <Fact>
@@ -221,7 +157,10 @@ Public Class ContabilizacaoTests
         Assert.True(f.optOpc(3).Value)
         f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
         f.Close()
-        Assert.Contains("{CONTABIL_TRAB.cttCodPessoa} =7", Relatorio("rrprvs"))
+        Dim sJob As String = Relatorio("rrprvs")
+        Assert.Contains("{CONTABIL_TRAB.cttCodEmpresa} = '001'", sJob)
+        Assert.Contains("{CONTABIL_TRAB.cttCodPessoa} =7", sJob)
+        Assert.Contains("DtCompetAux= '202403'", sJob)
     End Sub
 
     <Fact>
@@ -247,6 +186,7 @@ Public Class ContabilizacaoTests
         ZentaRia.CTLib.CT_TipoRateioProjeto = 0
 
         ' Plan PA gets one account a cost centre; the mirror lists the payroll rubric behind each work line.
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB")), 2)
         Assert.Equal(400.01, CDbl(IntegracaoTests.Valor("SELECT lctValorLancamento FROM LANCAMENTO_CONTABIL WHERE lctCodPlanoContas = ? AND lctCentroCustoCredito = ?", "PA", "CC2")), 2)
         Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'PA'", Relatorio("rrctcc"))
         Assert.Equal("0101", IntegracaoTests.Valor("SELECT MIN(TipoFolhaSecund) FROM CONTABIL_TRAB_DETALHE WHERE CodCentroCusto = ? AND CodigoRubrica = 100", "CC2"))
@@ -288,7 +228,11 @@ Public Class ContabilizacaoTests
         BaseTeste.Responde(DialogResult.No)
         IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
         f.Close()
-        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB")), 2)
+        ' The work lines split 1000.01 by the lotação's 60/40 cost centres.
+        Assert.Equal(600.0, CDbl(IntegracaoTests.Valor("SELECT cttValor FROM CONTABIL_TRAB WHERE cttCodCentroCusto = ?", "CC1")))
+        Assert.Equal(400.01, CDbl(IntegracaoTests.Valor("SELECT cttValor FROM CONTABIL_TRAB WHERE cttCodCentroCusto = ?", "CC2")), 2)
+        ' The postings of account 2101 add up to the payroll value.
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LANCAMENTO_CONTABIL WHERE lctCodContaEstrutMestra = ?", "2101")), 2)
     End Sub
 
 End Class

@@ -70,12 +70,16 @@ Public Class InicioTests
         Consulta(sInsere, "OPER", HSIS.NroModulo, "", "1")
         Consulta(sInsere, "OPER", HSIS.NroModulo, "ESPPAGTO", "0")
         Consulta(sInsere, "OPER", HSIS.NroModulo, "APROP", "0")
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "CPLHIST", "10000000")
         HSIS.UsrNome = "OPER"
         HSIS.UsrNivel = 1
         HSIS.UsrPrivilegioNivel = "11111"
         EscolheEmpresa()
         Assert.False(mMDI.mnuCadAuxOpc(2).Enabled)
         Assert.True(mMDI.mnuCadAuxOpc(1).Enabled)
+        ' A resource's own privileges go to the form it opens.
+        Assert.True(mMDI.mnuCadOpc(2).Enabled)
+        Assert.Equal("10000000", ZentaRia.CTLib.PE_Priv.ComplHist)
         Assert.False(mMDI.mnuApropRat.Enabled)
         Assert.False(mMDI.Toolbar_Button8.Enabled)
         Assert.True(mMDI.mnuContab.Enabled)

@@ -126,21 +126,6 @@ Public Class IntegracaoTests
         Assert.Equal("11", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = ?", "ESP1"))
     End Sub
 
-    <Fact>
-    Public Sub SelecionaFolhasDasEmpresas()
-        Cenario()
-        Dim f As New ZentaRia.f77GeraIntegracaoCPagarNew
-        f.Show()
-        BaseTeste.Responde(DialogResult.OK)
-        f.lstEmpresa.Selected(0) = True
-        Chama(f, "lstEmpresa_Click")
-        Seleciona(f)
-        ' The company's branch and the payroll linked to the chosen species are offered.
-        Assert.Equal(1, f.lstFilial.ListCount)
-        Assert.Equal("01.01", f.grCot.TextMatrix(1, 0))
-        f.Close()
-    End Sub
-
     ''' <summary>
     ''' Runs f77GeraIntegracaoCPagarNew as the main window's Integração Financeira › Geração opens it
     ''' under customisation CST0060, on the payroll allocated to project P1 and activity A1 and an
@@ -163,6 +148,9 @@ Public Class IntegracaoTests
         f.lstEmpresa.Selected(0) = True
         Chama(f, "lstEmpresa_Click")
         Seleciona(f)
+        ' The company's branch and the payroll linked to the chosen species are offered.
+        Assert.Equal(1, f.lstFilial.ListCount)
+        Assert.Equal("01.01", f.grCot.TextMatrix(1, 0))
         Chama(f, "cmdGeraCtbl_Click")
         f.Close()
         Return f

@@ -48,8 +48,11 @@ Public Class RateioTests
         Dim f = GeraRateio()
         Aciona(f, "cmdFolhaResumo_Click")
         Dim r = ZentaRia.My.MyProject.Forms.f77RateioPagResumoNvImp
+        r.opRes(2).Checked = True
         EscolheCotacao(r)
         r.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Contains("{FOLHA_RESUMO.CodRelatorio} = 'FOLRAT'", Relatorio("rrfrlt"))
+        ' The rubric's 1000 by the quotation, 2.5.
         Assert.Equal(2500.0, Valor("SELECT Valor1 FROM FOLHA_RESUMO WHERE CodRelatorio = 'FOLRAT' AND TipoSecao = 5 AND CodRubrica1 = 10"))
         r.Close()
         f.Close()
@@ -123,19 +126,6 @@ Public Class RateioTests
         Dim sRel = Relatorio("rrrtlt")
         Assert.Contains("{RATEIO_LOTAC.rtlDataCompet} = 202403 AND (({RATEIO_LOTAC.rtlTipoFolhaSecund} = '0101'", sRel)
         Assert.Contains("EstrLot= 1", sRel)
-        f.Close()
-    End Sub
-
-    <Fact>
-    Public Sub LotacaoFolhaResumo()
-        Dim f = GeraRateio()
-        Aciona(f, "cmdFolhaResumo_Click")
-        Dim r = ZentaRia.My.MyProject.Forms.f77RateioPagResumoNvImp
-        r.opRes(2).Checked = True
-        r.CRTBAR1.CR_ClicaBotao(9)
-        Assert.Contains("{FOLHA_RESUMO.CodRelatorio} = 'FOLRAT'", Relatorio("rrfrlt"))
-        Assert.Equal(1000.0, Valor("SELECT Valor1 FROM FOLHA_RESUMO WHERE CodRelatorio = 'FOLRAT' AND TipoSecao = 5 AND CodRubrica1 = 10"))
-        r.Close()
         f.Close()
     End Sub
 
