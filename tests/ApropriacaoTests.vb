@@ -88,9 +88,17 @@ Public Module Folhas
         Assert.Equal("01/03/2024", f.txeDataCotac.Text)
     End Sub
 
+    ''' <summary>The report's job as the report stand-in received it.</summary>
     Public Function Relatorio(ByVal pNome As String) As String
         Return IO.File.ReadAllText(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, pNome & ".txt"))
     End Function
+
+    ''' <summary>Deletes the reports' files before a print, so that only the test's own print can be read.</summary>
+    Public Sub ApagaRelatorio(ByVal ParamArray pNomes() As String)
+        For Each sNome In pNomes
+            IO.File.Delete(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, sNome & ".txt"))
+        Next
+    End Sub
 
 End Module
 
@@ -155,6 +163,7 @@ Public Class ApropriacaoTests
         f.lstTpFolha.set_Selected(0, True)
         BuscaEMarca(f)
         Responde(DialogResult.Yes)
+        IO.File.Delete(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "APJ" & Format(CR77LibLogin.HSIS.NroEstacao, "00000") & ".LOG"))
         Aciona(f, "cmdGeraRateio_Click")
         ' Nothing is allocated to a person with two main projects; the summary window lists the person.
         Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM RATEIO_PROJETO")))
@@ -175,6 +184,7 @@ Public Class ApropriacaoTests
         f.opRes(0).Value = True
         ' The amounts are converted by the indicator's quotation: 5 x 2 / 4.
         EscolheCotacao(f, 1)
+        ApagaRelatorio("rrrpem")
         f.CRTBAR1.CR_ClicaBotao(9)
         Dim sRel = Relatorio("rrrpem")
         Assert.Contains("{RATEIO_PROJETO.rtpCodEmpresa} In ['001']", sRel)
@@ -197,6 +207,7 @@ Public Class ApropriacaoTests
         Assert.Equal("0101", CTLib.RT_sTpFolha)
         Dim r = ZentaRia.My.MyProject.Forms.f77RateioProjPagResumoNvImp
         r.Show(0)
+        ApagaRelatorio("rrfrpr")
         r.CRTBAR1.CR_ClicaBotao(9)
         Assert.Contains("{FOLHA_RESUMO.CodRelatorio} = 'FRTPRJ'", Relatorio("rrfrpr"))
         Assert.Equal(1000.0, Valor("SELECT SUM(Valor1) FROM FOLHA_RESUMO WHERE CodRelatorio = 'FRTPRJ' AND TipoSecao = 0 AND CodRubrica1 = 10"))
@@ -219,6 +230,7 @@ Public Class ApropriacaoTests
         Assert.Equal(30.0, Valor("SELECT rtcValorMonetario FROM RATEIO_CCUSTO WHERE rtcCodCentroCusto = 'C2' AND rtcCodigoRubrica = 20"))
 
         f.opRes(0).Value = True
+        ApagaRelatorio("rrrcem")
         f.CRTBAR1.CR_ClicaBotao(9)
         Assert.Contains("RATEIO_CCUSTO", Relatorio("rrrcem"))
         f.Close()

@@ -135,6 +135,7 @@ Public Class CadastrosTests
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM HISTORICO_CONTABIL WHERE hisCodEmpresa = '001' AND hisCodHistorico = 901 AND hisDenominacao = 'Folha do mês'"))
 
+        ApagaRelatorio("rrhsct")
         Clica(f.CRTBAR1, "IMPRIME")
         Assert.Contains("rrhsct", Relatorio("rrhsct"))
 
@@ -159,6 +160,7 @@ Public Class CadastrosTests
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM COMPL_HISTORICO WHERE cplCodEmpresa = '001' AND cplCodComplHistorico = 902 AND cplComplemento = 'Ref. rateio'"))
 
+        ApagaRelatorio("rrcphs")
         Clica(f.CRTBAR1, "IMPRIME")
         Assert.Contains("rrcphs", Relatorio("rrcphs"))
 

@@ -54,6 +54,7 @@ Public Class ContabilCadastrosTests
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T5' AND cstDenominacao = 'Encargos Sociais' AND cstCaractOrganiz = 4"))
 
         ' The structure report of the current chart reaches the report manager.
+        ApagaRelatorio("rrctes", "rrctrs")
         Clica(f.CRTBAR1, "IMPRIME")
         Dim r As f77EstruturaContaImprime = Global.ZentaRia.My.MyProject.Forms.f77EstruturaContaImprime
         r.optOpc(1).Value = True
@@ -197,6 +198,7 @@ Public Class ContabilCadastrosTests
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodEmpresa = '001' AND gcoCodGrupo = 901 AND gcoCodSubGrupo = 1 AND gcoCodPlanoContas = 'T5' AND gcoCodContaEstrutMestra = '20' AND gcoPercentual = 100"))
         Assert.Equal("Encargos", f.grCot.get_TextMatrix(Linha(f.grCot, "1"), 3))
 
+        ApagaRelatorio("rrgrct")
         Clica(f.CRTBAR1, "IMPRIME")
         Dim r As f77GrupoContabilImprime = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabilImprime
         r.optOpc(1).Value = True

@@ -6,15 +6,10 @@ Imports CR77LibLogin
 ''' </summary>
 Public Class ContabilizacaoTests
 
-    ''' <summary>The report's job as the report stand-in received it.</summary>
-    Private Shared Function Relatorio(ByVal pNome As String) As String
-        Return IO.File.ReadAllText(IO.Path.Combine(HSIS.DiretorioTemp, pNome & ".txt"))
-    End Function
-
     <Fact>
     Public Sub ImprimeContabilizacao()
         IntegracaoTests.Cenario()
-        IO.File.Delete(IO.Path.Combine(HSIS.DiretorioTemp, "rrctan.txt"))
+        ApagaRelatorio("rrctan")
         Dim f As New ZentaRia.f77ContabilizacaoImprime
         f.Show()
         BaseTeste.Responde(DialogResult.OK)
@@ -34,7 +29,7 @@ Public Class ContabilizacaoTests
         IntegracaoTests.Cenario()
         IntegracaoTests.Executa("DELETE FROM RELDOC_DETAL")
         IntegracaoTests.Executa("INSERT INTO RELDOC_DETAL (rldCodIdent, rldCodDetal, rldDenominacao, rldNomeExterno) VALUES (?, ?, ?, ?)", "EXPCTBL", "01", "Exportação contábil", "rrctex.rpt")
-        IO.File.Delete(IO.Path.Combine(HSIS.DiretorioTemp, "rrctex.txt"))
+        ApagaRelatorio("rrctex")
         Dim f As New ZentaRia.f77ContabilizacaoImprime
         f.Show()
         BaseTeste.Responde(DialogResult.OK)
@@ -108,6 +103,7 @@ Public Class ContabilizacaoTests
         IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(2))
         Assert.Equal("Plano de Trabalho", f.txTpPlanoAux.Text)
         BaseTeste.Responde(DialogResult.No)
+        ApagaRelatorio("rrctfi")
         IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
         f.Close()
 
@@ -155,6 +151,7 @@ Public Class ContabilizacaoTests
         BaseTeste.Responde(DialogResult.OK)
         CType(f.CRMATR1.Controls(0).Controls(1), Button).PerformClick()
         Assert.True(f.optOpc(3).Value)
+        ApagaRelatorio("rrprvs")
         f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
         f.Close()
         Dim sJob As String = Relatorio("rrprvs")
@@ -180,6 +177,7 @@ Public Class ContabilizacaoTests
         f.chkCtblDet.Value = CheckState.Checked
         IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(2))
         BaseTeste.Responde(DialogResult.No)
+        ApagaRelatorio("rrctcc")
         IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
         f.Close()
         HSIS.CustomID = sCustom
@@ -207,6 +205,7 @@ Public Class ContabilizacaoTests
         f.chkRatProjAtividade.Value = CheckState.Checked
         f.lstFilial.Selected(0) = True
         f.lstCCusto.Selected(1) = True
+        ApagaRelatorio("rrctab")
         f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
         f.Close()
         Assert.Contains("{LCTO_CONTABIL_PROJ_ATIV.lctNroFilial} In [1] AND (({LCTO_CONTABIL_PROJ_ATIV.lctCentroCustoDebito} = 'CC2' OR {LCTO_CONTABIL_PROJ_ATIV.lctCentroCustoCredito} = 'CC2'))", Relatorio("rrctab"))

@@ -36,10 +36,6 @@ Public Class IntegracaoTests
     ''' </summary>
     Friend Shared Sub Cenario()
         BaseTeste.AbreSessao()
-        ' The program's regional dates (dd/mm/yyyy, as the grids show them) with its SQL's numbers.
-        Dim oCultura = CType(Globalization.CultureInfo.InvariantCulture.Clone(), Globalization.CultureInfo)
-        oCultura.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
-        Threading.Thread.CurrentThread.CurrentCulture = oCultura
         If CR77LibView.FMDI Is Nothing Then CR77LibView.FMDI = New Form
         ' No customisation and no project allocation, whatever an earlier test chose.
         HSIS.CustomID = ""

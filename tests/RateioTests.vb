@@ -38,6 +38,7 @@ Public Class RateioTests
         f.SSTab1.Tab = 1
         EscolheCotacao(f)
         ' The report's amounts are multiplied by value x multiplier / divisor.
+        ApagaRelatorio("rrrtfl")
         f.CRTBAR1.CR_ClicaBotao(9)
         Assert.Contains("Cotacao= 2.5", Relatorio("rrrtfl"))
         f.Close()
@@ -50,6 +51,7 @@ Public Class RateioTests
         Dim r = ZentaRia.My.MyProject.Forms.f77RateioPagResumoNvImp
         r.opRes(2).Checked = True
         EscolheCotacao(r)
+        ApagaRelatorio("rrfrlt")
         r.CRTBAR1.CR_ClicaBotao(9)
         Assert.Contains("{FOLHA_RESUMO.CodRelatorio} = 'FOLRAT'", Relatorio("rrfrlt"))
         ' The rubric's 1000 by the quotation, 2.5.
@@ -122,6 +124,7 @@ Public Class RateioTests
     Public Sub LotacaoImprimeRateio()
         Dim f = GeraRateio()
         f.opRes(2).Checked = True
+        ApagaRelatorio("rrrtlt")
         f.CRTBAR1.CR_ClicaBotao(9)
         Dim sRel = Relatorio("rrrtlt")
         Assert.Contains("{RATEIO_LOTAC.rtlDataCompet} = 202403 AND (({RATEIO_LOTAC.rtlTipoFolhaSecund} = '0101'", sRel)
@@ -138,6 +141,7 @@ Public Class RateioTests
         Dim r = ZentaRia.My.MyProject.Forms.f77ReciboPagtoImp
         Responde(DialogResult.OK)
         r.cmdPLst(1).PerformClick()
+        ApagaRelatorio("rrrecp01")
         r.CRTBAR1.CR_ClicaBotao(9)
         r.Close()
         f.Close()
