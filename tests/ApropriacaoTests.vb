@@ -193,8 +193,8 @@ Public Class ApropriacaoTests
         f.Close()
     End Sub
 
-    <Fact>
-    Public Sub ProjetoResumoDaFolhaImprime()
+    ''' <summary>The pay summary by project, opened on the marked run whose allocation gives project P1 1000 of rubric 10.</summary>
+    Private Function AbreResumoDoProjeto() As f77RateioProjPagResumoNvImp
         Executa("DELETE FROM RATEIO_PROJETO_ATIV", "DELETE FROM FOLHA_RESUMO",
                 "INSERT INTO RATEIO_PROJETO_ATIV (rtpCodEmpresa, rtpCodProjeto, rtpCodAtividade, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorReferencia, rtpValorMonetario, rtpCodLotacao) VALUES ('001', 'P1', 'A1', 901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 10, 30, 1000, 'L1')")
         Dim f As New f77ApropriaProjetoLotac
@@ -205,14 +205,30 @@ Public Class ApropriacaoTests
         ' The summary opens modal on the marked run, handed over in the RT_ globals.
         Aciona(f, "cmdFolhaResumo_Click")
         Assert.Equal("0101", CTLib.RT_sTpFolha)
+        f.Close()
         Dim r = ZentaRia.My.MyProject.Forms.f77RateioProjPagResumoNvImp
         r.Show(0)
         ApagaRelatorio("rrfrpr")
+        Return r
+    End Function
+
+    <Fact>
+    Public Sub ProjetoResumoDaFolhaImprime()
+        Dim r = AbreResumoDoProjeto()
         r.CRTBAR1.CR_ClicaBotao(9)
         Assert.Contains("{FOLHA_RESUMO.CodRelatorio} = 'FRTPRJ'", Relatorio("rrfrpr"))
         Assert.Equal(1000.0, Valor("SELECT SUM(Valor1) FROM FOLHA_RESUMO WHERE CodRelatorio = 'FRTPRJ' AND TipoSecao = 0 AND CodRubrica1 = 10"))
         r.Close()
-        f.Close()
+    End Sub
+
+    ''' <summary>The summary's amounts converted by the indicator's quotation chosen through f77Cotacao, 5 x 2 / 4.</summary>
+    <Fact>
+    Public Sub ProjetoResumoDaFolhaComCotacao()
+        Dim r = AbreResumoDoProjeto()
+        EscolheCotacao(r)
+        r.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Equal(2500.0, Valor("SELECT SUM(Valor1) FROM FOLHA_RESUMO WHERE CodRelatorio = 'FRTPRJ' AND TipoSecao = 0 AND CodRubrica1 = 10"))
+        r.Close()
     End Sub
 
     <Fact>
