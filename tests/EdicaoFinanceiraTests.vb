@@ -1,5 +1,5 @@
 ''' <summary>
-''' Integração Financeira › Edição (issue 14): titles of a generation that the test inserts, searched,
+''' Integração Financeira › Edição: titles of a generation that the test inserts, searched,
 ''' edited, deleted, exported, their detail lines and the De-Para mappings, through the forms that the
 ''' main window opens.
 ''' </summary>

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports ZentaRia
 
 ''' <summary>
-''' Issue 10, Rateio Movimento Variável: the allocation by lotação or GPS (f77RateioLotacao), its
+''' Rateio Movimento Variável: the allocation by lotação or GPS (f77RateioLotacao), its
 ''' pay summary (f77RateioPagResumoNvImp), payment receipts (f77ReciboPagtoImp) and export
 ''' (f77ExpFichaFinancNewFlex), on the payroll of Folhas.CriaFolha.
 ''' </summary>

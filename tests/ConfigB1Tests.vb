@@ -1,7 +1,7 @@
 ''' <summary>
-''' Issue 15: the classes that no screen opens, called as a caller would, round-tripping a row.
+''' o77ConfigB1, which no screen opens, called as a caller would: a row of SIS_CONFIG_B1 saved and read back.
 ''' </summary>
-Public Class Issue15Tests
+Public Class ConfigB1Tests
 
     <Fact>
     Public Sub ConfigB1GravaComSenhaCifradaELe()
