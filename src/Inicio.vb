@@ -1,5 +1,3 @@
-<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("ZentaRia.Tests")>
-
 ''' <summary>
 ''' The program's start: settings, the session's connection, the signed-in user, then the main window.
 ''' </summary>

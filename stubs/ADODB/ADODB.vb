@@ -54,11 +54,6 @@ Namespace ADODB
             End Using
         End Sub
 
-        Public Sub Close()
-            If mCnx IsNot Nothing Then mCnx.Close()
-            mCnx = Nothing
-        End Sub
-
         ' Returns the rows of a query, or a closed Recordset for a statement that returns none.
         Public Function Execute(ByVal CommandText As String, Optional ByRef RecordsAffected As Object = Nothing, Optional ByVal Options As Integer = -1) As Recordset
             Using oCmd As New MySqlCommand(CommandText, mCnx)

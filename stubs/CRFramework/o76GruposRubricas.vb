@@ -26,12 +26,8 @@ Public Class o76GruposRubricas
         If mTab.Retorno = 0 Then Denominacao = "" & mTab.Linha("grpDenominacao")
     End Sub
 
-    ''' <summary>pModo 1 inserts the group read last as CodGrupo, Denominacao; else renames CodGrupo.</summary>
+    ''' <summary>Inserts the group read last as CodGrupo, Denominacao (its one caller passes pModo 1).</summary>
     Public Sub Salva(ByVal pModo As Short)
-        If pModo = 1 Then
-            mTab.InsereCopia("o76GruposRubricas.Salva", "GRUPO", New Dictionary(Of String, Object) From {{"grpCodEmpresa", CodEmpresa}, {"grpCodGrupo", CodGrupo}, {"grpDenominacao", Denominacao}})
-        Else
-            mTab.Comando("o76GruposRubricas.Salva", "UPDATE GRUPO SET grpDenominacao = ? WHERE grpCodEmpresa = ? AND grpCodGrupo = ?", Denominacao, CodEmpresa, CodGrupo)
-        End If
+        mTab.InsereCopia("o76GruposRubricas.Salva", "GRUPO", New Dictionary(Of String, Object) From {{"grpCodEmpresa", CodEmpresa}, {"grpCodGrupo", CodGrupo}, {"grpDenominacao", Denominacao}})
     End Sub
 End Class

@@ -287,16 +287,6 @@ Namespace VBLibrary
             End Get
         End Property
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mItems.Count
-            End Get
-        End Property
-
-        Public Function UBound() As Integer
-            Return mItems.Keys.Last()
-        End Function
-
         Public Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
             Return mItems.Values.GetEnumerator()
         End Function
@@ -607,10 +597,6 @@ Namespace VBLibrary
             End Set
         End Property
 
-        Public Sub SetFocus()
-            Focus()
-        End Sub
-
         Protected Overrides Sub OnCheckedChanged(ByVal e As EventArgs)
             MyBase.OnCheckedChanged(e)
             If Checked AndAlso Live(Me) Then RaiseEvent Click()
@@ -783,15 +769,6 @@ Namespace VBLibrary
             Get
                 Return Items.Count
             End Get
-        End Property
-
-        Public Property ListIndex As Integer
-            Get
-                Return SelectedIndex
-            End Get
-            Set(ByVal value As Integer)
-                SelectedIndex = value
-            End Set
         End Property
 
         Public ReadOnly Property NewIndex As Integer
@@ -1478,12 +1455,11 @@ Namespace VBLibrary
         End Sub
     End Class
 
-    ''' <summary>A VB6 timer: raises Timer every Interval milliseconds while Enabled (0 stops it).</summary>
+    ''' <summary>A VB6 timer: raises Timer every Interval milliseconds (0 stops it).</summary>
     Public Class VB6Timer
         Inherits Component
 
         Private WithEvents mTimer As New System.Windows.Forms.Timer
-        Private mEnabled As Boolean = True
         Public Event Timer()
 
         Public Property Name6 As String
@@ -1499,17 +1475,7 @@ Namespace VBLibrary
             End Get
             Set(ByVal value As Integer)
                 If value > 0 Then mTimer.Interval = value
-                mTimer.Enabled = mEnabled AndAlso value > 0
-            End Set
-        End Property
-
-        Public Property Enabled As Boolean
-            Get
-                Return mEnabled
-            End Get
-            Set(ByVal value As Boolean)
-                mEnabled = value
-                mTimer.Enabled = value AndAlso mTimer.Interval > 0
+                mTimer.Enabled = value > 0
             End Set
         End Property
 
@@ -1851,10 +1817,6 @@ Namespace VBLibrary
             For c As Integer = 0 To Math.Min(parts.Length, Cols) - 1
                 View.Rows(at).Cells(c).Value = parts(c)
             Next
-        End Sub
-
-        Public Sub RemoveItem(ByVal Index As Integer)
-            View.Rows.RemoveAt(Index)
         End Sub
 
         ''' <summary>Empties every cell; the rows and columns stay.</summary>
