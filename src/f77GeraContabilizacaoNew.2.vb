@@ -25,7 +25,7 @@ Partial Friend Class f77GeraContabilizacaoNew
         sql = sql & " AND fihDataCompet = " & CStr(compet_ant)
         sql = sql & " ORDER BY fihDtInicVigencia DESC,fihDataPagto DESC"
 
-        dset2 = HSIS.BDConexao.Execute(sql)
+        dset2 = ZENTATRA.BDConexao.Execute(sql)
         ' Only the first row is used, which is the latest validity start and then the latest pay
         ' date.
         If dset2.EOF = True Then
@@ -75,7 +75,7 @@ Partial Friend Class f77GeraContabilizacaoNew
         End If
         sql = sql & " AND mapCodLotacao = '" & Replace(sCodLotacGer, "'", "''") & "'"
 
-        dset2 = HSIS.BDConexao.Execute(sql)
+        dset2 = ZENTATRA.BDConexao.Execute(sql)
 
         If Not dset2.EOF Then
             sCodCCustoGer = dset2.Fields("mapCodCentroCusto").Value
@@ -120,7 +120,7 @@ TrataErro:
 		sSql = sSql & " AND lotCodLotacao NOT IN (SELECT mapCodLotacao"
         sSql = sSql & " FROM MAPA_CUSTO WHERE mapCodEmpresa='" & Replace(P_EmpLotac, "'", "''") & "')"
 
-        Dim dset3 As Recordset = HSIS.BDConexao.Execute(sSql)
+        Dim dset3 As Recordset = ZENTATRA.BDConexao.Execute(sSql)
 		
 		If dset3.EOF = True Then
             fVerVincLot = 1
@@ -167,7 +167,7 @@ TrataErro:
 		sql = sql & " AND fihCodEmpresa='" & Replace(sCodEmpresaProc, "'", "''") & "'"
 		sql = sql & " ORDER BY fihDtInicVigencia DESC, fihDataPagto DESC"
 
-		dset2 = HSIS.BDConexao.Execute(sql)
+		dset2 = ZENTATRA.BDConexao.Execute(sql)
 		If Not dset2.EOF Then 
 			sTipoSalario = dset2.Fields("fihTipoSalario").Value
 			sCodRecebimento = dset2.Fields("fihCodRecebimento").Value
@@ -197,7 +197,7 @@ TrataErro:
         Resume Resume_Next
     End Function
 	''' <summary>
-	''' Same as fPsqFF, but reads RATEIO_LOTAC for HSIS.CodEmpresa. sCodTime is not reset here
+	''' Same as fPsqFF, but reads RATEIO_LOTAC for ZENTATRA.CodEmpresa. sCodTime is not reset here
 	''' and keeps its earlier value.
 	''' </summary>
 	Private Function fPsqRt(ByVal pCodPessoa As Integer) As Short
@@ -214,10 +214,10 @@ TrataErro:
 		sql = sql & " FROM RATEIO_LOTAC"
 		sql = sql & " WHERE rtlCodPessoa = " & CStr(pCodPessoa)
 		sql = sql & " AND rtlDataCompet = " & CStr(llCompetencia)
-		sql = sql & " AND rtlCodEmpresa='" & Replace(HSIS.CodEmpresa, "'", "''") & "'"
+		sql = sql & " AND rtlCodEmpresa='" & Replace(ZENTATRA.CodEmpresa, "'", "''") & "'"
 		sql = sql & " ORDER BY rtlDataPagto Desc"
 
-		dset2 = HSIS.BDConexao.Execute(sql)
+		dset2 = ZENTATRA.BDConexao.Execute(sql)
 		If Not dset2.EOF Then 
 			sTipoSalario = dset2.Fields("rtlTipoSalario").Value
 			sCodRecebimento = dset2.Fields("rtlCodRecebimento").Value
@@ -264,10 +264,10 @@ TrataErro:
 		sql = sql & " AND pfuCodPessoa = hltCodPessoa"
 		sql = sql & " AND hltCodEmpresa ='" & Replace(sCodEmpresaProc, "'", "''") & "'"
 		sql = sql & " AND hltNroFilial = " & CStr(iFilialPsq)
-		sql = sql & " AND hltDataEntrada <= " & oLib.CR_FormatData(CStr(dtFim), HSIS.BDClasse)
-		sql = sql & " AND hltDataEntrada >= " & oLib.CR_FormatData(CStr(dtInicio), HSIS.BDClasse)
+		sql = sql & " AND hltDataEntrada <= " & oLib.CR_FormatData(CStr(dtFim), ZENTATRA.BDClasse)
+		sql = sql & " AND hltDataEntrada >= " & oLib.CR_FormatData(CStr(dtInicio), ZENTATRA.BDClasse)
 
-		dset2 = HSIS.BDConexao.Execute(sql)
+		dset2 = ZENTATRA.BDConexao.Execute(sql)
 		If dset2.EOF Then 
 			fVerifTransf = 0
 		Else
@@ -282,10 +282,10 @@ TrataErro:
 				sql = "SELECT * FROM HIST_LOTACAO"
 				sql = sql & " WHERE hltCodPessoa=" & lCodPessoaPsq
 				sql = sql & " AND hltCodEmpresa ='" & Replace(sCodEmpresaProc, "'", "''") & "'"
-				sql = sql & " AND hltDataEntrada < " & oLib.CR_FormatData(CStr(dtInicio), HSIS.BDClasse)
+				sql = sql & " AND hltDataEntrada < " & oLib.CR_FormatData(CStr(dtInicio), ZENTATRA.BDClasse)
 				sql = sql & " ORDER BY hltDataEntrada DESC"
 
-				dset2 = HSIS.BDConexao.Execute(sql)
+				dset2 = ZENTATRA.BDConexao.Execute(sql)
 				If dset2.EOF Then 
 					fVerifTransf = 0
 				Else
@@ -296,7 +296,7 @@ TrataErro:
 					sql = sql & " WHERE mapCodEmpresa = '" & Replace(P_EmpLotac, "'", "''") & "'"
 					sql = sql & " AND mapCodLotacao = '" & Replace(sCodLotacGer, "'", "''") & "'"
 
-					dset2 = HSIS.BDConexao.Execute(sql)
+					dset2 = ZENTATRA.BDConexao.Execute(sql)
 					If Not dset2.EOF Then 
 						sCodCCustoGer = dset2.Fields("mapCodCentroCusto").Value
 					End If

@@ -152,7 +152,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 		sSQL = sSQL & " AND NroFilial = " & CStr(pNroFilial)
 		sSQL = sSQL & " AND (Habilitado Is Null OR Habilitado = 0)"
 		
-		RdoCalendario = HSIS.BDConexao.Execute(sSQL)
+		RdoCalendario = ZENTATRA.BDConexao.Execute(sSQL)
 		
 		If RdoCalendario.EOF Then
 			
@@ -162,7 +162,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 			sSQL = sSQL & " AND NroFilial = 0"
 			sSQL = sSQL & " AND (Habilitado Is Null OR Habilitado = 0)"
 			
-			RdoCalendario = HSIS.BDConexao.Execute(sSQL)
+			RdoCalendario = ZENTATRA.BDConexao.Execute(sSQL)
 			
 			If RdoCalendario.EOF Then
 				
@@ -178,7 +178,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 				sSQL = sSQL & " AND NroFilial = " & Val(sCodEmpr)
 				sSQL = sSQL & " AND (Habilitado Is Null OR Habilitado = 0)"
 				
-				RdoCalendario = HSIS.BDConexao.Execute(sSQL)
+				RdoCalendario = ZENTATRA.BDConexao.Execute(sSQL)
 				
 				If RdoCalendario.EOF Then
 					
@@ -187,7 +187,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 					sSQL = sSQL & " AND NroFilial = 0"
 					sSQL = sSQL & " AND (Habilitado Is Null OR Habilitado = 0)"
 					
-					RdoCalendario = HSIS.BDConexao.Execute(sSQL)
+					RdoCalendario = ZENTATRA.BDConexao.Execute(sSQL)
 					
 					If RdoCalendario.EOF Then
 						fBuscaCalendario = False
@@ -283,7 +283,7 @@ L1:
 		Sql = Sql & " WHERE gsgCodEmpresa ='" & Replace(P_EmpRubrica, "'", "''") & "'"
 		Sql = Sql & " AND gsgCodGrupo = " & CStr(vrCodGrupo)
 		
-		RdoPlnCnt = HSIS.BDConexao.Execute(Sql)
+		RdoPlnCnt = ZENTATRA.BDConexao.Execute(Sql)
 		
 		If RdoPlnCnt.EOF Then
 			lTotSub = 0
@@ -334,7 +334,7 @@ L1:
 		' index tracking below depends on.
 		Sql = Sql & " ORDER BY gcoCodSubGrupo, cstNatureza, gcoCodContaEstrutMestra ASC"
 		
-		RdoPlnCnt = HSIS.BDConexao.Execute(Sql)
+		RdoPlnCnt = ZENTATRA.BDConexao.Execute(Sql)
 		
 		If RdoPlnCnt.EOF Then
 			

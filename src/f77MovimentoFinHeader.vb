@@ -4,10 +4,13 @@ Partial Friend Class f77MovimentoFinHeader
     Inherits VBLibrary.VB6Form
 
     Dim X As Short
+    ' iCtrlExp: Controla Edição e não permite cancelar Download para
+    ' outro Database
     ''' <summary>
     ''' Export panel flag. This class only reads it, and the value 1 alone means the panel is open.
     ''' </summary>
     Dim iCtrlExp As Short
+    ' Variavel que controla a mudança de Status do movimento
     Dim idAltStatus As Boolean
 
     Private components As System.ComponentModel.IContainer
