@@ -19,9 +19,17 @@ Friend Class f77Cotacao
 
     Private vCotacao(,) As Object
 
+    <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
         MyBase.New()
+        InitializeComponents()
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub InitializeComponents()
+        MyBase.ObjectIsInitializing = True
         InitializeComponent()
+        MyBase.ObjectIsInitializing = False
     End Sub
 
     Private Sub InitializeComponent()

@@ -7,8 +7,20 @@ Friend Class f77InfoSessao
     Public WithEvents lblInfo As VBLibrary.VB6Label
     Public WithEvents cmdOK As VBLibrary.VB6CommandButton
 
+    <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
         MyBase.New()
+        InitializeComponents()
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub InitializeComponents()
+        MyBase.ObjectIsInitializing = True
+        InitializeComponent()
+        MyBase.ObjectIsInitializing = False
+    End Sub
+
+    Private Sub InitializeComponent()
         lblInfo = New VBLibrary.VB6Label
         cmdOK = New VBLibrary.VB6CommandButton
         lblInfo.Location = New System.Drawing.Point(12, 12)

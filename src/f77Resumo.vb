@@ -10,8 +10,20 @@ Friend Class f77Resumo
     Friend WithEvents txResumo As VBLibrary.VB6TextBox
     Friend WithEvents cmdFechar As VBLibrary.VB6CommandButton
 
+    <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
         MyBase.New()
+        InitializeComponents()
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub InitializeComponents()
+        MyBase.ObjectIsInitializing = True
+        InitializeComponent()
+        MyBase.ObjectIsInitializing = False
+    End Sub
+
+    Private Sub InitializeComponent()
         txResumo = New VBLibrary.VB6TextBox
         cmdFechar = New VBLibrary.VB6CommandButton
         txResumo.Multiline = True
