@@ -1,5 +1,5 @@
 ''' <summary>
-''' Integração Financeira › Edição (issue 14): titles of a generation that the test inserts, searched,
+''' Integração Financeira › Edição: titles of a generation that the test inserts, searched,
 ''' edited, deleted, exported, their detail lines and the De-Para mappings, through the forms that the
 ''' main window opens.
 ''' </summary>
@@ -260,6 +260,18 @@ Public Class EdicaoFinanceiraTests
         d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
         Assert.Equal(0L, Le("SELECT COUNT(*) FROM CST_DEPARA WHERE TipoDePara = 'SINDICATO'"))
         Assert.Equal("", d.msfDados.get_TextMatrix(1, 0))
+    End Sub
+
+    ''' <summary>A branch picked from its list is saved under the session's company and the branch, the key the exports look up.</summary>
+    <Fact>
+    Public Sub IncluiUmaFilialComAEmpresaNaChave()
+        Executa("DELETE FROM CST_DEPARA WHERE TipoDePara = 'FILIAL'")
+        Dim d = fAbreDePara("FILIAL")
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_INCLUI)
+        d.cmdPList(0).PerformClick()
+        d.txtCodDestino.Text = "DF1"
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+        Assert.Equal("DF1", Le("SELECT CodDestino FROM CST_DEPARA WHERE TipoDePara = 'FILIAL' AND CodHumanus = '" & CR77LibLogin.HSIS.CodEmpresa & ";1'"))
     End Sub
 
     ''' <summary>Exports every title of the list (job 75), or only the one marked, into an empty folder; the files written, by name.</summary>

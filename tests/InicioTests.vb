@@ -48,12 +48,13 @@ Public Class InicioTests
         mMDI.mnuArqOpc(0).PerformClick()
         Assert.True(mMDI.picSelEmp.Visible)
         Assert.False(mMDI.mnuCadastros.Enabled)
+        Dim sArquivo = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "ZentaRia.reg.txt")
+        IO.File.Delete(sArquivo)
         EscolheEmpresa()
         Assert.Equal("001", HSIS.CodEmpresa)
         Assert.Equal("001-Empresa Modelo", mMDI.stBar.Panels(2).Text)
         Assert.True(mMDI.mnuCadastros.Enabled)
         Assert.False(mMDI.picSelEmp.Visible)
-        Dim sArquivo = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "ZentaRia.reg.txt")
         Assert.Contains("UltimaSelecao\Empresa=001", IO.File.ReadAllText(sArquivo))
         ' A company that does not start leaves the menus disabled and no company in the status bar.
         mMDI.cbEmpresa.AddItem("999 - Inexistente")
@@ -70,12 +71,16 @@ Public Class InicioTests
         Consulta(sInsere, "OPER", HSIS.NroModulo, "", "1")
         Consulta(sInsere, "OPER", HSIS.NroModulo, "ESPPAGTO", "0")
         Consulta(sInsere, "OPER", HSIS.NroModulo, "APROP", "0")
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "CPLHIST", "10000000")
         HSIS.UsrNome = "OPER"
         HSIS.UsrNivel = 1
         HSIS.UsrPrivilegioNivel = "11111"
         EscolheEmpresa()
         Assert.False(mMDI.mnuCadAuxOpc(2).Enabled)
         Assert.True(mMDI.mnuCadAuxOpc(1).Enabled)
+        ' A resource's own privileges go to the form it opens.
+        Assert.True(mMDI.mnuCadOpc(2).Enabled)
+        Assert.Equal("10000000", ZentaRia.CTLib.PE_Priv.ComplHist)
         Assert.False(mMDI.mnuApropRat.Enabled)
         Assert.False(mMDI.Toolbar_Button8.Enabled)
         Assert.True(mMDI.mnuContab.Enabled)

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports ZentaRia
 
 ''' <summary>
-''' Issue 10, Rateio Movimento Variável: the allocation by lotação or GPS (f77RateioLotacao), its
+''' Rateio Movimento Variável: the allocation by lotação or GPS (f77RateioLotacao), its
 ''' pay summary (f77RateioPagResumoNvImp), payment receipts (f77ReciboPagtoImp) and export
 ''' (f77ExpFichaFinancNewFlex), on the payroll of Folhas.CriaFolha.
 ''' </summary>
@@ -38,6 +38,7 @@ Public Class RateioTests
         f.SSTab1.Tab = 1
         EscolheCotacao(f)
         ' The report's amounts are multiplied by value x multiplier / divisor.
+        ApagaRelatorio("rrrtfl")
         f.CRTBAR1.CR_ClicaBotao(9)
         Assert.Contains("Cotacao= 2.5", Relatorio("rrrtfl"))
         f.Close()
@@ -48,8 +49,12 @@ Public Class RateioTests
         Dim f = GeraRateio()
         Aciona(f, "cmdFolhaResumo_Click")
         Dim r = ZentaRia.My.MyProject.Forms.f77RateioPagResumoNvImp
+        r.opRes(2).Checked = True
         EscolheCotacao(r)
+        ApagaRelatorio("rrfrlt")
         r.CRTBAR1.CR_ClicaBotao(9)
+        Assert.Contains("{FOLHA_RESUMO.CodRelatorio} = 'FOLRAT'", Relatorio("rrfrlt"))
+        ' The rubric's 1000 by the quotation, 2.5.
         Assert.Equal(2500.0, Valor("SELECT Valor1 FROM FOLHA_RESUMO WHERE CodRelatorio = 'FOLRAT' AND TipoSecao = 5 AND CodRubrica1 = 10"))
         r.Close()
         f.Close()
@@ -119,23 +124,11 @@ Public Class RateioTests
     Public Sub LotacaoImprimeRateio()
         Dim f = GeraRateio()
         f.opRes(2).Checked = True
+        ApagaRelatorio("rrrtlt")
         f.CRTBAR1.CR_ClicaBotao(9)
         Dim sRel = Relatorio("rrrtlt")
         Assert.Contains("{RATEIO_LOTAC.rtlDataCompet} = 202403 AND (({RATEIO_LOTAC.rtlTipoFolhaSecund} = '0101'", sRel)
         Assert.Contains("EstrLot= 1", sRel)
-        f.Close()
-    End Sub
-
-    <Fact>
-    Public Sub LotacaoFolhaResumo()
-        Dim f = GeraRateio()
-        Aciona(f, "cmdFolhaResumo_Click")
-        Dim r = ZentaRia.My.MyProject.Forms.f77RateioPagResumoNvImp
-        r.opRes(2).Checked = True
-        r.CRTBAR1.CR_ClicaBotao(9)
-        Assert.Contains("{FOLHA_RESUMO.CodRelatorio} = 'FOLRAT'", Relatorio("rrfrlt"))
-        Assert.Equal(1000.0, Valor("SELECT Valor1 FROM FOLHA_RESUMO WHERE CodRelatorio = 'FOLRAT' AND TipoSecao = 5 AND CodRubrica1 = 10"))
-        r.Close()
         f.Close()
     End Sub
 
@@ -162,6 +155,7 @@ Public Class RateioTests
             p.cmdPLst(1).PerformClick()
             p.optOpc(1).Checked = True
             p.cbFilial.ListIndex = 2
+            ApagaRelatorio("rrrecp01")
             p.CRTBAR1.CR_ClicaBotao(9)
             Assert.Contains("{FICHAFINANC_HEADER.fihNroFilial} = 2", Relatorio("rrrecp01"))
             p.Close()
@@ -180,6 +174,7 @@ Public Class RateioTests
         Dim r = ZentaRia.My.MyProject.Forms.f77ReciboPagtoImp
         Responde(DialogResult.OK)
         r.cmdPLst(1).PerformClick()
+        ApagaRelatorio("rrrecp01")
         r.CRTBAR1.CR_ClicaBotao(9)
         r.Close()
         f.Close()

@@ -294,16 +294,6 @@ Namespace VBLibrary
             End Get
         End Property
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mItems.Count
-            End Get
-        End Property
-
-        Public Function UBound() As Integer
-            Return mItems.Keys.Last()
-        End Function
-
         Public Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
             Return mItems.Values.GetEnumerator()
         End Function
@@ -614,10 +604,6 @@ Namespace VBLibrary
             End Set
         End Property
 
-        Public Sub SetFocus()
-            Focus()
-        End Sub
-
         Protected Overrides Sub OnCheckedChanged(ByVal e As EventArgs)
             MyBase.OnCheckedChanged(e)
             If Checked AndAlso Live(Me) Then RaiseEvent Click()
@@ -790,15 +776,6 @@ Namespace VBLibrary
             Get
                 Return Items.Count
             End Get
-        End Property
-
-        Public Property ListIndex As Integer
-            Get
-                Return SelectedIndex
-            End Get
-            Set(ByVal value As Integer)
-                SelectedIndex = value
-            End Set
         End Property
 
         Public ReadOnly Property NewIndex As Integer
@@ -1485,12 +1462,11 @@ Namespace VBLibrary
         End Sub
     End Class
 
-    ''' <summary>A VB6 timer: raises Timer every Interval milliseconds while Enabled (0 stops it).</summary>
+    ''' <summary>A VB6 timer: raises Timer every Interval milliseconds (0 stops it).</summary>
     Public Class VB6Timer
         Inherits Component
 
         Private WithEvents mTimer As New System.Windows.Forms.Timer
-        Private mEnabled As Boolean = True
         Public Event Timer()
 
         Public Property Name6 As String
@@ -1506,17 +1482,7 @@ Namespace VBLibrary
             End Get
             Set(ByVal value As Integer)
                 If value > 0 Then mTimer.Interval = value
-                mTimer.Enabled = mEnabled AndAlso value > 0
-            End Set
-        End Property
-
-        Public Property Enabled As Boolean
-            Get
-                Return mEnabled
-            End Get
-            Set(ByVal value As Boolean)
-                mEnabled = value
-                mTimer.Enabled = value AndAlso mTimer.Interval > 0
+                mTimer.Enabled = value > 0
             End Set
         End Property
 
@@ -1858,10 +1824,6 @@ Namespace VBLibrary
             For c As Integer = 0 To Math.Min(parts.Length, Cols) - 1
                 View.Rows(at).Cells(c).Value = parts(c)
             Next
-        End Sub
-
-        Public Sub RemoveItem(ByVal Index As Integer)
-            View.Rows.RemoveAt(Index)
         End Sub
 
         ''' <summary>Empties every cell; the rows and columns stay.</summary>
