@@ -13,7 +13,7 @@ Public Module Inicio
 
     ''' <summary>
     ''' Opens HSIS.BDConexao on the settings in App.config (pBanco, when given, replaces BancoDados),
-    ''' sets the database class and lets the sign-in sign in the module's user.
+    ''' sets the database class and the customisation code, and lets the sign-in sign in the module's user.
     ''' </summary>
     Public Function fAbreSessao(Optional pBanco As String = "") As Boolean
         Dim oCfg = System.Configuration.ConfigurationManager.AppSettings
@@ -28,6 +28,8 @@ Public Module Inicio
         HSIS.BDConexao = New ADODB.Connection
         HSIS.BDConexao.Open("Server=" & oCfg("Servidor") & ";Port=" & oCfg("Porta") & ";Database=" & pBanco & ";User ID=" & oCfg("Usuario") & ";Password=" & oCfg("Senha"))
         HSIS.BDClasse = CShort(oCfg("ClasseBD"))
+        ' The installation's customisation: global parameter 6, as the main window reads it.
+        HSIS.CustomID = UCase(oModObj.CR_fGetParamGlobal(6))
 
         oLgn = oLogin.CR_LoginInterno(oCfg("UsuarioModulo"))
         If oLgn Is Nothing OrElse oLgn.CR_UserID = "" Then Return False

@@ -489,20 +489,21 @@ Partial Friend Class frmCadDePara
 
                         ' The key is built in steps, and each later match overwrites the earlier
                         ' value, so the checks below take precedence over the plain code set
-                        ' above.
-                        If cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 8 Then
+                        ' above. On edit the code comes from the grid with its prefix already
+                        ' stored, so the prefixes are added only on insert.
+                        If cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 8 And fInclusao Then
                             .CodHumanus = CR77Lib.P_EmpPlnContbl & ";" & txtCodHumanus(0).Text
                         End If
 
                         ' This prefix is the same HSIS.CodEmpresa the FILIAL pick list filters on,
                         ' so the stored key names the company the branch was picked from.
-                        If cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 9 Then
+                        If cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 9 And fInclusao Then
                             .CodHumanus = HSIS.CodEmpresa & ";" & txtCodHumanus(0).Text
                         End If
 
                         Select Case HSIS.CustomID
                             Case "CST0060", "CST0095", "CST0104", "CST0108", "CST0114", "CST0124"
-                                If cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 500 Then
+                                If cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 500 And fInclusao Then
                                     .CodHumanus = HSIS.CodEmpresa & ";" & txtCodHumanus(0).Text
                                 End If
                             Case "CST0003", "CST0133", "CST0219"
@@ -525,7 +526,7 @@ Partial Friend Class frmCadDePara
                         ' Centro de custo keys get the cost-centre company as a prefix unless that
                         ' company is "000". For example, P_EmpCCusto "002" with code "1050" stores
                         ' "002;1050"; with "000" it stores just "1050".
-                        If cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 10 Then
+                        If cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 10 And fInclusao Then
                             .CodHumanus = txtCodHumanus(0).Text
                             If CR77Lib.P_EmpCCusto <> "000" Then
                                 .CodHumanus = CR77Lib.P_EmpCCusto & ";" & txtCodHumanus(0).Text
