@@ -13,8 +13,13 @@ Public Class CustomizacaoTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As System.Windows.Forms.Form In New List(Of System.Windows.Forms.Form)(System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form))
-            If Not TypeOf f Is ZentaRia.MDIZentaRia Then f.Dispose()
+        ' The screens close as the user closes them (the generation's Unload ends its process); the
+        ' main window, opened first, goes last.
+        Responde(System.Windows.Forms.DialogResult.Yes)
+        Dim lForms As New List(Of System.Windows.Forms.Form)(System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form))
+        lForms.Reverse()
+        For Each f In lForms
+            If TypeOf f Is ZentaRia.MDIZentaRia Then f.Dispose() Else f.Close()
         Next
         Consulta("DELETE FROM SIS_PARAM_GEF WHERE TipoGEF = 0 AND NroParam = 6")
         Assert.True(ZentaRia.Inicio.fAbreSessao(Environ("ZENTARIA_BD")))
