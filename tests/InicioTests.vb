@@ -13,12 +13,21 @@ Public Class InicioTests
     Public Sub New()
         AbreSessao()
         Responde(DialogResult.OK)
+        ' The program has one main window: one that another test left open would hold the screens
+        ' that Show(0) opens. It is disposed, not closed (closing it would end the session).
+        For Each f In Application.OpenForms.OfType(Of ZentaRia.MDIZentaRia).ToList()
+            f.Dispose()
+        Next
         mMDI = New ZentaRia.MDIZentaRia
         mMDI.Show()
         Application.DoEvents()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' A test that failed with the module locked unlocks it (a locked main window refuses to close),
+        ' and the idle lock, which is the whole program's, is lifted.
+        If Not mMDI.IsDisposed AndAlso mMDI.mnuArqOpc(3).Tag = "B" Then mMDI.mnuArqOpc(3).PerformClick()
+        CR77Lib.I_ModBloqInatRestAcesso = False
         Responde(DialogResult.Yes)
         If Not mMDI.IsDisposed Then mMDI.Close()
         ' Closing the main window ends the session (its Unload drops the connection and the options).
@@ -102,7 +111,7 @@ Public Class InicioTests
             aMenus(i).PerformClick()
             Application.DoEvents()
             Dim lAbertas As New List(Of Form)
-            ' Only the screens: a main window another test left open stays (closing it ends the session).
+            ' Only the screens: the main window stays.
             For Each f As Form In Application.OpenForms
                 If Not TypeOf f Is ZentaRia.MDIZentaRia Then lAbertas.Add(f)
             Next
@@ -139,11 +148,11 @@ Public Class InicioTests
         EscolheEmpresa()
         mMDI.mnuCadOpc(1).PerformClick()
         Application.DoEvents()
+        Dim fTela As Form = ZentaRia.My.MyProject.Forms.f77HistoricoContabil
+        Assert.Same(fTela, mMDI.ActiveMdiChild)
         mMDI.mnuArqOpc(0).PerformClick()
         mMDI.mnuArqOpc(3).PerformClick()
-        For Each f As Form In mMDI.MdiChildren
-            f.Close()
-        Next
+        fTela.Close()
         Assert.Equal({"Seleção", "Seleção"}, Dialogos)
         Assert.False(mMDI.picSelEmp.Visible)
         Assert.Equal("ATIVO", mMDI.stBar.Panels(3).Text)

@@ -6,6 +6,14 @@ Imports CR77LibLogin
 ''' Integração Financeira: generating the accounts-payable titles from the allocated payroll.
 ''' </summary>
 Public Class IntegracaoTests
+    Implements IDisposable
+
+    ''' <summary>The main window that GeraPorProjeto shows goes: disposed, since closing it would end the session.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each m In Application.OpenForms.OfType(Of ZentaRia.MDIZentaRia).ToList()
+            m.Dispose()
+        Next
+    End Sub
 
     ''' <summary>Runs a statement with its values bound to the ? markers.</summary>
     Friend Shared Function Executa(ByVal pSql As String, ByVal ParamArray pValores() As Object) As ADODB.Recordset
