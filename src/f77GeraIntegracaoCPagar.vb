@@ -55,6 +55,26 @@ Partial Friend Class f77GeraIntegracaoCPagar
     Public opRegAlvo As VBLibrary.VB6ControlArray(Of VBLibrary.VB6OptionButton)
     Public cmdPLst As VBLibrary.VB6ControlArray(Of VBLibrary.VB6CommandButton)
 
+    ''' <summary>
+    ''' Sets finProcMovIntFin to pMarca on each payroll detail row that pSelecao (the run's FROM and
+    ''' WHERE) picks: phase 3 marks them 1, the undo after an error sets them back to 0.
+    ''' </summary>
+    Private Sub sMarcaFolhas(ByVal pSelecao As String, ByVal pMarca As Short)
+        Dim rs As ADODB.Recordset = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & pSelecao, , 0)
+        Dim cmd As ADODB.Command
+        Do While Not rs.EOF
+            cmd = New ADODB.Command With {.ActiveConnection = HSIS.BDConexao}
+            cmd.CommandText = "UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = ? WHERE finCodPessoa = ? AND finTipoFolha = ?" & _
+                " AND finTipoFolhaSecund = ? AND finDataCompet = ? AND finDtInicVigencia = ? AND finCaracFolha = ? AND finCodigoRubrica = ?"
+            For Each vValor As Object In New Object() {pMarca, rs.Fields("finCodPessoa").Value, rs.Fields("finTipoFolha").Value, rs.Fields("finTipoFolhaSecund").Value, _
+                    rs.Fields("finDataCompet").Value, Format(rs.Fields("finDtInicVigencia").Value, "yyyy-MM-dd"), rs.Fields("finCaracFolha").Value, rs.Fields("finCodigoRubrica").Value}
+                cmd.Parameters.Append(cmd.CreateParameter(, ADODB.DataTypeEnum.adVarChar, , , vValor))
+            Next
+            cmd.Execute()
+            rs.MoveNext()
+        Loop
+    End Sub
+
     Private Function fGetDescrHist(ByVal pCodHist As String) As String
         Dim sSql As String
         Dim PrdHist As ADODB.Recordset
@@ -991,19 +1011,7 @@ ProxConta:
         Loop
 
         ' Phase 3
-        dset = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & wFrom & wControleSituacao, , 0)
-        Do While Not dset.EOF
-            Sql = "UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = 1"
-            Sql = Sql & " WHERE finCodPessoa = " & dset.Fields("finCodPessoa").Value
-            Sql = Sql & " AND finTipoFolha ='" & dset.Fields("finTipoFolha").Value & "'"
-            Sql = Sql & " AND finTipoFolhaSecund ='" & dset.Fields("finTipoFolhaSecund").Value & "'"
-            Sql = Sql & " AND finDataCompet = " & dset.Fields("finDataCompet").Value
-            Sql = Sql & " AND finDtInicVigencia = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").Value, HSIS.BDClasse)
-            Sql = Sql & " AND finCaracFolha = " & dset.Fields("finCaracFolha").Value
-            Sql = Sql & " AND finCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
-            HSIS.BDConexao.Execute(Sql, , -1)
-            dset.MoveNext()
-        Loop
+        sMarcaFolhas(wFrom & wControleSituacao, 1)
         VB6Methods.MsgBox6("Rotina concluída com sucesso!", vbInformation, Me.Caption)
 
 fim:
@@ -1040,19 +1048,7 @@ erro_Renamed:
                 End If
             End With
         Next x
-        dset = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & wFrom & wControleSituacao, , 0)
-        Do While Not dset.EOF
-            Sql = "UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = 0"
-            Sql = Sql & " WHERE finCodPessoa = " & dset.Fields("finCodPessoa").Value
-            Sql = Sql & " AND finTipoFolha ='" & dset.Fields("finTipoFolha").Value & "'"
-            Sql = Sql & " AND finTipoFolhaSecund ='" & dset.Fields("finTipoFolhaSecund").Value & "'"
-            Sql = Sql & " AND finDataCompet = " & dset.Fields("finDataCompet").Value
-            Sql = Sql & " AND finDtInicVigencia = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").Value, HSIS.BDClasse)
-            Sql = Sql & " AND finCaracFolha = " & dset.Fields("finCaracFolha").Value
-            Sql = Sql & " AND finCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
-            HSIS.BDConexao.Execute(Sql, , -1)
-            dset.MoveNext()
-        Loop
+        sMarcaFolhas(wFrom & wControleSituacao, 0)
         Resume fim
     End Sub
 

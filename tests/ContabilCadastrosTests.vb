@@ -237,32 +237,9 @@ Public Class ContabilCadastrosTests
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
+    ''' <summary>Two subgroups on one master account: a double-click on the second's row loads and saves that row.</summary>
     <Fact>
     Public Sub ContabilizacaoDaRubricaEditadaPeloDuploClique()
-        Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
-                "INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES ('001', 901, 'Contábil')",
-                "INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgDenomGrupamento) VALUES ('001', 901, 1, 'Proventos')",
-                "INSERT INTO GRUPAMENTO_CONTABILIZACAO (gcoCodEmpresa, gcoCodGrupo, gcoCodSubGrupo, gcoCodPlanoContas, gcoCodContaEstrutMestra, gcoPercentual, gcoReserva) VALUES ('001', 901, 1, 'T5', '20', 100, '')")
-        Dim f As f77GrupoContabil = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabil
-        f.Show(0)
-        f.PL1.Retorno1 = "T5"
-        Aciona(f, "PL1_Change", CShort(0), True)
-        f.PL1.Retorno1 = "901"
-        Aciona(f, "PL1_Change", CShort(1), True)
-        Linha(f.grCot, "1")
-        Aciona(f, "grCot_DblClick")
-        Assert.Equal(1, f.SSTab1.Tab)
-        Assert.Equal("Encargos", f.txDenomContaMestra.Text)
-        f.txCentroResultado.Text = "CR9"
-        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
-        Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5' AND gcoReserva = 'CR9' AND gcoPercentual = 100"))
-        Assert.Equal("CR9", f.grCot.get_TextMatrix(Linha(f.grCot, "1"), 5))
-        VBLibrary.VB6Methods.Unload6(f)
-    End Sub
-
-    ''' <summary>Two subgroups on one master account: editing the second's row loads and saves that row.</summary>
-    <Fact>
-    Public Sub ContabilizacaoDaRubricaEditaOSubgrupoEscolhido()
         Executa("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES ('001', 'T5', '20', 'Encargos', '1', 4)",
                 "INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES ('001', 901, 'Contábil')",
                 "INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgDenomGrupamento) VALUES ('001', 901, 1, 'Proventos'), ('001', 901, 2, 'Horas extras')",
@@ -274,12 +251,14 @@ Public Class ContabilCadastrosTests
         f.PL1.Retorno1 = "901"
         Aciona(f, "PL1_Change", CShort(1), True)
         Linha(f.grCot, "2")
-        Aciona(f, "grCot_Click")
-        f.CRTBAR1.CR_ClicaBotao(TB_EDITAR)
+        Aciona(f, "grCot_DblClick")
+        Assert.Equal(1, f.SSTab1.Tab)
+        Assert.Equal("Encargos", f.txDenomContaMestra.Text)
         Assert.Equal("Horas extras", f.txDenomSubGrupo.Text)
         f.txCentroResultado.Text = "CR9"
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5' AND gcoCodSubGrupo = 2 AND gcoReserva = 'CR9' AND gcoPercentual = 60"))
+        Assert.Equal("CR9", f.grCot.get_TextMatrix(Linha(f.grCot, "2"), 5))
         Executa("UPDATE GRUPAMENTO_CONTABILIZACAO SET gcoPercentual = 100 WHERE gcoCodPlanoContas = 'T5'")
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
