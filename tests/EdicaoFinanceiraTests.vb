@@ -47,8 +47,8 @@ Public Class EdicaoFinanceiraTests
         oCmd.Execute()
     End Sub
 
-    Private Shared Function Le(ByVal pSql As String) As Object
-        Dim rs = CR77LibLogin.HSIS.BDConexao.Execute(pSql)
+    Private Shared Function Le(ByVal pSql As String, ParamArray pValores() As Object) As Object
+        Dim rs = Consulta(pSql, pValores)
         Return If(rs.EOF, Nothing, rs.Fields(0).Value)
     End Function
 
@@ -271,7 +271,7 @@ Public Class EdicaoFinanceiraTests
         d.cmdPList(0).PerformClick()
         d.txtCodDestino.Text = "DF1"
         d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
-        Assert.Equal("DF1", Le("SELECT CodDestino FROM CST_DEPARA WHERE TipoDePara = 'FILIAL' AND CodHumanus = '" & CR77LibLogin.HSIS.CodEmpresa & ";1'"))
+        Assert.Equal("DF1", Le("SELECT CodDestino FROM CST_DEPARA WHERE TipoDePara = 'FILIAL' AND CodHumanus = ?", CR77LibLogin.HSIS.CodEmpresa & ";1"))
     End Sub
 
     ''' <summary>Exports every title of the list (job 75), or only the one marked, into an empty folder; the files written, by name.</summary>
