@@ -313,7 +313,7 @@ Namespace CR77Lib
                 Case 535 : Return "Competência inválida."
                 Case 743 : Return "A folha está aberta. Deseja interromper?"
                 Case 816 : Return "Selecione ao menos uma empresa."
-                Case 853 : Return "Nenhum trabalhador selecionado."
+                Case 853 : Return "Nenhuma espécie de pagamento selecionada."
                 Case 854 : Return "Nenhuma folha selecionada."
                 Case 1002 : Return "Conexão com o banco de dados não informada."
                 Case 1019 : Return "Erro na tradução do comando SQL."
