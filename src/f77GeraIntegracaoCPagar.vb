@@ -60,16 +60,26 @@ Partial Friend Class f77GeraIntegracaoCPagar
     ''' WHERE) picks: phase 3 marks them 1, the undo after an error sets them back to 0.
     ''' </summary>
     Private Sub sMarcaFolhas(ByVal pSelecao As String, ByVal pMarca As Short)
-        Dim rs As ADODB.Recordset = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & pSelecao, , 0)
+        Dim sSql As String
+        Dim rs As ADODB.Recordset
         Dim cmd As ADODB.Command
+
+        sSql = "UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = ? " & _
+                "WHERE finCodPessoa = ? AND finTipoFolha = ? AND finTipoFolhaSecund = ? " & _
+                "AND finDataCompet = ? AND finDtInicVigencia = ? AND finCaracFolha = ? AND finCodigoRubrica = ?"
+        rs = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & pSelecao, , 0)
         Do While Not rs.EOF
-            cmd = New ADODB.Command With {.ActiveConnection = HSIS.BDConexao}
-            cmd.CommandText = "UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = ? WHERE finCodPessoa = ? AND finTipoFolha = ?" & _
-                " AND finTipoFolhaSecund = ? AND finDataCompet = ? AND finDtInicVigencia = ? AND finCaracFolha = ? AND finCodigoRubrica = ?"
-            For Each vValor As Object In New Object() {pMarca, rs.Fields("finCodPessoa").Value, rs.Fields("finTipoFolha").Value, rs.Fields("finTipoFolhaSecund").Value, _
-                    rs.Fields("finDataCompet").Value, Format(rs.Fields("finDtInicVigencia").Value, "yyyy-MM-dd"), rs.Fields("finCaracFolha").Value, rs.Fields("finCodigoRubrica").Value}
-                cmd.Parameters.Append(cmd.CreateParameter(, ADODB.DataTypeEnum.adVarChar, , , vValor))
-            Next
+            cmd = New ADODB.Command
+            cmd.ActiveConnection = HSIS.BDConexao
+            cmd.CommandText = sSql
+            cmd.Parameters.Append(cmd.CreateParameter("pMarca", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, pMarca))
+            cmd.Parameters.Append(cmd.CreateParameter("pCodPessoa", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, rs.Fields("finCodPessoa").Value))
+            cmd.Parameters.Append(cmd.CreateParameter("pTipoFolha", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, rs.Fields("finTipoFolha").Value))
+            cmd.Parameters.Append(cmd.CreateParameter("pTipoFolhaSecund", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, rs.Fields("finTipoFolhaSecund").Value))
+            cmd.Parameters.Append(cmd.CreateParameter("pDataCompet", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, rs.Fields("finDataCompet").Value))
+            cmd.Parameters.Append(cmd.CreateParameter("pDtInicVigencia", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, Format(rs.Fields("finDtInicVigencia").Value, "yyyy-MM-dd")))
+            cmd.Parameters.Append(cmd.CreateParameter("pCaracFolha", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, rs.Fields("finCaracFolha").Value))
+            cmd.Parameters.Append(cmd.CreateParameter("pCodigoRubrica", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, rs.Fields("finCodigoRubrica").Value))
             cmd.Execute()
             rs.MoveNext()
         Loop
