@@ -108,10 +108,10 @@ Public Class CadastrosTests
     <Fact>
     Public Sub PlanoDuplicadoComNovoGrupoDeRubricas()
         Dim e As String = CR77Lib.P_EmpRubrica
-        Executa("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplHabilitado, tplPlanoPermanente) VALUES ('" & CR77Lib.P_EmpPlnContbl & "', 'T8', 'Origem', 0, 0)",
-                "INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES ('" & e & "', 901, 'Grupo Origem')",
-                "INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgCodGrupamento, gsgDenomGrupamento) VALUES ('" & e & "', 901, 1, 'A', 'Sub A'), ('" & e & "', 901, 2, 'B', 'Sub B')",
-                "INSERT INTO GRUPAMENTO_RUBRICA (grrCodEmpresa, grrCodGrupo, grrCodSubGrupo, grrCodigoRubrica, grrReferValor, grrFatorMultipl, grrFatorDivisao) VALUES ('" & e & "', 901, 1, 100, 1, 1.5, 2), ('" & e & "', 901, 2, 200, 0, 1, 1)")
+        Consulta("INSERT INTO TIPO_PLANO (tplCodEmpresa, tplCodPlanoContas, tplDenominacao, tplHabilitado, tplPlanoPermanente) VALUES (?, 'T8', 'Origem', 0, 0)", CR77Lib.P_EmpPlnContbl)
+        Consulta("INSERT INTO GRUPO (grpCodEmpresa, grpCodGrupo, grpDenominacao) VALUES (?, 901, 'Grupo Origem')", e)
+        Consulta("INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgCodGrupamento, gsgDenomGrupamento) VALUES (?, 901, 1, 'A', 'Sub A'), (?, 901, 2, 'B', 'Sub B')", e, e)
+        Consulta("INSERT INTO GRUPAMENTO_RUBRICA (grrCodEmpresa, grrCodGrupo, grrCodSubGrupo, grrCodigoRubrica, grrReferValor, grrFatorMultipl, grrFatorDivisao) VALUES (?, 901, 1, 100, 1, 1.5, 2), (?, 901, 2, 200, 0, 1, 1)", e, e)
         Dim f As f77TipoPlanoContaNew = Global.ZentaRia.My.MyProject.Forms.f77TipoPlanoContaNew
         f.Show(0)
         f.SSTab1.Tab = 1
@@ -133,7 +133,21 @@ Public Class CadastrosTests
         f.txCodHistorico.Text = "901"
         f.txDenominacao.Text = "Folha do mês"
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        f.txCodHistorico.Text = "903"
+        f.txDenominacao.Text = "Férias"
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM HISTORICO_CONTABIL WHERE hisCodEmpresa = '001' AND hisCodHistorico = 901 AND hisDenominacao = 'Folha do mês'"))
+
+        ' Opened again, the list holds both in code order; a click on a row loads it into the boxes.
+        VBLibrary.VB6Methods.Unload6(f)
+        f = Global.ZentaRia.My.MyProject.Forms.f77HistoricoContabil
+        f.Show(0)
+        Dim i As Integer = Linha(f.grCot, "901")
+        Assert.Equal({"Folha do mês", "903", "Férias"}, {f.grCot.get_TextMatrix(i, 1), f.grCot.get_TextMatrix(i + 1, 0), f.grCot.get_TextMatrix(i + 1, 1)})
+        Linha(f.grCot, "903")
+        Aciona(f, "grCot_Click")
+        Assert.Equal({"903", "Férias"}, {f.txCodHistorico.Text, f.txDenominacao.Text})
 
         ApagaRelatorio("rrhsct")
         Clica(f.CRTBAR1, "IMPRIME")
@@ -158,7 +172,20 @@ Public Class CadastrosTests
         f.txCodCplHistorico.Text = "902"
         f.txDenominacao.Text = "Ref. rateio"
         f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
+        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        f.txCodCplHistorico.Text = "903"
+        f.txDenominacao.Text = "Ref. provisão"
+        f.CRTBAR1.CR_ClicaBotao(TB_SALVA)
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM COMPL_HISTORICO WHERE cplCodEmpresa = '001' AND cplCodComplHistorico = 902 AND cplComplemento = 'Ref. rateio'"))
+
+        VBLibrary.VB6Methods.Unload6(f)
+        f = Global.ZentaRia.My.MyProject.Forms.f77HistoricoContabilComplemento
+        f.Show(0)
+        Dim i As Integer = Linha(f.grCot, "902")
+        Assert.Equal({"Ref. rateio", "903", "Ref. provisão"}, {f.grCot.get_TextMatrix(i, 1), f.grCot.get_TextMatrix(i + 1, 0), f.grCot.get_TextMatrix(i + 1, 1)})
+        Linha(f.grCot, "903")
+        Aciona(f, "grCot_Click")
+        Assert.Equal({"903", "Ref. provisão"}, {f.txCodCplHistorico.Text, f.txDenominacao.Text})
 
         ApagaRelatorio("rrcphs")
         Clica(f.CRTBAR1, "IMPRIME")
