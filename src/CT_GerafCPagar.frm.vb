@@ -316,10 +316,10 @@ Partial Class f77GeraIntegracaoCPagar
 
         End While
 
-        ' Scopes 19, 20, 22 and 23 need project allocation (CT_TipoRateioProjeto not 0), and scopes
-        ' 21, 24, 25 and 26 are refused with it. Only one branch can fire. The arrays stay loaded
+        ' Scopes 19, 20, 22 and 23 are refused with project allocation (CT_TipoRateioProjeto not 0),
+        ' and scopes 21, 24, 25 and 26 need it. Only one branch can fire. The arrays stay loaded
         ' even when -1 is returned.
-        If Contva And CTLib.CT_TipoRateioProjeto = 0 Then
+        If Contva And CTLib.CT_TipoRateioProjeto <> 0 Then
             sMsg = "As abrangências 19-Empresa com geração de registros por filial/projeto/colaborador, 20-"
             sMsg = sMsg + "Filal/Projeto, 22-Global com geração de Registros por Projeto e 23-Global com geração"
             sMsg = sMsg + " de registros por centro de custo e projeto"
@@ -327,7 +327,7 @@ Partial Class f77GeraIntegracaoCPagar
             sMsg = sMsg + " do rateio por projeto."
             Call MsgBox(sMsg, MsgBoxStyle.Critical)
             fCargaCtaEstr = -1
-        ElseIf contvl And CTLib.CT_TipoRateioProjeto <> 0 Then
+        ElseIf contvl And CTLib.CT_TipoRateioProjeto = 0 Then
             sMsg = "As abrangências 21-Global com Geração de Registros por Filial/CentroCusto/M.D.O./Projeto/Atividade, "
             sMsg = sMsg + "24-Global com Geração de Registros por Filial/CentroCusto/M.D.O. "
             sMsg = sMsg + ", 25-Global com Geração de Registros por Filial/CentroCusto/M.D.O./ (Conta p/M.D.O.) "

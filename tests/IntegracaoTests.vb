@@ -92,9 +92,25 @@ Public Class IntegracaoTests
         Chama(pForm, "grEspPg_DblClick")
     End Sub
 
+    ''' <summary>
+    ''' The project allocation that the main window loads from the seed's module option 6/13, with
+    ''' which it shows Integração Financeira: scopes 21, 24, 25 and 26 are taken, 19, 20, 22 and 23 refused.
+    ''' </summary>
+    Private Shared Sub CenarioComProjeto(ByVal pCaractOrganiz As Short)
+        Cenario()
+        CTLib.CT_TipoRateioProjeto = 1
+        Executa("UPDATE CONTA_ESTRUTURA SET cstCaractOrganiz = ?", pCaractOrganiz)
+    End Sub
+
+    ''' <summary>
+    ''' Account 2101 at scope 25 (an account a labour type): its first row is labour type OUT's,
+    ''' 210101; the person's labour type MO has 210102 and class CF2.
+    ''' </summary>
     <Fact>
     Public Sub GeraIntegracaoContasPagar()
-        Cenario()
+        CenarioComProjeto(25)
+        Executa("UPDATE CONTA_CONTABIL SET ccoCaracFuncCodMaoObra = ?", "OUT")
+        Executa("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe, ccoCaracOrgEmpresa, ccoCaracFuncCodMaoObra, ccoCodContabilExportado, ccoCodHistorico, ccoReserva) VALUES (?, ?, ?, ?, ?, ?, ?, 1, ?)", "001", "PL1", "2101", "02", "000", "MO", "210102", "CF2")
         Dim f As New ZentaRia.f77GeraIntegracaoCPagar
         f.Show()
         BaseTeste.Responde(DialogResult.OK)
@@ -105,13 +121,24 @@ Public Class IntegracaoTests
         ' Phase 1: 1000.01 split 60/40, the share that closes 100 taking the remainder.
         Assert.Equal(600.0, CDbl(Valor("SELECT cttValor FROM CONTABIL_TRAB_PROJ_ATIV_CPAG WHERE cttCodCentroCusto = ?", "CC1")))
         Assert.Equal(400.01, CDbl(Valor("SELECT cttValor FROM CONTABIL_TRAB_PROJ_ATIV_CPAG WHERE cttCodCentroCusto = ?", "CC2")), 2)
-        ' Phase 2: one detail a cost centre under title 11, and the species now numbers from 11.
-        Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = ?", "11")))
+        ' Phase 2: one detail a cost centre under title 11, on the account and class of the person's
+        ' labour type, and the species now numbers from 11.
+        Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = ? AND ID_CONTA_CONTABIL = ? AND ID_CLASSE_FINANCEIRA_CODIGO = ?", "11", "210102", "CF2")))
         Assert.Equal(1000.01, CDbl(Valor("SELECT ID_VALOR_TOTAL_TITULO FROM MOV_FINANCEIRO_HEADER WHERE ID_TITULO = ?", "11")), 2)
         Assert.Equal("11", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = ?", "ESP1"))
         ' Phase 3: the payroll detail is marked integrated.
         Assert.Equal(1, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
         Assert.Equal({f.Caption}, BaseTeste.Dialogos)
+    End Sub
+
+    ''' <summary>An account at scope 22 (by project) refuses the run before any payroll row is marked.</summary>
+    <Fact>
+    Public Sub AbrangenciaPorProjetoRecusaAGeracao()
+        CenarioComProjeto(22)
+        GeraPadrao(0)
+        ' The refusal, under the program's own title, is the run's one message: no "Rotina concluída".
+        Assert.Equal({"ZentaRia"}, BaseTeste.Dialogos)
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM FICHAFINANC_DETALHE WHERE finProcMovIntFin = 1")))
     End Sub
 
     <Fact>
@@ -136,10 +163,7 @@ Public Class IntegracaoTests
     ''' account of characteristic 21 (by project and activity); the species' expense nature when given.
     ''' </summary>
     Private Shared Function GeraPorProjeto(ByVal pCodNatDespesa As String) As Object
-        Cenario()
-        ' The allocation by project that the seed's module option 6/13 sets and the menu needs.
-        CTLib.CT_TipoRateioProjeto = 1
-        Executa("UPDATE CONTA_ESTRUTURA SET cstCaractOrganiz = 21")
+        CenarioComProjeto(21)
         If pCodNatDespesa IsNot Nothing Then Executa("UPDATE FIN_ESPECIE_PAGTO SET CodNatDespesa = ?", pCodNatDespesa)
         HSIS.CustomID = "CST0060"
         Dim m = ZentaRia.My.MyProject.Forms.MDIZentaRia

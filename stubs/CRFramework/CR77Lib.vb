@@ -640,7 +640,7 @@ Namespace CR77Lib
         End Function
 
         Public Function CR_fGetClasseMDO(ByVal pEmp As Object, ByVal pPlano As Object, ByVal pConta As Object, ByVal pMaoObra As Object) As String
-            Return fContaMDO("ccoClasseFinanceira", pEmp, pPlano, pConta, pMaoObra)
+            Return fContaMDO("ccoReserva", pEmp, pPlano, pConta, pMaoObra)
         End Function
 
         Public Function CR_fGetCodHistMDO(ByVal pEmp As Object, ByVal pPlano As Object, ByVal pConta As Object, ByVal pMaoObra As Object) As Short
