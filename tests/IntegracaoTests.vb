@@ -111,12 +111,7 @@ Public Class IntegracaoTests
         CenarioComProjeto(25)
         Executa("UPDATE CONTA_CONTABIL SET ccoCaracFuncCodMaoObra = ?", "OUT")
         Executa("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe, ccoCaracOrgEmpresa, ccoCaracFuncCodMaoObra, ccoCodContabilExportado, ccoCodHistorico, ccoReserva) VALUES (?, ?, ?, ?, ?, ?, ?, 1, ?)", "001", "PL1", "2101", "02", "000", "MO", "210102", "CF2")
-        Dim f As New ZentaRia.f77GeraIntegracaoCPagar
-        f.Show()
-        BaseTeste.Responde(DialogResult.OK)
-        Seleciona(f)
-        Chama(f, "cmdGeraCtbl_Click")
-        f.Close()
+        Dim f = GeraPadrao(0)
 
         ' Phase 1: 1000.01 split 60/40, the share that closes 100 taking the remainder.
         Assert.Equal(600.0, CDbl(Valor("SELECT cttValor FROM CONTABIL_TRAB_PROJ_ATIV_CPAG WHERE cttCodCentroCusto = ?", "CC1")))
@@ -144,14 +139,8 @@ Public Class IntegracaoTests
     <Fact>
     Public Sub NaoIntegraDuasVezesAMesmaFolha()
         Cenario()
-        For i As Integer = 1 To 2
-            Dim f As New ZentaRia.f77GeraIntegracaoCPagar
-            f.Show()
-            BaseTeste.Responde(DialogResult.OK)
-            Seleciona(f)
-            Chama(f, "cmdGeraCtbl_Click")
-            f.Close()
-        Next
+        GeraPadrao(0)
+        GeraPadrao(0)
         ' The second run finds the payroll already marked: no new title, the numbering stays.
         Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_HEADER")))
         Assert.Equal("11", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = ?", "ESP1"))
@@ -237,9 +226,9 @@ Public Class IntegracaoTests
 
     ''' <summary>
     ''' Runs f77GeraIntegracaoCPagar on the scenario for the payroll lines of option pRegAlvo (0 not
-    ''' yet integrated, 1 already integrated), with the species rows given ticked too.
+    ''' yet integrated, 1 already integrated), with the species rows given ticked too; the form, closed.
     ''' </summary>
-    Private Shared Sub GeraPadrao(ByVal pRegAlvo As Short, ByVal ParamArray pOutrasEspecies() As Integer)
+    Private Shared Function GeraPadrao(ByVal pRegAlvo As Short, ByVal ParamArray pOutrasEspecies() As Integer) As ZentaRia.f77GeraIntegracaoCPagar
         Dim f As New ZentaRia.f77GeraIntegracaoCPagar
         f.Show()
         BaseTeste.Responde(DialogResult.OK)
@@ -251,7 +240,8 @@ Public Class IntegracaoTests
         f.opRegAlvo(pRegAlvo).Value = True
         Chama(f, "cmdGeraCtbl_Click")
         f.Close()
-    End Sub
+        Return f
+    End Function
 
     ''' <summary>
     ''' Species PEN (one global title, supplier F900) and SAL (a title a person, on account 2102),
