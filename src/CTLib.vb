@@ -137,6 +137,7 @@ Module CTLib
     Function CT_fVerificaAcesso() As Boolean
 
         Dim iRetorno As Short
+        Dim iRetCad As Short
         Dim I As Short
 
         On Error GoTo TrataErro
@@ -241,10 +242,10 @@ Module CTLib
                     Case "MOVCONT"
                         CT_Rec(13).Privilegio = .PrivilegioIndividual
 
-                    ' This case writes slot 14 only. Slot 18 has the same code and keeps the
-                    ' default level privilege.
+                    ' This case writes slot 14 and slot 18, which share the same code.
                     Case "INTEGRFIN"
                         CT_Rec(14).Privilegio = .PrivilegioIndividual
+                        CT_Rec(18).Privilegio = .PrivilegioIndividual
 
                     Case "CADAUX"
                         CT_Rec(15).Privilegio = .PrivilegioIndividual
@@ -269,16 +270,18 @@ Module CTLib
         'Loop para desabilitar menus que o usuario nao tem permissao
         For I = 0 To 21
             Select Case CT_Rec(I).CodRecurso
-                ' Denying the whole Cadastros menu is enough here. The PLNCONTA, HSTCONTA and
-                ' CPLHIST items below then skip their own checks, but they still copy their
+                ' Denying the whole Cadastros menu is enough here. The Cadastros items below
+                ' (PLNCONTA to ESPPAGTO) then skip their own checks, but they still copy their
                 ' privilege into PE_Priv.
                 Case "CADASTRO" 'Privilegio de Cadastros
                     'Verifica privilegio do usuario em relacao aos Cadastros do modulo
                     If CR_f76ChecaUsrPriv(CT_Rec(I).Privilegio, CR_PvNead, 1) = False Then
                         FMDI.mnuCadastros.Enabled = False
                         iRetorno = 1
+                        iRetCad = 1
                     Else
                         iRetorno = 0
+                        iRetCad = 0
                     End If
                 Case "PLNCONTA" 'Privilegio de Plano de Contas
                     PE_Priv.PlConta = CT_Rec(I).Privilegio
@@ -305,28 +308,28 @@ Module CTLib
                 ' PE_Priv.IntegrFin with slot 18's privilege.
                 Case "INTEGRFIN" 'Privilegio de Integracao Financeira
                     PE_Priv.IntegrFin = CT_Rec(I).Privilegio
-                    If iRetorno = 0 Then
+                    If iRetCad = 0 Then
                         If CR_f76ChecaUsrPriv(PE_Priv.IntegrFin, CR_PvNead, 1) = False Then
                             FMDI.mnuCadOpc(4).Enabled = False
                         End If
                     End If
                 Case "CADAUX" 'Privilegio de Cadastros Auxiliares
                     PE_Priv.CadAux = CT_Rec(I).Privilegio
-                    If iRetorno = 0 Then
+                    If iRetCad = 0 Then
                         If CR_f76ChecaUsrPriv(PE_Priv.CadAux, CR_PvNead, 1) = False Then
                             FMDI.mnuCadAuxOpc(0).Enabled = False
                         End If
                     End If
                 Case "CALPAGTO" 'Privilegio de Calendario de Pagto
                     PE_Priv.CalPagto = CT_Rec(I).Privilegio
-                    If iRetorno = 0 Then
+                    If iRetCad = 0 Then
                         If CR_f76ChecaUsrPriv(PE_Priv.CalPagto, CR_PvNead, 1) = False Then
                             FMDI.mnuCadAuxOpc(1).Enabled = False
                         End If
                     End If
                 Case "ESPPAGTO" 'Privilegio de Especies
                     PE_Priv.EspPagto = CT_Rec(I).Privilegio
-                    If iRetorno = 0 Then
+                    If iRetCad = 0 Then
                         If CR_f76ChecaUsrPriv(PE_Priv.EspPagto, CR_PvNead, 1) = False Then
                             FMDI.mnuCadAuxOpc(2).Enabled = False
                         End If
