@@ -184,6 +184,8 @@ Partial Class f77GeraIntegracaoCPagar
 
         Sql = Sql & " ORDER BY gcoCodSubGrupo, cstNatureza, gcoCodContaEstrutMestra ASC"
 
+        rSet.Close()
+
         rSet = HSIS.BDConexao.Execute(Sql)
 
         ' Reached when no subgroup of the group links to a master account of any selected species
@@ -423,6 +425,7 @@ TrataErro:
                     Sql = Sql & " WHERE mapCodEmpresa = '" & Replace(sCodEmpr, "'", "''") & "'"
                 End If
                 Sql = Sql & " AND mapCodLotacao = '" & Replace(sCodLotacGer, "'", "''") & "'"
+                rSet.Close()
                 rSet = HSIS.BDConexao.Execute(Sql)
 
                 If Not rSet.EOF Then
