@@ -117,7 +117,11 @@ Partial Friend Class f77ApropriaProjetoLotac
                     End If
 
                     vDataA = dseA.Fields("hcgDataCodigo").Value
-                    vCodGPS = dseA.Fields("hcgReserva").Value
+                    If Not IsNumeric(dseA.Fields("hcgReserva").Value) Then
+                        vCodGPS = dsethd.Fields("fihCodGRPS").Value
+                    Else
+                        vCodGPS = CStr(Val(dseA.Fields("hcgReserva").Value))
+                    End If
                     fi = 2
                 End If
                 '
