@@ -536,7 +536,7 @@ L0:
         Var.cbSize = VB6Methods.Len6(Var)
         GetLastInputInfo(Var)
 
-        Dim SegundosSemUso As Short
+        Dim SegundosSemUso As Integer
 
         ' Idle seconds are the tick count minus the last-input tick, rounded to whole seconds. For
         ' example, 125400 − 5000 = 120400 ms gives 120.
@@ -560,6 +560,8 @@ L0:
                         Else
                             Exit Sub
                         End If
+                    Else
+                        Exit Sub
                     End If
                 Else
                     Call oAudit.CR_Registra("Módulo bloqueado por entrada em horário restrito")
