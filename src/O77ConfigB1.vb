@@ -282,6 +282,7 @@ erro_ProximoRegistro:
             Exit Sub
         End If
 
+        If Not mDset Is Nothing AndAlso mDset.State <> 0 Then mDset.Close()
         mDset = Nothing
         mDset = New ADODB.Recordset
 
@@ -381,6 +382,7 @@ erro_MontaSet:
         mBuscaChave = True
 
 Exit_BuscaChave:
+        If Not oDset Is Nothing AndAlso oDset.State <> 0 Then oDset.Close()
         oDset = Nothing
 
         Exit Function
@@ -490,6 +492,7 @@ Try_Salva:
                 mCnx.Execute(.CR_SQLGerado, , -1)
             Else
                 Erro = oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: Salva", 0)
+                mRetorno = 2
                 GoTo Exit_Salva
             End If
         End With
@@ -523,6 +526,9 @@ erro_Salva:
         If mChaveExiste Then
             sSQL = "DELETE FROM SIS_CONFIG_B1 "
             sSQL &= " WHERE Codigo = %" & mCodigo
+        Else
+            mRetorno = 1
+            GoTo Exit_Exclui
         End If
 
         With oSQL
@@ -530,6 +536,7 @@ erro_Salva:
                 mCnx.Execute(.CR_SQLGerado, , -1)
             Else
                 oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: Salva", 0)
+                mRetorno = 2
                 GoTo Exit_Exclui
             End If
         End With
@@ -613,6 +620,7 @@ erro_MoveDados:
 
         On Error Resume Next
 
+        If Not mDset Is Nothing AndAlso mDset.State <> 0 Then mDset.Close()
         mDset = Nothing
         mCnx = Nothing
 
@@ -656,7 +664,7 @@ erro_MoveDados:
     End Sub
 
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
-        ' Only drops the references. The connection is not closed here and stays with whoever
+        ' Closes the recordset and drops the references. The connection is not closed here and stays with whoever
         ' supplied it.
         Class_Terminate_VB6()
     End Sub
