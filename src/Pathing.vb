@@ -37,7 +37,7 @@ Module Pathing
                 Dim relativePath As String = System.IO.Path.GetFullPath(originalPath).Substring(root.Length)
                 ' trim the UNC path returned from WNetGetConnection
                 ' and add the relative path
-                Return remoteName.ToString().Trim() + relativePath
+                Return remoteName.ToString().Trim().TrimEnd("\"c) & "\" & relativePath.TrimStart("\"c)
             End If
         End If
         ' return the original path
