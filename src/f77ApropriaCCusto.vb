@@ -335,6 +335,7 @@ L1:
             Sql &= " AND rtcTipoFolhaSecund = '" & fSqlStr(vtCodFolha(iLin)) & "'"
             Sql &= " AND rtcDtInicVigencia = " & oLib.CR_FormatData(CStr(vtDtInicVigencia(iLin)), HSIS.BDClasse)
             Sql &= " AND rtcCaracFolha = " & vtCaracFolha(iLin)
+            Sql &= " AND rtcDataCompet = " & llCompetencia
             HSIS.BDConexao.Execute(Sql, , -1)
         Next iLin
 
@@ -415,6 +416,7 @@ L1:
             Sql &= " WHERE mapCodEmpresa = '" & fSqlStr(P_EmpLotac) & "'"
             Sql &= " AND mapCodLotacao = '" & fSqlStr(dset.Fields("fihCodLotacao").Value) & "'"
             sAnoMes = "SELECT Count(*) AS C " & Sql
+            If dsetccg IsNot Nothing AndAlso dsetccg.State <> 0 Then dsetccg.Close()
             dsetccg = HSIS.BDConexao.Execute(sAnoMes, , 0)
             Dim iCcg As Short
 
@@ -429,6 +431,7 @@ L1:
                 GoTo L2
             Else
                 sAnoMes = "SELECT * " & Sql
+                dsetccg.Close()
                 dsetccg = HSIS.BDConexao.Execute(sAnoMes, , 0)
             End If
 
