@@ -558,6 +558,7 @@ Busca_Folhas_ERR:
         If iTotRegDataCur = 0 Then
             iCodError = CR77Lib.oErr.CR_Msg(16, 16, "Crítica")
             VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+            Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
             VB6FileMethods.FileClose6(f)
             Exit Sub
         End If
@@ -571,6 +572,7 @@ Busca_Folhas_ERR:
         ' finCodPessoa must stay the first sort key, because the loop groups pay items by person
         ' using only the previous code.
         sema = sema & " ORDER BY finCodPessoa, finCodigoRubrica"
+        dset.Close()
         dset = CR77LibLogin.HSIS.BDConexao.Execute(sema, , 0)
         iCodError = CR77LibView.CR_fSetProgresso("Cálculo da Apropriação...", 2, "Inicializando... ", "", 0)
         sCodPessoaAnt = 0
@@ -592,6 +594,7 @@ Busca_Folhas_ERR:
                 Sql += " AND pjpCompetInicial <= " & llCompetencia
                 Sql += " AND (pjpCompetFinal = 0 OR pjpCompetFinal >= " & llCompetencia & ")"
                 Sql += " ORDER BY pjpCodProjeto"
+                If Not dsetprg Is Nothing AndAlso dsetprg.State <> ADODB.ObjectStateEnum.adStateClosed Then dsetprg.Close()
                 dsetprg = CR77LibLogin.HSIS.BDConexao.Execute(Sql, , 0)
 
                 bJaExiste = False
