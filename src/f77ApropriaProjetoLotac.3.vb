@@ -119,6 +119,7 @@ Partial Class f77ApropriaProjetoLotac
         Sql = Sql & ")"
       End If
 
+      sFechaRs(dsethd)
       dsethd = CR77LibLogin.HSIS.BDConexao.Execute(sMsg & Sql, ADODB.CursorTypeEnum.adOpenForwardOnly)
       cabec = dsethd.Fields("c").Value
       ' One company without headers stops the whole run, including any companies still waiting.
@@ -142,6 +143,7 @@ Partial Class f77ApropriaProjetoLotac
 
       sMsg = sMsg & " ORDER BY fihCodPessoa, tflTipoFolha ASC"
 
+      sFechaRs(dsethd)
       dsethd = CR77LibLogin.HSIS.BDConexao.Execute(sMsg, , ADODB.CursorTypeEnum.adOpenForwardOnly)
       iRet = CR77LibView.CR_fSetProgresso("Cálculo do Rateio Lotação...", 2, "Inicializando... ", "", 0)
 
@@ -152,6 +154,7 @@ Partial Class f77ApropriaProjetoLotac
       Dim SomaLot As Double
       Dim Diferenca As Double
       Dim iMatr As Integer
+      Dim iMatrHT As Integer
       Dim cRubrBase As Short
       Dim dVlrTotLot As Double
       Dim nInd As Short
@@ -195,9 +198,11 @@ Partial Class f77ApropriaProjetoLotac
         'privilegiar os descontos com seus percentuais
         sMsg = sMsg & " ORDER BY finCodPessoa, rubPrioridade, rubParticipaRateio, rubCodigoRubrica ASC"
 
+        sFechaRs(dset)
         dset = CR77LibLogin.HSIS.BDConexao.Execute(sMsg, , ADODB.CursorTypeEnum.adOpenForwardOnly)
         ' This reset forces a new period lookup for the first type 3 or 4 rubrica of each header.
         iMatr = 0
+        iMatrHT = 0
 
         Do While Not dset.EOF
           ' The total and net rubricas are skipped here. They are rebuilt in the totals pass from
@@ -224,6 +229,7 @@ Partial Class f77ApropriaProjetoLotac
             End If
             Sql = Sql & " AND movCodRubrica = " & dset.Fields("finCodigoRubrica").Value
 
+            sFechaRs(dsetmov)
             dsetmov = CR77LibLogin.HSIS.BDConexao.Execute(Sql, , ADODB.CursorTypeEnum.adOpenForwardOnly)
 
             ContMov = 0
@@ -291,6 +297,7 @@ Partial Class f77ApropriaProjetoLotac
             End If
             Sql = Sql & " AND movCodRubrica = " & dset.Fields("finCodigoRubrica").Value
 
+            sFechaRs(dsetmov)
             dsetmov = CR77LibLogin.HSIS.BDConexao.Execute(Sql, , ADODB.CursorTypeEnum.adOpenForwardOnly)
 
             'Ponto critico
@@ -463,8 +470,8 @@ Partial Class f77ApropriaProjetoLotac
             'Proventos/Descontos com rateio de acordo com o movimento - Hora Trabalho
             '----------------------------------------------------------------------------------------------------------------
           ElseIf dset.Fields("rubParticipaRateio").Value = 4 Then
-            If dset.Fields("finCodPessoa").Value <> iMatr Then
-              iMatr = dset.Fields("finCodPessoa").Value
+            If dset.Fields("finCodPessoa").Value <> iMatrHT Then
+              iMatrHT = dset.Fields("finCodPessoa").Value
 
               'Data Final
               dtFimAux = dtFim
@@ -475,14 +482,14 @@ Partial Class f77ApropriaProjetoLotac
               End If
 
               If iMetodoRateio = 1 Then
-                iRet = fBuscaCodLotTotal(iMatr, dset.Fields("pfuDtInicioContrato").Value, dtFimAux)
+                iRet = fBuscaCodLotTotal(iMatrHT, dset.Fields("pfuDtInicioContrato").Value, dtFimAux)
                 ' Leaving here returns False, because the result is only set True after every
                 ' company has been processed.
                 If iRet = 0 Then
                   GoTo HSIS_Erro
                 End If
               Else 'Buscar pelo GPS
-                iRet = fBuscaCodGPSTotal(iMatr, dset.Fields("pfuDtInicioContrato").Value, dtFimAux)
+                iRet = fBuscaCodGPSTotal(iMatrHT, dset.Fields("pfuDtInicioContrato").Value, dtFimAux)
                 If iRet = 0 Then
                   GoTo HSIS_Erro
                 End If
@@ -495,7 +502,7 @@ Partial Class f77ApropriaProjetoLotac
             SomaTotMov = 0
             SomaTotMovED = 0
 
-            If VBLibrary.VB6ArrayMethods.UBound6(vtCodLotGps, 1) = 1 Then
+            If VBLibrary.VB6ArrayMethods.UBound6(vtCodLotGpsHT, 1) = 1 Then
               If iMetodoRateio = 1 Then
                 iRet = fGravaRateio(dsethd.Fields("fihCodLotacao").Value, dset.Fields("finCodigoRubrica").Value, CR77Lib.oLib.CR_fFormataValor(dset.Fields("finValorReferencia").Value), CR77Lib.oLib.CR_fFormataValor(dset.Fields("finValorMonetario").Value))
               Else
@@ -596,6 +603,7 @@ Prox_Linha_Trab:
               Sql = Sql & " GROUP BY rtlCodLotacao"
               Sql = Sql & " ORDER BY rtlCodLotacao"
               dVlrTotLot = 0
+              sFechaRs(dsetmvc)
               dsetmvc = CR77LibLogin.HSIS.BDConexao.Execute(Sql, , ADODB.CursorTypeEnum.adOpenForwardOnly)
 
               ' When this exact folha has no incident rows, the sum falls back to the person's
@@ -613,12 +621,14 @@ Prox_Linha_Trab:
                 Sql = Sql & " AND rtlCodigoRubrica = basCodigoRubricaIncid"
                 Sql = Sql & " AND basCodigoRubricaBase = " & dset.Fields("rubRateioRubrBase").Value
                 Sql = Sql & " AND rtlDataCompet = " & dset.Fields("finDataCompet").Value
+                Sql = Sql & " AND rtlTipoFolhaSecund = tflCodFolha"
                 Sql = Sql & " AND tflFolhaConsolidadora = 1"
 
                 Sql = Sql & " GROUP BY rtlCodLotacao"
                 Sql = Sql & " ORDER BY rtlCodLotacao"
                 dVlrTotLot = 0
 
+                sFechaRs(dsetmvc)
                 dsetmvc = CR77LibLogin.HSIS.BDConexao.Execute(Sql, , ADODB.CursorTypeEnum.adOpenForwardOnly)
               End If
 
@@ -686,6 +696,7 @@ Prox_Linha_Trab:
                   Sql = Sql & " AND rtlCaracFolha = " & dset.Fields("finCaracFolha").Value
                   Sql = Sql & " AND rubTipo = 'P'"
 
+                  sFechaRs(dsetmvl)
                   dsetmvl = CR77LibLogin.HSIS.BDConexao.Execute(Sql, , ADODB.CursorTypeEnum.adOpenForwardOnly)
                   dVlrTotLot = 0
                   If Not dsetmvl.EOF Then
@@ -724,6 +735,7 @@ Prox_Linha_Trab:
                   Sql = Sql & " AND rtlCaracFolha = " & dset.Fields("finCaracFolha").Value
                   Sql = Sql & " AND rubTipo = 'D'"
 
+                  sFechaRs(dsetmvl)
                   dsetmvl = CR77LibLogin.HSIS.BDConexao.Execute(Sql, , ADODB.CursorTypeEnum.adOpenForwardOnly)
                   dVlrTotLot = 0
                   If Not dsetmvl.EOF Then
@@ -821,6 +833,11 @@ Prox_Linha_Tot:
     fGeraRateioLotac = True
 ' Success also falls through here, so this progress and cursor cleanup runs on every exit.
 HSIS_Erro:
+    sFechaRs(dsetmvl)
+    sFechaRs(dsetmvc)
+    sFechaRs(dsetmov)
+    sFechaRs(dset)
+    sFechaRs(dsethd)
     CR77Lib.CR_sResetProgresso()
     Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
     Exit Function
@@ -849,5 +866,9 @@ L_ERR:
   Private Function fSqlTexto(ByVal vValor As Object) As String
     Return Replace("" & vValor, "'", "''")
   End Function
+
+  Private Sub sFechaRs(ByVal rs As ADODB.Recordset)
+    If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+  End Sub
 
 End Class
