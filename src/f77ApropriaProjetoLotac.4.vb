@@ -72,7 +72,7 @@ Partial Friend Class f77ApropriaProjetoLotac
                     ' to the next segment. For example, a period from the 1st with a change on the
                     ' 11th gives 10 days.
                     nDias = CInt(DateDiff("d", pDataI, oRs.Fields("hcgDataCodigo").Value))
-                    sCodLoc = dset.Fields("fihCodGRPS").Value
+                    sCodLoc = dsethd.Fields("fihCodGRPS").Value
                 Else
                     If j = 1 Then
                         nDias = CInt(DateDiff("d", sDataIAux, oRs.Fields("hcgDataCodigo").Value))
@@ -101,7 +101,11 @@ Partial Friend Class f77ApropriaProjetoLotac
                 End If
 
                 sDataIAux = oRs.Fields("hcgDataCodigo").Value
-                sCodLoc = oRs.Fields("hcgReserva").Value
+                If Not IsNumeric(oRs.Fields("hcgReserva").Value) Then
+                    sCodLoc = dsethd.Fields("fihCodGRPS").Value
+                Else
+                    sCodLoc = Val(oRs.Fields("hcgReserva").Value)
+                End If
                 j = 2
             End If
 
@@ -312,6 +316,7 @@ erro_Renamed:
 
 fim:
 
+        If Not oRs Is Nothing Then oRs.Close()
         oRs = Nothing
         sSql = ""
         Exit Sub
