@@ -32,7 +32,7 @@ Partial Class f77ApropriaProjetoLotac
 		Sql = Sql & " AND rtlTipoFolhaSecund = '" & dset.Fields("finTipoFolhaSecund").Value & "'"
 		Sql = Sql & " AND rtlDtInicVigencia = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").Value, HSIS.BDClasse)
 		Sql = Sql & " AND rtlCaracFolha = " & dset.Fields("finCaracFolha").Value
-		Sql = Sql & " AND rtlCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
+		Sql = Sql & " AND rtlCodigoRubrica = " & pCodRubrica
 		' ------------------------------------------------------------------
 		DsetVerif = HSIS.BDConexao.Execute(Sql, , 0)
 		If DsetVerif.EOF Then
@@ -108,7 +108,7 @@ Grava:
 			Sql = Sql & " AND rtlTipoFolhaSecund = '" & dset.Fields("finTipoFolhaSecund").Value & "'"
 			Sql = Sql & " AND rtlDtInicVigencia = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").Value, HSIS.BDClasse)
 			Sql = Sql & " AND rtlCaracFolha = " & dset.Fields("finCaracFolha").Value
-			Sql = Sql & " AND rtlCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
+			Sql = Sql & " AND rtlCodigoRubrica = " & pCodRubrica
 		End If
 		' ------------------------------------------------------------------
 		HSIS.BDConexao.Execute(Sql)
