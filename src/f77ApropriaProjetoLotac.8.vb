@@ -400,7 +400,7 @@ Trata_Erro:
         DoEvents6()
         MousePointer = vbNormal
 
-        My.Forms.f77ApropriaProjeto = Nothing
+        My.Forms.f77ApropriaProjetoLotac = Nothing
         I_ProcGeracaoAtivo -= 1
     End Sub
 
