@@ -1157,11 +1157,18 @@ Trata_Erro:
             vrCaracOrgCentroCusto = txCaracOrgCentroCusto.Text
 
             '*** Verifica Centro de Custo ***
-            Dim vrNomeCCusto As String = CR77Lib.oModObj.CR_fGetNomeCCusto(CR77Lib.P_EmpCCusto, vrCaracOrgCentroCusto)
+            If CTLib.F_ctbCaractOrganiz = 20 Then
+                ' Characteristic 20 holds a project here, so it is checked against projects.
+                If CR77Lib.oModObj.CR_fGetNomeProjeto(vrCaracOrgCentroCusto) = "" Then
+                    CR77Lib.oErr.CR_Msg(24, 16, "Crítica")
+                End If
+            Else
+                Dim vrNomeCCusto As String = CR77Lib.oModObj.CR_fGetNomeCCusto(CR77Lib.P_EmpCCusto, vrCaracOrgCentroCusto)
 
-            '*** Teste ***
-            If vrNomeCCusto = "" Then
-                CR77Lib.oErr.CR_Msg(312, 16, "Crítica")
+                '*** Teste ***
+                If vrNomeCCusto = "" Then
+                    CR77Lib.oErr.CR_Msg(312, 16, "Crítica")
+                End If
             End If
         End If
     End Sub
