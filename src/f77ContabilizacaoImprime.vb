@@ -524,9 +524,9 @@ EscolheArquivo:
                     Case 3
                         Report1.PrintFormatType = CRRelMgr80.crExpFormatType.crFormatReport
                     Case 4
-                        Report1.PrintFormatType = CRRelMgr80.crExpFormatType.crFormatCharSep
-                    Case 5
                         Report1.PrintFormatType = CRRelMgr80.crExpFormatType.crFormatDelimited
+                    Case 5
+                        Report1.PrintFormatType = CRRelMgr80.crExpFormatType.crFormatCharSep
                     Case 6
                         Report1.PrintFormatType = CRRelMgr80.crExpFormatType.crFormatTabSep
                 End Select
