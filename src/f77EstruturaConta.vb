@@ -480,6 +480,7 @@ L1:
         Exit Sub
 L0: 
         oErr.CR_ExibeErros(ERR.Number, ERR.Description, 0, "Exibição da Tela", 0)
+        lfLoading = False
         Me.MousePointer = 0
     End Sub
 
