@@ -250,7 +250,6 @@ Partial Class f77ExpFichaFinancNewFlex
     Dim ii As Short
     Dim jj As Short
     Dim kk As Short
-    Dim vPos() As Short
     Dim vMarcou As Boolean
 
     vMarcou = False
@@ -381,25 +380,22 @@ Partial Class f77ExpFichaFinancNewFlex
             Select Case Val(.CodClausula)
               Case 40
                 'Campos
-                ReDim vPos(0)
                 kk = 0
-                ' Only one pass is made over the available fields. Stored field codes are
-                ' therefore taken in the order they appear in lstCampos(0).
-                For jj = 0 To lstCampos(0).ListCount - 1
-                  If Val(.TextoSegmento) = Val(lstCampos(0).ItemData((jj))) And Val(.CodClausula) = 40 Then
-                    lstCampos(1).AddItem((lstCampos(0).List((jj))))
-                    lstCampos(1).ItemData((lstCampos(1).NewIndex)) = lstCampos(0).ItemData((jj))
-                    kk = CShort(kk) + 1
-                    ReDim Preserve vPos(CInt(kk))
-                    vPos(CInt(kk)) = jj
-                    .LeProximoClausulaCons()
-
-                  End If
-                Next
-                'Removendo da outra lstbox
-                For jj = UBound(vPos) To 1 Step -1
-                  lstCampos(0).RemoveItem((vPos(CInt(jj))))
-                Next
+                ' Each stored field code is searched over all available fields, so the saved
+                ' order is kept. A field found is moved at once from lstCampos(0).
+                Do While .Retorno = 0 And Val(.CodClausula) = 40
+                  For jj = 0 To lstCampos(0).ListCount - 1
+                    If Val(.TextoSegmento) = Val(lstCampos(0).ItemData((jj))) Then
+                      lstCampos(1).AddItem((lstCampos(0).List((jj))))
+                      lstCampos(1).ItemData((lstCampos(1).NewIndex)) = lstCampos(0).ItemData((jj))
+                      kk = CShort(kk) + 1
+                      lstCampos(0).RemoveItem((jj))
+                      Exit For
+                    End If
+                  Next
+                  ' A stored field that is not offered in the list is skipped.
+                  .LeProximoClausulaCons()
+                Loop
                 ' lfLoading stays True while the option buttons are set, so code that checks it
                 ' can tell a reload from a user click.
                 lfLoading = True
