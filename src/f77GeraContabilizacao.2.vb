@@ -146,6 +146,8 @@ TrataErro:
 				' branch. That is why the branch is read back into iNroFilialGer.
 				sql = sql & " AND hltDataEntrada < " & CR77Lib.oLib.CR_FormatData(CStr(dtInicio), CR77LibLogin.HSIS.BDClasse)
 				sql = sql & " ORDER BY hltDataEntrada DESC"
+				rs.Close()
+				rs = Nothing
 				rs = CR77LibLogin.HSIS.BDConexao.Execute(sql)
 				If rs.EOF Then
 					fVerifTransf = False
@@ -155,6 +157,8 @@ TrataErro:
 					sql = "SELECT * FROM MAPA_CUSTO"
 					sql = sql & " WHERE mapCodEmpresa = '" & CR77Lib.P_EmpLotac & "'"
 					sql = sql & " AND mapCodLotacao = '" & sCodLotacGer & "'"
+					rs.Close()
+					rs = Nothing
 					rs = CR77LibLogin.HSIS.BDConexao.Execute(sql)
 					' If the earlier work unit has no cost-center mapping, sCodCCustoGer stays
 					' empty while 1 is still returned.
@@ -296,6 +300,8 @@ TrataErro:
 				sSQL = sSQL & " AND (fihDataCompet = " & llCompetencia & " OR fihDataCompet = " & compet_ant & ")"
 				sSQL = sSQL & " AND fihNroFilial = " & rsFilial.Fields("FilNroFilial").Value & ")"
 				sSQL = sSQL & " ORDER BY ccuCodCentroCusto"
+				If Not rs2 Is Nothing Then rs2.Close()
+				rs2 = Nothing
 				rs2 = CR77LibLogin.HSIS.BDConexao.Execute(sSQL)
 				While Not rs2.EOF
 					For Contador = 1 To NumeroItens
@@ -329,6 +335,8 @@ TrataErro:
 				sSQL = sSQL & " WHERE rtpCodEmpresa='" & CR77LibLogin.HSIS.CodEmpresa & "'"
 				sSQL = sSQL & " AND rtpDataCompet = " & llCompetencia & ")"
 				sSQL = sSQL & " ORDER BY prjCodProjeto"
+				If Not rs2 Is Nothing Then rs2.Close()
+				rs2 = Nothing
 				rs2 = CR77LibLogin.HSIS.BDConexao.Execute(sSQL)
 				While Not rs2.EOF
 					For Contador = 1 To NumeroItens
@@ -368,6 +376,8 @@ TrataErro:
 		sSQL = sSQL & " AND gcoCodGrupo = " & vrCodGrupo
 		sSQL = sSQL & " AND gcoCodPlanoContas = '" & vrTpPlano & "'"
 		sSQL = sSQL & " ORDER BY gcoCodSubGrupo, gcoCodContaEstrutMestra ASC"
+		rs.Close()
+		rs = Nothing
 		rs = CR77LibLogin.HSIS.BDConexao.Execute(sSQL)
 		While Not rs.EOF
 			With oGrupoContab
