@@ -449,7 +449,7 @@ Partial Class f77GeraContabilizacao
       sql = sql & " rtpCodProjeto, mapCodCentroCusto, mapParticipacao"
       sql = sql & " FROM GRUPAMENTO_RUBRICA, FICHAFINANC_HEADER" & HSIS.WithNolock & ", "
       sql = sql & " RATEIO_PROJETO, MAPA_CUSTO"
-      sql = sql & " WHERE grrCodGrupo=" & vrCodGrupo
+      sql = sql & " WHERE grrCodEmpresa='" & P_EmpRubrica & "' AND grrCodGrupo=" & vrCodGrupo
       sql = sql & " AND fihCodEmpresa='" & HSIS.CodEmpresa & "'"
       sql = sql & " AND fihCodPessoa = rtpCodPessoa"
       sql = sql & " AND fihDataCompet = rtpDataCompet"
@@ -674,7 +674,11 @@ Partial Class f77GeraContabilizacao
                   .CodLotacao = sCCustoAux
                   .CodCentroCusto = sCCustoAux
                 Else
-                  .CodLotacao = dset.Fields("fihCodLotacao").Value
+                  If opContbl(0).Value Then
+                    .CodLotacao = dset.Fields("fihCodLotacao").Value
+                  Else
+                    .CodLotacao = dset.Fields("rtlCodLotacao").Value
+                  End If
                   .CodCentroCusto = dset.Fields("mapCodCentroCusto").Value
                 End If
               Else
