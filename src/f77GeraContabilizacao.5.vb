@@ -160,6 +160,7 @@ TrataErro:
         ' The index travels with the picklist, so PL1_Change can tell which field the returned
         ' values belong to.
         PL1.Indice = Index
+        PL1.Campo3 = ""
 
         Select Case Index
             Case 0
@@ -203,6 +204,7 @@ TrataErro:
                     PL1.Campo1 = "Distinct cstccuGrupo"
                     PL1.Campo2 = "cstccuCodEmpresa"
                     PL1.Sql = "CST_CENTRO_CUSTO_GRUPO Where cstccuCodEmpresa = '" & Replace(CR77Lib.P_EmpCCusto, "'", "''") & "'"
+                    PL1.SqlOrdCod = "ORDER BY cstccuGrupo ASC"
                 End If
         End Select
 
