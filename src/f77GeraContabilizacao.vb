@@ -102,6 +102,8 @@ Partial Friend Class f77GeraContabilizacao
 		' index bookkeeping below depends on.
 		sql = sql & " ORDER BY gcoCodSubGrupo, cstNatureza, gcoCodContaEstrutMestra ASC"
 		
+		rs.Close()
+		rs = Nothing
 		rs = CR77LibLogin.HSIS.BDConexao.Execute(sql, , 0)
 		
 		iEstatus = 0
@@ -292,6 +294,8 @@ Trata_Erro:
 				sql = sql & " WHERE mapCodEmpresa = '" & Replace(sCodEmpr, "'", "''") & "'"
 			End If
 			sql = sql & " AND mapCodLotacao = '" & Replace(sCodLotacGer, "'", "''") & "'"
+			rs.Close()
+			rs = Nothing
 			rs = CR77LibLogin.HSIS.BDConexao.Execute(sql, , 0)
 			If Not rs.EOF Then
 				sCodCCustoGer = rs.Fields("mapCodCentroCusto").Value
