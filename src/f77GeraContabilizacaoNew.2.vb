@@ -74,6 +74,8 @@ Partial Friend Class f77GeraContabilizacaoNew
             sql = sql & " WHERE mapCodEmpresa = '" & Replace(sCodEmpr, "'", "''") & "'"
         End If
         sql = sql & " AND mapCodLotacao = '" & Replace(sCodLotacGer, "'", "''") & "'"
+        dset2.Close()
+        dset2 = Nothing
 
         dset2 = ZENTATRA.BDConexao.Execute(sql)
 
@@ -284,6 +286,8 @@ TrataErro:
 				sql = sql & " AND hltCodEmpresa ='" & Replace(sCodEmpresaProc, "'", "''") & "'"
 				sql = sql & " AND hltDataEntrada < " & oLib.CR_FormatData(CStr(dtInicio), ZENTATRA.BDClasse)
 				sql = sql & " ORDER BY hltDataEntrada DESC"
+				dset2.Close()
+				dset2 = Nothing
 
 				dset2 = ZENTATRA.BDConexao.Execute(sql)
 				If dset2.EOF Then 
@@ -291,6 +295,8 @@ TrataErro:
 				Else
 					sCodLotacGer = dset2.Fields("hltCodLotacao").Value
 					iNroFilialGer = dset2.Fields("hltNroFilial").Value
+					dset2.Close()
+					dset2 = Nothing
 					
 					sql = "SELECT * FROM MAPA_CUSTO"
 					sql = sql & " WHERE mapCodEmpresa = '" & Replace(P_EmpLotac, "'", "''") & "'"
