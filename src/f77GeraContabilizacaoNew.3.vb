@@ -143,6 +143,8 @@ Partial Class f77GeraContabilizacaoNew
                 vSql = vSql & " AND (fihDataCompet = " & llCompetencia & " OR fihDataCompet = " & compet_ant & ")"
                 vSql = vSql & " AND fihNroFilial = " & rsEmp.Fields("FilNroFilial").Value & ")"
                 vSql = vSql & " ORDER BY ccuCodCentroCusto"
+                If Not rsGrupo Is Nothing Then rsGrupo.Close()
+                rsGrupo = Nothing
                 rsGrupo = fExecutaSql(vSql, CR77Lib.P_EmpCCusto, CR77Lib.P_EmpLotac, HSIS.CodEmpresa)
 
                 While Not rsGrupo.EOF
@@ -190,6 +192,8 @@ Partial Class f77GeraContabilizacaoNew
                     vSql = vSql & " ORDER BY prjCodProjeto"
                 End If
 
+                If Not rsGrupo Is Nothing Then rsGrupo.Close()
+                rsGrupo = Nothing
                 rsGrupo = fExecutaSql(vSql, HSIS.CodEmpresa)
 
                 While Not rsGrupo.EOF
@@ -263,6 +267,8 @@ Partial Class f77GeraContabilizacaoNew
         vSql = vSql & " AND gcoCodGrupo = " & vrCodGrupo
         vSql = vSql & " AND gcoCodPlanoContas = ?"
         vSql = vSql & " ORDER BY gcoCodSubGrupo, gcoCodContaEstrutMestra ASC"
+        If Not rsTmpMestra Is Nothing Then rsTmpMestra.Close()
+        rsTmpMestra = Nothing
         rsTmpMestra = fExecutaSql(vSql, CR77Lib.P_EmpRubrica, vrTpPlano)
 
         While Not rsTmpMestra.EOF
@@ -447,7 +453,7 @@ ErrorHandler:
             Next
         Next
 
-        If iFolha = 1 Then
+        If iFolha = 0 Then
             Me.grCot.Row = 1 : grCot.Col = 1
             grCot.Text = "<tabela vazia>"
         End If
