@@ -32,7 +32,7 @@ Partial Friend Class f77GeraContabilizacaoNew
         Dim sNomeFolhaNaoIntegra As String = ""
         Dim sSelFormula As String = ""
 
-        Dim dAcumMon As Single
+        Dim dAcumMon As Double
         Dim dValorRateio As Double
         Dim dAcumPerc As Double
         Dim dTotValor As Double
@@ -857,7 +857,7 @@ Partial Friend Class f77GeraContabilizacaoNew
                 ' gives 3.33, 3.33 and 10.00 - 6.66 = 3.34. The accumulators reset only on an
                 ' exact 100, so the participations of one lotação must add up to exactly 100 and
                 ' its rows must arrive one after another.
-                If dAcumMon + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value) = 100 Then
+                If Math.Round(dAcumMon + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value), 2) = 100 Then
                     If dAcumMon = 0 Then
 
                         dValorRateio = dAux1
@@ -1391,6 +1391,8 @@ Partial Friend Class f77GeraContabilizacaoNew
             ' History caches are cleared per company.
             sDescrHist = ""
             vrDescrHist = ""
+            iGrupoHist = 0
+            lGrupoCompl = 0
 
             ' Imprimir todos os lançamentos e/ou suas transferências
             '
@@ -1459,6 +1461,7 @@ Partial Friend Class f77GeraContabilizacaoNew
                     If dset.Fields("cstCaractOrganiz").Value = 8 Or _
                        dset.Fields("cstCaractOrganiz").Value = 9 Or _
                        dset.Fields("cstCaractOrganiz").Value = 19 Or _
+                       dset.Fields("cstCaractOrganiz").Value = 20 Or _
                        dset.Fields("cstCaractOrganiz").Value = 21 Or _
                        dset.Fields("cstCaractOrganiz").Value = 24 Or _
                        dset.Fields("cstCaractOrganiz").Value = 25 Or _
