@@ -605,7 +605,7 @@ J4_Linha:
 
 12040:     VB6FileMethods.FilePrintLine6(y, sTxtErr)
 12045:     i = i + 1
-12050:     iRet = CR_fSetProgresso("Geração Arquivo do Espelho da Contabilização..." & "Empresa: " & sCodEmpresaProc, 1, "Processando...", "Arquivo: " & sNomArqErrCtb, CShort(i * x))
+12050:     iRet = CR_fSetProgresso("Geração Arquivo do Espelho da Contabilização..." & "Empresa: " & sCodEmpresaProc, 1, "Processando...", "Arquivo: " & sNomArqErrCtb, CShort(Math.Min(i * x, 100)))
 12055:     F.MoveNext()
       End While
 
