@@ -76,6 +76,7 @@
             Loop
         End If
 FIM:
+        If Not dset Is Nothing Then dset.Close()
         dset = Nothing
         sSql = ""
         Exit Sub
@@ -149,6 +150,8 @@ Trata_Erro:
         sql = sql & " AND gcoCodContaEstrutMestra = cstCodContaEstrutMestra"
         sql = sql & " AND cstCodEmpresa = '" & Replace(P_EmpPlnContbl, "'", "''") & "'"
         sql = sql & " ORDER BY gcoCodSubGrupo, cstNatureza, gcoCodContaEstrutMestra ASC"
+        If Not dset Is Nothing Then dset.Close()
+        dset = Nothing
         dset = HSIS.BDConexao.Execute(sql)
         sUltCSG = 0
         iContad = 0
