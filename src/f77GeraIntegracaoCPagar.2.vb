@@ -35,6 +35,8 @@ Partial Class f77GeraIntegracaoCPagar
         SqlBuscaCal = SqlBuscaCal & " WHERE CodEmpresa = '" & Replace(pCodEmpresa, "'", "''") & "'"
         SqlBuscaCal = SqlBuscaCal & " AND NroFilial = 0"
         SqlBuscaCal = SqlBuscaCal & " AND (Habilitado Is Null OR Habilitado = 0)"
+        If Not RdoBuscaCal Is Nothing Then RdoBuscaCal.Close()
+        RdoBuscaCal = Nothing
         RdoBuscaCal = HSIS.BDConexao.Execute(SqlBuscaCal)
         If Not RdoBuscaCal.EOF Then
             pCodCalend = RdoBuscaCal.Fields("CodCalend").Value
@@ -51,6 +53,8 @@ Partial Class f77GeraIntegracaoCPagar
         SqlBuscaCal = SqlBuscaCal & " WHERE CodEmpresa = '000'"
         SqlBuscaCal = SqlBuscaCal & " AND NroFilial = " & Val(lRetFilial)
         SqlBuscaCal = SqlBuscaCal & " AND (Habilitado Is Null OR Habilitado = 0)"
+        If Not RdoBuscaCal Is Nothing Then RdoBuscaCal.Close()
+        RdoBuscaCal = Nothing
         RdoBuscaCal = HSIS.BDConexao.Execute(SqlBuscaCal)
         If Not RdoBuscaCal.EOF Then
             pCodCalend = RdoBuscaCal.Fields("CodCalend").Value
@@ -63,6 +67,8 @@ Partial Class f77GeraIntegracaoCPagar
         SqlBuscaCal = SqlBuscaCal & " WHERE CodEmpresa = '000'"
         SqlBuscaCal = SqlBuscaCal & " AND NroFilial = 0"
         SqlBuscaCal = SqlBuscaCal & " AND (Habilitado Is Null OR Habilitado = 0)"
+        If Not RdoBuscaCal Is Nothing Then RdoBuscaCal.Close()
+        RdoBuscaCal = Nothing
         RdoBuscaCal = HSIS.BDConexao.Execute(SqlBuscaCal)
         If Not RdoBuscaCal.EOF Then
             pCodCalend = RdoBuscaCal.Fields("CodCalend").Value
@@ -246,6 +252,8 @@ Trata_Erro:
             ' person left.
             Sql = Sql & " AND hltDataEntrada < " & oLib.CR_FormatData(dtInicio, HSIS.BDClasse)
             Sql = Sql & " ORDER BY hltDataEntrada DESC"
+            If Not RdoPsqLotac Is Nothing Then RdoPsqLotac.Close()
+            RdoPsqLotac = Nothing
             RdoPsqLotac = HSIS.BDConexao.Execute(Sql)
             If RdoPsqLotac.EOF Then
                 fVerifTransf = 0
@@ -256,6 +264,8 @@ Trata_Erro:
                 Sql = "SELECT * FROM MAPA_CUSTO"
                 Sql = Sql & " WHERE mapCodEmpresa = '" & Replace(P_EmpLotac, "'", "''") & "'"
                 Sql = Sql & " AND mapCodLotacao = '" & Replace(sCodLotacGer, "'", "''") & "'"
+                If Not RdoPsqLotac Is Nothing Then RdoPsqLotac.Close()
+                RdoPsqLotac = Nothing
                 RdoPsqLotac = HSIS.BDConexao.Execute(Sql)
                 If Not RdoPsqLotac.EOF Then
                     sCodCCustoGer = RdoPsqLotac.Fields("mapCodCentroCusto").Value
