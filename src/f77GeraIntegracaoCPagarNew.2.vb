@@ -416,7 +416,7 @@ Trata_Erro:
         VB6ArrayMethods.Erase6(vtCodGrupamento)
         VB6ArrayMethods.Erase6(vtCSGI)
         VB6ArrayMethods.Erase6(vtCSGF)
-        My.Forms.f77GeraIntegracaoCPagar = Nothing
+        My.Forms.f77GeraIntegracaoCPagarNew = Nothing
         Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         CR77Lib.I_ProcGeracaoAtivo -= 1
     End Sub
