@@ -162,6 +162,8 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 			sSQL = sSQL & " AND NroFilial = 0"
 			sSQL = sSQL & " AND (Habilitado Is Null OR Habilitado = 0)"
 			
+			RdoCalendario.Close()
+			RdoCalendario = Nothing
 			RdoCalendario = ZENTATRA.BDConexao.Execute(sSQL)
 			
 			If RdoCalendario.EOF Then
@@ -178,6 +180,8 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 				sSQL = sSQL & " AND NroFilial = " & Val(sCodEmpr)
 				sSQL = sSQL & " AND (Habilitado Is Null OR Habilitado = 0)"
 				
+				RdoCalendario.Close()
+				RdoCalendario = Nothing
 				RdoCalendario = ZENTATRA.BDConexao.Execute(sSQL)
 				
 				If RdoCalendario.EOF Then
@@ -187,6 +191,8 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 					sSQL = sSQL & " AND NroFilial = 0"
 					sSQL = sSQL & " AND (Habilitado Is Null OR Habilitado = 0)"
 					
+					RdoCalendario.Close()
+					RdoCalendario = Nothing
 					RdoCalendario = ZENTATRA.BDConexao.Execute(sSQL)
 					
 					If RdoCalendario.EOF Then
@@ -334,6 +340,8 @@ L1:
 		' index tracking below depends on.
 		Sql = Sql & " ORDER BY gcoCodSubGrupo, cstNatureza, gcoCodContaEstrutMestra ASC"
 		
+		RdoPlnCnt.Close()
+		RdoPlnCnt = Nothing
 		RdoPlnCnt = ZENTATRA.BDConexao.Execute(Sql)
 		
 		If RdoPlnCnt.EOF Then
