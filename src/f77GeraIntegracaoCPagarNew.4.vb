@@ -200,6 +200,8 @@ Erro:
 
 			Sql = Sql & " AND mapCodLotacao = '" & Replace(sCodLotacGer, "'", "''") & "'"
 
+			dset.Close()
+			dset = Nothing
 			dset = HSIS.BDConexao.Execute(Sql)
 			If Not dset.EOF Then
 				sCodCCustoGer = dset.Fields("mapCodCentroCusto").Value
@@ -260,6 +262,8 @@ Erro:
 			Sql = Sql & " AND hltDataEntrada < " & oLib.CR_FormatData(dtInicio, HSIS.BDClasse)
 			Sql = Sql & " ORDER BY hltDataEntrada DESC"
 
+			dset.Close()
+			dset = Nothing
 			dset = HSIS.BDConexao.Execute(Sql)
 			If dset.EOF Then
 				fVerifTransf = 0
@@ -271,6 +275,8 @@ Erro:
 				Sql = Sql & " WHERE mapCodEmpresa = '" & Replace(If(P_EmpLotac = "000", P_EmpLotac, pCodEmpresa), "'", "''") & "'"
 				Sql = Sql & " AND mapCodLotacao = '" & Replace(sCodLotacGer, "'", "''") & "'"
 
+				dset.Close()
+				dset = Nothing
 				dset = HSIS.BDConexao.Execute(Sql)
 				If Not dset.EOF Then
 					sCodCCustoGer = dset.Fields("mapCodCentroCusto").Value
