@@ -439,6 +439,8 @@ Trata_Erro:
 
         '----------------------------------------------------------------------------------
         ' Verificar se existe calendário EmpresaSede/Filial=0 na GEF
+        dsetAux.Close()
+        dsetAux = Nothing
         Sql = "SELECT * FROM FIN_CALEND_HEADER"
         Sql = Sql & " WHERE CodEmpresa = '" & Replace(pCodEmpresa, "'", "''") & "'"
         Sql = Sql & " AND NroFilial = 0"
@@ -455,6 +457,8 @@ Trata_Erro:
 
         '-------------------------------------------------------
         ' Verificar se existe calendário c/a empresa Sede
+        dsetAux.Close()
+        dsetAux = Nothing
         iRetorno = oFAD.CR_fGetParamGEF(2, pCodEmpresa, PNroFilial, 49, sNroFilialFiscal)
 
         Sql = "SELECT * FROM FIN_CALEND_HEADER"
@@ -475,6 +479,8 @@ Trata_Erro:
         ' Se ainda não tiver achato, ver se existe o identificador de default pois o eSocial
         ' existe uma regra operacional que diz que deve haver um calendário default cadastrado
         ' que deve ser associado a uma filial cujo Nro é igual a zero.
+        dsetAux.Close()
+        dsetAux = Nothing
         Sql = "SELECT * FROM FIN_CALEND_HEADER"
         Sql = Sql & " WHERE CodEmpresa = '000'"
         Sql = Sql & " AND NroFilial = 0"
