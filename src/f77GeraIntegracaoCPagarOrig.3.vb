@@ -145,6 +145,8 @@ TrataErro:
                 Sql = Sql & " AND hltDataEntrada < " & CR77Lib.oLib.CR_FormatData(dtInicio, CR77LibLogin.HSIS.BDClasse)
                 Sql = Sql & " ORDER BY hltDataEntrada DESC"
 
+                rstVerifTransferencia.Close()
+                rstVerifTransferencia = Nothing
                 rstVerifTransferencia = CR77LibLogin.HSIS.BDConexao.Execute(Sql)
 
                 If rstVerifTransferencia.EOF Then
@@ -160,6 +162,8 @@ TrataErro:
                     Sql = Sql & " WHERE mapCodEmpresa = '" & Replace(CR77Lib.P_EmpLotac, "'", "''") & "'"
                     Sql = Sql & " AND mapCodLotacao = '" & Replace(sCodLotacGer, "'", "''") & "'"
 
+                    rstVerifTransferencia.Close()
+                    rstVerifTransferencia = Nothing
                     rstVerifTransferencia = CR77LibLogin.HSIS.BDConexao.Execute(Sql)
                     If Not rstVerifTransferencia.EOF Then
                         sCodCCustoGer = rstVerifTransferencia.Fields("mapCodCentroCusto").Value
