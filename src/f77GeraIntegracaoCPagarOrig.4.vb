@@ -21,7 +21,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 
 		Dim bar100 As Single
 		Dim rVlrRateado As Double
-		Dim rSomaPerc As Single
+		Dim rSomaPerc As Double
 		Dim rSomaMultRateio1 As Double
 		Dim rSomaMultRateio As Double
 		Dim iRet As Short
@@ -316,15 +316,22 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		DataChave = Format6(Today, "dd/mm/yyyy", 0, 0)
 		HoraChave = Format6(TimeOfDay, "hh:mm:ss", 0, 0)
 
-' DataChave and HoraChave are taken once and act as the run key. The phase-2 query, header,
+' DataChave and HoraChave are taken again while already in use, then act as the run key. The phase-2 query, header,
 ' details and undo all find the run by them.
 B1:
 		oCtTrab.DataGeracao = DataChave
 		oCtTrab.HoraGeracao = HoraChave
 		oCtTrab.DataHora = DataChave & HoraChave
 		oCtTrab.CodEmpresa = HSIS.CodEmpresa
+		oMovFHea.ID_DATA_GERACAO = DataChave
+		oMovFHea.ID_HORA_GERACAO = HoraChave
+		oMovFHea.ID_EMP_CODIGO_HUMANUS = HSIS.CodEmpresa
 
-		If oCtTrab.VerifChavePrinc() Then GoTo B1
+		If oCtTrab.VerifChavePrinc() Or oMovFHea.VerifChavePrinc() Then
+			DataChave = Format6(Today, "dd/mm/yyyy", 0, 0)
+			HoraChave = Format6(TimeOfDay, "hh:mm:ss", 0, 0)
+			GoTo B1
+		End If
 
 		iNroFilG = 0
 
@@ -431,7 +438,7 @@ B1:
 			' VLM. Example: VLM 100.00 over 33.33, 33.33 and 33.34 gives 33.33, 33.33 and
 			' 100.00 - 66.66 = 33.34. This depends on the ORDER BY keeping all cost-centre
 			' rows of one value together.
-			If (rSomaPerc + oLib.CR_fFormataValor("" & dset.Fields("mapParticipacao").Value)) = 100 Then
+			If Math.Round(CDbl(rSomaPerc + oLib.CR_fFormataValor("" & dset.Fields("mapParticipacao").Value)), 2) = 100 Then
 				' A single 100 percent mapping takes the whole value unchanged.
 				If rSomaPerc = 0 Then
 					rVLMRateado = vrVLM
@@ -745,6 +752,9 @@ B5t:
 					Else
 						Sql = "SELECT sum(cttValor) AS VLR"
 					End If
+					If dsetEP.Fields("FloutDtTitulo").Value = 1 Then
+						Sql = Sql & ", cttDataPagto"
+					End If
 
 					' Every column added to the SELECT here must also appear in the GROUP BY
 					' built below for the same characteristic. Example: 10 and 12 select
@@ -774,7 +784,7 @@ B5t:
 					End If
 
 					' With GeracaoTitulo 0 each person gets their own lines, so person and
-					' person type are selected. The person is also added to the grouping
+					' person type are selected. Both are also added to the grouping
 					' further down.
 					If dsetEP.Fields("GeracaoTitulo").Value = 0 Then
 						Sql = Sql & ", cttCodPessoa, cttTipoPessoa"
@@ -853,7 +863,10 @@ B5t:
 					End Select
 
 					If dsetEP.Fields("GeracaoTitulo").Value = 0 Then
-						Sql = Sql & ", cttCodPessoa"
+						Sql = Sql & ", cttCodPessoa, cttTipoPessoa"
+					End If
+					If dsetEP.Fields("FloutDtTitulo").Value = 1 Then
+						Sql = Sql & ", cttDataPagto"
 					End If
 					If dset.Fields("cstIdCaracFuncTipoSalar").Value = 1 Then
 						Sql = Sql & " ,cttTipoSalar"
@@ -1263,6 +1276,7 @@ Prox_Reg1:
 					MAPISession1.SignOff()
 					iErrcode = 1
 				End If
+				iErrcode = 1
 
 			End If
 
@@ -1341,8 +1355,8 @@ Trata_Erro:
 
 		End Select
 		' Once a species header is saved and its title number advanced, iErrcode is 2. An
-		' error then resumes at the next statement instead of undoing the run. After the user
-		' email it goes back to 1, so later errors undo again.
+		' error then resumes at the next statement instead of undoing the run. After the
+		' emails it goes back to 1, so later errors undo again.
 		If iErrcode = 2 Then Resume Next
 		MsgBox6("Aguarde, removendo geração parcial em função do erro!", MsgBoxStyle.Critical, "Exclusão Geração Parcial")
 
