@@ -267,7 +267,7 @@ ErrorHandler:
         VB6.VB6ArrayMethods.Erase6(vtCSGI)
         VB6.VB6ArrayMethods.Erase6(vtCSGF)
 
-        My.Forms.f77GeraIntegracaoCPagar = Nothing
+        My.Forms.f77GeraIntegracaoCPagarOrig = Nothing
 
         Me.MousePointer = VB6.VBRUN.MousePointerConstants.vbDefault
 
