@@ -430,6 +430,7 @@ Erro_CRTBAR1_Clicado:
             .CstCodEmpresa = P_EmpPlnContbl
             .CodGrupo = Val(txCodGrupo.Text)
             .CodPlanoContas = txCodPlanoContas.Text
+            .TotalSet = True
             .MontaSet()
             ' A non-zero Retorno straight after MontaSet, such as when the group has no rows,
             ' closes the form without any share check.
@@ -764,7 +765,7 @@ Ver_Erros:
             If Trim(txContaMestra.Text) <> "" Then
                 ' An empty name from the lookup means the code was not found. The code is then
                 ' cleared and focus returns to the box.
-                txDenomContaMestra.Text = oModObj.CR_fGetNomeCtaEstr(P_EmpRubrica, Trim(txCodPlanoContas.Text), Trim(txContaMestra.Text))
+                txDenomContaMestra.Text = oModObj.CR_fGetNomeCtaEstr(P_EmpPlnContbl, Trim(txCodPlanoContas.Text), Trim(txContaMestra.Text))
                 If txDenomContaMestra.Text = "" Then
                     Call MsgBox("Conta Mestra não encontrada!", VB.MsgBoxStyle.Information + VB.MsgBoxStyle.OKOnly, "Crítica")
                     txContaMestra.Text = ""
@@ -780,7 +781,7 @@ Ver_Erros:
     Private Sub txContaMestra_LostFocus() Handles txContaMestra.LostFocus
 
         If Trim(txContaMestra.Text) <> "" Then
-            txDenomContaMestra.Text = oModObj.CR_fGetNomeCtaEstr(P_EmpRubrica, Trim(txCodPlanoContas.Text), Trim(txContaMestra.Text))
+            txDenomContaMestra.Text = oModObj.CR_fGetNomeCtaEstr(P_EmpPlnContbl, Trim(txCodPlanoContas.Text), Trim(txContaMestra.Text))
             If txDenomContaMestra.Text = "" Then
                 Call MsgBox("Conta Mestra não encontrada!", VB.MsgBoxStyle.Information + VB.MsgBoxStyle.OKOnly, "Crítica")
                 txContaMestra.Text = ""
