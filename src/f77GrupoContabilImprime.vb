@@ -50,7 +50,7 @@ Friend Class f77GrupoContabilImprime
 			Report1.SelectionFormula = "{GRUPAMENTO_CONTABILIZACAO.gcoCodEmpresa} = '" & (P_EmpRubrica) & "' AND {CONTA_CONTABIL.ccoCodEmpresa} = '" & (P_EmpPlnContbl) & "' and {GRUPAMENTO_CONTABILIZACAO.gcoCodPlanoContas} = '" & f77GrupoContabil.txCodPlanoContas.Text & "' and {GRUPAMENTO_CONTABILIZACAO.gcoCodGrupo} = " & f77GrupoContabil.txCodGrupo.Text
 		End If
 		
-		Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+		Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
 		Report1.SetFormula("maskImpCtaEstrut= '" & iMasc & "'", 1)
 		
 		Report1.ReportFileName = CR_f76MontaNomeExterno("rrgrct", False, 0)
