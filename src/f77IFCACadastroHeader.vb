@@ -20,6 +20,7 @@ Partial Friend Class f77IFCACadastroHeader
 	Private Sub cmdCaract_Click() Handles cmdCaract.Click
 	' Seta cursor para mouse do tipo "Aguardando"
     On Error Resume Next
+	If grCot.Row > UBound(vtCodTabelas) Then Exit Sub
 	MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 	
 	' Seleciona qual tabela auxiliar deve ser carregada na tela para cadastro
@@ -146,6 +147,11 @@ Dim iLin As Short
 	End With
 	
 	For iLin = 1 To 8
+		' If the height allows fewer than 9 rows, the grid grows. For example, a height that
+		' yields 5 rows ends with 9.
+		If iLin > grCot.Rows - 1 Then
+			grCot.Rows = iLin + 1
+		End If
 		grCot.Row = iLin
 		grCot.col = 0
 		grCot.set_ColAlignment(0, VBLibrary.MSFlexGridLib.AlignmentSettings.flexAlignCenterBottom)
@@ -153,11 +159,6 @@ Dim iLin As Short
 		grCot.col = 1
 		grCot.set_ColAlignment(1, VBLibrary.MSFlexGridLib.AlignmentSettings.flexAlignLeftTop)
 		grCot.Text = vtDenTabelas(iLin)
-		' If the height allows fewer than 9 rows, the grid grows. For example, a height that
-		' yields 5 rows ends with 9.
-		If iLin > grCot.Rows - 1 Then
-			grCot.Rows = iLin + 1
-		End If
 	Next iLin
 	
 LocalExit:
