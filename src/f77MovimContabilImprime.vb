@@ -82,9 +82,8 @@ Partial Friend Class f77MovimContabilImprime
             If optOpc(1).Value = True Then
                 sWhere = sWhere & " AND {CONTABIL_TRAB.cttNroFilial} = " & iNroFilial
             ElseIf optOpc(2).Value = True Then
-                ' iNroFilial is set only by a successful matrícula selection, so Lotação filters
-                ' on the branch of the last one chosen, or zero before any.
-                sWhere = sWhere & " AND {CONTABIL_TRAB.cttNroFilial} = " & iNroFilial & " and {CONTABIL_TRAB.cttCodLotacao} = '" & txLotac.Text & "'"
+                ' Lotação filters on the lotação code alone, across every branch of the company.
+                sWhere = sWhere & " and {CONTABIL_TRAB.cttCodLotacao} = '" & txLotac.Text & "'"
             ElseIf optOpc(3).Value = True Then
                 sWhere = sWhere & " AND {CONTABIL_TRAB.cttCodPessoa} =" & lCodPessoa
             End If
@@ -102,7 +101,7 @@ Partial Friend Class f77MovimContabilImprime
             If optOpc(1).Value = True Then
                 sWhere = sWhere & " AND {CONTABIL_TRAB_PROJ_ATIV.cttNroFilial} = " & iNroFilial
             ElseIf optOpc(2).Value = True Then
-                sWhere = sWhere & " AND {CONTABIL_TRAB_PROJ_ATIV.cttNroFilial} = " & iNroFilial & " and {CONTABIL_TRAB_PROJ_ATIV.cttCodLotacao} = '" & txLotac.Text & "'"
+                sWhere = sWhere & " and {CONTABIL_TRAB_PROJ_ATIV.cttCodLotacao} = '" & txLotac.Text & "'"
             ElseIf optOpc(3).Value = True Then
                 sWhere = sWhere & " AND {CONTABIL_TRAB_PROJ_ATIV.cttCodPessoa} =" & lCodPessoa
             End If
