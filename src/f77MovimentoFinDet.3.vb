@@ -27,6 +27,8 @@ Partial Friend Class f77MovimentoFinDet
         PL1.DBClasse = CR77LibLogin.HSIS.BDClasse
         PL1.DBConexao = CR77LibLogin.HSIS.BDConexao
         PL1.Indice = Index
+        PL1.Campo3 = ""
+        PL1.Campo4 = ""
 
         Select Case Index
             Case 0 'SIGLAS AREAS GERADORAS
@@ -182,6 +184,7 @@ Partial Friend Class f77MovimentoFinDet
                 PL1.Titulo = "Situação"
                 PL1.Sql = "SITUACAO"
             Case 12 'Centro de Custo
+                PL1.Tipo = CRPLst80.crEnumTipoPickList.CRI_Caracter
                 PL1.Titulo = "Centro de Custo"
                 PL1.Campo1 = "ccuCodCentroCusto"
                 PL1.Campo2 = "ccuDenominacao"
@@ -214,6 +217,7 @@ Partial Friend Class f77MovimentoFinDet
                     Return
                 End If
 
+                PL1.Tipo = CRPLst80.crEnumTipoPickList.CRI_Caracter
                 PL1.Titulo = "Projetos/Atividades"
                 PL1.TituloCol1 = "Cód.Atividade"
                 PL1.TituloCol2 = "Denominação"
@@ -256,6 +260,7 @@ Partial Friend Class f77MovimentoFinDet
             ' This case reads the same table and company filter as the cost centre list, and adds
             ' ccuCodPatrAfetacao as a third column.
             Case 18 'Patrimonio Afetacao de CCusto
+                PL1.Tipo = CRPLst80.crEnumTipoPickList.CRI_Caracter
                 PL1.Titulo = "Patrimônio Afetação"
                 PL1.Campo1 = "ccuCodCentroCusto"
                 PL1.Campo2 = "ccuDenominacao"
@@ -351,6 +356,7 @@ Partial Friend Class f77MovimentoFinDet
                 'TESTA O CAMPO
                 If Trim(TxDetalhe(31).Text) <> "I" And Trim(TxDetalhe(31).Text) <> "G" Then
                     MsgBox6("O 'Tipo do Fornecedor' está estpa diferente de I-Individual ou G_Global!", MsgBoxStyle.Critical, "Crítica")
+                    Exit Sub
                 End If
 
                 With oMovDetalhe
