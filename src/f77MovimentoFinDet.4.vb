@@ -333,12 +333,14 @@ Partial Friend Class f77MovimentoFinDet
             .ID_LINHA = GridDet.get_TextMatrix(GridDet.RowSel, 28)
             .TotalSet = False
 
-            ' When MontaSet reports a non-zero Retorno, the routine leaves silently and the fields
-            ' keep whatever the previous selection put in them.
+            ' When MontaSet reports a non-zero Retorno, the form is reset as for a blank row, the
+            ' user is told and the routine leaves.
             .MontaSet()
 
             If .Retorno <> 0 Then
 
+                CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.CRTBClean)
+                MsgBox("Não foi possível carregar o registro selecionado.", MsgBoxStyle.Exclamation)
                 Exit Sub
 
             End If
@@ -482,6 +484,13 @@ TrataErro:
         ' Order matters: the record is loaded first, then the fields are unlocked, and then the
         ' toolbar is switched to the edit state, overriding the bar that GridDet_Click set.
         GridDet_Click()
+
+        If oMovDetalhe.Retorno <> 0 Then
+
+            Exit Sub
+
+        End If
+
         sBloqueiaCampos(False)
         CRTBAR1.CR_SetBarra("2211100")
 
