@@ -138,7 +138,7 @@ Partial Friend Class f77MovimentoFinHeader
                     .LeProximo()
                 Loop
                 ' This pads a short result the same way as the empty-selection path.
-                If lQtdeReg < 11 Then
+                If lQtdeReg < 11 And GridHeader.Rows < CInt(GridHeader.Height / 230) Then
                     GridHeader.Rows = CInt(GridHeader.Height / 230)
                 End If
                 ' Export is offered only when at least one entry was loaded.
@@ -215,9 +215,9 @@ Erro_Controlado:
                 Else
                     sCodTitulo = VB.Left(GridHeader.Text + Space(15), 15)
                 End If
-                GridHeader.Col = 4
+                GridHeader.Col = 13
                 sEmpCodFinanceiro = GridHeader.Text
-                GridHeader.Col = 5
+                GridHeader.Col = 16
                 sFilialCodFin = GridHeader.Text
                 lstTitulos.AddItem(sCodTitulo & " - " & sEmpCodFinanceiro & "-" & sFilialCodFin, -1)
             End If
