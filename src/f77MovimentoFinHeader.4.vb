@@ -238,9 +238,9 @@ Partial Friend Class f77MovimentoFinHeader
                     .BuscaChave()
                     .Salva(2)
 
-                    ' The status change is pushed to the detail rows before Retorno is checked.
+                    ' The status change is pushed to the detail rows only when Retorno is 0.
                     ' The flag is cleared here so the next save does not repeat it.
-                    If idAltStatus Then
+                    If idAltStatus AndAlso .Retorno = 0 Then
                         MsgBox6("A alteração de Status será refletida para movimento detalhe!", MsgBoxStyle.Information, "Aviso")
                         .SalvaStatusDetalhe(TxCampo(35).Text)
                         idAltStatus = False
