@@ -4,10 +4,13 @@ Option Explicit On
 Partial Friend Class f77MovimentoFinHeader
 	Inherits VBLibrary.VB6Form
 
+	Private bHeaderCarregado As Boolean
+
 	Private Sub GridHeader_Click() Handles GridHeader.Click
 		
 		On Error GoTo Trata_Erro
 		
+		bHeaderCarregado = False
 		With GridHeader
 			' A blank first column means an empty row was clicked. The toolbar is reset and the
 			' loaded header is left untouched.
@@ -99,6 +102,7 @@ Partial Friend Class f77MovimentoFinHeader
 			
 			CRTBAR1.CR_SetBarra("2122200")
 			CmdDetalhes.Enabled = True
+			bHeaderCarregado = True
 		End With 
 		
 		' Extending the selection to the last column highlights the whole row.
@@ -122,8 +126,7 @@ Trata_Erro:
 		With GridHeader
 			.Col = 0
 			
-			' The blank-row check is repeated here because returning early from the click handler
-			' would not stop the unlock below.
+			' The click handler's blank-row check, repeated so that handler is not run for it.
 			If Trim(.Text) = "" Then
 				CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crND)
 				Exit Sub
@@ -132,6 +135,7 @@ Trata_Erro:
 		End With 
 		
 		Call GridHeader_Click()
+		If Not bHeaderCarregado Then Exit Sub
 		
 		' Fields are unlocked only after the header has loaded, so an empty row never becomes
 		' editable.
@@ -255,6 +259,8 @@ Trata_Erro:
 				i = i + 1
 			Loop 
 		End If
+		lReg.Close()
+		lReg = Nothing
 		
 Trata_Fim: 
 		MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
@@ -262,6 +268,9 @@ Trata_Fim:
 		
 		
 Trata_Erro: 
+		If Not lReg Is Nothing Then
+			If lReg.State = ADODB.ObjectStateEnum.adStateOpen Then lReg.Close()
+		End If
 		X = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "MskCompet_Change", 0)
 		Resume Trata_Fim
 		
