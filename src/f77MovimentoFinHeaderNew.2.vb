@@ -192,7 +192,7 @@ TrataErro:
 						GridHeader.AddItem((.ID_DATA_GERACAO & " " & Chr(9) & .ID_HORA_GERACAO & Chr(9) & .ID_TITULO & Chr(9) & .ID_SERIE & Chr(9) & .ID_ESPECIE_PAGAMENTO & Chr(9) & .ID_ESPECIE_PAGAMENTO_DENOM & Chr(9) & .ID_EMP_CODIGO_HUMANUS & Chr(9) & CR77Lib.oModObj.CR_fBuscaEmpNome(.ID_EMP_CODIGO_HUMANUS) & Chr(9) & .ID_FILIAL_CODIGO_HUMANUS & Chr(9) & .ID_FILIAL_DENOMINACAO_HUMANUS & Chr(9) & .ID_DATA_EMISSAO & Chr(9) & .ID_DATA_VENCIMENTO & Chr(9) & Format6(.ID_VALOR_TOTAL_TITULO, "#,###.00", 0, 0) & Chr(9) & .ID_EMP_COD_FIN_CONTABIL & Chr(9) & .ID_EMP_RAZAO_SOC_FIN_CONT & Chr(9) & .ID_EMP_SUP_FIN_CONTABIL & Chr(9) & .ID_FILIAL_COD_FIN_CONTABIL & Chr(9) & .ID_FILIAL_SUP_FIN_CONTABIL & Chr(9) & .ID_COMPETENCIA & Chr(9) & .ID_SIGLA_AREA & Chr(9) & CR77Lib.oModObj.CR_f77GetDescrFinanc(1, "FIN_SIGLAREAGER", .ID_SIGLA_AREA) & Chr(9) & .ID_SIGLA_PAGAMENTO & Chr(9) & CR77Lib.oModObj.CR_f77GetDescrFinanc(1, "FIN_SIGLPAGTIT", .ID_SIGLA_PAGAMENTO) & Chr(9) & .ID_CALENDARIO & Chr(9) & .ID_CALENDARIO_DENOMINACAO & Chr(9) & .ID_FLOUT & Chr(9) & .ID_FLOUT_SINAL & Chr(9) & .ID_FLOUT_A_P & Chr(9) & .ID_NATUREZA_DESPESA & Chr(9) & .ID_NATUREZA_DESPESA_DENOM & Chr(9) & .ID_INVOICE & Chr(9) & .ID_PATR_AFETACAO_CODIGO & Chr(9) & .ID_STATUS_TITULO & Chr(9) & CR77Lib.oModObj.CR_f77GetDescrFinanc(1, "FIN_STATUSTIT", .ID_STATUS_TITULO) & Chr(9) & .ID_TEXTO_ERRO & Chr(9) & .ID_DATA_SYSTEM & Chr(9) & .ID_ANEXO_SIM_NAO_DOC & Chr(9) & .ID_SQPROCESSO & Chr(9) & .ID_SQREGISTRO), -1)
 						.LeProximo()
 					Loop 
-					If Cont < 11 Then
+					If Cont < 11 AndAlso GridHeader.Rows < CInt(GridHeader.Height / 230) Then
 						GridHeader.Rows = CInt(GridHeader.Height / 230)
 					End If
 					' Export is allowed only when this search loaded at least one title.
