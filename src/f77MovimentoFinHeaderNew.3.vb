@@ -79,6 +79,7 @@ Partial Friend Class f77MovimentoFinHeaderNew
         Dim sCnpjFornec As String = ""
         Dim sLinhaCab As String = ""
         Dim sLinhaDet As String = ""
+        Dim sArquivosAbertos As String = ""
 
         If lstTitulos.SelCount > 0 Then
 
@@ -266,7 +267,8 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                 iArquivo = FreeFile6()
                                 ' This file stays open through both passes and is closed after
                                 ' them by the iArquivo check at the end of the company loop.
-                                sNomeArquivo = sDirTemp & Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & ".txt"
+                                ' With several companies, each file's name starts with its own.
+                                sNomeArquivo = sDirTemp & If(UBound6(vListaTitulos) > 1, vListaTitulos(iEmpresaExp).sCodEmpresa & "_", "") & Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & ".txt"
                                 FileOpen6(iArquivo, sNomeArquivo, OpenMode.Output)
 
                                 'HEADER
@@ -883,21 +885,22 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                         If sQuebraEspecie <> .ID_ESPECIE_PAGAMENTO Then
 
                                             ' One file per payment kind, named by generation date
-                                            ' and kind. Output mode starts the file empty, so a
-                                            ' kind met again later in the set would restart its
-                                            ' file.
+                                            ' and kind. Its first opening starts it empty; a kind met
+                                            ' again, later in the set, in the G pass or for another
+                                            ' company, is added to its file.
                                             If sQuebraEspecie = "" Then
                                                 iArquivo = FreeFile6()
                                                 sNomeArquivo = sDirTemp & Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & "_" & .ID_ESPECIE_PAGAMENTO & ".txt"
-                                                FileOpen6(iArquivo, sNomeArquivo, OpenMode.Output)
+                                                FileOpen6(iArquivo, sNomeArquivo, If(InStr(sArquivosAbertos, "[" & sNomeArquivo & "]") > 0, OpenMode.Append, OpenMode.Output))
                                             Else
                                                 FileClose6(iArquivo)
                                                 iArquivo = FreeFile6()
                                                 sNomeArquivo = sDirTemp & Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & "_" & .ID_ESPECIE_PAGAMENTO & ".txt"
-                                                FileOpen6(iArquivo, sNomeArquivo, OpenMode.Output)
+                                                FileOpen6(iArquivo, sNomeArquivo, If(InStr(sArquivosAbertos, "[" & sNomeArquivo & "]") > 0, OpenMode.Append, OpenMode.Output))
                                             End If
 
                                             sQuebraEspecie = .ID_ESPECIE_PAGAMENTO
+                                            sArquivosAbertos = sArquivosAbertos & "[" & sNomeArquivo & "]"
 
                                         End If
 
@@ -1346,6 +1349,10 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                     sNomeArquivo = sDirTemp & vListaTitulos(iEmpresaExp).sCodEmpresa & "_" & sSigla & "_" & sFornecPagto & "_" & sDataPagto & ".csv"
                                     FileOpen6(iArquivo, sNomeArquivo, OpenMode.Output)
 
+                                    sEmpresa = ""
+                                    sCodigo = ""
+                                    sTitulo = ""
+
                                     Do Until .Retorno <> 0
 
                                         ' One line per branch, kind and title. The group's values
@@ -1630,15 +1637,16 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                             If sQuebraEspecie = "" Then
                                                 iArquivo = FreeFile6()
                                                 sNomeArquivo = sDirTemp & Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & "_" & .ID_ESPECIE_PAGAMENTO & ".txt"
-                                                FileOpen6(iArquivo, sNomeArquivo, OpenMode.Output)
+                                                FileOpen6(iArquivo, sNomeArquivo, If(InStr(sArquivosAbertos, "[" & sNomeArquivo & "]") > 0, OpenMode.Append, OpenMode.Output))
                                             Else
                                                 FileClose6(iArquivo)
                                                 iArquivo = FreeFile6()
                                                 sNomeArquivo = sDirTemp & Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & "_" & .ID_ESPECIE_PAGAMENTO & ".txt"
-                                                FileOpen6(iArquivo, sNomeArquivo, OpenMode.Output)
+                                                FileOpen6(iArquivo, sNomeArquivo, If(InStr(sArquivosAbertos, "[" & sNomeArquivo & "]") > 0, OpenMode.Append, OpenMode.Output))
                                             End If
 
                                             sQuebraEspecie = .ID_ESPECIE_PAGAMENTO
+                                            sArquivosAbertos = sArquivosAbertos & "[" & sNomeArquivo & "]"
 
                                         End If
 
