@@ -321,7 +321,7 @@ FechaArquivo:
 
                     .Salva(2)
 
-                    If idAltStatus = True Then
+                    If idAltStatus = True AndAlso .Retorno = 0 Then
                         MsgBox6("A alteração de Status será refletida para movimento detalhe!", MsgBoxStyle.Information, "Aviso")
                         .SalvaStatusDetalhe(TxCampo(35).Text)
                         idAltStatus = False
