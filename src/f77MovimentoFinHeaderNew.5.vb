@@ -13,6 +13,8 @@ Imports CR77LibView
 Partial Friend Class f77MovimentoFinHeaderNew
 	Inherits VB6Form
 	
+	Private bSelecaoOk As Boolean
+	
 	Private Sub Form_Load() Handles MyBase.Load
         Call CR77Lib.setaHelpContextID(Me)
 
@@ -252,6 +254,7 @@ Partial Friend Class f77MovimentoFinHeaderNew
 	
     Private Sub GridHeader_Click() Handles GridHeader.Click
 		On Error GoTo Trata_Erro
+		bSelecaoOk = False
 		
 		With GridHeader
 			' Text reads the current cell, so the column is forced to 0 to test whether the
@@ -344,6 +347,7 @@ Partial Friend Class f77MovimentoFinHeaderNew
 			
 			' Extends the selection to the last column so the whole row is highlighted.
 			.ColSel = .Cols - 1
+			bSelecaoOk = True
 		End With
 		
 Sair_Rotina: 
@@ -363,14 +367,14 @@ Trata_Erro:
 		With GridHeader
 			.Col = 0
 			
-			' Repeats the empty-row check because GridHeader_Click exits silently. Without it the
-			' fields would be unlocked for editing on a blank row.
+			' Repeats the empty-row check of GridHeader_Click, so that handler is not run for it.
 			If Trim(.Text) = "" Then
 				Call CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.CRTBTodos)
 				Exit Sub
 			End If
 			
 			Call GridHeader_Click()
+			If Not bSelecaoOk Then Exit Sub
 			
 			' Fields are unlocked only after GridHeader_Click has filled them from the selected
 			' title.
@@ -467,6 +471,8 @@ Trata_Erro:
 						I = I + 1
 					Loop 
 				End If
+				rsErro.Close()
+				rsErro = Nothing
 			End If
 		End If
 
@@ -478,6 +484,10 @@ Sair_Rotina:
 		
 Trata_Erro: 
 		
+		If Not rsErro Is Nothing Then
+			If rsErro.State <> 0 Then rsErro.Close()
+			rsErro = Nothing
+		End If
 		X = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "MskCompet_Change", 0)
 		Resume Sair_Rotina
 	End Sub
