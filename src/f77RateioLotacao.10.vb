@@ -39,7 +39,7 @@ Partial Friend Class f77RateioLotacao
         vtParam.Add("" & dset.Fields("finTipoFolhaSecund").Value)
         Sql = Sql & " AND rtlDtInicVigencia = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").Value, HSIS.BDClasse)
         Sql = Sql & " AND rtlCaracFolha = " & dset.Fields("finCaracFolha").Value
-        Sql = Sql & " AND rtlCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
+        Sql = Sql & " AND rtlCodigoRubrica = " & pCodRubrica
 
         ' Looks up the split row by its full key. An existing row is added to, and a missing one
         ' is inserted, so calling this twice for the same key adds the amounts twice.
@@ -117,7 +117,7 @@ Label1:
             vtParam.Add("" & dset.Fields("finTipoFolhaSecund").Value)
             Sql = Sql & " AND rtlDtInicVigencia = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").Value, HSIS.BDClasse)
             Sql = Sql & " AND rtlCaracFolha = " & dset.Fields("finCaracFolha").Value
-            Sql = Sql & " AND rtlCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
+            Sql = Sql & " AND rtlCodigoRubrica = " & pCodRubrica
         End If
         Call fComandoRateio(Sql, vtParam).Execute()
 
