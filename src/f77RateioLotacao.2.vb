@@ -124,7 +124,11 @@ Partial Friend Class f77RateioLotacao
                 dDataAnt = rsHist.Fields("hcgDataCodigo").Value
                 ' The next segment starts on this row's date under this row's code. The row's own
                 ' day belongs to that next segment.
-                sCodGPS = rsHist.Fields("hcgReserva").Value
+                If Not IsNumeric(rsHist.Fields("hcgReserva").Value) Then
+                    sCodGPS = dset.Fields("fihCodGRPS").Value
+                Else
+                    sCodGPS = Val(rsHist.Fields("hcgReserva").Value)
+                End If
                 nCont = 2
 
             End If
@@ -300,7 +304,11 @@ L_Err:
                 End If
 
                 dDataAnt = rsHist.Fields("hcgDataCodigo").Value
-                sCodGPS = rsHist.Fields("hcgReserva").Value
+                If Not VBLibrary.VB6Methods.IsNumeric6(rsHist.Fields("hcgReserva").Value) Then
+                    sCodGPS = dset.Fields("fihCodGRPS").Value
+                Else
+                    sCodGPS = Val(rsHist.Fields("hcgReserva").Value)
+                End If
                 nCont = 2
 
             End If
