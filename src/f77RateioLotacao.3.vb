@@ -108,7 +108,11 @@ Partial Friend Class f77RateioLotacao
                     'atualiza a data inicial com a data do rateio do registro corrente
                     dDataIni = CDate(rdoHcg.Fields("hcgDataCodigo").Value)
                     ' Codes are matched as text, so days merge only when the text is identical.
-                    sLotGPS = rdoHcg.Fields("hcgReserva").Value
+                    If Not VBLibrary.VB6Methods.IsNumeric6(rdoHcg.Fields("hcgReserva").Value) Then
+                        sLotGPS = dset.Fields("fihCodGRPS").Value
+                    Else
+                        sLotGPS = Val(rdoHcg.Fields("hcgReserva").Value)
+                    End If
                     n = 2
                 End If
 
@@ -261,7 +265,11 @@ Erro_Renamed:
 
                     'atualiza a data inicial com a data do rateio do registro corrente
                     dDataIni = CDate(rdoHcg.Fields("hcgDataCodigo").Value)
-                    sLotGPS = rdoHcg.Fields("hcgReserva").Value
+                    If Not VBLibrary.VB6Methods.IsNumeric6(rdoHcg.Fields("hcgReserva").Value) Then
+                        sLotGPS = dset.Fields("fihCodGRPS").Value
+                    Else
+                        sLotGPS = Val(rdoHcg.Fields("hcgReserva").Value)
+                    End If
                     n = 2
                 End If
 
