@@ -111,7 +111,11 @@ Partial Friend Class f77RateioLotacao
 					End If
 					
                     dIni = CDate(RecBusca.Fields("hcgDataCodigo").Value)
-					vCod = RecBusca.Fields("hcgReserva").Value
+					If Not VB6Methods.IsNumeric6(RecBusca.Fields("hcgReserva").Value) Then
+						vCod = dset.Fields("fihCodGRPS").Value
+					Else
+						vCod = Val(RecBusca.Fields("hcgReserva").Value)
+					End If
 					vTipoDias = 2
 					
 				End If
