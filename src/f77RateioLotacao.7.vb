@@ -74,6 +74,19 @@ Partial Friend Class f77RateioLotacao
                 vsCodFolha = Strings.Left(grCot.Text, vnAcha - 1) & Strings.Right(grCot.Text, 2)
                 P_TipoFolhaAux = oModObj.CR_fGetTipoFolha(P_EmpTpFolha, vsCodFolha)
                 iQtdLotac(P_TipoFolhaAux) = iQtdLotac(P_TipoFolhaAux) + 1
+                'verificando se a folha está assinalada no cadastro de folhas
+                If oModObj.CR_f77GetFolhaProcesso(5, "000", vsCodFolha) = 2 Then
+                    ' A result of 2 means the sheet is not flagged to take part in the split, and
+                    ' the user may stop here. No stored rows have been deleted yet at this point.
+                    grCot.Col = 0
+                    sFolha = grCot.Text
+                    grCot.Col = 1
+                    sFolhaDesc = grCot.Text
+                    vsMensagem = "A folha " & sFolha & " - " & sFolhaDesc & " NÃO está assinalada no Cadastro de Folhas"
+                    'O cálcuo do rateio verifica as folhas selecionadas no processo de cálculo, dessa "assinatura"
+                    vsMensagem = vsMensagem & " como integrando a geração do Rateio! Prossegue assim mesmo?"
+                    If VB6Methods.MsgBox6(vsMensagem, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Aviso") <> MsgBoxResult.Yes Then Exit Sub
+                End If
             End If
         Next vnQtd
         ' A multiple selection may hold no sheet of type 2, 3, 5 or 6, and at most one sheet each
@@ -123,20 +136,6 @@ Partial Friend Class f77RateioLotacao
                 P_TipoFolhaAux = oModObj.CR_fGetTipoFolha(P_EmpTpFolha, Trim(vtCodFolha(vnLinGrid)))
                 vtTpFol(vnLinGrid) = P_TipoFolhaAux
                 vtCaracFolha(vnLinGrid) = CR_fCaracFolhaNum(grCot.Text, P_TipoFolhaAux)
-                'verificando se a folha está assinalada no cadastro de folhas
-                If oModObj.CR_f77GetFolhaProcesso(5, "000", vtCodFolha(vnLinGrid)) = 2 Then
-                    ' A result of 2 means the sheet is not flagged to take part in the split, and
-                    ' the user may stop here. The stored rows of earlier checked sheets have
-                    ' already been deleted by this point.
-                    grCot.Col = 0
-                    sFolha = grCot.Text
-                    grCot.Col = 1
-                    sFolhaDesc = grCot.Text
-                    vsMensagem = "A folha " & sFolha & " - " & sFolhaDesc & " NÃO está assinalada no Cadastro de Folhas"
-                    'O cálcuo do rateio verifica as folhas selecionadas no processo de cálculo, dessa "assinatura"
-                    vsMensagem = vsMensagem & " como integrando a geração do Rateio! Prossegue assim mesmo?"
-                    If VB6Methods.MsgBox6(vsMensagem, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Aviso") <> MsgBoxResult.Yes Then Exit Sub
-                End If
                 'Deleta todas as informações que existam na tabela RATEIO_LOTAC para a competencia selecionada e folha selecionada
                 Sql = "DELETE FROM RATEIO_LOTAC WHERE rtlCodEmpresa = '" & HSIS.CodEmpresa & "'"
                 Sql = Sql & " AND rtlTipoFolhaSecund = '" & vtCodFolha(vnLinGrid) & "'"
@@ -270,11 +269,13 @@ Partial Friend Class f77RateioLotacao
         ' changes, so a person's rows must be contiguous or the list of another person would be
         ' used.
         s = s & " ORDER BY finCodPessoa, rubPrioridade, rubParticipaRateio, rubCodigoRubrica ASC"
+        dset.Close()
         dset = HSIS.BDConexao.Execute(s, , 0)
         nResulBsc = CR_fSetProgresso("Cálculo do Rateio...", 2, "Inicializando... ", "", 0)
 
         nCodPessoaAnt = 0
         Dim nCodBaseAnt As Short
+        Dim sChaveFolhaAnt As String = ""
         While Not dset.EOF
             ' The provisions, deductions and net-pay rubrics are skipped here. They are computed
             ' in the second phase from the rows this phase writes.
@@ -290,6 +291,7 @@ Partial Friend Class f77RateioLotacao
                 Sql = Sql & " AND movTipoFolhaSecund = '" & dset.Fields("finTipoFolhaSecund").value & "'"
                 Sql = Sql & " AND movDtInicVigencial = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").value, HSIS.BDClasse)
                 Sql = Sql & " AND movCodRubrica = " & dset.Fields("finCodigoRubrica").value
+                If Not dsetmov Is Nothing AndAlso dsetmov.State = ObjectStateEnum.adStateOpen Then dsetmov.Close()
                 dsetmov = HSIS.BDConexao.Execute(Sql, , 0)
                 nCont = 0
                 nContRef = 0
@@ -357,6 +359,7 @@ Partial Friend Class f77RateioLotacao
                 ' The same MOVIMENTO query runs again because the first pass only counted the
                 ' entries. The last entry of each kind is found by count, so both reads must
                 ' return the same rows.
+                If Not dsetmov Is Nothing AndAlso dsetmov.State = ObjectStateEnum.adStateOpen Then dsetmov.Close()
                 dsetmov = HSIS.BDConexao.Execute(Sql, , 0)
                 While Not dsetmov.EOF
                     If oLib.CR_fFormataValor(dsetmov.Fields("movValor").value) = 0 Then
@@ -762,6 +765,7 @@ Proxima_folha_HFN:
                     ' When the month count is zero the rubric is skipped and nothing is written
                     ' for it.
                     If nResbcCarac = 0 Then
+                        nCodPessoaAntHFV = 0
                         GoTo Proxima
                     End If
                     dtInicioPesq = vsDataVigenciaIni
@@ -840,6 +844,7 @@ Proxima_folha_HFV:
                     nResulBsc = oModObj.CR_f77BuscaPAqsSelResc(nCodPessoaAntHFP, llCompetencia, vsDataVigenciaIni, nResbcCarac, nResbcRubrLiq)
                     ' When the month count for this window is zero the rubric is skipped.
                     If nResbcRubrLiq = 0 Then
+                        nCodPessoaAntHFP = 0
                         GoTo Proxima
                     End If
                     ' This window starts where the type 7 window ends, nResbcCarac months after
@@ -939,17 +944,19 @@ Proxima:
         nResulBsc = CR_fSetProgresso("Cálculo Do Rateio...", 2, "Inicializando... ", "", 0)
         nCodPessoaAnt = 0
         nCodBaseAnt = 0
+        sChaveFolhaAnt = ""
 
 
         While Not dset.EOF
             'Faz a busca pelos valores monetários total de toda rubrica envolvida
             If dset.Fields("rubParticipaRateio").value = 2 Or dset.Fields("finCodigoRubrica").value = nCodRubrTotProv Or dset.Fields("finCodigoRubrica").value = nCodRubrTotDesc Or dset.Fields("finCodigoRubrica").value = nCodRubrLiq Then
-                ' The base amounts are cached per person and base rubric. When neither changes,
-                ' nCont1, tbLotac, tbTotParLot and nTotBase keep the values from the previous
-                ' lookup.
-                If dset.Fields("fihCodPessoa").value <> nCodPessoaAnt Or dset.Fields("rubRateioRubrBase").value <> nCodBaseAnt Then
+                ' The base amounts are cached per person, base rubric and sheet. When none
+                ' changes, nCont1, tbLotac, tbTotParLot and nTotBase keep the values from the
+                ' previous lookup.
+                If dset.Fields("fihCodPessoa").value <> nCodPessoaAnt Or dset.Fields("rubRateioRubrBase").value <> nCodBaseAnt Or CStr(dset.Fields("fihTipoFolha").value) & "|" & CStr(dset.Fields("fihTipoFolhaSecund").value) & "|" & CStr(dset.Fields("fihDtInicVigencia").value) & "|" & CStr(dset.Fields("finCaracFolha").value) <> sChaveFolhaAnt Then
                     nCodPessoaAnt = dset.Fields("fihCodPessoa").value
                     nCodBaseAnt = dset.Fields("rubRateioRubrBase").value
+                    sChaveFolhaAnt = CStr(dset.Fields("fihTipoFolha").value) & "|" & CStr(dset.Fields("fihTipoFolhaSecund").value) & "|" & CStr(dset.Fields("fihDtInicVigencia").value) & "|" & CStr(dset.Fields("finCaracFolha").value)
                     Sql = "SELECT rtlCodLotacao, "
 
                     ' For database class 4 the stored value is cast to double before it is
@@ -977,6 +984,7 @@ Proxima:
                     Sql = Sql & " GROUP BY rtlCodLotacao"
                     Sql = Sql & " ORDER BY rtlCodLotacao"
                     nValRefer = 0
+                    If Not dsetmvc Is Nothing AndAlso dsetmvc.State = ObjectStateEnum.adStateOpen Then dsetmvc.Close()
                     dsetmvc = HSIS.BDConexao.Execute(Sql, , 0)
                     nCont1 = 0
 
@@ -1053,6 +1061,7 @@ Proxima:
                             Sql = Sql & " AND rtlCaracFolha = " & dset.Fields("finCaracFolha").value
                             ' Only rubrics of type 'P' count as provisions.
                             Sql = Sql & " AND rubTipo = 'P'"
+                            If Not dsetmvl Is Nothing AndAlso dsetmvl.State = ObjectStateEnum.adStateOpen Then dsetmvl.Close()
                             dsetmvl = HSIS.BDConexao.Execute(Sql, , 0)
                             nValRefer = 0
                             If Not dsetmvl.EOF Then
@@ -1093,6 +1102,7 @@ Proximor:
                             Sql = Sql & " AND rtlCaracFolha = " & dset.Fields("finCaracFolha").value
                             ' Only rubrics of type 'D' count as deductions.
                             Sql = Sql & " AND rubTipo = 'D'"
+                            If Not dsetmvl Is Nothing AndAlso dsetmvl.State = ObjectStateEnum.adStateOpen Then dsetmvl.Close()
                             dsetmvl = HSIS.BDConexao.Execute(Sql, , 0)
                             nValRefer = 0
                             If Not dsetmvl.EOF Then
@@ -1192,6 +1202,18 @@ Sai_Geral:
         ' All stops end here: normal completion, a true result from fGravaRateio, a failed place
         ' lookup, and errors the handler does not resume.
         CR_sResetProgresso()
+        If Not dset Is Nothing Then
+            If dset.State = ObjectStateEnum.adStateOpen Then dset.Close()
+        End If
+        If Not dsetmov Is Nothing Then
+            If dsetmov.State = ObjectStateEnum.adStateOpen Then dsetmov.Close()
+        End If
+        If Not dsetmvc Is Nothing Then
+            If dsetmvc.State = ObjectStateEnum.adStateOpen Then dsetmvc.Close()
+        End If
+        If Not dsetmvl Is Nothing Then
+            If dsetmvl.State = ObjectStateEnum.adStateOpen Then dsetmvl.Close()
+        End If
         Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
