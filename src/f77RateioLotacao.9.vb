@@ -40,7 +40,7 @@ Partial Friend Class f77RateioLotacao
 		Sql = Sql & " AND rtlTipoFolhaSecund = '" & fTextoSql(dset.Fields("finTipoFolhaSecund").Value) & "'"
 		Sql = Sql & " AND rtlDtInicVigencia = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").Value, HSIS.BDClasse)
 		Sql = Sql & " AND rtlCaracFolha = " & dset.Fields("finCaracFolha").Value
-		Sql = Sql & " AND rtlCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
+		Sql = Sql & " AND rtlCodigoRubrica = " & pCodRubrica
 
     rdRateio = HSIS.BDConexao.Execute(Sql, , 0)
     If rdRateio.EOF Then
@@ -127,7 +127,7 @@ L0:
       Sql = Sql & " AND rtlTipoFolhaSecund = '" & fTextoSql(dset.Fields("finTipoFolhaSecund").Value) & "'"
 			Sql = Sql & " AND rtlDtInicVigencia = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").Value, HSIS.BDClasse)
 			Sql = Sql & " AND rtlCaracFolha = " & dset.Fields("finCaracFolha").Value
-			Sql = Sql & " AND rtlCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
+			Sql = Sql & " AND rtlCodigoRubrica = " & pCodRubrica
     End If
     HSIS.BDConexao.Execute(Sql)
 
