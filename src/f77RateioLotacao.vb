@@ -145,7 +145,11 @@ Partial Friend Class f77RateioLotacao
                     End If
                     '2a Situação -> Entre Data inicial e Data Final da Comp - Pegar No intervalo
                     pData = oRs!hcgDataCodigo
-                    sReserva = oRs!hcgReserva
+                    If Not VB6Methods.IsNumeric6(oRs!hcgReserva) Then
+                        sReserva = dset!fihCodGRPS
+                    Else
+                        sReserva = Val(oRs!hcgReserva)
+                    End If
                     iTipo = 2
                 End If
                 oRs.MoveNext()
