@@ -561,6 +561,7 @@ Detalhe:
 			End Select
 			dsetdt.MoveNext()
 		End While
+		dsetdt.Close()
 		
 		GoTo RetornaGosub
 
