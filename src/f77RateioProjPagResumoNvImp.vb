@@ -191,7 +191,7 @@ Friend Class f77RateioProjPagResumoNvImp
         sSQL_Detalhe = sSQL_Detalhe & sSQL_Comum
 
         '-- Ordena o SELECT dos detalhes COM BASE NOS DADOS DA COMUM do tipo de quebra
-        If opRes(0).Value = True Then
+        If (opRes(0).Value = True) Or (opRes(1).Value = True) Then
             ' Project breaks need rows grouped by project and then person. The break tests compare
             ' each row only with the previous key.
             sSQL_Detalhe = sSQL_Detalhe & " ORDER BY rtPCodPessoa ASC"
@@ -199,6 +199,7 @@ Friend Class f77RateioProjPagResumoNvImp
             sSQL_Detalhe = sSQL_Detalhe & " ORDER BY rtpCodProjeto, rtpCodPessoa ASC"
         End If
 
+        dsethd.Close()
         dsethd = HSIS.BDConexao.Execute(sSQL_Detalhe, , 0)
 
         I = 0
@@ -412,6 +413,8 @@ Retorno18:
 
 Final:
 
+        If Not dsethd Is Nothing AndAlso dsethd.State <> 0 Then dsethd.Close()
+        If Not dsetdt Is Nothing AndAlso dsetdt.State <> 0 Then dsetdt.Close()
         oProgresso.CR_Termina()
         Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
@@ -423,7 +426,7 @@ TrataErro:
 
 TrataPes:
 
-        ' Reloads every rubrica of the current person and project, matched on the same sheet keys
+        ' Reloads every rubrica of the current person (and project, for project breaks), matched on the same sheet keys
         ' as the main join.
         sSQL_Detalhe = "SELECT  RATEIO_PROJETO_ATIV.*, RUBRICA.rubTipo, RUBRICA.rubIndImpressao"
         sSQL_Detalhe = sSQL_Detalhe & " FROM RATEIO_PROJETO_ATIV, RUBRICA "
@@ -434,12 +437,13 @@ TrataPes:
         sSQL_Detalhe = sSQL_Detalhe & " AND rtpTipoFolhaSecund = '" & Replace(dsethd.Fields("fihTipoFolhaSecund").Value & "", "'", "''") & "'"
         sSQL_Detalhe = sSQL_Detalhe & " AND rtpDtInicVigencia = " & oLib.CR_FormatData(CStr(dsethd.Fields("fihDtInicVigencia").Value), HSIS.BDClasse)
         sSQL_Detalhe = sSQL_Detalhe & " AND rtpCaracFolha = " & dsethd.Fields("fihCaracFolha").Value
-        sSQL_Detalhe = sSQL_Detalhe & " AND rtpCodProjeto = '" & Replace(dsethd.Fields("rtpCodProjeto").Value & "", "'", "''") & "'"
+        If opRes(2).Value = True Then sSQL_Detalhe = sSQL_Detalhe & " AND rtpCodProjeto = '" & Replace(dsethd.Fields("rtpCodProjeto").Value & "", "'", "''") & "'"
 
         sSQL_Detalhe = sSQL_Detalhe & " AND rtpCodigoRubrica = rubCodigoRubrica"
 
         sSQL_Detalhe = sSQL_Detalhe & " ORDER BY rtpCodigoRubrica"
 
+        If Not dsetdt Is Nothing AndAlso dsetdt.State <> 0 Then dsetdt.Close()
         dsetdt = HSIS.BDConexao.Execute(sSQL_Detalhe, , 0)
 
 
