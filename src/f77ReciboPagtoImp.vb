@@ -140,6 +140,7 @@ Friend Class f77ReciboPagtoImp
             With oSQL
 
                 If .CR_Traduz(sSelect & sFROM, False) = True Then
+                    If Not dsettrb Is Nothing AndAlso dsettrb.State <> ADODB.ObjectStateEnum.adStateClosed Then dsettrb.Close()
                     dsettrb = HSIS.BDConexao.Execute(.CR_SQLGerado, , 0)
                 Else
                     Call oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Verificação Líquidos Zerados", 0)
@@ -166,6 +167,7 @@ Friend Class f77ReciboPagtoImp
             Call CR_fSetProgresso("Verificação Líquidos Zerados...", 2, "Inicializando... ", "", 0)
 
             sSelect = "SELECT  D.*"
+            dsettrb.Close()
 
             With oSQL
                 If .CR_Traduz(sSelect & sFROM & sOrderBy, False) = True Then
