@@ -147,7 +147,10 @@ Partial Friend Class f77TipoPlanoConta
 
         Call CRObsoletas.CR_sLimpaGrid(Me.grCot)
 
-        loSet = Me.oTpPlano
+        ' A separate record object, so a record loaded from a click during the fill leaves this set alone.
+        loSet = New o77TipoPlanoContabil
+        loSet.BD = CR77LibLogin.HSIS.BDConexao
+        loSet.TipoBanco = CR77LibLogin.HSIS.BDClasse
 
         With loSet
             .CodEmpresa = CR77Lib.P_EmpPlnContbl
@@ -205,6 +208,7 @@ Partial Friend Class f77TipoPlanoConta
             End While
 
         End With
+        loSet.Dispose()
 
         Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
