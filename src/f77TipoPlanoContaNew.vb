@@ -118,7 +118,9 @@ Partial Friend Class f77TipoPlanoContaNew
                     GoTo DefinicaoDupcPlano
                 End If
             Else
-                GoTo DefinicaoDupcPlano
+                Call MsgBox6("Informe o grupo de rubricas destino!", Microsoft.VisualBasic.MsgBoxStyle.Information, "Critica")
+                txCodGrupoDestino.SetFocus()
+                Exit Sub
             End If
         End If
         ' This rejects non-numeric codes and "0". With MaxLength 4, a code such as 9999 still fits
@@ -152,7 +154,7 @@ Partial Friend Class f77TipoPlanoContaNew
                 Exit Sub
             End If
         End With
-' Both answers to the "same group" question jump here, so no group checks run when the destination
+' A Yes answer to the "same group" question jumps here, so no group checks run when the destination
 ' group code is blank. Yes only adds a check that no destination group denomination was typed.
 DefinicaoDupcPlano:
 
@@ -332,7 +334,7 @@ ErrorHandler:
                 PL1.Campo2 = "grpDenominacao"
                 PL1.Sql = "GRUPO WHERE grpCodEmpresa='" & Replace(CStr(CR77Lib.P_EmpRubrica), "'", "''") & "'"
                 PL1.SqlOrdCod = "ORDER BY grpCodGrupo ASC"
-                PL1.SqlOrdAlfa = "ORDER BY grpCodGrupo ASC"
+                PL1.SqlOrdAlfa = "ORDER BY grpDenominacao ASC"
         End Select
         PL1.Ativa()
     End Sub
