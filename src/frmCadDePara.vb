@@ -341,8 +341,8 @@ Partial Friend Class frmCadDePara
                                 sCpoDen = "BANCO_AGENCIA WHERE"
                                 sCpoDen = sCpoDen & " bcoCodBanco = '" & CR77Lib.P_EmpPlnContbl & "'"
                                 PL1.Sql = sCpoDen
-                                PL1.SqlOrdCod = " ORDER BY hisCodHistorico ASC"
-                                PL1.SqlOrdAlfa = " ORDER BY hisDenominacao ASC"
+                                PL1.SqlOrdCod = " ORDER BY bcoCodBanco ASC"
+                                PL1.SqlOrdAlfa = " ORDER BY bcoNomeBanco ASC"
                             End If
                             If iCodTipDePara = 501 Then
                                 PL1.Tipo = CRPLst80.crEnumTipoPickList.crEnumTpPickListTable
@@ -414,7 +414,7 @@ Partial Friend Class frmCadDePara
                 ' fraLotacao holds the second picker, for the centre part of the composite key. It
                 ' is shown only for these customer types and hidden for all others, and Label5
                 ' names which centre is asked for.
-                If (HSIS.CustomID = "CST0003" And (cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 501)) Then
+                If ((HSIS.CustomID = "CST0003" Or HSIS.CustomID = "CST0133") And cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 501) Then
                     fraLotacao.Visible = True
                     Label5.Caption = "Centro Resultado"
                 ElseIf ((HSIS.CustomID = "CST0003" Or HSIS.CustomID = "CST0133") And cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 502) Then
@@ -441,9 +441,9 @@ Partial Friend Class frmCadDePara
                     ' here.
                     .TipoDePara = Trim(VB.Mid(cmbTipoDePara.Text, 1, InStr(1, cmbTipoDePara.Text, " - ") - 1))
                     .CodHumanus = txtCodHumanus(0).Text
-                    ' For this type the key is rebuilt as code, ";" and centre, the same way SALVA
+                    ' For these types the key is rebuilt as code, ";" and centre, the same way SALVA
                     ' stores it.
-                    If (HSIS.CustomID = "CST0003" Or HSIS.CustomID = "CST0133") And Me.cmbTipoDePara.ItemData(Me.cmbTipoDePara.ListIndex) = 502 Then
+                    If (HSIS.CustomID = "CST0003" Or HSIS.CustomID = "CST0133") And (Me.cmbTipoDePara.ItemData(Me.cmbTipoDePara.ListIndex) = 501 Or Me.cmbTipoDePara.ItemData(Me.cmbTipoDePara.ListIndex) = 502 Or Me.cmbTipoDePara.ItemData(Me.cmbTipoDePara.ListIndex) = 503) Then
                         .CodHumanus = txtCodHumanus(0).Text & ";" & txtCodCCustoHumanus.Text
                     End If
                     .TotalSet = False
@@ -460,7 +460,7 @@ Partial Friend Class frmCadDePara
                 SSTab1.TabEnabled(1) = True
                 CRTBAR1.CR_SetBarra("221210000")
                 cmbTipoDePara.Enabled = False
-                If (HSIS.CustomID = "CST0003" And (cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 501)) Then
+                If ((HSIS.CustomID = "CST0003" Or HSIS.CustomID = "CST0133") And cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 501) Then
                     fraLotacao.Visible = True
                     Label5.Caption = "Centro Resultado"
                 ElseIf ((HSIS.CustomID = "CST0003" Or HSIS.CustomID = "CST0133") And cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 502) Then
@@ -506,7 +506,7 @@ Partial Friend Class frmCadDePara
                                 If cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 500 And fInclusao Then
                                     .CodHumanus = HSIS.CodEmpresa & ";" & txtCodHumanus(0).Text
                                 End If
-                            Case "CST0003", "CST0133", "CST0219"
+                            Case "CST0003", "CST0133"
                                 ' For these types the key becomes the Humanus code, ";" and the
                                 ' centre code. The grid click splits that key back at fixed
                                 ' positions, so it only reads back correctly when txtCodHumanus(0)
@@ -866,6 +866,11 @@ TrataErro:
 
                             Select Case HSIS.CustomID
                                 Case "CST0003", "CST0133"
+                                    If Me.cmbTipoDePara.ItemData(Me.cmbTipoDePara.ListIndex) = 501 Then
+                                        Me.txtCodHumanus(0).Text = VB.Left(.CodHumanus, 3)
+                                        Me.txtCodCCustoHumanus.Text = VB.Right(.CodHumanus, Len(.CodHumanus) - 4)
+                                        Me.txtDenCCustoHumanus.Text = CR77Lib.oModObj.CR_f77GetNomeCResultado(CR77Lib.P_EmpCCusto, Me.txtCodCCustoHumanus.Text)
+                                    End If
                                     If Me.cmbTipoDePara.ItemData(Me.cmbTipoDePara.ListIndex) = 502 Then
                                         Me.txtCodHumanus(0).Text = VB.Left(.CodHumanus, 3)
                                         Me.txtCodCCustoHumanus.Text = VB.Right(.CodHumanus, Len(.CodHumanus) - 4)
