@@ -389,6 +389,7 @@ Friend Class o77EspeciePagto
 
     ' Any earlier set is replaced, so a LeProximo loop over a previous load cannot continue after
     ' this call.
+    If Not mDset Is Nothing AndAlso mDset.State <> ObjectStateEnum.adStateClosed Then mDset.Close()
     mDset = Nothing
     mDset = New ADODB.Recordset()
 
@@ -495,6 +496,7 @@ Err_Renamed:
     mBuscaChave = True
 
 Exit_Renamed:
+    If Not vBDSet Is Nothing AndAlso vBDSet.State <> ObjectStateEnum.adStateClosed Then vBDSet.Close()
     vBDSet = Nothing
 
     Exit Function
@@ -645,6 +647,7 @@ Monta_Renamed:
         mCnx.Execute(.CR_SQLGerado)
       Else
         x = CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: Salva", 0)
+        mRetorno = 2
         Exit Sub
       End If
     End With
@@ -939,8 +942,9 @@ Err_Renamed:
     '--
     On Error Resume Next
 
-    ' Only the references are dropped. Neither the recordset nor the caller's connection is closed
-    ' here.
+    ' The recordset is closed and the references are dropped. The caller's connection is not
+    ' closed here.
+    If Not mDset Is Nothing AndAlso mDset.State <> ObjectStateEnum.adStateClosed Then mDset.Close()
     mDset = Nothing
     mCnx = Nothing
 
