@@ -32,11 +32,13 @@ Friend Class o77EspeciePagtoFolha
         sSQL = ""
         If mCnx Is Nothing Then
             oErr.CR_ExibeErros(1002, "", 16, "Espécie Pagamento: BuscaVincFolha", 1)
+            mRetorno = 2
             Exit Sub
         End If
 
         If mTipoBanco = -1 Then
             oErr.CR_ExibeErros(1020, "", 16, "Espécie Pagamento: BuscaVincFolha", 1)
+            mRetorno = 2
             Exit Sub
         End If
 
@@ -44,17 +46,21 @@ Friend Class o77EspeciePagtoFolha
         sSQL = sSQL & " FROM (TIPOFOLHA F LEFT JOIN FIN_ESPECIE_PAGTO_FOLHA EF "
         If Trim(pCodEspecie) <> "" Then
             sSQL = sSQL & " ON (F.tflCodFolha=EF.CodFolha NULL"
+            sSQL = sSQL & "     AND EF.CodEmpresa NULL=$[" & mCodEmpresa & "]"
             sSQL = sSQL & "     AND EF.CodEspecie NULL=$[" & UCase(pCodEspecie) & "]))"
         Else
-            sSQL = sSQL & " ON (F.tflCodFolha=EF.CodFolha NULL))"
+            sSQL = sSQL & " ON (F.tflCodFolha=EF.CodFolha NULL"
+            sSQL = sSQL & "     AND EF.CodEmpresa NULL=$[" & mCodEmpresa & "]))"
         End If
         sSQL = sSQL & " ORDER BY F.tflCodFolha ASC"
 
         With oSQL
             If .CR_Traduz(sSQL) Then
+                If Not mDset Is Nothing AndAlso mDset.State <> ADODB.ObjectStateEnum.adStateClosed Then mDset.Close()
                 mDset = mCnx.Execute(.CR_SQLGerado, , 0)
             Else
                 oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Espécie Pagamento: BuscaVincFolha", 0)
+                mRetorno = 2
                 Exit Sub
             End If
         End With
@@ -214,14 +220,16 @@ MyError:
             Exit Sub
         End If
 
+        If Not mDset Is Nothing AndAlso mDset.State <> ADODB.ObjectStateEnum.adStateClosed Then mDset.Close()
         mDset = Nothing
         mDset = New ADODB.Recordset
 
-        sSQL = "SELECT * FROM FIN_ESPECIE_PAGTO_FOLHA"
+        sSQL = "SELECT F.*, EF.CodEspecie FROM FIN_ESPECIE_PAGTO_FOLHA EF, TIPOFOLHA F"
         sSQL = sSQL & " WHERE "
-        sSQL = sSQL & " CodEmpresa =$[" & mCodEmpresa & "]"
-        sSQL = sSQL & " AND CodEspecie =$[" & mCodEspecie & "]"
-        sSQL = sSQL & " AND CodFolha =$[" & mCodFolha & "]"
+        sSQL = sSQL & " F.tflCodFolha = EF.CodFolha"
+        sSQL = sSQL & " AND EF.CodEmpresa =$[" & mCodEmpresa & "]"
+        sSQL = sSQL & " AND EF.CodEspecie =$[" & mCodEspecie & "]"
+        sSQL = sSQL & " AND EF.CodFolha =$[" & mCodFolha & "]"
 
         With oSQL
             If .CR_Traduz(sSQL) Then
@@ -292,9 +300,10 @@ MyError:
         End If
 
         mBuscaChave = True
-        BuscaChave = True
+        BuscaChave = mChaveExiste
 Exit_Function:
 
+        If Not dSet Is Nothing AndAlso dSet.State = ADODB.ObjectStateEnum.adStateOpen Then dSet.Close()
         dSet = Nothing
         Exit Function
 MyError:
@@ -349,6 +358,7 @@ Monta_SQL:
             sSQL = sSQL & "$[" & mCodFolha & "])"
         Else
             sSQL = "UPDATE FIN_ESPECIE_PAGTO_FOLHA SET "
+            sSQL = sSQL & " CodFolha =$[" & mCodFolha & "]"
             sSQL = sSQL & " WHERE "
             sSQL = sSQL & " CodEmpresa =$[" & mCodEmpresa & "]"
             sSQL = sSQL & " AND CodEspecie =$[" & mCodEspecie & "]"
@@ -361,6 +371,7 @@ Monta_SQL:
                 mCnx.Execute(.CR_SQLGerado)
             Else
                 oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: Salva", 0)
+                mRetorno = 2
                 Exit Sub
             End If
         End With
@@ -464,6 +475,7 @@ MyError:
     Private Sub Class_Terminate_VB6()
         On Error Resume Next
 
+        If Not mDset Is Nothing AndAlso mDset.State <> ADODB.ObjectStateEnum.adStateClosed Then mDset.Close()
         mDset = Nothing
         mCnx = Nothing
 
