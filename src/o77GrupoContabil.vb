@@ -273,7 +273,11 @@ TrataErro:
 
     Dim rs As Recordset
     rs = mvarCn.Execute(strSql, , 0)
-    If rs.EOF Then
+    Dim blnSemRegistro As Boolean
+    blnSemRegistro = rs.EOF
+    rs.Close()
+    rs = Nothing
+    If blnSemRegistro Then
       If pModo = 1 Then
         lngRetVL = 1
       Else
