@@ -186,6 +186,9 @@ TrataErro:
 
         wSQLCmd = "SELECT * FROM " & mcadCodAssunto
         wSQLCmd = wSQLCmd & " WHERE Codigo ='" & Replace(mcadCodigo, "'", "''") & "'"
+        ' An update looks in the company that it writes to; an insert refuses a code of any company,
+        ' since the lists and lookups find a row by Codigo alone.
+        If pModo <> 1 Then wSQLCmd = wSQLCmd & " AND CodEmpresa = '" & Replace(mcadCodEmpresa, "'", "''") & "'"
 
         wDset = mvarCn.Execute(wSQLCmd, , 0)
 
