@@ -145,6 +145,7 @@ Friend Class o77IndiceFator
         ' Closes the earlier set before it is replaced by the new query.
         If Not mvarDset Is Nothing Then
             mvarDset.Close()
+            mvarDset = Nothing
         End If
 
         wSQLCmd = "SELECT * FROM INDICE_FATOR "
