@@ -277,7 +277,7 @@ Class o77LctoCPagar
         Dim wSQL As String
         Dim wReturn As Short
         Dim wValorLancamento As Double
-        Dim wRS As ADODB.Recordset
+        Dim wRS As ADODB.Recordset = Nothing
 
         wSQL = ""
         On Error GoTo Erro_Salva
@@ -378,6 +378,7 @@ Class o77LctoCPagar
 ' Exit Sub keeps the normal path from falling into the handler, which would overwrite Retorno with
 ' 2.
 Sai_Salva:
+        If Not wRS Is Nothing AndAlso wRS.State <> ADODB.ObjectStateEnum.adStateClosed Then wRS.Close()
         Exit Sub
 
 Erro_Salva:
@@ -399,7 +400,7 @@ Erro_Salva:
         Dim wSQL As String
         Dim wReturn As Short
         Dim wValorLancamento As Double
-        Dim wRS As ADODB.Recordset
+        Dim wRS As ADODB.Recordset = Nothing
 
         wSQL = ""
         On Error GoTo Erro_Salva
@@ -514,6 +515,7 @@ Erro_Salva:
         mvarRetorno = 0
 
 Sai_Salva:
+        If Not wRS Is Nothing AndAlso wRS.State <> ADODB.ObjectStateEnum.adStateClosed Then wRS.Close()
         Exit Sub
 
 Erro_Salva:
