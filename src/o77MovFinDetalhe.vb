@@ -743,6 +743,7 @@ Friend Class o77MovFinDetalhe
 
         ' Descarrega objeto de comunicação com banco
         ' para forçar o fechamento do objeto
+        Call sFechaDset()
         mDset = Nothing
 
         ' Limpa buffer de resultado
@@ -814,6 +815,7 @@ Erro_Monta:
 
         ' Descarrega objeto de comunicação com banco
         ' para forçar o fechamento do objeto
+        Call sFechaDset()
         mDset = Nothing
 
         ' Limpa buffer de resultado
@@ -883,6 +885,7 @@ Erro_Monta:
 
         ' Descarrega objeto de comunicação com banco
         ' para forçar o fechamento do objeto
+        Call sFechaDset()
         mDset = Nothing
 
         ' Limpa buffer de resultado
@@ -959,6 +962,7 @@ Erro_Monta:
 
         ' Descarrega objeto de comunicação com banco
         ' para forçar o fechamento do objeto
+        Call sFechaDset()
         mDset = Nothing
 
         ' Limpa buffer de resultado
@@ -1037,6 +1041,7 @@ Erro_Monta:
 
         ' Descarrega objeto de comunicação com banco
         ' para forçar o fechamento do objeto
+        Call sFechaDset()
         mDset = Nothing
 
         ' Limpa buffer de resultado
@@ -1139,18 +1144,26 @@ Erro_Monta:
         If mDs.EOF Then
             mRetorno = 1
             BuscaVlrConsolidadoGWFin = 0
+            mDs.Close()
+            mDs = Nothing
             Exit Function
         End If
         Do While Not mDs.EOF
             BuscaVlrConsolidadoGWFin = BuscaVlrConsolidadoGWFin + If(IsDBNull(mDs.Fields("ID_VALOR").Value), 0, CDbl(mDs.Fields("ID_VALOR").Value))
             mDs.MoveNext()
         Loop
+        mDs.Close()
+        mDs = Nothing
         Exit Function
 
 Erro_Monta:
         ' Erro: Executa ação co base no tipo de erro ocorrido
         oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MontaSetExpMega", 0)
         mRetorno = 2
+        If Not mDs Is Nothing Then
+            If mDs.State <> ADODB.ObjectStateEnum.adStateClosed Then mDs.Close()
+        End If
+        mDs = Nothing
     End Function
 
     ' 12/12/08
@@ -1216,6 +1229,7 @@ Erro_Monta:
         End With
 
 Fim:
+        If Not mDs Is Nothing AndAlso mDs.State <> ADODB.ObjectStateEnum.adStateClosed Then mDs.Close()
         mDs = Nothing
         Exit Function
 
@@ -1247,6 +1261,7 @@ Erro_Monta:
 
         ' Descarrega objeto de comunicação com banco
         ' para forçar o fechamento do objeto
+        Call sFechaDset()
         mDset = Nothing
 
         ' Limpa buffer de resultado
@@ -1377,6 +1392,7 @@ Erro_Monta:
         mBuscaChave = True
 
 Sai_Busca:
+        If Not mBusca_Dset Is Nothing AndAlso mBusca_Dset.State <> ADODB.ObjectStateEnum.adStateClosed Then mBusca_Dset.Close()
         mBusca_Dset = Nothing
         Exit Function
 
@@ -1430,10 +1446,11 @@ Erro_BuscaChave:
         If mBusca_Dset.EOF = True Then
             BuscaTipoFornecedor = ""
         Else
-            BuscaTipoFornecedor = mBusca_Dset.Fields("ID_TIPO_FORNECEDOR").Value
+            BuscaTipoFornecedor = "" & mBusca_Dset.Fields("ID_TIPO_FORNECEDOR").Value
         End If
 
 Sai_Busca:
+        If Not mBusca_Dset Is Nothing AndAlso mBusca_Dset.State <> ADODB.ObjectStateEnum.adStateClosed Then mBusca_Dset.Close()
         mBusca_Dset = Nothing
         Exit Function
 
@@ -1702,6 +1719,7 @@ Monta_SQL:
                 Call mCnx.Execute(.CR_SQLGerado)
             Else
                 oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Método: Salva", 0)
+                mRetorno = 2
                 Exit Sub
             End If
         End With
@@ -2221,8 +2239,15 @@ Erro_Exclui:
         ' Destroi objeto de comunicação
         ' e também a conexão
         On Error Resume Next
+        Call sFechaDset()
         mDset = Nothing
         mCnx = Nothing
+    End Sub
+
+    Private Sub sFechaDset()
+        If Not mDset Is Nothing Then
+            If mDset.State <> ADODB.ObjectStateEnum.adStateClosed Then mDset.Close()
+        End If
     End Sub
 
 #Region "IDisposable Support"
