@@ -453,6 +453,7 @@ Class o77MovFinHeader
         End If
 
         '----
+        If Not mDset Is Nothing AndAlso mDset.State = ADODB.ObjectStateEnum.adStateOpen Then mDset.Close()
         mDset = Nothing
         mDset = New ADODB.Recordset
 
@@ -528,6 +529,7 @@ LclErro:
         End If
 
         '----
+        If Not mDset Is Nothing AndAlso mDset.State = ADODB.ObjectStateEnum.adStateOpen Then mDset.Close()
         mDset = Nothing
         mDset = New ADODB.Recordset
 
@@ -621,6 +623,7 @@ LclErro:
         End If
 
         '----
+        If Not mDset Is Nothing AndAlso mDset.State = ADODB.ObjectStateEnum.adStateOpen Then mDset.Close()
         mDset = Nothing
         mDset = New ADODB.Recordset
 
@@ -743,6 +746,7 @@ LclErro1:
         End If
 
         '----
+        If Not mDset Is Nothing AndAlso mDset.State = ADODB.ObjectStateEnum.adStateOpen Then mDset.Close()
         mDset = Nothing
         mDset = New ADODB.Recordset
 
@@ -850,6 +854,9 @@ LclErro1:
         mSQL = mSQL & " AND "
 
         mSQL = mSQL & "ID_COMPETENCIA =$[" & mID_COMPETENCIA & "]"
+        If mID_UTL_ESPECIE = 1 Then
+            mSQL = mSQL & " AND ID_ESPECIE_PAGAMENTO = $[" & mID_ESPECIE_PAGAMENTO & "]"
+        End If
 
         If Trim(pLista) <> "" Then
             mSQL = mSQL & " AND ID_TITULO IN LIST (" & pLista & ")"
@@ -870,6 +877,7 @@ LclErro1:
         '----
 
 LclSai:
+        If Not mDsetAux Is Nothing AndAlso mDsetAux.State = ADODB.ObjectStateEnum.adStateOpen Then mDsetAux.Close()
         mDsetAux = Nothing
 
         Exit Function
@@ -940,6 +948,7 @@ LclErro1:
         mBuscaChave = True
 
 LclSai:
+        If Not mDsetAux Is Nothing AndAlso mDsetAux.State = ADODB.ObjectStateEnum.adStateOpen Then mDsetAux.Close()
         mDsetAux = Nothing
 
         Exit Function
@@ -1005,6 +1014,7 @@ LclErro2:
 
         '----
 LclSai:
+        If Not mDsetAux Is Nothing AndAlso mDsetAux.State = ADODB.ObjectStateEnum.adStateOpen Then mDsetAux.Close()
         mDsetAux = Nothing
 
         Exit Function
@@ -1281,6 +1291,7 @@ LclErro:
                                     & oSQL.CR_SQLGerado, _
                                     16, _
                                     "Método: Salva", 0)
+            mRetorno = 2
             Exit Sub
         End If
 
@@ -1332,13 +1343,16 @@ LclErro:
                                     & oSQL.CR_SQLGerado, _
                                     16, _
                                     "Método: SalvaSalvaStatusDetalhe", 0)
+            mRetorno = 2
             Exit Sub
         End If
         '----
         If mDsetAux.EOF Then
+            mDsetAux.Close()
             mRetorno = 0
             Exit Sub
         End If
+        mDsetAux.Close()
 
         mSQL = "UPDATE MOV_FINANCEIRO_DETALHE SET "
         mSQL = mSQL & "ID_STATUS_TITULO =$[" & mID_STATUS_TITULO & "],"
@@ -1368,6 +1382,7 @@ LclErro:
                                     & oSQL.CR_SQLGerado, _
                                     16, _
                                     "Método: SalvaSalvaStatusDetalhe", 0)
+            mRetorno = 2
             Exit Sub
         End If
 
@@ -1749,6 +1764,7 @@ LclErro:
 
         On Error Resume Next
 
+        mDset.Close()
         mDset = Nothing
         mCnx = Nothing
 
