@@ -217,9 +217,11 @@ TrataErro:
 10240:      mvarCn.Execute(strSQL)
 10245:      mvarRetorno = 0
 10250:
-' Early exits and the error path both pass through here, so the lookup recordset reference is
+' Early exits and the error path both pass through here, so the lookup recordset is closed and
 ' dropped on every route.
 Finaliza:
+10252:      On Error Resume Next
+10253:      If Not rsTemp Is Nothing Then rsTemp.Close()
 10255:      rsTemp = Nothing
 10260:      Exit Sub
 ' Any failure lands here, including a missing connection or a failed write. It sets Retorno to 2
