@@ -96,7 +96,7 @@ Friend Class oCST_DEPARA
 		Set(ByVal Value As ADODB.Connection)
 			mCnx = New ADODB.Connection
 			mCnx = Value
-               mTotalSet = True
+               mTotalSet = False
 		End Set
 	End Property
 
