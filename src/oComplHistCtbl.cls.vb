@@ -135,6 +135,8 @@ ERRO_SET:
 		
 		Dim SQL As String
 		Dim Inclui As Short
+		Dim rsChave As ADODB.Recordset
+		Dim SemChave As Boolean
 		
 		On Error GoTo ERRO_Salvar
 		
@@ -142,7 +144,11 @@ ERRO_SET:
 		SQL = SQL & " WHERE cplCodEmpresa = '" & Replace(mcplCodEmpresa, "'", "''") & "'"
 		SQL = SQL & " AND cplCodComplHistorico = " & CStr(mcplCodComplHistorico)
 		
-		If mvarCn.Execute(SQL, , 0).EOF Then
+		rsChave = mvarCn.Execute(SQL, , 0)
+		SemChave = rsChave.EOF
+		rsChave.Close()
+		rsChave = Nothing
+		If SemChave Then
 			If pModo = 1 Then
 				Inclui = 1
 			Else
