@@ -325,6 +325,7 @@ Trata_Erro:
         On Error GoTo Trata_Erro
 
         Dim existe As Boolean = False
+        Dim soDetalhe As Boolean = False
         Dim valores As New List(Of Object)
 
         sSQL = "SELECT * FROM CONTA_CONTABIL"
@@ -352,8 +353,13 @@ Trata_Erro:
             sSQL = sSQL & " AND ccoCodPlanoContas = ?"
             sSQL = sSQL & " AND ccoCodContaEstrutMestra = ?"
             sSQL = sSQL & " AND ccoCodContaEstrutDetalhe = ?"
+            RdsAux.Close()
+            RdsAux = Nothing
             RdsAux = fExecuta(sSQL, mccoCodEmpresa, mccoCodPlanoContas, mccoCodContaEstrutMestra, mccoCodContaEstrutDetalhe)
-            If Not RdsAux.EOF Then existe = True
+            If Not RdsAux.EOF Then
+                existe = True
+                soDetalhe = True
+            End If
         Else
             existe = True
         End If
@@ -370,6 +376,9 @@ Trata_Erro:
         Else
             If pModo = 1 Then
                 mvarRetorno = 15
+                GoTo Trata_Exit
+            ElseIf soDetalhe Then
+                mvarRetorno = 45
                 GoTo Trata_Exit
             Else : IncluiRegistro = 0
             End If
