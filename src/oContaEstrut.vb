@@ -211,6 +211,7 @@ Friend Class oContaEstrut
 		' Any set left from an earlier call is closed before it is replaced.
 		If Not mvarDset Is Nothing Then
 			mvarDset.Close()
+			mvarDset = Nothing
 		End If
 		vstSQL = "SELECT * FROM CONTA_ESTRUTURA" & " WHERE cstCodEmpresa = '" & fSqlTexto(mcstCodEmpresa) & "'"
 		vstSQL = vstSQL & " AND cstCodPlanoContas = '" & fSqlTexto(mcstCodPlanoContas) & "'"
