@@ -316,7 +316,7 @@ L1:
 L2:
         ' A failed INSERT is read as a possible existing row for the same key. It is merged only
         ' when TipoRateio is 1.
-        If mvarTipoRateio = 1 Then
+        If mvarTipoRateio = 1 And intPasso = 1 Then
             Sql = "SELECT cttValor, cttRefer FROM CONTABIL_TRAB"
             Sql = Sql & " WHERE "
             Sql = Sql & " cttCodEmpresa ='" & fSqlTexto(mcttCodEmpresa) & "'"
@@ -345,6 +345,7 @@ L2:
                 Else
                     dblValor2 = oLib.CR_fFormataValor(rsTemp.Fields("cttRefer").Value)
                 End If
+                rsTemp.Close()
 
                 ' E.g. stored 100.50 plus new 20 gives 120.50, and Valor keeps the summed figure
                 ' after the call.
@@ -355,10 +356,13 @@ L2:
                 ' is executed at once.
                 Resume L0
             End If
+            rsTemp.Close()
         End If
         ' Any other failure is reported and Retorno becomes 2.
         oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Método: Salva")
         mvarRetorno = 2
+        mCodControlePessoa = 0
+        Sql = ""
         Resume L1
     End Sub
 
