@@ -103,6 +103,7 @@ Friend Class oHistCtbl : Implements IDisposable
         On Error GoTo Trata_Erro
         ' Dropped before the query so that a failed Execute leaves no old rows behind; LeProximo
         ' then returns 1.
+        If Not mvarDset Is Nothing AndAlso mvarDset.State <> ObjectStateEnum.adStateClosed Then mvarDset.Close()
         mvarDset = Nothing
         sSQL = "SELECT * FROM HISTORICO_CONTABIL "
         ' Doubling single quotes keeps a quote in the company code from ending the SQL literal.
@@ -138,6 +139,7 @@ Trata_Erro:
         End If
 
         On Error GoTo Trata_Erro
+        If Not mvarDset Is Nothing AndAlso mvarDset.State <> ObjectStateEnum.adStateClosed Then mvarDset.Close()
         mvarDset = Nothing
         sSQL = "SELECT * FROM HISTORICO_CONTABIL "
         sSQL = sSQL & " WHERE hisCodEmpresa = '" & Replace(mhisCodEmpresa, "'", "''") & "'"
@@ -173,7 +175,10 @@ Trata_Erro:
         sSQL = sSQL & " AND hisCodHistorico =" & mhisCodHistorico
         ' pModo 1 means insert and any other value means update, so the existence check decides
         ' between error 15, error 45, or going ahead.
-        If mvarCn.Execute(sSQL, , 0).EOF Then
+        Dim rsChk As Recordset = mvarCn.Execute(sSQL, , 0)
+        Dim bVazio As Boolean = rsChk.EOF
+        rsChk.Close()
+        If bVazio Then
             If pModo = 1 Then
                 iInclui = 1
             Else
