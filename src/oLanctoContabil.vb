@@ -425,6 +425,8 @@ Class oLanctoContabil
                 mlctValorLancamento += mAtu_lctValorLancamento
                 mIncluir = 0
             End If
+            mrtDados.Close()
+            mrtDados = Nothing
         Else
             ' With no lookup, an existing row with the same key either gets a duplicate or makes
             ' the INSERT fail, depending on the table's constraints. A failure ends with Retorno
@@ -619,6 +621,8 @@ TrataErro:
                 mlctValorLancamento += mAtu_lctValorLancamento
                 mIncluir = 0
             End If
+            mrtDados.Close()
+            mrtDados = Nothing
         Else
             mIncluir = 1
         End If
