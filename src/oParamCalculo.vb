@@ -262,7 +262,7 @@ Friend Class o77ParametroCalculo
 10100:          End If
 10105:          mSQL = mSQL & " ORDER BY pclCodFolha ASC, pclDtInicVigencia ASC"
 
-10110:          mvarDset = CR77LibLogin.HSIS.BDConexao.Execute(mSQL, , 0)
+10110:          mvarDset = mvarCn.Execute(mSQL, , 0)
 
 10115:          If mvarDset.EOF Then
 10120:              mvarRetorno = 1
