@@ -421,12 +421,12 @@ Namespace CR77Lib
             Return Val(fValor("SELECT COUNT(*) FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND LOWER(TABLE_NAME) = LOWER(?) AND LOWER(COLUMN_NAME) = LOWER(?)", pTabela, pColuna)) > 0
         End Function
 
-        ''' <summary>True when the user may work now: he has no hour limits or the hour is within them.</summary>
+        ''' <summary>True when the hour now is restricted for the user: he has hour limits and it is outside them.</summary>
         Public Function CR_f77VerificaRestrHorario(ByVal pUsuario As String, ByVal pProcAtivo As Short) As Boolean
             Dim rs As ADODB.Recordset = fConsulta("SELECT HoraInicial, HoraFinal FROM SIS_USUARIO WHERE Codigo = ?", UCase(pUsuario))
-            If rs.EOF OrElse Trim("" & rs.Fields(0).Value) = "" Then Return True
+            If rs.EOF OrElse Trim("" & rs.Fields(0).Value) = "" Then Return False
             Dim sAgora As String = Format(Now, "HH:mm")
-            Return sAgora >= Trim("" & rs.Fields(0).Value) And sAgora <= Trim("" & rs.Fields(1).Value)
+            Return Not (sAgora >= Trim("" & rs.Fields(0).Value) And sAgora <= Trim("" & rs.Fields(1).Value))
         End Function
 
         ''' <summary>The name and e-mail of a user of the system.</summary>
