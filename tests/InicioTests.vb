@@ -93,6 +93,14 @@ Public Class InicioTests
         Assert.False(mMDI.mnuApropRat.Enabled)
         Assert.False(mMDI.Toolbar_Button8.Enabled)
         Assert.True(mMDI.mnuContab.Enabled)
+        ' Refused Contabilização as well, he is still refused the registers that he may not use.
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "CONTABIL", "0")
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "CALPAGTO", "0")
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "INTEGRFIN", "0")
+        EscolheEmpresa()
+        Assert.False(mMDI.mnuContab.Enabled)
+        Assert.False(mMDI.mnuCadAuxOpc(1).Enabled)
+        Assert.False(mMDI.mnuCadOpc(4).Enabled)
         ' A user refused the module has every menu disabled.
         Consulta("UPDATE SIS_RECURSO_USUARIO SET Privilegio = ? WHERE CodUsuario = ? AND CodRecurso = ?", "0", "OPER", "")
         EscolheEmpresa()
