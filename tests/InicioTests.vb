@@ -198,6 +198,10 @@ Public Class InicioTests
         Assert.Equal("ATIVO", mMDI.stBar.Panels(3).Text)
         Assert.Equal(iAntes + 1, fAuditorias(sBloqueio))
         Assert.Equal(iDesbloqueios + 1, fAuditorias("Módulo desbloqueado"))
+        ' Ten idle hours, more seconds than 16 bits hold, leave a limit of zero alone as well.
+        ZentaRia.Inatividade.I_UltimaEntrada = Environment.TickCount - 36000000
+        oTimer.Invoke(mMDI, Nothing)
+        Assert.Equal("ATIVO", mMDI.stBar.Panels(3).Text)
     End Sub
 
     <Fact>
