@@ -295,6 +295,9 @@ Public Class RateioTests
         Executa("DELETE FROM GRL_INFOR_ALVO_N WHERE griTipoBanco = 55", "DELETE FROM GRL_INFOR_ALVO_CLAUS WHERE gicTipoBanco = 55")
         Dim f = AbreExportacao()
         f.lstEmpresa.Selected(0) = True
+        ' A field listed before Matrícula but added after it keeps its place behind it.
+        f.lstCampos(0).Selected(4) = True
+        f.cmdAdicionaOuRemove(0).PerformClick()
         f.cmdSalvaCons.PerformClick()
         f.CRTBAR2.CR_ClicaBotao(1)
         Assert.Equal("0001", f.TxCodigo.Text)
@@ -309,6 +312,7 @@ Public Class RateioTests
         Assert.Equal("Rateio de março", f.TxNomeConsulta.Text)
         Assert.True(f.lstEmpresa.Selected(0))
         Assert.Equal("006 - Matrícula", f.lstCampos(1).List(0))
+        Assert.Equal("005 - Código Pessoa", f.lstCampos(1).List(1))
 
         f.cmdSalvaCons.PerformClick()
         Responde(DialogResult.Yes)
