@@ -234,6 +234,7 @@ Friend Class f77RateioPagResumoNvImp
 			sSelect = sSelect & " ORDER BY rtlNroFilial, rtlCodLotacao, rtlCodPessoa ASC"
 		End If
 		
+		dsethd.Close()
 		dsethd = HSIS.BDConexao.Execute(sSelect, , 0)
 		
 		cnt = 0
@@ -463,6 +464,7 @@ Retorno18:
 		End If
 		
 Fim: 
+		If Not dsethd Is Nothing AndAlso dsethd.State <> 0 Then dsethd.Close()
 		oProgresso.CR_Termina()
 		MousePointer = VBRUN.MousePointerConstants.vbDefault
 		
