@@ -76,6 +76,17 @@ Public Class RateioTests
         Assert.Equal({677.42, 20.32}, Linha("20"))
     End Sub
 
+    ''' <summary>A GPS code change with no code counts its days under the run's own code, G1.</summary>
+    <Fact>
+    Public Sub RateioPeloHistoricoSemCodigo()
+        Executa("UPDATE RUBRICA SET rubParticipaRateio = 3 WHERE rubCodigoRubrica = 10",
+                "UPDATE SIS_OPCAO_MODULO SET Valor = '2' WHERE NroModulo = 6 AND NroOpcao = 8",
+                "INSERT INTO HIST_COD_GFIP VALUES (901, '2020-01-01', '001', '10'), (901, '2024-03-11', '001', NULL)")
+        GeraRateio().Close()
+        Assert.Equal({322.58, 9.68}, Linha("10"))
+        Assert.Equal({677.42, 20.32}, Linha("G1"))
+    End Sub
+
     ''' <summary>The other windows of days, up to the termination on 20/03: from the contract's start (type 4), from the
     ''' year's start (5, thirteenth salary) and from the acquisition period's start (7, termination).</summary>
     <Fact>
