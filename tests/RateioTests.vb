@@ -227,6 +227,26 @@ Public Class RateioTests
         f.Close()
     End Sub
 
+    ''' <summary>Declining a second ticked run that is not flagged keeps the allocation stored for the first.</summary>
+    <Fact>
+    Public Sub GeracaoRecusadaGuardaORateioGravado()
+        Executa("INSERT INTO TIPOFOLHA (tflCodEmpresa, tflCodFolha, tflDenominFolha, tflDenominRotina, tflTipoFolha, tflFolhaConsolidadora) VALUES ('001', '0102', 'Férias', 'Férias', 7, 0)",
+                "INSERT INTO PARAMCALC VALUES ('001', '0102', 202403, '2024-03-01', '2024-03-31', 0, 0, '2024-04-05', 0, '')",
+                "DELETE FROM SIS_FOLHA_PROCESSO WHERE NroProcesso = 5", "INSERT INTO SIS_FOLHA_PROCESSO VALUES (5, '000', '0101')")
+        Try
+            Dim f = GeraRateio()
+            f.grCot.Row = 2
+            Aciona(f, "grCot_Click")
+            Responde(DialogResult.No)
+            Aciona(f, "cmdGeraRateio_Click")
+            Assert.Equal({"Aviso"}, Dialogos)
+            Assert.Equal(1000.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L1' AND rtlCodigoRubrica = 10"))
+            f.Close()
+        Finally
+            Executa("DELETE FROM SIS_FOLHA_PROCESSO WHERE NroProcesso = 5")
+        End Try
+    End Sub
+
     ''' <summary>The export screen with March chosen and grouping 1 (subgroup 1 "Proventos", rubric 10) picked through its list and the Matrícula field chosen.</summary>
     Private Function AbreExportacao() As f77ExpFichaFinancNewFlex
         Executa("DELETE FROM GRUPO", "DELETE FROM GRUPAMENTO", "DELETE FROM GRUPAMENTO_RUBRICA", "DELETE FROM MATRICULA_EXTERNA", "DELETE FROM PESSOA_PESS", "DELETE FROM LOTACAO WHERE lotCodLotacao IN ('L1', 'L2')",
