@@ -4,7 +4,7 @@ Partial Class f77GeraContabilizacao
   Private Sub cmdGeraCtbl_Click() Handles cmdGeraCtbl.Click
 
     '------------------------------------------------------------
-    Dim rVlrTransf As Double, sPerc As Single, rVlrAcumTransf As Double, rValor As Double, rPercAcum As Double
+    Dim rVlrTransf As Double, sPerc As Double, rVlrAcumTransf As Double, rValor As Double, rPercAcum As Double
     Dim vlVlr As Double, vlVlrRef As Double
     Dim fCRtoGrid As Single
     Dim iLastCodHist As Short, lLastCodPessoa As Integer
@@ -519,7 +519,7 @@ Partial Class f77GeraContabilizacao
       vlVlrRef = CDbl(oLib.CR_fFormataValor(dset.Fields("VLR").Value))
 
       '--- Verificar se o percentual acumulado de participação completa 100...
-      If sPerc + CDbl(oLib.CR_fFormataValor("" & dset.Fields("mapParticipacao").Value)) = 100 Then
+      If Math.Round(sPerc + CDbl(oLib.CR_fFormataValor("" & dset.Fields("mapParticipacao").Value)), 2) = 100 Then
         If sPerc = 0 Then
           rVlrTransf = vlVlr
           sPerc = 0
