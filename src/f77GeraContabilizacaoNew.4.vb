@@ -671,7 +671,7 @@ Partial Friend Class f77GeraContabilizacaoNew
                     sql = sql & " FROM GRUPAMENTO_RUBRICA, FICHAFINANC_HEADER, "
                     sql = sql & " RATEIO_PROJETO, MAPA_CUSTO"
                     ' 21/04/10
-                    sql = sql & " WHERE grrCodGrupo=" & vrCodGrupo _
+                    sql = sql & " WHERE grrCodEmpresa='" & P_EmpRubrica & "' AND grrCodGrupo=" & vrCodGrupo _
                         & " AND fihCodEmpresa='" & sCodEmpresaProc & "'"
                     sql = sql & " AND fihCodPessoa = rtpCodPessoa"
                     sql = sql & " AND fihDataCompet = rtpDataCompet"
@@ -762,7 +762,7 @@ Partial Friend Class f77GeraContabilizacaoNew
                     sql = sql & " FROM GRUPAMENTO_RUBRICA, FICHAFINANC_HEADER, "
                     sql = sql & " RATEIO_PROJETO_ATIV, MAPA_CUSTO, CENTRO_CUSTO"
                     ' 21/04/10
-                    sql = sql & " WHERE grrCodGrupo=" & vrCodGrupo _
+                    sql = sql & " WHERE grrCodEmpresa='" & P_EmpRubrica & "' AND grrCodGrupo=" & vrCodGrupo _
                         & " AND fihCodEmpresa='" & sCodEmpresaProc & "'"
                     sql = sql & " AND fihCodPessoa = rtpCodPessoa"
                     sql = sql & " AND fihDataCompet = rtpDataCompet"
