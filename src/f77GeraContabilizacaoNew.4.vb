@@ -1028,7 +1028,11 @@ Partial Friend Class f77GeraContabilizacaoNew
                                     oCtTrab.CodLotacao = sNomeCampoAux
                                     oCtTrab.CodCentroCusto = sNomeCampoAux
                                 Else
-                                    oCtTrab.CodLotacao = dset.Fields("fihCodLotacao").Value
+                                    If opContbl(0).Value Then
+                                        oCtTrab.CodLotacao = dset.Fields("fihCodLotacao").Value
+                                    Else
+                                        oCtTrab.CodLotacao = dset.Fields("rtlCodLotacao").Value
+                                    End If
                                     oCtTrab.CodCentroCusto = dset.Fields("mapCodCentroCusto").Value
                                 End If
                             Else
