@@ -104,6 +104,7 @@ Err_Executar:
 		PL1.Tipo = CRPLst80.crEnumTipoPickList.crPLstTipoCheck
 		' Indice is handed back in PL1_Change and decides which field receives the picked value.
 		PL1.Indice = Index
+		PL1.Campo3 = ""
 		
 		Select Case Index
 			Case 0
@@ -152,6 +153,7 @@ Err_Executar:
 					PL1.Campo1 = "Distinct cstccuGrupo"
 					PL1.Campo2 = "cstccuCodEmpresa"
 					PL1.Sql = "CST_CENTRO_CUSTO_GRUPO Where cstccuCodEmpresa = '" & CR77Lib.P_EmpCCusto & "'"
+					PL1.SqlOrdCod = "ORDER BY cstccuGrupo ASC"
 				End If
 		End Select
 		
