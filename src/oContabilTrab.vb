@@ -503,7 +503,7 @@ L1:
 
 L2:
         ' The merge only runs with TipoRateio 1, even though the flush in this method needs 2.
-        If mvarTipoRateio = 1 Then
+        If mvarTipoRateio = 1 And intPasso = 1 Then
             Sql = "SELECT cttValor, cttRefer FROM CONTABIL_TRAB_PROJ_ATIV"
             Sql = Sql & " WHERE "
             Sql = Sql & " cttCodEmpresa ='" & fSqlTexto(mcttCodEmpresa) & "'"
@@ -531,15 +531,19 @@ L2:
                 Else
                     dblValor2 = oLib.CR_fFormataValor(rsTemp.Fields("cttRefer").Value)
                 End If
+                rsTemp.Close()
 
                 mcttValor = mcttValor + dblValor1
                 mcttRefer = mcttRefer + dblValor2
                 intPasso = 2
                 Resume L0
             End If
+            rsTemp.Close()
         End If
         oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Método: Salva")
         mvarRetorno = 2
+        mCodControlePessoa = 0
+        Sql = ""
         Resume L1
     End Sub
 
