@@ -33,7 +33,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
         ' when a row's share brings the sum to exactly 100. Until then they carry into the next
         ' result row, so the shares of one value must arrive on consecutive rows and add up to
         ' 100.
-        Dim wPercentualCalculado As Single
+        Dim wPercentualCalculado As Double
         ' Same remainder scheme one level down: each cost-center slice (dFolhaRateio) is split
         ' across the configuration rows by vtPercentual. Example: a slice of 10.00 with shares
         ' 30/70 gives 3.00, then 10.00 - 3.00 = 7.00.
