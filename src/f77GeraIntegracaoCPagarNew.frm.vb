@@ -493,7 +493,7 @@ Reinicio:
 11515:          Sql = Sql & " rtpCodProjeto, rtpCodAtividade, mapCodCentroCusto, mapParticipacao, rtpDataPagto"
 11520:          wFrom = " FROM GRUPAMENTO_RUBRICA, FICHAFINANC_HEADER, FICHAFINANC_DETALHE,"
 11525:          wFrom = wFrom & " RATEIO_PROJETO_ATIV, MAPA_CUSTO, CENTRO_CUSTO"
-11530:          wFrom = wFrom & " WHERE grrCodGrupo=" & vrCodGrupo
+11530:          wFrom = wFrom & " WHERE grrCodEmpresa='" & P_EmpRubrica & "' AND grrCodGrupo=" & vrCodGrupo
 11535:          wFrom = wFrom & " AND fihCodEmpresa='" & sCodEmpresa & "'"
 11540:          wFrom = wFrom & " AND fihCodPessoa = finCodPessoa"
 11545:          wFrom = wFrom & " AND fihDataCompet = finDataCompet"
