@@ -234,4 +234,46 @@ Public Class ContabilizacaoTests
         Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LANCAMENTO_CONTABIL WHERE lctCodContaEstrutMestra = ?", "2101")), 2)
     End Sub
 
+    <Fact>
+    Public Sub LotacaoEmTresCentrosReparteOValorInteiro()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("UPDATE MAPA_CUSTO SET mapParticipacao = IF(mapCodCentroCusto = ?, 60.70, 19.60)", "CC1")
+        IntegracaoTests.Executa("INSERT INTO CENTRO_CUSTO (ccuCodEmpresa, ccuCodCentroCusto, ccuDenominacao) VALUES (?, ?, ?)", "001", "CC3", "Centro 3")
+        IntegracaoTests.Executa("INSERT INTO MAPA_CUSTO (mapCodEmpresa, mapCodLotacao, mapCodCentroCusto, mapParticipacao) VALUES (?, ?, ?, 19.70)", "001", "L1", "CC3")
+        ' The old form writes CONTABIL_TRAB; with project allocation on, the new one writes CONTABIL_TRAB_PROJ_ATIV.
+        For Each sTabela As String In {"CONTABIL_TRAB", "CONTABIL_TRAB_PROJ_ATIV"}
+            ZentaRia.CTLib.CT_TipoRateioProjeto = If(sTabela = "CONTABIL_TRAB", 0, 1)
+            Dim f As Object = AbreMenu(3)
+            BaseTeste.Responde(DialogResult.No)
+            If sTabela <> "CONTABIL_TRAB" Then
+                f.lstEmpresa.Selected(0) = True
+                f.lstTpFolha.Selected(0) = True
+            End If
+            MarcaFolha(f, If(sTabela = "CONTABIL_TRAB", 0, 1))
+            f.opContbl(1).Value = True
+            IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+            f.Close()
+            ZentaRia.CTLib.CT_TipoRateioProjeto = 0
+            ' 60.70 + 19.60 + 19.70 closes 100 only at two decimals; the last share takes what is left of 1000.01.
+            Assert.Equal(197.01, CDbl(IntegracaoTests.Valor("SELECT cttValor FROM " & sTabela & " WHERE cttCodCentroCusto = ?", "CC3")), 2)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub RateioPorProjetoSoSomaOAgrupamentoDaEmpresa()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("DELETE FROM RATEIO_PROJETO")
+        IntegracaoTests.Executa("INSERT INTO RATEIO_PROJETO (rtpCodEmpresa, rtpCodProjeto, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorMonetario) VALUES (?, ?, 7, ?, ?, 202403, ?, ?, 0, 100, 1000.01)",
+                                "001", "P1", "0101", "0101", "2024-03-01", "2024-03-31")
+        ' Another company groups the same rubric under the same group code.
+        IntegracaoTests.Executa("INSERT INTO GRUPAMENTO_RUBRICA (grrCodEmpresa, grrCodGrupo, grrCodSubGrupo, grrCodigoRubrica, grrReferValor, grrFatorMultipl, grrFatorDivisao) VALUES (?, 1, 1, 100, 1, 1, 1)", "002")
+        Dim f As Object = AbreMenu(3)
+        BaseTeste.Responde(DialogResult.No)
+        MarcaFolha(f, 0)
+        f.opContbl(2).Value = True
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+        Assert.Equal(1000.01, CDbl(IntegracaoTests.Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB")), 2)
+    End Sub
+
 End Class
