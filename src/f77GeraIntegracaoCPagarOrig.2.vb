@@ -88,6 +88,8 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
         Sql = Sql & " ORDER BY gcoCodSubGrupo, cstNatureza, gcoCodContaEstrutMestra ASC"
 
         '---------------------------------------------------------------------------------------------------
+        dset.Close()
+        dset = Nothing
         dset = HSIS.BDConexao.Execute(Sql)
 
         ' Inicializar Indices Vet de Controle de Conta/SubGrupo
