@@ -254,6 +254,8 @@ Trata_Erro:
                     End If
                     Sql = Sql & " AND mapCodLotacao = '" & Replace(sCodLotacGer, "'", "''") & "'"
 
+                    dsetAux.Close()
+                    dsetAux = Nothing
                     dsetAux = HSIS.BDConexao.Execute(Sql)
 
                     If Not dsetAux.EOF Then
