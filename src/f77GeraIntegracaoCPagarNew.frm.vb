@@ -1111,7 +1111,7 @@ ProxFilial:
 13925:                  If dset.Fields("cstCaractOrganiz").Value <> 21 And dset.Fields("cstCaractOrganiz").Value <> 24 And _
                            dset.Fields("cstCaractOrganiz").Value <> 25 And dset.Fields("cstCaractOrganiz").Value <> 26 Then
 13930:                      If dsetEP.Fields("GeracaoTitulo").Value = 0 Then
-13935:                          Sql = Sql & ", cttCodPessoa"
+13935:                          Sql = Sql & ", cttCodPessoa, cttTipoPessoa"
 13940:                      End If
 13945:                  End If
 13950:                  If dset.Fields("cstCaractOrganiz").Value <> 21 And dset.Fields("cstCaractOrganiz").Value <> 24 And _
