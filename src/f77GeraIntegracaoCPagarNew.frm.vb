@@ -630,7 +630,7 @@ Reinicio:
 12010:              TamQuebra = 4
 12015:              dFolhaVal = oLib.CR_fFormataValor(dset.Fields("VLM").Value)
 12020:              dRefer = oLib.CR_fFormataValor(dset.Fields("VLR").Value)
-12025:              If wPercentualCalculado + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value) = 100 Then
+12025:              If Math.Round(wPercentualCalculado + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value), 2) = 100 Then
 12030:                  If wPercentualCalculado = 0 Then
 12035:                      dFolhaRateio = dFolhaVal
 12040:                      wPercentualCalculado = 0
