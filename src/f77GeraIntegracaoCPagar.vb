@@ -640,7 +640,7 @@ TrataErro:
             dRefer = oLib.CR_fFormataValor(dset.Fields("VLR").Value)
             ' The share that completes 100 percent takes the remainder, so the parts add up to
             ' the whole value.
-            If wPercentualCalculado + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value) = 100 Then
+            If Math.Round(wPercentualCalculado + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value), 2) = 100 Then
                 dFolhaRateio = dFolhaVal - wTotalRateioCalculado
                 wPercentualCalculado = 0
                 wTotalRateioCalculado = 0
