@@ -225,6 +225,30 @@ Public Class IntegracaoTests
     End Sub
 
     ''' <summary>
+    ''' Lotação L1 split 64.02/0.07/35.91 between three cost centres: in both forms the last share
+    ''' takes the remainder, so the work lines add up to the payroll's 1000.01.
+    ''' </summary>
+    <Fact>
+    Public Sub RateioPorCentroDeCustoFechaOValor()
+        For Each f As Object In New Object() {New ZentaRia.f77GeraIntegracaoCPagarNew, New ZentaRia.f77GeraIntegracaoCPagar}
+            Cenario()
+            Executa("DELETE FROM MAPA_CUSTO")
+            Executa("INSERT INTO CENTRO_CUSTO (ccuCodEmpresa, ccuCodCentroCusto, ccuDenominacao) VALUES (?, ?, ?)", "001", "CC3", "Centro 3")
+            Executa("INSERT INTO MAPA_CUSTO (mapCodEmpresa, mapCodLotacao, mapCodCentroCusto, mapParticipacao) VALUES (?, ?, ?, 64.02), (?, ?, ?, 0.07), (?, ?, ?, 35.91)", "001", "L1", "CC1", "001", "L1", "CC2", "001", "L1", "CC3")
+            f.Show()
+            BaseTeste.Responde(DialogResult.OK)
+            If TypeOf f Is ZentaRia.f77GeraIntegracaoCPagarNew Then
+                f.lstEmpresa.Selected(0) = True
+                Chama(f, "lstEmpresa_Click")
+            End If
+            Seleciona(f)
+            Chama(f, "cmdGeraCtbl_Click")
+            f.Close()
+            Assert.Equal(1000.01, CDbl(Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB_PROJ_ATIV_CPAG")), 2)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Runs f77GeraIntegracaoCPagar on the scenario for the payroll lines of option pRegAlvo (0 not
     ''' yet integrated, 1 already integrated), with the species rows given ticked too; the form, closed.
     ''' </summary>
