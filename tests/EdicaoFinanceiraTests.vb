@@ -357,12 +357,13 @@ Public Class EdicaoFinanceiraTests
                               "20/03/2024;001::Fornecedor;1.1.01;Especie 1-03/2024;75,25;;;;CC1;BRL;GVS",
                               "20/03/2024;001::Fornecedor;1.1.01;Especie 1-03/2024;;75,25;;;CC1;BRL;GVS"}, oArquivos("001_I_20032024.csv"))
             Case "CST0124"
-                ' One file per species and generation date: the second pass (T2) writes it again.
-                Assert.Equal(2, l.Length)
-                Assert.StartsWith("L3410001", l(0))
-                Assert.Contains("00F2      00000000T2", l(0))
-                Assert.Contains("0000000000150.5000", l(0))
-                Assert.Equal("U000101.1.00001.004           000000000000150.50", l(1))
+                ' One file per species and generation date: the second pass (T2) adds to the first (T1).
+                Assert.Equal(4, l.Length)
+                Assert.Contains("00000000T1", l(0))
+                Assert.StartsWith("L3410001", l(2))
+                Assert.Contains("00F2      00000000T2", l(2))
+                Assert.Contains("0000000000150.5000", l(2))
+                Assert.Equal("U000101.1.00001.004           000000000000150.50", l(3))
         End Select
     End Sub
 
