@@ -91,6 +91,17 @@ Public Class EdicaoFinanceiraTests
         Assert.Empty(Dialogos)
     End Sub
 
+    ''' <summary>Ten titles stay in the grid, though its height holds fewer rows.</summary>
+    <Fact>
+    Public Sub BuscaDezTitulosSemPerderNenhum()
+        CR77LibLogin.HSIS.CustomID = "CST0083"
+        For i = 3 To 10
+            Executa("INSERT INTO MOV_FINANCEIRO_HEADER (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_TITULO) VALUES ('2024-03-15', '10:20:30', ?, '1', '03/2024', 'E1', ?)", CR77LibLogin.HSIS.CodEmpresa, "T" & i)
+        Next
+        Dim f = fAbreGeracao()
+        Assert.Equal(11, f.GridHeader.Rows)
+    End Sub
+
     <Theory>
     <InlineData("CST0083")>
     <InlineData("CST0060")>
