@@ -155,6 +155,29 @@ Public Class ApropriacaoTests
         f.Close()
     End Sub
 
+    ''' <summary>The GPS split of a month's rubric (type 3) and of a worked-hours rubric (type 4) of the same person.</summary>
+    <Fact>
+    Public Sub LotacaoPorGPSDoMesEDoContrato()
+        Executa("DELETE FROM HIST_COD_GFIP", "UPDATE RUBRICA SET rubParticipaRateio = 3 WHERE rubCodigoRubrica = 10",
+                "INSERT INTO RUBRICA (rubCodEmpresa, rubCodigoRubrica, rubDenominacao, rubTipo, rubParticipaRateio, rubIndImpressao, rubPrioridade) VALUES ('001', 30, 'Horas', 'P', 4, 6, 1)",
+                "INSERT INTO FICHAFINANC_DETALHE VALUES (901, '0101', '0101', 202403, '2024-03-01', '2024-03-31', 0, 30, 10, 300, 0)",
+                "INSERT INTO HIST_COD_GFIP VALUES (901, '2024-03-11', '001', NULL), (901, '2024-03-21', '001', '0007')",
+                "INSERT INTO SIS_OPCAO_MODULO (NroModulo, NroOpcao, Valor) VALUES (6, 8, '2') ON DUPLICATE KEY UPDATE Valor = '2'")
+        CTLib.CT_RateioProjetoLotac = 1
+        Dim f As New f77ApropriaProjetoLotac
+        f.Show(0)
+        f.lstTpFolha.set_Selected(0, True)
+        BuscaEMarca(f)
+        Responde(DialogResult.Yes)
+        Aciona(f, "cmdGeraRateio_Click")
+        ' A code without reserve keeps the header's G1; code 7 holds 11 of the month's 31 days, and
+        ' 11 of the 1552 days since the contract's start.
+        Assert.Equal(645.16, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'G1' AND rtlCodigoRubrica = 10"))
+        Assert.Equal(354.84, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = '7' AND rtlCodigoRubrica = 10"))
+        Assert.Equal(2.13, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = '7' AND rtlCodigoRubrica = 30"))
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub ProjetoSemUnicoPreponderanteVaiAoResumo()
         Executa("UPDATE PROJETO_PESSOA SET pjpPreponderante = 1")
