@@ -304,6 +304,7 @@ Partial Class f77ApropriaProjetoLotac
 		Else 
 			sSql = sSql & " ORDER BY finCodPessoa, finCodigoRubrica ASC"
 		End If 
+		dset.Close()
 		dset = HSIS.BDConexao.Execute(sSql, , 0)
 		
 		'--- Inicializa a barra de progresso
@@ -327,6 +328,7 @@ Partial Class f77ApropriaProjetoLotac
 				Sql = Sql & " AND pjpCompetInicial <= " & llCompetencia
 				Sql = Sql & " AND (pjpCompetFinal = 0 OR pjpCompetFinal >= " & llCompetencia & ")"
 				Sql = Sql & " ORDER BY pjpCodProjeto"
+				If Not dsetprg Is Nothing AndAlso dsetprg.State <> ADODB.ObjectStateEnum.adStateClosed Then dsetprg.Close()
 				dsetprg = HSIS.BDConexao.Execute(Sql, , 0)
 				
 				bFlagPreponderante = False
