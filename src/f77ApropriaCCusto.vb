@@ -407,6 +407,7 @@ L1:
         ' Entries are processed per person and rubric. fGravaRateio reads the current row of dset,
         ' so dset must stay on the entry being allocated while it runs.
         sAnoMes &= " ORDER BY finCodPessoa, finCodigoRubrica"
+        dset.Close()
         dset = HSIS.BDConexao.Execute(sAnoMes, , 0)
 
         bRet = CR_fSetProgresso("Cálculo da Apropriação...", 2, "Inicializando... ", "", 0)
