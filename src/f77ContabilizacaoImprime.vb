@@ -574,7 +574,7 @@ EscolheArquivo:
                         " AND {LCTO_CONTABIL_PROJ_ATIV.lctCodEmpresa} = '" & CR77LibLogin.HSIS.CodEmpresa & "'" & _
                         " AND  {LCTO_CONTABIL_PROJ_ATIV.lctDataCompet} = " & llCompetencia
                 '
-                Report1.SetFormula("NomEmpr= '" & CR77LibLogin.HSIS.NomeEmpresa & "'", 0) 'Nome da Empresa
+                Report1.SetFormula("NomEmpr= '" & Replace(CR77LibLogin.HSIS.NomeEmpresa, "'", "''") & "'", 0) 'Nome da Empresa
                 '
                 Report1.SetFormula("maskImpCtaEstrut= '" & Cmp & "'", 1) 'Código Estrutural
                 '
@@ -697,7 +697,7 @@ EscolheArquivo:
                 '
                 Report1.SelectionFormula = m
                 '
-                Report1.SetFormula("NomEmpr= '" & CR77LibLogin.HSIS.NomeEmpresa & "'", 0) 'Nome da Empresa
+                Report1.SetFormula("NomEmpr= '" & Replace(CR77LibLogin.HSIS.NomeEmpresa, "'", "''") & "'", 0) 'Nome da Empresa
                 Report1.SetFormula("maskImpCtaEstrut= '" & Cmp & "'", 1) 'Código Estrutural
                 Report1.SetFormula("maskImpCCu= '" & g & "'", 2) 'Código C.Custo
                 Report1.SetFormula("maskImpCtaDet= '" & sMascDet & "'", 3) 'Conta Detalhada
