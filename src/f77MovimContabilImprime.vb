@@ -91,7 +91,7 @@ Partial Friend Class f77MovimContabilImprime
             Report1.SelectionFormula = sWhere
             ' Formula slots 0 and 1 are addressed by index, so the report's formulas must keep
             ' this order.
-            Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+            Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
             Report1.SetFormula("DtCompetAux= '" & lsDtCompet & "'", 1)
             Report1.ReportFileName = CR_f76MontaNomeExterno("rrprvs", False, 0)
         Else
@@ -107,7 +107,7 @@ Partial Friend Class f77MovimContabilImprime
             End If
 
             Report1.SelectionFormula = sWhere
-            Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+            Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
             Report1.SetFormula("DtCompetAux= '" & lsDtCompet & "'", 1)
             Report1.ReportFileName = CR_f76MontaNomeExterno("rrprva", False, 0)
         End If
