@@ -133,7 +133,7 @@ Partial Friend Class f77EstruturaContaImprime
 		End If
 		Report1.SelectionFormula = sSelFormula
 		
-		Report1.SetFormula("NomEmpr= '" & CR77LibLogin.HSIS.NomeEmpresa & "'", 0)
+		Report1.SetFormula("NomEmpr= '" & Replace(CR77LibLogin.HSIS.NomeEmpresa, "'", "''") & "'", 0)
 		If opRel(0).Value Then
 			Report1.SetFormula("maskImpCtaEstrut= '" & sMaskParamCta & "'", 1)
 			Report1.SetFormula("maskImpCCu= '" & sMascPadraoPartidas & "'", 2)
