@@ -143,7 +143,7 @@ Partial Friend Class f77HistoricoContabil
                 Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 
                 Report1.LogOnServer(CR_oRegConexao.FonteDados, CR_oRegConexao.UserID, CR_oRegConexao.UserPWD)
-                Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 1)
+                Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 1)
                 Report1.ReportFileName = CR_f76MontaNomeExterno("rrhsct", False, 0)
 
                 If Report1.Action(1) = False Then
