@@ -109,7 +109,7 @@ Partial Friend Class f77HistoricoContabilComplemento
                 MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
                 With Report1
                     Call .LogOnServer(CR_oRegConexao.FonteDados, CR_oRegConexao.UserID, CR_oRegConexao.UserPWD)
-                    Call .SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 1)
+                    Call .SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 1)
                     .ReportFileName = CR_f76MontaNomeExterno("rrcphs", False, 0)
                     If Not .Action(1) Then oErr.CR_ExibeErros(.CodErro, .MsgErro, 16, "Impressão", 0)
                 End With
