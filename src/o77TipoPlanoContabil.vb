@@ -128,6 +128,7 @@ Friend Class o77TipoPlanoContabil
 10030:          Exit Sub
         End If
 10040:      If Not mvarDset Is Nothing Then mvarDset.Close()
+10042:      mvarDset = Nothing
 10045:      strSQL = "SELECT * FROM TIPO_PLANO "
 10050:      strSQL = strSQL & " WHERE tplCodEmpresa = '" & fSqlTexto(mtplCodEmpresa) & "'"
 10055:      If Not mvarTotalSet Then
