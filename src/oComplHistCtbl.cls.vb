@@ -106,6 +106,7 @@ Friend Class oComplHistCtbl
 		
 		If Not (mvarDset Is Nothing) Then
 			mvarDset.Close()
+			mvarDset = Nothing
 		End If
 		
 		' Doubling single quotes keeps the literal closed, so A'B is sent as 'A''B'. Only rows for
