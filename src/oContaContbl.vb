@@ -256,6 +256,7 @@ Class oContaContbl
             On Error GoTo Trata_Erro
             ' A recordset from an earlier call is closed before being replaced.
             If Not mvarDset Is Nothing Then mvarDset.Close()
+            mvarDset = Nothing
             sSQL = "SELECT * FROM CONTA_CONTABIL "
             sSQL = sSQL & " WHERE ccoCodEmpresa = ?"
             sSQL = sSQL & " AND ccoCodPlanoContas = ?"
@@ -299,6 +300,7 @@ Trata_Erro:
         Else
             On Error GoTo Trata_Erro
             If Not mvarDset Is Nothing Then mvarDset.Close()
+            mvarDset = Nothing
             sSQL = "SELECT * FROM CONTA_CONTABIL "
             sSQL = sSQL & " WHERE ccoCodEmpresa = ?"
             sSQL = sSQL & " AND ccoCodPlanoContas = ?"
