@@ -246,6 +246,7 @@ Friend Class o77ParametroCalculo
 10030:          On Error GoTo 10150
 
 10035:          If Not (mvarDset Is Nothing) Then mvarDset.Close()
+10037:          mvarDset = Nothing
 
 10040:          mSQL = "SELECT * "
 10045:          mSQL = mSQL & " FROM PARAMCALC WHERE "
