@@ -96,6 +96,7 @@ Friend Class oCaracHeader
 		' row.
 		If Not (mvarDset Is Nothing) Then
 			mvarDset.Close()
+			mvarDset = Nothing
 		End If
 		
 		SQL = "SELECT * FROM CARACTERISTICA_HEADER"
