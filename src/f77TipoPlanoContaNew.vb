@@ -482,6 +482,7 @@ ErrorHandler:
 	Private Sub sMostraGrid()
 		
 		Dim liCnt As Short
+		Dim loSet As o77TipoPlanoContabil
 		
 		On Error GoTo ErrorHandler
 		
@@ -490,7 +491,12 @@ ErrorHandler:
 		'** Limpa o grid
         Call CRObsoletas.CR_sLimpaGrid(grCot)
 		
-		With oTpPlano
+		' A separate record object, so a record loaded from a click during the fill leaves this set alone.
+		loSet = New o77TipoPlanoContabil
+		loSet.BD = CR77LibLogin.HSIS.BDConexao
+		loSet.TipoBanco = CR77LibLogin.HSIS.BDClasse
+		
+		With loSet
 			.CodEmpresa = CR77Lib.P_EmpPlnContbl
 			.TotalSet = True
 			.MontaSet()
@@ -537,6 +543,7 @@ ErrorHandler:
 				DoEvents6()
 			Loop 
 		End With
+		loSet.Dispose()
 		
 		MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 		
