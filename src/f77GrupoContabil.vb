@@ -562,7 +562,12 @@ TrataErro:
 
         sMontaCabec()
 
-        With oGrpCtbl
+        ' A separate record object, so a record loaded from a click during the fill leaves this set alone.
+        Dim loSet As New o77GrupoContabil
+        loSet.BD = CR77LibLogin.HSIS.BDConexao
+        loSet.TipoBanco = CR77LibLogin.HSIS.BDClasse
+
+        With loSet
             .CodEmpresa = P_EmpRubrica
             .CstCodEmpresa = P_EmpPlnContbl
             .CodGrupo = Val(txCodGrupo.Text)
@@ -611,6 +616,7 @@ TrataErro:
             Loop
 
         End With
+        loSet.Dispose()
 
 EndRotina:
         Me.MousePointer = vbDefault
