@@ -260,7 +260,12 @@ Public Class ContabilCadastrosTests
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM GRUPAMENTO_CONTABILIZACAO WHERE gcoCodPlanoContas = 'T5' AND gcoCodSubGrupo = 2 AND gcoReserva = 'CR9' AND gcoPercentual = 60"))
         Assert.Equal("CR9", f.grCot.get_TextMatrix(Linha(f.grCot, "2"), 5))
         Executa("UPDATE GRUPAMENTO_CONTABILIZACAO SET gcoPercentual = 100 WHERE gcoCodPlanoContas = 'T5'")
+        ' After that edit, closing sums every row of the sub-group: 60 and 40 on two accounts total 100.
+        Consulta("UPDATE GRUPAMENTO_CONTABILIZACAO SET gcoPercentual = 60 WHERE gcoCodPlanoContas = ? AND gcoCodSubGrupo = 2", "T5")
+        Consulta("INSERT INTO CONTA_ESTRUTURA (cstCodEmpresa, cstCodPlanoContas, cstCodContaEstrutMestra, cstDenominacao, cstNatureza, cstCaractOrganiz) VALUES (?, ?, ?, ?, ?, 4)", "001", "T5", "21", "Férias", "1")
+        Consulta("INSERT INTO GRUPAMENTO_CONTABILIZACAO (gcoCodEmpresa, gcoCodGrupo, gcoCodSubGrupo, gcoCodPlanoContas, gcoCodContaEstrutMestra, gcoPercentual, gcoReserva) VALUES (?, 901, 2, ?, ?, 40, '')", "001", "T5", "21")
         VBLibrary.VB6Methods.Unload6(f)
+        Assert.True(f.IsDisposed)
     End Sub
 
 End Class
