@@ -21,6 +21,7 @@ Partial Friend Class f77CadEspeciePagto
 		Dim iRows As Short
 		Dim iCodos As Short
         With oEspPagFol
+            .CodEmpresa = "000"
             .BuscaVincFolha(txCodEspecie.Text)
             ' Row 0 holds the header written by sMontaCabecVincFolha, so data starts at row 1.
             iRows = 1
