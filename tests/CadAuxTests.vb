@@ -130,6 +130,18 @@ Public Class CadAuxTests
         Assert.Equal(1, Conta("SELECT COUNT(*) FROM FIN_ESPECIE_PAGTO_FOLHA WHERE CodEmpresa = '000' AND CodEspecie = 'T1' AND CodFolha = 'T1'"))
         Aciona(f, "grFolha_DblClick")
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM FIN_ESPECIE_PAGTO_FOLHA WHERE CodEspecie = 'T1'"))
+
+        ' Opened again, the sheet stands once and linked: another company's link of it is not counted.
+        Consulta("INSERT INTO FIN_ESPECIE_PAGTO_FOLHA (CodEmpresa, CodEspecie, CodFolha) VALUES (?, ?, ?), (?, ?, ?)", "000", "T1", "T1", "001", "T1", "T1")
+        VBLibrary.VB6Methods.Unload6(f)
+        f = Global.ZentaRia.My.MyProject.Forms.f77CadEspeciePagto
+        f.Show(0)
+        Linha(f.grEspPg, "T1")
+        Aciona(f, "grEspPg_Click")
+        Assert.Equal(1, Enumerable.Range(1, f.grFolha.Rows - 1).Count(Function(i) f.grFolha.get_TextMatrix(i, 0) = "T1"))
+        Linha(f.grFolha, "T1")
+        f.grFolha.Col = 2
+        Assert.Same(f.picOK.Picture, f.grFolha.CellPicture)
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
