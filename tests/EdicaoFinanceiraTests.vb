@@ -194,6 +194,12 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("2", d.TxDetalhe(30).Text)
         Assert.Equal("1.1.01", d.TxDetalhe(40).Text)
         Assert.Empty(Dialogos)
+
+        ' A line that is gone since the list was built is not shown, nor opened for editing, with the last one's data.
+        Executa("DELETE FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = ? AND ID_LINHA = ?", "T1", "1")
+        ClicaLinha(d, d.GridDet, 1, "DblClick")
+        Assert.Equal("", d.TxDetalhe(30).Text)
+        Assert.True(d.TxDetalhe(40).Locked)
     End Sub
 
     <Fact>
@@ -205,6 +211,12 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("2.2.02", Le("SELECT ID_CONTA_CONTABIL FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T1' AND ID_LINHA = '1'"))
         Assert.Equal("1.1.01", Le("SELECT ID_CONTA_CONTABIL FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T1' AND ID_LINHA = '2'"))
         Assert.Empty(Dialogos)
+
+        ' A supplier type other than I or G is refused, and the line keeps its own.
+        ClicaLinha(d, d.GridDet, 1, "DblClick")
+        d.TxDetalhe(31).Text = "X"
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+        Assert.Equal("I", Le("SELECT ID_TIPO_FORNECEDOR FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = ? AND ID_LINHA = ?", "T1", "1"))
 
         ClicaLinha(d, d.GridDet, 2)
         Responde(System.Windows.Forms.DialogResult.Yes)
