@@ -764,7 +764,7 @@ L1:
 
                 Report1.SelectionFormula = sSelFormula
 
-                Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+                Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
                 Report1.SetFormula("DtCompetAux= '" & llCompetencia & "'", 1)
                 Report1.SetFormula("Cotacao= " & oLib.CR_DesformatVlr(CStr(vTaxa)), 2)
 

@@ -1360,7 +1360,7 @@ ReadNextDetContCtbl:
         wFormCCu = wFormCCu & " AND {CENTRO_CUSTO.ccuCodEmpresa} in ['" & P_EmpCCusto & "', '']"
       End If
       Report1.SelectionFormula = wFormCCu
-      Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+      Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
       Report1.SetFormula("maskImpCtaEstrut= '" & sCodContaCta & "'", 1)
       Report1.SetFormula("maskImpCCu= '" & sCodCCustoCta & "'", 2)
       Report1.SetFormula("DtCompetAux= '" & lsDtCompet & "'", 3)

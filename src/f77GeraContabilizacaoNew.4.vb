@@ -2357,7 +2357,7 @@ Proximo1:
 
             End If
             Report1.SelectionFormula = sSelFormula
-            Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+            Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
             Report1.SetFormula("maskImpCtaEstrut= '" & sMaskCta & "'", 1)
             Report1.SetFormula("maskImpCCu= '" & sMaskCCusto & "'", 2)
             Report1.SetFormula("DtCompetAux= '" & lsDtCompet & "'", 3)

@@ -165,7 +165,7 @@ Partial Friend Class f77RateioLotacao
 
         ' Formula slots are addressed by index 0 to 5. Slots 3 to 5 carry the allocation structure
         ' only for the allocation-unit report.
-        Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+        Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
         Report1.SetFormula("DtCompetAux= '" & CStr(llCompetencia) & "'", 1)
         Report1.SetFormula("Cotacao= " & oLib.CR_DesformatVlr(CStr(dFatorCont)), 2)
         If Me.opRes(0).Value Then

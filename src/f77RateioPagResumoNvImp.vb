@@ -427,7 +427,7 @@ Retorno18:
 		sFormula = sFormula & " AND {FOLHA_RESUMO.CodRelatorio} = 'FOLRAT'"
 		Report1.SelectionFormula = sFormula
 		
-		Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+		Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
 		Report1.SetFormula("DtCompetAux= '" & RT_lCompetencia & "'", 1)
 		Report1.SetFormula(("DtInicVig= '" & RT_dDtIniVig) & "'", 2)
 		Report1.SetFormula(("DtFimVig= '" & RT_dDtFimVig) & "'", 3)

@@ -378,7 +378,7 @@ Retorno18:
 
         Report1.SelectionFormula = sSelFormula
 
-        Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+        Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
         Report1.SetFormula("DtCompetAux= '" & RT_lCompetencia & "'", 1)
         Report1.SetFormula("DtInicVig= '" & RT_dDtIniVig & "'", 2)
         Report1.SetFormula("DtFimVig= '" & RT_dDtFimVig & "'", 3)

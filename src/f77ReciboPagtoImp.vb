@@ -299,7 +299,7 @@ Pula1:
             ' iRel is 0 on the first pass, which sets formula slots 0 to 16. On the retry pass
             ' after SAI it is 1, and these formulas are not sent.
             If iRel = 0 Then
-                .SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+                .SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
                 .SetFormula("I_sCodEmp= '" & HSIS.CodEmpresa & "'", 1)
                 .SetFormula("P_EmpLotac= '" & P_EmpLotac & "'", 2)
                 .SetFormula("P_EmpCCusto= '" & P_EmpCCusto & "'", 3)
