@@ -349,7 +349,7 @@ B1:
 		Sql = Sql & " rtpCodProjeto, rtpCodAtividade, mapCodCentroCusto, mapParticipacao, rtpDataPagto"
 		sFrom = " FROM GRUPAMENTO_RUBRICA, FICHAFINANC_HEADER, FICHAFINANC_DETALHE,"
 		sFrom = sFrom & " RATEIO_PROJETO_ATIV, MAPA_CUSTO, CENTRO_CUSTO"
-		sFrom = sFrom & " WHERE grrCodGrupo=" & vrCodGrupo
+		sFrom = sFrom & " WHERE grrCodEmpresa='" & P_EmpRubrica & "' AND grrCodGrupo=" & vrCodGrupo
 		sFrom = sFrom & " AND fihCodEmpresa='" & HSIS.CodEmpresa & "'"
 		sFrom = sFrom & " AND fihCodPessoa = finCodPessoa"
 		sFrom = sFrom & " AND fihDataCompet = finDataCompet"
