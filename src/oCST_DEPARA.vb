@@ -430,11 +430,11 @@ Exclui_Err:
            '--
            mSQL = mSQL & "$[" & mCodHumanus & "],"
            '--
-           mSQL = mSQL & "$[" & CR77Lib.oLib.CR_fCheckTexto(mDenHumanus) & "],"
+           mSQL = mSQL & "$[" & mDenHumanus & "],"
            '--
 		mSQL = mSQL & "$[" & mCodDestino & "],"
            '--
-           mSQL = mSQL & "$[" & CR77Lib.oLib.CR_fCheckTexto(mDenDestino) & "]"
+           mSQL = mSQL & "$[" & mDenDestino & "]"
 		'--
 		mSQL = mSQL & ")"
 
