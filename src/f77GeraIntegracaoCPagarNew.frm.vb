@@ -465,9 +465,16 @@ Reinicio:
 11450:              oCtTrab.HoraGeracao = HoraChave
 11455:              oCtTrab.DataHora = DataChave & HoraChave
 11460:              oCtTrab.CodEmpresa = sCodEmpresa
-11465:              If Not oCtTrab.VerifChavePrinc() Then
+                    oMovFHea.ID_DATA_GERACAO = DataChave
+                    oMovFHea.ID_HORA_GERACAO = HoraChave
+                    oMovFHea.ID_EMP_CODIGO_HUMANUS = sCodEmpresa
+11465:              If Not oCtTrab.VerifChavePrinc() And Not oMovFHea.VerifChavePrinc() Then
 11470:                  Exit Do
 11475:              End If
+                    ' A key that the work lines or the titles already hold is waited out until the
+                    ' clock gives a free one.
+                    DataChave = VB6Methods.Format6(Today, "dd/mm/yyyy", 0, 0)
+                    HoraChave = VB6Methods.Format6(TimeOfDay, "hh:mm:ss", 0, 0)
 11480:          Loop
 11485:          bAlterouFila = 0
 11490:          TamQuebra = 1
