@@ -421,7 +421,7 @@ Trata_Erro:
 		VBLibrary.VB6ArrayMethods.Erase6(vtCSGI)
 		VBLibrary.VB6ArrayMethods.Erase6(vtCSGF)
 		
-		My.Forms.f77GeraContabilizacao = Nothing
+		My.Forms.f77GeraContabilizacaoNew = Nothing
 		
 		MousePointer = VBRUN.MousePointerConstants.vbDefault
 		
