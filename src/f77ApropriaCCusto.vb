@@ -335,6 +335,7 @@ L1:
             Sql &= " AND rtcTipoFolhaSecund = '" & fSqlStr(vtCodFolha(iLin)) & "'"
             Sql &= " AND rtcDtInicVigencia = " & oLib.CR_FormatData(CStr(vtDtInicVigencia(iLin)), HSIS.BDClasse)
             Sql &= " AND rtcCaracFolha = " & vtCaracFolha(iLin)
+            Sql &= " AND rtcDataCompet = " & llCompetencia
             HSIS.BDConexao.Execute(Sql, , -1)
         Next iLin
 
@@ -406,6 +407,7 @@ L1:
         ' Entries are processed per person and rubric. fGravaRateio reads the current row of dset,
         ' so dset must stay on the entry being allocated while it runs.
         sAnoMes &= " ORDER BY finCodPessoa, finCodigoRubrica"
+        dset.Close()
         dset = HSIS.BDConexao.Execute(sAnoMes, , 0)
 
         bRet = CR_fSetProgresso("Cálculo da Apropriação...", 2, "Inicializando... ", "", 0)
@@ -415,6 +417,7 @@ L1:
             Sql &= " WHERE mapCodEmpresa = '" & fSqlStr(P_EmpLotac) & "'"
             Sql &= " AND mapCodLotacao = '" & fSqlStr(dset.Fields("fihCodLotacao").Value) & "'"
             sAnoMes = "SELECT Count(*) AS C " & Sql
+            If dsetccg IsNot Nothing AndAlso dsetccg.State <> 0 Then dsetccg.Close()
             dsetccg = HSIS.BDConexao.Execute(sAnoMes, , 0)
             Dim iCcg As Short
 
@@ -429,6 +432,7 @@ L1:
                 GoTo L2
             Else
                 sAnoMes = "SELECT * " & Sql
+                dsetccg.Close()
                 dsetccg = HSIS.BDConexao.Execute(sAnoMes, , 0)
             End If
 
@@ -760,7 +764,7 @@ L1:
 
                 Report1.SelectionFormula = sSelFormula
 
-                Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+                Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
                 Report1.SetFormula("DtCompetAux= '" & llCompetencia & "'", 1)
                 Report1.SetFormula("Cotacao= " & oLib.CR_DesformatVlr(CStr(vTaxa)), 2)
 

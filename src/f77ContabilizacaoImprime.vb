@@ -524,9 +524,9 @@ EscolheArquivo:
                     Case 3
                         Report1.PrintFormatType = CRRelMgr80.crExpFormatType.crFormatReport
                     Case 4
-                        Report1.PrintFormatType = CRRelMgr80.crExpFormatType.crFormatCharSep
-                    Case 5
                         Report1.PrintFormatType = CRRelMgr80.crExpFormatType.crFormatDelimited
+                    Case 5
+                        Report1.PrintFormatType = CRRelMgr80.crExpFormatType.crFormatCharSep
                     Case 6
                         Report1.PrintFormatType = CRRelMgr80.crExpFormatType.crFormatTabSep
                 End Select
@@ -574,7 +574,7 @@ EscolheArquivo:
                         " AND {LCTO_CONTABIL_PROJ_ATIV.lctCodEmpresa} = '" & CR77LibLogin.HSIS.CodEmpresa & "'" & _
                         " AND  {LCTO_CONTABIL_PROJ_ATIV.lctDataCompet} = " & llCompetencia
                 '
-                Report1.SetFormula("NomEmpr= '" & CR77LibLogin.HSIS.NomeEmpresa & "'", 0) 'Nome da Empresa
+                Report1.SetFormula("NomEmpr= '" & Replace(CR77LibLogin.HSIS.NomeEmpresa, "'", "''") & "'", 0) 'Nome da Empresa
                 '
                 Report1.SetFormula("maskImpCtaEstrut= '" & Cmp & "'", 1) 'Código Estrutural
                 '
@@ -697,7 +697,7 @@ EscolheArquivo:
                 '
                 Report1.SelectionFormula = m
                 '
-                Report1.SetFormula("NomEmpr= '" & CR77LibLogin.HSIS.NomeEmpresa & "'", 0) 'Nome da Empresa
+                Report1.SetFormula("NomEmpr= '" & Replace(CR77LibLogin.HSIS.NomeEmpresa, "'", "''") & "'", 0) 'Nome da Empresa
                 Report1.SetFormula("maskImpCtaEstrut= '" & Cmp & "'", 1) 'Código Estrutural
                 Report1.SetFormula("maskImpCCu= '" & g & "'", 2) 'Código C.Custo
                 Report1.SetFormula("maskImpCtaDet= '" & sMascDet & "'", 3) 'Conta Detalhada

@@ -4,7 +4,7 @@ Partial Class f77GeraContabilizacao
   Private Sub cmdGeraCtbl_Click() Handles cmdGeraCtbl.Click
 
     '------------------------------------------------------------
-    Dim rVlrTransf As Double, sPerc As Single, rVlrAcumTransf As Double, rValor As Double, rPercAcum As Double
+    Dim rVlrTransf As Double, sPerc As Double, rVlrAcumTransf As Double, rValor As Double, rPercAcum As Double
     Dim vlVlr As Double, vlVlrRef As Double
     Dim fCRtoGrid As Single
     Dim iLastCodHist As Short, lLastCodPessoa As Integer
@@ -449,7 +449,7 @@ Partial Class f77GeraContabilizacao
       sql = sql & " rtpCodProjeto, mapCodCentroCusto, mapParticipacao"
       sql = sql & " FROM GRUPAMENTO_RUBRICA, FICHAFINANC_HEADER" & HSIS.WithNolock & ", "
       sql = sql & " RATEIO_PROJETO, MAPA_CUSTO"
-      sql = sql & " WHERE grrCodGrupo=" & vrCodGrupo
+      sql = sql & " WHERE grrCodEmpresa='" & P_EmpRubrica & "' AND grrCodGrupo=" & vrCodGrupo
       sql = sql & " AND fihCodEmpresa='" & HSIS.CodEmpresa & "'"
       sql = sql & " AND fihCodPessoa = rtpCodPessoa"
       sql = sql & " AND fihDataCompet = rtpDataCompet"
@@ -519,7 +519,7 @@ Partial Class f77GeraContabilizacao
       vlVlrRef = CDbl(oLib.CR_fFormataValor(dset.Fields("VLR").Value))
 
       '--- Verificar se o percentual acumulado de participação completa 100...
-      If sPerc + CDbl(oLib.CR_fFormataValor("" & dset.Fields("mapParticipacao").Value)) = 100 Then
+      If Math.Round(sPerc + CDbl(oLib.CR_fFormataValor("" & dset.Fields("mapParticipacao").Value)), 2) = 100 Then
         If sPerc = 0 Then
           rVlrTransf = vlVlr
           sPerc = 0
@@ -674,7 +674,11 @@ Partial Class f77GeraContabilizacao
                   .CodLotacao = sCCustoAux
                   .CodCentroCusto = sCCustoAux
                 Else
-                  .CodLotacao = dset.Fields("fihCodLotacao").Value
+                  If opContbl(0).Value Then
+                    .CodLotacao = dset.Fields("fihCodLotacao").Value
+                  Else
+                    .CodLotacao = dset.Fields("rtlCodLotacao").Value
+                  End If
                   .CodCentroCusto = dset.Fields("mapCodCentroCusto").Value
                 End If
               Else
@@ -1356,7 +1360,7 @@ ReadNextDetContCtbl:
         wFormCCu = wFormCCu & " AND {CENTRO_CUSTO.ccuCodEmpresa} in ['" & P_EmpCCusto & "', '']"
       End If
       Report1.SelectionFormula = wFormCCu
-      Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+      Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
       Report1.SetFormula("maskImpCtaEstrut= '" & sCodContaCta & "'", 1)
       Report1.SetFormula("maskImpCCu= '" & sCodCCustoCta & "'", 2)
       Report1.SetFormula("DtCompetAux= '" & lsDtCompet & "'", 3)

@@ -32,7 +32,7 @@ Partial Friend Class f77GeraContabilizacaoNew
         Dim sNomeFolhaNaoIntegra As String = ""
         Dim sSelFormula As String = ""
 
-        Dim dAcumMon As Single
+        Dim dAcumMon As Double
         Dim dValorRateio As Double
         Dim dAcumPerc As Double
         Dim dTotValor As Double
@@ -671,7 +671,7 @@ Partial Friend Class f77GeraContabilizacaoNew
                     sql = sql & " FROM GRUPAMENTO_RUBRICA, FICHAFINANC_HEADER, "
                     sql = sql & " RATEIO_PROJETO, MAPA_CUSTO"
                     ' 21/04/10
-                    sql = sql & " WHERE grrCodGrupo=" & vrCodGrupo _
+                    sql = sql & " WHERE grrCodEmpresa='" & P_EmpRubrica & "' AND grrCodGrupo=" & vrCodGrupo _
                         & " AND fihCodEmpresa='" & sCodEmpresaProc & "'"
                     sql = sql & " AND fihCodPessoa = rtpCodPessoa"
                     sql = sql & " AND fihDataCompet = rtpDataCompet"
@@ -762,7 +762,7 @@ Partial Friend Class f77GeraContabilizacaoNew
                     sql = sql & " FROM GRUPAMENTO_RUBRICA, FICHAFINANC_HEADER, "
                     sql = sql & " RATEIO_PROJETO_ATIV, MAPA_CUSTO, CENTRO_CUSTO"
                     ' 21/04/10
-                    sql = sql & " WHERE grrCodGrupo=" & vrCodGrupo _
+                    sql = sql & " WHERE grrCodEmpresa='" & P_EmpRubrica & "' AND grrCodGrupo=" & vrCodGrupo _
                         & " AND fihCodEmpresa='" & sCodEmpresaProc & "'"
                     sql = sql & " AND fihCodPessoa = rtpCodPessoa"
                     sql = sql & " AND fihDataCompet = rtpDataCompet"
@@ -857,7 +857,7 @@ Partial Friend Class f77GeraContabilizacaoNew
                 ' gives 3.33, 3.33 and 10.00 - 6.66 = 3.34. The accumulators reset only on an
                 ' exact 100, so the participations of one lotação must add up to exactly 100 and
                 ' its rows must arrive one after another.
-                If dAcumMon + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value) = 100 Then
+                If Math.Round(dAcumMon + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value), 2) = 100 Then
                     If dAcumMon = 0 Then
 
                         dValorRateio = dAux1
@@ -1028,7 +1028,11 @@ Partial Friend Class f77GeraContabilizacaoNew
                                     oCtTrab.CodLotacao = sNomeCampoAux
                                     oCtTrab.CodCentroCusto = sNomeCampoAux
                                 Else
-                                    oCtTrab.CodLotacao = dset.Fields("fihCodLotacao").Value
+                                    If opContbl(0).Value Then
+                                        oCtTrab.CodLotacao = dset.Fields("fihCodLotacao").Value
+                                    Else
+                                        oCtTrab.CodLotacao = dset.Fields("rtlCodLotacao").Value
+                                    End If
                                     oCtTrab.CodCentroCusto = dset.Fields("mapCodCentroCusto").Value
                                 End If
                             Else
@@ -1391,6 +1395,8 @@ Partial Friend Class f77GeraContabilizacaoNew
             ' History caches are cleared per company.
             sDescrHist = ""
             vrDescrHist = ""
+            iGrupoHist = 0
+            lGrupoCompl = 0
 
             ' Imprimir todos os lançamentos e/ou suas transferências
             '
@@ -1459,6 +1465,7 @@ Partial Friend Class f77GeraContabilizacaoNew
                     If dset.Fields("cstCaractOrganiz").Value = 8 Or _
                        dset.Fields("cstCaractOrganiz").Value = 9 Or _
                        dset.Fields("cstCaractOrganiz").Value = 19 Or _
+                       dset.Fields("cstCaractOrganiz").Value = 20 Or _
                        dset.Fields("cstCaractOrganiz").Value = 21 Or _
                        dset.Fields("cstCaractOrganiz").Value = 24 Or _
                        dset.Fields("cstCaractOrganiz").Value = 25 Or _
@@ -2350,7 +2357,7 @@ Proximo1:
 
             End If
             Report1.SelectionFormula = sSelFormula
-            Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+            Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
             Report1.SetFormula("maskImpCtaEstrut= '" & sMaskCta & "'", 1)
             Report1.SetFormula("maskImpCCu= '" & sMaskCCusto & "'", 2)
             Report1.SetFormula("DtCompetAux= '" & lsDtCompet & "'", 3)

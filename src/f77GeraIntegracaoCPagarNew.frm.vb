@@ -33,7 +33,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
         ' when a row's share brings the sum to exactly 100. Until then they carry into the next
         ' result row, so the shares of one value must arrive on consecutive rows and add up to
         ' 100.
-        Dim wPercentualCalculado As Single
+        Dim wPercentualCalculado As Double
         ' Same remainder scheme one level down: each cost-center slice (dFolhaRateio) is split
         ' across the configuration rows by vtPercentual. Example: a slice of 10.00 with shares
         ' 30/70 gives 3.00, then 10.00 - 3.00 = 7.00.
@@ -465,9 +465,16 @@ Reinicio:
 11450:              oCtTrab.HoraGeracao = HoraChave
 11455:              oCtTrab.DataHora = DataChave & HoraChave
 11460:              oCtTrab.CodEmpresa = sCodEmpresa
-11465:              If Not oCtTrab.VerifChavePrinc() Then
+                    oMovFHea.ID_DATA_GERACAO = DataChave
+                    oMovFHea.ID_HORA_GERACAO = HoraChave
+                    oMovFHea.ID_EMP_CODIGO_HUMANUS = sCodEmpresa
+11465:              If Not oCtTrab.VerifChavePrinc() And Not oMovFHea.VerifChavePrinc() Then
 11470:                  Exit Do
 11475:              End If
+                    ' A key that the work lines or the titles already hold is waited out until the
+                    ' clock gives a free one.
+                    DataChave = VB6Methods.Format6(Today, "dd/mm/yyyy", 0, 0)
+                    HoraChave = VB6Methods.Format6(TimeOfDay, "hh:mm:ss", 0, 0)
 11480:          Loop
 11485:          bAlterouFila = 0
 11490:          TamQuebra = 1
@@ -493,7 +500,7 @@ Reinicio:
 11515:          Sql = Sql & " rtpCodProjeto, rtpCodAtividade, mapCodCentroCusto, mapParticipacao, rtpDataPagto"
 11520:          wFrom = " FROM GRUPAMENTO_RUBRICA, FICHAFINANC_HEADER, FICHAFINANC_DETALHE,"
 11525:          wFrom = wFrom & " RATEIO_PROJETO_ATIV, MAPA_CUSTO, CENTRO_CUSTO"
-11530:          wFrom = wFrom & " WHERE grrCodGrupo=" & vrCodGrupo
+11530:          wFrom = wFrom & " WHERE grrCodEmpresa='" & P_EmpRubrica & "' AND grrCodGrupo=" & vrCodGrupo
 11535:          wFrom = wFrom & " AND fihCodEmpresa='" & sCodEmpresa & "'"
 11540:          wFrom = wFrom & " AND fihCodPessoa = finCodPessoa"
 11545:          wFrom = wFrom & " AND fihDataCompet = finDataCompet"
@@ -630,7 +637,7 @@ Reinicio:
 12010:              TamQuebra = 4
 12015:              dFolhaVal = oLib.CR_fFormataValor(dset.Fields("VLM").Value)
 12020:              dRefer = oLib.CR_fFormataValor(dset.Fields("VLR").Value)
-12025:              If wPercentualCalculado + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value) = 100 Then
+12025:              If Math.Round(wPercentualCalculado + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value), 2) = 100 Then
 12030:                  If wPercentualCalculado = 0 Then
 12035:                      dFolhaRateio = dFolhaVal
 12040:                      wPercentualCalculado = 0
@@ -1111,7 +1118,7 @@ ProxFilial:
 13925:                  If dset.Fields("cstCaractOrganiz").Value <> 21 And dset.Fields("cstCaractOrganiz").Value <> 24 And _
                            dset.Fields("cstCaractOrganiz").Value <> 25 And dset.Fields("cstCaractOrganiz").Value <> 26 Then
 13930:                      If dsetEP.Fields("GeracaoTitulo").Value = 0 Then
-13935:                          Sql = Sql & ", cttCodPessoa"
+13935:                          Sql = Sql & ", cttCodPessoa, cttTipoPessoa"
 13940:                      End If
 13945:                  End If
 13950:                  If dset.Fields("cstCaractOrganiz").Value <> 21 And dset.Fields("cstCaractOrganiz").Value <> 24 And _

@@ -430,6 +430,7 @@ Erro_CRTBAR1_Clicado:
             .CstCodEmpresa = P_EmpPlnContbl
             .CodGrupo = Val(txCodGrupo.Text)
             .CodPlanoContas = txCodPlanoContas.Text
+            .TotalSet = True
             .MontaSet()
             ' A non-zero Retorno straight after MontaSet, such as when the group has no rows,
             ' closes the form without any share check.
@@ -561,7 +562,12 @@ TrataErro:
 
         sMontaCabec()
 
-        With oGrpCtbl
+        ' A separate record object, so a record loaded from a click during the fill leaves this set alone.
+        Dim loSet As New o77GrupoContabil
+        loSet.BD = CR77LibLogin.HSIS.BDConexao
+        loSet.TipoBanco = CR77LibLogin.HSIS.BDClasse
+
+        With loSet
             .CodEmpresa = P_EmpRubrica
             .CstCodEmpresa = P_EmpPlnContbl
             .CodGrupo = Val(txCodGrupo.Text)
@@ -610,6 +616,7 @@ TrataErro:
             Loop
 
         End With
+        loSet.Dispose()
 
 EndRotina:
         Me.MousePointer = vbDefault
@@ -764,7 +771,7 @@ Ver_Erros:
             If Trim(txContaMestra.Text) <> "" Then
                 ' An empty name from the lookup means the code was not found. The code is then
                 ' cleared and focus returns to the box.
-                txDenomContaMestra.Text = oModObj.CR_fGetNomeCtaEstr(P_EmpRubrica, Trim(txCodPlanoContas.Text), Trim(txContaMestra.Text))
+                txDenomContaMestra.Text = oModObj.CR_fGetNomeCtaEstr(P_EmpPlnContbl, Trim(txCodPlanoContas.Text), Trim(txContaMestra.Text))
                 If txDenomContaMestra.Text = "" Then
                     Call MsgBox("Conta Mestra não encontrada!", VB.MsgBoxStyle.Information + VB.MsgBoxStyle.OKOnly, "Crítica")
                     txContaMestra.Text = ""
@@ -780,7 +787,7 @@ Ver_Erros:
     Private Sub txContaMestra_LostFocus() Handles txContaMestra.LostFocus
 
         If Trim(txContaMestra.Text) <> "" Then
-            txDenomContaMestra.Text = oModObj.CR_fGetNomeCtaEstr(P_EmpRubrica, Trim(txCodPlanoContas.Text), Trim(txContaMestra.Text))
+            txDenomContaMestra.Text = oModObj.CR_fGetNomeCtaEstr(P_EmpPlnContbl, Trim(txCodPlanoContas.Text), Trim(txContaMestra.Text))
             If txDenomContaMestra.Text = "" Then
                 Call MsgBox("Conta Mestra não encontrada!", VB.MsgBoxStyle.Information + VB.MsgBoxStyle.OKOnly, "Crítica")
                 txContaMestra.Text = ""

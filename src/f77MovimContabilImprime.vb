@@ -82,9 +82,8 @@ Partial Friend Class f77MovimContabilImprime
             If optOpc(1).Value = True Then
                 sWhere = sWhere & " AND {CONTABIL_TRAB.cttNroFilial} = " & iNroFilial
             ElseIf optOpc(2).Value = True Then
-                ' iNroFilial is set only by a successful matrícula selection, so Lotação filters
-                ' on the branch of the last one chosen, or zero before any.
-                sWhere = sWhere & " AND {CONTABIL_TRAB.cttNroFilial} = " & iNroFilial & " and {CONTABIL_TRAB.cttCodLotacao} = '" & txLotac.Text & "'"
+                ' Lotação filters on the lotação code alone, across every branch of the company.
+                sWhere = sWhere & " and {CONTABIL_TRAB.cttCodLotacao} = '" & txLotac.Text & "'"
             ElseIf optOpc(3).Value = True Then
                 sWhere = sWhere & " AND {CONTABIL_TRAB.cttCodPessoa} =" & lCodPessoa
             End If
@@ -92,7 +91,7 @@ Partial Friend Class f77MovimContabilImprime
             Report1.SelectionFormula = sWhere
             ' Formula slots 0 and 1 are addressed by index, so the report's formulas must keep
             ' this order.
-            Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+            Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
             Report1.SetFormula("DtCompetAux= '" & lsDtCompet & "'", 1)
             Report1.ReportFileName = CR_f76MontaNomeExterno("rrprvs", False, 0)
         Else
@@ -102,13 +101,13 @@ Partial Friend Class f77MovimContabilImprime
             If optOpc(1).Value = True Then
                 sWhere = sWhere & " AND {CONTABIL_TRAB_PROJ_ATIV.cttNroFilial} = " & iNroFilial
             ElseIf optOpc(2).Value = True Then
-                sWhere = sWhere & " AND {CONTABIL_TRAB_PROJ_ATIV.cttNroFilial} = " & iNroFilial & " and {CONTABIL_TRAB_PROJ_ATIV.cttCodLotacao} = '" & txLotac.Text & "'"
+                sWhere = sWhere & " and {CONTABIL_TRAB_PROJ_ATIV.cttCodLotacao} = '" & txLotac.Text & "'"
             ElseIf optOpc(3).Value = True Then
                 sWhere = sWhere & " AND {CONTABIL_TRAB_PROJ_ATIV.cttCodPessoa} =" & lCodPessoa
             End If
 
             Report1.SelectionFormula = sWhere
-            Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+            Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
             Report1.SetFormula("DtCompetAux= '" & lsDtCompet & "'", 1)
             Report1.ReportFileName = CR_f76MontaNomeExterno("rrprva", False, 0)
         End If

@@ -234,6 +234,7 @@ Friend Class f77RateioPagResumoNvImp
 			sSelect = sSelect & " ORDER BY rtlNroFilial, rtlCodLotacao, rtlCodPessoa ASC"
 		End If
 		
+		dsethd.Close()
 		dsethd = HSIS.BDConexao.Execute(sSelect, , 0)
 		
 		cnt = 0
@@ -426,7 +427,7 @@ Retorno18:
 		sFormula = sFormula & " AND {FOLHA_RESUMO.CodRelatorio} = 'FOLRAT'"
 		Report1.SelectionFormula = sFormula
 		
-		Report1.SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+		Report1.SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
 		Report1.SetFormula("DtCompetAux= '" & RT_lCompetencia & "'", 1)
 		Report1.SetFormula(("DtInicVig= '" & RT_dDtIniVig) & "'", 2)
 		Report1.SetFormula(("DtFimVig= '" & RT_dDtFimVig) & "'", 3)
@@ -463,6 +464,7 @@ Retorno18:
 		End If
 		
 Fim: 
+		If Not dsethd Is Nothing AndAlso dsethd.State <> 0 Then dsethd.Close()
 		oProgresso.CR_Termina()
 		MousePointer = VBRUN.MousePointerConstants.vbDefault
 		
@@ -561,6 +563,7 @@ Detalhe:
 			End Select
 			dsetdt.MoveNext()
 		End While
+		dsetdt.Close()
 		
 		GoTo RetornaGosub
 

@@ -140,6 +140,7 @@ Friend Class f77ReciboPagtoImp
             With oSQL
 
                 If .CR_Traduz(sSelect & sFROM, False) = True Then
+                    If Not dsettrb Is Nothing AndAlso dsettrb.State <> ADODB.ObjectStateEnum.adStateClosed Then dsettrb.Close()
                     dsettrb = HSIS.BDConexao.Execute(.CR_SQLGerado, , 0)
                 Else
                     Call oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Verificação Líquidos Zerados", 0)
@@ -166,6 +167,7 @@ Friend Class f77ReciboPagtoImp
             Call CR_fSetProgresso("Verificação Líquidos Zerados...", 2, "Inicializando... ", "", 0)
 
             sSelect = "SELECT  D.*"
+            dsettrb.Close()
 
             With oSQL
                 If .CR_Traduz(sSelect & sFROM & sOrderBy, False) = True Then
@@ -297,7 +299,7 @@ Pula1:
             ' iRel is 0 on the first pass, which sets formula slots 0 to 16. On the retry pass
             ' after SAI it is 1, and these formulas are not sent.
             If iRel = 0 Then
-                .SetFormula("NomEmpr= '" & HSIS.NomeEmpresa & "'", 0)
+                .SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 0)
                 .SetFormula("I_sCodEmp= '" & HSIS.CodEmpresa & "'", 1)
                 .SetFormula("P_EmpLotac= '" & P_EmpLotac & "'", 2)
                 .SetFormula("P_EmpCCusto= '" & P_EmpCCusto & "'", 3)

@@ -118,7 +118,9 @@ Partial Friend Class f77TipoPlanoContaNew
                     GoTo DefinicaoDupcPlano
                 End If
             Else
-                GoTo DefinicaoDupcPlano
+                Call MsgBox6("Informe o grupo de rubricas destino!", Microsoft.VisualBasic.MsgBoxStyle.Information, "Critica")
+                txCodGrupoDestino.SetFocus()
+                Exit Sub
             End If
         End If
         ' This rejects non-numeric codes and "0". With MaxLength 4, a code such as 9999 still fits
@@ -152,7 +154,7 @@ Partial Friend Class f77TipoPlanoContaNew
                 Exit Sub
             End If
         End With
-' Both answers to the "same group" question jump here, so no group checks run when the destination
+' A Yes answer to the "same group" question jumps here, so no group checks run when the destination
 ' group code is blank. Yes only adds a check that no destination group denomination was typed.
 DefinicaoDupcPlano:
 
@@ -332,7 +334,7 @@ ErrorHandler:
                 PL1.Campo2 = "grpDenominacao"
                 PL1.Sql = "GRUPO WHERE grpCodEmpresa='" & Replace(CStr(CR77Lib.P_EmpRubrica), "'", "''") & "'"
                 PL1.SqlOrdCod = "ORDER BY grpCodGrupo ASC"
-                PL1.SqlOrdAlfa = "ORDER BY grpCodGrupo ASC"
+                PL1.SqlOrdAlfa = "ORDER BY grpDenominacao ASC"
         End Select
         PL1.Ativa()
     End Sub
@@ -480,6 +482,7 @@ ErrorHandler:
 	Private Sub sMostraGrid()
 		
 		Dim liCnt As Short
+		Dim loSet As o77TipoPlanoContabil
 		
 		On Error GoTo ErrorHandler
 		
@@ -488,7 +491,12 @@ ErrorHandler:
 		'** Limpa o grid
         Call CRObsoletas.CR_sLimpaGrid(grCot)
 		
-		With oTpPlano
+		' A separate record object, so a record loaded from a click during the fill leaves this set alone.
+		loSet = New o77TipoPlanoContabil
+		loSet.BD = CR77LibLogin.HSIS.BDConexao
+		loSet.TipoBanco = CR77LibLogin.HSIS.BDClasse
+		
+		With loSet
 			.CodEmpresa = CR77Lib.P_EmpPlnContbl
 			.TotalSet = True
 			.MontaSet()
@@ -535,6 +543,7 @@ ErrorHandler:
 				DoEvents6()
 			Loop 
 		End With
+		loSet.Dispose()
 		
 		MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 		

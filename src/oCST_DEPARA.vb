@@ -96,7 +96,7 @@ Friend Class oCST_DEPARA
 		Set(ByVal Value As ADODB.Connection)
 			mCnx = New ADODB.Connection
 			mCnx = Value
-               mTotalSet = True
+               mTotalSet = False
 		End Set
 	End Property
 
@@ -430,11 +430,11 @@ Exclui_Err:
            '--
            mSQL = mSQL & "$[" & mCodHumanus & "],"
            '--
-           mSQL = mSQL & "$[" & CR77Lib.oLib.CR_fCheckTexto(mDenHumanus) & "],"
+           mSQL = mSQL & "$[" & mDenHumanus & "],"
            '--
 		mSQL = mSQL & "$[" & mCodDestino & "],"
            '--
-           mSQL = mSQL & "$[" & CR77Lib.oLib.CR_fCheckTexto(mDenDestino) & "]"
+           mSQL = mSQL & "$[" & mDenDestino & "]"
 		'--
 		mSQL = mSQL & ")"
 

@@ -106,6 +106,7 @@ Friend Class oComplHistCtbl
 		
 		If Not (mvarDset Is Nothing) Then
 			mvarDset.Close()
+			mvarDset = Nothing
 		End If
 		
 		' Doubling single quotes keeps the literal closed, so A'B is sent as 'A''B'. Only rows for
@@ -135,6 +136,8 @@ ERRO_SET:
 		
 		Dim SQL As String
 		Dim Inclui As Short
+		Dim rsChave As ADODB.Recordset
+		Dim SemChave As Boolean
 		
 		On Error GoTo ERRO_Salvar
 		
@@ -142,7 +145,11 @@ ERRO_SET:
 		SQL = SQL & " WHERE cplCodEmpresa = '" & Replace(mcplCodEmpresa, "'", "''") & "'"
 		SQL = SQL & " AND cplCodComplHistorico = " & CStr(mcplCodComplHistorico)
 		
-		If mvarCn.Execute(SQL, , 0).EOF Then
+		rsChave = mvarCn.Execute(SQL, , 0)
+		SemChave = rsChave.EOF
+		rsChave.Close()
+		rsChave = Nothing
+		If SemChave Then
 			If pModo = 1 Then
 				Inclui = 1
 			Else

@@ -246,6 +246,7 @@ Friend Class o77ParametroCalculo
 10030:          On Error GoTo 10150
 
 10035:          If Not (mvarDset Is Nothing) Then mvarDset.Close()
+10037:          mvarDset = Nothing
 
 10040:          mSQL = "SELECT * "
 10045:          mSQL = mSQL & " FROM PARAMCALC WHERE "
@@ -262,7 +263,7 @@ Friend Class o77ParametroCalculo
 10100:          End If
 10105:          mSQL = mSQL & " ORDER BY pclCodFolha ASC, pclDtInicVigencia ASC"
 
-10110:          mvarDset = CR77LibLogin.HSIS.BDConexao.Execute(mSQL, , 0)
+10110:          mvarDset = mvarCn.Execute(mSQL, , 0)
 
 10115:          If mvarDset.EOF Then
 10120:              mvarRetorno = 1

@@ -91,6 +91,17 @@ Public Class EdicaoFinanceiraTests
         Assert.Empty(Dialogos)
     End Sub
 
+    ''' <summary>Ten titles stay in the grid, though its height holds fewer rows.</summary>
+    <Fact>
+    Public Sub BuscaDezTitulosSemPerderNenhum()
+        CR77LibLogin.HSIS.CustomID = "CST0083"
+        For i = 3 To 10
+            Executa("INSERT INTO MOV_FINANCEIRO_HEADER (ID_DATA_GERACAO, ID_HORA_GERACAO, ID_EMP_CODIGO_HUMANUS, ID_FILIAL_CODIGO_HUMANUS, ID_COMPETENCIA, ID_ESPECIE_PAGAMENTO, ID_TITULO) VALUES ('2024-03-15', '10:20:30', ?, '1', '03/2024', 'E1', ?)", CR77LibLogin.HSIS.CodEmpresa, "T" & i)
+        Next
+        Dim f = fAbreGeracao()
+        Assert.Equal(11, f.GridHeader.Rows)
+    End Sub
+
     <Theory>
     <InlineData("CST0083")>
     <InlineData("CST0060")>
@@ -183,6 +194,12 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("2", d.TxDetalhe(30).Text)
         Assert.Equal("1.1.01", d.TxDetalhe(40).Text)
         Assert.Empty(Dialogos)
+
+        ' A line that is gone since the list was built is not shown, nor opened for editing, with the last one's data.
+        Executa("DELETE FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = ? AND ID_LINHA = ?", "T1", "1")
+        ClicaLinha(d, d.GridDet, 1, "DblClick")
+        Assert.Equal("", d.TxDetalhe(30).Text)
+        Assert.True(d.TxDetalhe(40).Locked)
     End Sub
 
     <Fact>
@@ -194,6 +211,12 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("2.2.02", Le("SELECT ID_CONTA_CONTABIL FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T1' AND ID_LINHA = '1'"))
         Assert.Equal("1.1.01", Le("SELECT ID_CONTA_CONTABIL FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = 'T1' AND ID_LINHA = '2'"))
         Assert.Empty(Dialogos)
+
+        ' A supplier type other than I or G is refused, and the line keeps its own.
+        ClicaLinha(d, d.GridDet, 1, "DblClick")
+        d.TxDetalhe(31).Text = "X"
+        d.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
+        Assert.Equal("I", Le("SELECT ID_TIPO_FORNECEDOR FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = ? AND ID_LINHA = ?", "T1", "1"))
 
         ClicaLinha(d, d.GridDet, 2)
         Responde(System.Windows.Forms.DialogResult.Yes)
@@ -357,12 +380,13 @@ Public Class EdicaoFinanceiraTests
                               "20/03/2024;001::Fornecedor;1.1.01;Especie 1-03/2024;75,25;;;;CC1;BRL;GVS",
                               "20/03/2024;001::Fornecedor;1.1.01;Especie 1-03/2024;;75,25;;;CC1;BRL;GVS"}, oArquivos("001_I_20032024.csv"))
             Case "CST0124"
-                ' One file per species and generation date: the second pass (T2) writes it again.
-                Assert.Equal(2, l.Length)
-                Assert.StartsWith("L3410001", l(0))
-                Assert.Contains("00F2      00000000T2", l(0))
-                Assert.Contains("0000000000150.5000", l(0))
-                Assert.Equal("U000101.1.00001.004           000000000000150.50", l(1))
+                ' One file per species and generation date: the second pass (T2) adds to the first (T1).
+                Assert.Equal(4, l.Length)
+                Assert.Contains("00000000T1", l(0))
+                Assert.StartsWith("L3410001", l(2))
+                Assert.Contains("00F2      00000000T2", l(2))
+                Assert.Contains("0000000000150.5000", l(2))
+                Assert.Equal("U000101.1.00001.004           000000000000150.50", l(3))
         End Select
     End Sub
 

@@ -93,6 +93,14 @@ Public Class InicioTests
         Assert.False(mMDI.mnuApropRat.Enabled)
         Assert.False(mMDI.Toolbar_Button8.Enabled)
         Assert.True(mMDI.mnuContab.Enabled)
+        ' Refused Contabilização as well, he is still refused the registers that he may not use.
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "CONTABIL", "0")
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "CALPAGTO", "0")
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "INTEGRFIN", "0")
+        EscolheEmpresa()
+        Assert.False(mMDI.mnuContab.Enabled)
+        Assert.False(mMDI.mnuCadAuxOpc(1).Enabled)
+        Assert.False(mMDI.mnuCadOpc(4).Enabled)
         ' A user refused the module has every menu disabled.
         Consulta("UPDATE SIS_RECURSO_USUARIO SET Privilegio = ? WHERE CodUsuario = ? AND CodRecurso = ?", "0", "OPER", "")
         EscolheEmpresa()
@@ -190,6 +198,10 @@ Public Class InicioTests
         Assert.Equal("ATIVO", mMDI.stBar.Panels(3).Text)
         Assert.Equal(iAntes + 1, fAuditorias(sBloqueio))
         Assert.Equal(iDesbloqueios + 1, fAuditorias("Módulo desbloqueado"))
+        ' Ten idle hours, more seconds than 16 bits hold, leave a limit of zero alone as well.
+        ZentaRia.Inatividade.I_UltimaEntrada = Environment.TickCount - 36000000
+        oTimer.Invoke(mMDI, Nothing)
+        Assert.Equal("ATIVO", mMDI.stBar.Panels(3).Text)
     End Sub
 
     <Fact>

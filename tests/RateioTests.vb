@@ -76,6 +76,17 @@ Public Class RateioTests
         Assert.Equal({677.42, 20.32}, Linha("20"))
     End Sub
 
+    ''' <summary>A GPS code change with no code counts its days under the run's own code, G1.</summary>
+    <Fact>
+    Public Sub RateioPeloHistoricoSemCodigo()
+        Executa("UPDATE RUBRICA SET rubParticipaRateio = 3 WHERE rubCodigoRubrica = 10",
+                "UPDATE SIS_OPCAO_MODULO SET Valor = '2' WHERE NroModulo = 6 AND NroOpcao = 8",
+                "INSERT INTO HIST_COD_GFIP VALUES (901, '2020-01-01', '001', '10'), (901, '2024-03-11', '001', NULL)")
+        GeraRateio().Close()
+        Assert.Equal({322.58, 9.68}, Linha("10"))
+        Assert.Equal({677.42, 20.32}, Linha("G1"))
+    End Sub
+
     ''' <summary>The other windows of days, up to the termination on 20/03: from the contract's start (type 4), from the
     ''' year's start (5, thirteenth salary) and from the acquisition period's start (7, termination).</summary>
     <Fact>
@@ -216,6 +227,26 @@ Public Class RateioTests
         f.Close()
     End Sub
 
+    ''' <summary>Declining a second ticked run that is not flagged keeps the allocation stored for the first.</summary>
+    <Fact>
+    Public Sub GeracaoRecusadaGuardaORateioGravado()
+        Executa("INSERT INTO TIPOFOLHA (tflCodEmpresa, tflCodFolha, tflDenominFolha, tflDenominRotina, tflTipoFolha, tflFolhaConsolidadora) VALUES ('001', '0102', 'Férias', 'Férias', 7, 0)",
+                "INSERT INTO PARAMCALC VALUES ('001', '0102', 202403, '2024-03-01', '2024-03-31', 0, 0, '2024-04-05', 0, '')",
+                "DELETE FROM SIS_FOLHA_PROCESSO WHERE NroProcesso = 5", "INSERT INTO SIS_FOLHA_PROCESSO VALUES (5, '000', '0101')")
+        Try
+            Dim f = GeraRateio()
+            f.grCot.Row = 2
+            Aciona(f, "grCot_Click")
+            Responde(DialogResult.No)
+            Aciona(f, "cmdGeraRateio_Click")
+            Assert.Equal({"Aviso"}, Dialogos)
+            Assert.Equal(1000.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L1' AND rtlCodigoRubrica = 10"))
+            f.Close()
+        Finally
+            Executa("DELETE FROM SIS_FOLHA_PROCESSO WHERE NroProcesso = 5")
+        End Try
+    End Sub
+
     ''' <summary>The export screen with March chosen and grouping 1 (subgroup 1 "Proventos", rubric 10) picked through its list and the Matrícula field chosen.</summary>
     Private Function AbreExportacao() As f77ExpFichaFinancNewFlex
         Executa("DELETE FROM GRUPO", "DELETE FROM GRUPAMENTO", "DELETE FROM GRUPAMENTO_RUBRICA", "DELETE FROM MATRICULA_EXTERNA", "DELETE FROM PESSOA_PESS", "DELETE FROM LOTACAO WHERE lotCodLotacao IN ('L1', 'L2')",
@@ -295,6 +326,9 @@ Public Class RateioTests
         Executa("DELETE FROM GRL_INFOR_ALVO_N WHERE griTipoBanco = 55", "DELETE FROM GRL_INFOR_ALVO_CLAUS WHERE gicTipoBanco = 55")
         Dim f = AbreExportacao()
         f.lstEmpresa.Selected(0) = True
+        ' A field listed before Matrícula but added after it keeps its place behind it.
+        f.lstCampos(0).Selected(4) = True
+        f.cmdAdicionaOuRemove(0).PerformClick()
         f.cmdSalvaCons.PerformClick()
         f.CRTBAR2.CR_ClicaBotao(1)
         Assert.Equal("0001", f.TxCodigo.Text)
@@ -309,6 +343,7 @@ Public Class RateioTests
         Assert.Equal("Rateio de março", f.TxNomeConsulta.Text)
         Assert.True(f.lstEmpresa.Selected(0))
         Assert.Equal("006 - Matrícula", f.lstCampos(1).List(0))
+        Assert.Equal("005 - Código Pessoa", f.lstCampos(1).List(1))
 
         f.cmdSalvaCons.PerformClick()
         Responde(DialogResult.Yes)
