@@ -358,17 +358,17 @@ L0:
                 ' A manual lock also requires all child forms to be closed. It sets
                 ' fModuloBloqueado, which QueryUnload checks. The automatic lock in Timer1_Timer
                 ' uses I_ModBloqInatRestAcesso instead.
-                If CType(FMDI, Object).mnuArqOpc(3).Tag = "D" Then
-                    If Not CType(FMDI.ActiveForm, Object) Is Nothing Then
+                If FMDI.mnuArqOpc(3).Tag = "D" Then
+                    If Not FMDI.ActiveForm Is Nothing Then
                         VB6Methods.MsgBox6("Feche todas as telas para bloquear o Módulo!", VBCRITICAL, "Seleção")
                     Else
                         sSetStatus(False)
-                        CType(FMDI, Object).mnuArqOpc(0).Enabled = False
-                        CType(FMDI, Object).mnuArqOpc(2).Enabled = False
-                        CType(FMDI, Object).mnuArqOpc(4).Enabled = False
-                        CType(FMDI, Object).mnuArqOpc(3).Enabled = True
-                        CType(FMDI, Object).mnuArqOpc(3).Caption = "&Desbloqueia Módulo..."
-                        CType(FMDI, Object).mnuArqOpc(3).Tag = "B"
+                        FMDI.mnuArqOpc(0).Enabled = False
+                        FMDI.mnuArqOpc(2).Enabled = False
+                        FMDI.mnuArqOpc(4).Enabled = False
+                        FMDI.mnuArqOpc(3).Enabled = True
+                        FMDI.mnuArqOpc(3).Caption = "&Desbloqueia Módulo..."
+                        FMDI.mnuArqOpc(3).Tag = "B"
                         picSelEmp.Visible = False
                         Toolbar.Buttons.Item("EMPRESA").Enabled = False
                         stBar.Panels(3).Text = "BLOQUEADO"
@@ -381,12 +381,12 @@ L0:
                         If (oLgn.CR_UserID <> "") Then
                             sSetStatus(True)
                             If Not CT_fVerificaAcesso Then sSetStatus(False)
-                            CType(FMDI, Object).mnuArqOpc(3).Caption = "&Bloqueia Módulo..."
-                            CType(FMDI, Object).mnuArqOpc(3).Tag = "D"
-                            CType(FMDI, Object).mnuArqOpc(0).Enabled = True
-                            CType(FMDI, Object).mnuArqOpc(3).Enabled = True
-                            CType(FMDI, Object).mnuArqOpc(2).Enabled = True
-                            CType(FMDI, Object).mnuArqOpc(4).Enabled = True
+                            FMDI.mnuArqOpc(3).Caption = "&Bloqueia Módulo..."
+                            FMDI.mnuArqOpc(3).Tag = "D"
+                            FMDI.mnuArqOpc(0).Enabled = True
+                            FMDI.mnuArqOpc(3).Enabled = True
+                            FMDI.mnuArqOpc(2).Enabled = True
+                            FMDI.mnuArqOpc(4).Enabled = True
                             fModuloBloqueado = False
                             stBar.Panels(3).Text = "ATIVO"
                         End If
@@ -583,15 +583,15 @@ L0:
 
             End If
 
-            CType(FMDI, Object).Timer1.Interval = 1000
+            FMDI.Timer1.Interval = 1000
             I_ModBloqInatRestAcesso = True
             'DESABILITA CONTROLES
             sSetStatus(False)
-            CType(FMDI, Object).mnuArqOpc(0).Enabled = False
-            CType(FMDI, Object).mnuArqOpc(2).Enabled = False
-            CType(FMDI, Object).mnuArqOpc(3).Enabled = False
-            CType(FMDI, Object).mnuArqOpc(4).Enabled = False
-            CType(FMDI, Object).mnuArqOpc(6).Enabled = False
+            FMDI.mnuArqOpc(0).Enabled = False
+            FMDI.mnuArqOpc(2).Enabled = False
+            FMDI.mnuArqOpc(3).Enabled = False
+            FMDI.mnuArqOpc(4).Enabled = False
+            FMDI.mnuArqOpc(6).Enabled = False
 
             picSelEmp.Visible = False
             Toolbar.Buttons.Item("EMPRESA").Enabled = False
@@ -630,11 +630,11 @@ L0:
                     If Not CT_fVerificaAcesso Then sSetStatus(False)
                     'Habilita Controles desabilitados
 
-                    CType(FMDI, Object).mnuArqOpc(0).Enabled = True
-                    CType(FMDI, Object).mnuArqOpc(3).Enabled = True
-                    CType(FMDI, Object).mnuArqOpc(2).Enabled = True
-                    CType(FMDI, Object).mnuArqOpc(4).Enabled = True
-                    CType(FMDI, Object).mnuArqOpc(6).Enabled = True
+                    FMDI.mnuArqOpc(0).Enabled = True
+                    FMDI.mnuArqOpc(3).Enabled = True
+                    FMDI.mnuArqOpc(2).Enabled = True
+                    FMDI.mnuArqOpc(4).Enabled = True
+                    FMDI.mnuArqOpc(6).Enabled = True
 
                     stBar.Panels(3).Text = "ATIVO"
 
@@ -647,7 +647,7 @@ L0:
                     Next
                     ' Clearing this flag lets the next tick go back to checking for a lock.
                     I_ModBloqInatRestAcesso = False
-                    CType(FMDI, Object).Timer1.Interval = 1000
+                    FMDI.Timer1.Interval = 1000
                     I_TempoAnterior = SegundosSemUso
                     Call oAudit.CR_Registra("Módulo desbloqueado")
                     Exit Sub
