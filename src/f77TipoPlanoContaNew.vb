@@ -108,7 +108,7 @@ Partial Friend Class f77TipoPlanoContaNew
         End If
         If Trim(txCodGrupoDestino.Text) = "" Then
             Msg = "O grupo de rubricas contábeis permanecerá o mesmo?"
-            Resp = CShort(MsgBox6(Msg, Microsoft.VisualBasic.MsgBoxStyle.YesNo Or Microsoft.VisualBasic.MsgBoxStyle.Information, "Crítica"))
+            Resp = MsgBox6(Msg, Microsoft.VisualBasic.MsgBoxStyle.YesNo Or Microsoft.VisualBasic.MsgBoxStyle.Information, "Crítica")
             If Resp = MsgBoxResult.Yes Then
                 If Trim(txDenomGrupoDestino.Text) <> "" Then
                     Call MsgBox6("Informações de destino não podem ser informadas neste caso!", Microsoft.VisualBasic.MsgBoxStyle.Information, "Critica")
@@ -550,7 +550,7 @@ ErrorHandler:
 		Exit Sub
 ErrorHandler: 
 		Dim lResp As Short
-        lResp = CShort(CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 0, "Exibição da Tela", 0))
+        lResp = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 0, "Exibição da Tela", 0)
 		MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 	End Sub
 	
