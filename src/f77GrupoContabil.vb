@@ -341,7 +341,7 @@ Partial Friend Class f77GrupoContabil
 		
 Erro_CRTBAR1_Clicado: 
 		Dim lErro As Integer
-        lErro = oErr.CR_ExibeErros(CDbl(Err.Number), Err.Description, vbCritical, "Operação", 0)
+        lErro = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         ' Resume Next carries on after the failing statement, so the mouse pointer is still reset
         ' at the end of the Select.
         Resume Next
@@ -544,7 +544,7 @@ TrataErro:
 				.Col = 2
 				txContaMestra.Text = .Text
 				' A double-click goes straight into editing through the toolbar's edit button.
-				CRTBAR1.CR_ClicaBotao((crEnumTBBotoes.tbbEdicao))
+				CRTBAR1.CR_ClicaBotao(crEnumTBBotoes.tbbEdicao)
 				.Col = 0
 				.ColSel = .Cols - 1
 			End If
@@ -624,7 +624,7 @@ EndRotina:
         Exit Sub
 
 Ver_Erros:
-        lErro = oErr.CR_ExibeErros(CDbl(Err.Number), Err.Description, vbCritical, "Exibição da Tela", 0)
+        lErro = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Exibição da Tela", 0)
         Resume EndRotina
     End Sub
 
@@ -666,7 +666,7 @@ Rotina_Erro:
         Exit Sub
 
 Ver_Erros:
-        lErro = oErr.CR_ExibeErros(CDbl(Err.Number), Err.Description, vbCritical, "Exibição da Tela", 0)
+        lErro = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Exibição da Tela", 0)
         Resume Rotina_Erro
 
     End Sub
