@@ -21,8 +21,8 @@ Partial Friend Class f77GeraContabilizacaoNew
 
         sql = "SELECT fihCodEmpresa, fihNroFilial, fihCodLotacao"
         sql = sql & " FROM FICHAFINANC_HEADER"
-        sql = sql & " WHERE fihCodPessoa = " & CStr(lCodPessoaPsq)
-        sql = sql & " AND fihDataCompet = " & CStr(compet_ant)
+        sql = sql & " WHERE fihCodPessoa = " & lCodPessoaPsq
+        sql = sql & " AND fihDataCompet = " & compet_ant
         sql = sql & " ORDER BY fihDtInicVigencia DESC,fihDataPagto DESC"
 
         dset2 = ZENTATRA.BDConexao.Execute(sql)
@@ -164,8 +164,8 @@ TrataErro:
 		
 		sql = "SELECT fihTipoSalario, fihCodRecebimento, fihCodMaoObra, fihTipoPessoa, fihCodTime"
 		sql = sql & " FROM FICHAFINANC_HEADER"
-		sql = sql & " WHERE fihCodPessoa = " & CStr(pCodPessoa)
-		sql = sql & " AND fihDataCompet = " & CStr(llCompetencia)
+		sql = sql & " WHERE fihCodPessoa = " & pCodPessoa
+		sql = sql & " AND fihDataCompet = " & llCompetencia
 		sql = sql & " AND fihCodEmpresa='" & Replace(sCodEmpresaProc, "'", "''") & "'"
 		sql = sql & " ORDER BY fihDtInicVigencia DESC, fihDataPagto DESC"
 
@@ -214,8 +214,8 @@ TrataErro:
 		
 		sql = "SELECT rtlTipoSalario, rtlCodRecebimento, rtlCodMaoObra, rtlTipoPessoa"
 		sql = sql & " FROM RATEIO_LOTAC"
-		sql = sql & " WHERE rtlCodPessoa = " & CStr(pCodPessoa)
-		sql = sql & " AND rtlDataCompet = " & CStr(llCompetencia)
+		sql = sql & " WHERE rtlCodPessoa = " & pCodPessoa
+		sql = sql & " AND rtlDataCompet = " & llCompetencia
 		sql = sql & " AND rtlCodEmpresa='" & Replace(ZENTATRA.CodEmpresa, "'", "''") & "'"
 		sql = sql & " ORDER BY rtlDataPagto Desc"
 
@@ -265,7 +265,7 @@ TrataErro:
 		sql = sql & " WHERE pfuCodPessoa=" & lCodPessoaPsq
 		sql = sql & " AND pfuCodPessoa = hltCodPessoa"
 		sql = sql & " AND hltCodEmpresa ='" & Replace(sCodEmpresaProc, "'", "''") & "'"
-		sql = sql & " AND hltNroFilial = " & CStr(iFilialPsq)
+		sql = sql & " AND hltNroFilial = " & iFilialPsq
 		sql = sql & " AND hltDataEntrada <= " & oLib.CR_FormatData(CStr(dtFim), ZENTATRA.BDClasse)
 		sql = sql & " AND hltDataEntrada >= " & oLib.CR_FormatData(CStr(dtInicio), ZENTATRA.BDClasse)
 
