@@ -71,13 +71,13 @@ Partial Friend Class f77ApropriaProjetoLotac
                     ' The difference between dates leaves out the change day itself, which belongs
                     ' to the next segment. For example, a period from the 1st with a change on the
                     ' 11th gives 10 days.
-                    nDias = CInt(DateDiff("d", pDataI, oRs.Fields("hcgDataCodigo").Value))
+                    nDias = DateDiff("d", pDataI, oRs.Fields("hcgDataCodigo").Value)
                     sCodLoc = dsethd.Fields("fihCodGRPS").Value
                 Else
                     If j = 1 Then
-                        nDias = CInt(DateDiff("d", sDataIAux, oRs.Fields("hcgDataCodigo").Value))
+                        nDias = DateDiff("d", sDataIAux, oRs.Fields("hcgDataCodigo").Value)
                     Else
-                        nDias = CInt(DateDiff("d", sDataIAux, oRs.Fields("hcgDataCodigo").Value))
+                        nDias = DateDiff("d", sDataIAux, oRs.Fields("hcgDataCodigo").Value)
                     End If
                 End If
                 bAchou = False
@@ -113,7 +113,7 @@ Partial Friend Class f77ApropriaProjetoLotac
         Loop
         ' The last segment runs through the period end inclusive, hence the +1. With a change on
         ' the 11th, a 30-day period gives 20 more days, for a total of 30.
-        nDias = CInt(DateDiff("d", sDataIAux, pDataF) + 1)
+        nDias = DateDiff("d", sDataIAux, pDataF) + 1
         bAchou = False
         For i = 1 To UBound(vtCodLotGpsHT)
             If vtCodLotGpsHT(i) = sCodLoc Then
@@ -204,13 +204,13 @@ erro_Renamed:
                 j = 1
             Else
                 If j = 0 Then
-                    nDias = CInt(DateDiff("d", pDataI, oRs.Fields("hltDataEntrada").Value))
+                    nDias = DateDiff("d", pDataI, oRs.Fields("hltDataEntrada").Value)
                         sCodLoc = dsethd.Fields("fihCodLotacao").Value
                 Else
                     If j = 1 Then
-                        nDias = CInt(DateDiff("d", sDataIAux, oRs.Fields("hltDataEntrada").Value))
+                        nDias = DateDiff("d", sDataIAux, oRs.Fields("hltDataEntrada").Value)
                     Else
-                        nDias = CInt(DateDiff("d", sDataIAux, oRs.Fields("hltDataEntrada").Value))
+                        nDias = DateDiff("d", sDataIAux, oRs.Fields("hltDataEntrada").Value)
 
                     End If
                 End If
@@ -239,7 +239,7 @@ erro_Renamed:
             oRs.MoveNext()
         Loop
 
-        nDias = CInt(DateDiff("d", sDataIAux, pDataF) + 1)
+        nDias = DateDiff("d", sDataIAux, pDataF) + 1
         bAchou = False
         For i = 1 To UBound(vtCodLotGpsHT)
             If vtCodLotGpsHT(i) = sCodLoc Then
@@ -308,7 +308,7 @@ erro_Renamed:
                 If oModObj.CR_f77GetFolhaProcesso(5, "000", oRs.Fields("tflCodFolha").Value) = 1 Then
                     pLstTpFol.set_Selected(i, True)
                 End If
-                i = CShort(i + 1)
+                i = i + 1
 
                 oRs.MoveNext()
             Loop
