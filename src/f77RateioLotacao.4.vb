@@ -49,7 +49,7 @@ Partial Friend Class f77RateioLotacao
 			vtCodLotGpsHFP(1) = dset.Fields("fihCodGRPS").Value
 			
 			ReDim Preserve vtDiasHFP(1)
-            vtDiasHFP(1) = VB6VariantMethods.DateDiff6("d", (pDataI), (pDataF)) + 1
+            vtDiasHFP(1) = VB6VariantMethods.DateDiff6("d", pDataI, pDataF) + 1
 			
 			ReDim Preserve vtPercHFP(1)
 			vtPercHFP(1) = 100
@@ -61,7 +61,7 @@ Partial Friend Class f77RateioLotacao
 			Do While Not RecBusca.EOF
 				' A row dated on or before the period start only sets the code in force on day
 				' one. Later such rows override earlier ones.
-				If VB6VariantMethods.DateDiff6("d", (pDataI), (RecBusca.Fields("hcgDataCodigo").Value)) <= 0 Then
+				If VB6VariantMethods.DateDiff6("d", pDataI, RecBusca.Fields("hcgDataCodigo").Value) <= 0 Then
                     dIni = CDate(pDataI)
 					
 					If Not VB6Methods.IsNumeric6(RecBusca.Fields("hcgReserva").Value) Then
@@ -219,7 +219,7 @@ Trata_Erro:
 			vtCodLotGps(1) = dset.Fields("fihCodLotacao").Value
 			
 			ReDim Preserve vtDias(1)
-            vtDias(1) = VB6VariantMethods.DateDiff6("d", (pDataI), (pDataF)) + 1
+            vtDias(1) = VB6VariantMethods.DateDiff6("d", pDataI, pDataF) + 1
 			
 			ReDim Preserve vtPerc(1)
 			vtPerc(1) = 100
@@ -230,13 +230,13 @@ Trata_Erro:
 			
 			Do While Not RecBusca.EOF
 				
-				If VB6VariantMethods.DateDiff6("d", (pDataI), (RecBusca.Fields("hltDataEntrada").Value)) <= 0 Then
+				If VB6VariantMethods.DateDiff6("d", pDataI, RecBusca.Fields("hltDataEntrada").Value) <= 0 Then
                     dIni = CDate(pDataI)
 					vCod = RecBusca.Fields("hltCodLotacao").Value
 					vTipoDias = 1
 				Else
 					If vTipoDias = 0 Then
-						vDias = VB6VariantMethods.DateDiff6("d", (pDataI), (RecBusca.Fields("hltDataEntrada").Value))
+						vDias = VB6VariantMethods.DateDiff6("d", pDataI, RecBusca.Fields("hltDataEntrada").Value)
 						vCod = dset.Fields("fihCodLotacao").Value
                     ElseIf vTipoDias = 1 Then
                         vDias = VB6VariantMethods.DateDiff6("d", dIni, RecBusca.Fields("hltDataEntrada").Value)
@@ -365,7 +365,7 @@ Trata_Erro:
 			vtCodLotGpsHT(1) = dset.Fields("fihCodLotacao").Value
 			
 			ReDim Preserve vtDiasHT(1)
-            vtDiasHT(1) = VB6VariantMethods.DateDiff6("d", (pDataI), (pDataF)) + 1
+            vtDiasHT(1) = VB6VariantMethods.DateDiff6("d", pDataI, pDataF) + 1
 			
 			ReDim Preserve vtPercHT(1)
 			vtPercHT(1) = 100
@@ -375,13 +375,13 @@ Trata_Erro:
 			vTipoDias = 0
 			
 			Do While Not RecBusca.EOF
-				If VB6VariantMethods.DateDiff6("d", (pDataI), (RecBusca.Fields("hltDataEntrada").Value)) <= 0 Then
+				If VB6VariantMethods.DateDiff6("d", pDataI, RecBusca.Fields("hltDataEntrada").Value) <= 0 Then
                     dIni = CDate(pDataI)
 					vCod = RecBusca.Fields("hltCodLotacao").Value
 					vTipoDias = 1
 				Else
 					If vTipoDias = 0 Then
-						vDias = VB6VariantMethods.DateDiff6("d", (pDataI), (RecBusca.Fields("hltDataEntrada").Value))
+						vDias = VB6VariantMethods.DateDiff6("d", pDataI, RecBusca.Fields("hltDataEntrada").Value)
 						vCod = dset.Fields("fihCodLotacao").Value
                     ElseIf vTipoDias = 1 Then
                         vDias = VB6VariantMethods.DateDiff6("d", dIni, RecBusca.Fields("hltDataEntrada").Value)
