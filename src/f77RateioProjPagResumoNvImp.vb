@@ -256,7 +256,7 @@ Friend Class f77RateioProjPagResumoNvImp
             .DepSalFamilia = CShort(dsethd.Fields("fihDepSalFamilia").Value)
             .DepIRRF = CShort(dsethd.Fields("fihDepIRRF").Value)
             .CodCargo = dsethd.Fields("fihCodCargo").Value
-            .Salario = CDbl((oLib.CR_fFormataValor(dsethd.Fields("fihSalario").Value)))
+            .Salario = CDbl(oLib.CR_fFormataValor(dsethd.Fields("fihSalario").Value))
 
         End With
 
@@ -465,7 +465,7 @@ TrataPes:
                         ' filled.
                         ReDim Preserve vtProv(iQtdProv_idx)
                         vtProv(iQtdProv_idx).Rub = dsetdt.Fields("rtpCodigoRubrica").Value
-                        vtProv(iQtdProv_idx).Refer = CDbl(oLib.CR_fFormataValor(dsetdt.Fields("rtpValorReferencia").Value))
+                        vtProv(iQtdProv_idx).Refer = oLib.CR_fFormataValor(dsetdt.Fields("rtpValorReferencia").Value)
                         ' Only the monetary value is converted. The reference stays in its
                         ' original unit. Each amount is rounded to two decimals before it is
                         ' stored or summed, so totals are sums of rounded values. Example:
@@ -476,14 +476,14 @@ TrataPes:
                         iQtdDesc_idx = iQtdDesc_idx + 1
                         ReDim Preserve vtDesc(iQtdDesc_idx)
                         vtDesc(iQtdDesc_idx).Rub = dsetdt.Fields("rtpCodigoRubrica").Value
-                        vtDesc(iQtdDesc_idx).Refer = CDbl(oLib.CR_fFormataValor(dsetdt.Fields("rtpValorReferencia").Value))
+                        vtDesc(iQtdDesc_idx).Refer = oLib.CR_fFormataValor(dsetdt.Fields("rtpValorReferencia").Value)
                         vtDesc(iQtdDesc_idx).Valor = CDbl(VBLibrary.VB6Methods.Format6(CDbl(oLib.CR_fFormataValor(dsetdt.Fields("rtpValorMonetario").Value)) * dCotac, "#,##0.00", 0, 0))
 
                     ElseIf (dsetdt.Fields("rubTipo").Value = "A") Or (dsetdt.Fields("rubTipo").Value = "B") Then
                         iQtdAxBs_idx = iQtdAxBs_idx + 1
                         ReDim Preserve vtAxBs(iQtdAxBs_idx)
                         vtAxBs(iQtdAxBs_idx).Rub = dsetdt.Fields("rtpCodigoRubrica").Value
-                        vtAxBs(iQtdAxBs_idx).Refer = CDbl(oLib.CR_fFormataValor(dsetdt.Fields("rtpValorReferencia").Value))
+                        vtAxBs(iQtdAxBs_idx).Refer = oLib.CR_fFormataValor(dsetdt.Fields("rtpValorReferencia").Value)
                         vtAxBs(iQtdAxBs_idx).Valor = CDbl(VBLibrary.VB6Methods.Format6(CDbl(oLib.CR_fFormataValor(dsetdt.Fields("rtpValorMonetario").Value)) * dCotac, "#,##0.00", 0, 0))
 
                     End If
@@ -749,7 +749,7 @@ temp1:
             .DepSalFamilia = CShort(dsethd.Fields("fihDepSalFamilia").Value)
             .DepIRRF = CShort(dsethd.Fields("fihDepIRRF").Value)
             .CodCargo = dsethd.Fields("fihCodCargo").Value
-            .Salario = CDbl((oLib.CR_fFormataValor(dsethd.Fields("fihSalario").Value)))
+            .Salario = CDbl(oLib.CR_fFormataValor(dsethd.Fields("fihSalario").Value))
 
         End With
 
