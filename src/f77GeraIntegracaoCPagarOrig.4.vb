@@ -438,7 +438,7 @@ B1:
 			' VLM. Example: VLM 100.00 over 33.33, 33.33 and 33.34 gives 33.33, 33.33 and
 			' 100.00 - 66.66 = 33.34. This depends on the ORDER BY keeping all cost-centre
 			' rows of one value together.
-			If Math.Round(CDbl(rSomaPerc + oLib.CR_fFormataValor("" & dset.Fields("mapParticipacao").Value)), 2) = 100 Then
+			If Math.Round(rSomaPerc + oLib.CR_fFormataValor("" & dset.Fields("mapParticipacao").Value), 2) = 100 Then
 				' A single 100 percent mapping takes the whole value unchanged.
 				If rSomaPerc = 0 Then
 					rVLMRateado = vrVLM
@@ -1274,7 +1274,6 @@ Prox_Reg1:
 						.Send(Nothing)
 					End With
 					MAPISession1.SignOff()
-					iErrcode = 1
 				End If
 				iErrcode = 1
 
