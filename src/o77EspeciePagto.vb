@@ -374,15 +374,14 @@ Friend Class o77EspeciePagto
     On Error GoTo Err_Renamed
 
     Dim SQLExec As String = ""
-    Dim x As Short
 
     If mCnx Is Nothing Then
-      x = CR77Lib.oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSet", 1)
+      CR77Lib.oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSet", 1)
       mRetorno = 2
       Exit Sub
     End If
     If mTipoBanco = -1 Then
-      x = CR77Lib.oErr.CR_ExibeErros(1020, "", 16, "Método: MontaSet", 1)
+      CR77Lib.oErr.CR_ExibeErros(1020, "", 16, "Método: MontaSet", 1)
       mRetorno = 2
       Exit Sub
     End If
@@ -419,7 +418,7 @@ Friend Class o77EspeciePagto
       If .CR_Traduz(SQLExec, False) Then
         mDset = mCnx.Execute(.CR_SQLGerado, , 0)
       Else
-        x = CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: MontaSet", 0)
+        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: MontaSet", 0)
         mRetorno = 2
         Exit Sub
       End If
@@ -437,7 +436,7 @@ Friend Class o77EspeciePagto
     Exit Sub
 
 Err_Renamed:
-    x = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSet", 0)
+    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSet", 0)
 
     mRetorno = 2
   End Sub
@@ -450,18 +449,17 @@ Err_Renamed:
 
     Dim SQLExec As String = ""
     Dim vBDSet As ADODB.Recordset
-    Dim x As Short
     ' mBuscaChave is cleared first, so any failure below leaves Salva blocked until a later
     ' BuscaChave succeeds.
     mBuscaChave = False
     BuscaChave = False
 
     If mCnx Is Nothing Then
-      x = CR77Lib.oErr.CR_ExibeErros(1002, "", 16, "Método: BuscaChave", 1)
+      CR77Lib.oErr.CR_ExibeErros(1002, "", 16, "Método: BuscaChave", 1)
       Exit Function
     End If
     If mTipoBanco = -1 Then
-      x = CR77Lib.oErr.CR_ExibeErros(1020, "", 16, "Método: BuscaChave", 1)
+      CR77Lib.oErr.CR_ExibeErros(1020, "", 16, "Método: BuscaChave", 1)
       Exit Function
     End If
 
@@ -476,7 +474,7 @@ Err_Renamed:
       If .CR_Traduz(SQLExec, False) Then
         vBDSet = mCnx.Execute(.CR_SQLGerado, , 0)
       Else
-        x = CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: BuscaChave", 0)
+        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: BuscaChave", 0)
         GoTo Exit_Renamed
       End If
     End With
@@ -502,7 +500,7 @@ Exit_Renamed:
     Exit Function
 
 Err_Renamed:
-    x = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: BuscaChave", 0)
+    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: BuscaChave", 0)
     mBuscaChave = False
     BuscaChave = False
 
@@ -517,12 +515,11 @@ Err_Renamed:
 
     Dim SQLExec As String = ""
     Dim pInclusao As Short
-    Dim x As Short
 
     ' The flags from BuscaChave are not tied to a key. Changing CodEmpresa or CodEspecie after
     ' BuscaChave leaves them describing the old code.
     If Not mBuscaChave Then
-      x = CR77Lib.oErr.CR_ExibeErros(1024, "", 16, "Método: Salva", 1)
+      CR77Lib.oErr.CR_ExibeErros(1024, "", 16, "Método: Salva", 1)
       mRetorno = 2
       Exit Sub
     End If
@@ -646,7 +643,7 @@ Monta_Renamed:
       If .CR_Traduz(SQLExec, False) Then
         mCnx.Execute(.CR_SQLGerado)
       Else
-        x = CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: Salva", 0)
+        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: Salva", 0)
         mRetorno = 2
         Exit Sub
       End If
@@ -678,7 +675,6 @@ Err_Renamed:
   Private Sub sMoveDados()
     On Error GoTo Err_Renamed
 
-    Dim x As Short
 
     ' Called after MontaSet and after each LeProximo step. It copies the current row into the
     ' fields.
@@ -842,7 +838,7 @@ Exit_Renamed:
 
 Err_Renamed:
 
-    x = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MoveDados", 0)
+    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MoveDados", 0)
 
     mRetorno = 2
 
@@ -856,7 +852,6 @@ Err_Renamed:
 
     ' No BuscaChave is needed here. Deleting a code that does not exist still ends with Retorno 0.
     Dim SQLExec As String = ""
-    Dim x As Short
 
     SQLExec = "DELETE FROM FIN_ESPECIE_PAGTO"
     SQLExec = SQLExec & " WHERE "
@@ -868,7 +863,7 @@ Err_Renamed:
       If .CR_Traduz(SQLExec, False) Then
         mCnx.Execute(.CR_SQLGerado)
       Else
-        x = CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: Exclui", 0)
+        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: Exclui", 0)
         mRetorno = 2
         Exit Sub
       End If
@@ -885,7 +880,7 @@ Err_Renamed:
       If .CR_Traduz(SQLExec, False) Then
         mCnx.Execute(.CR_SQLGerado)
       Else
-        x = CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: Exclui", 0)
+        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: Exclui", 0)
         mRetorno = 2
         Exit Sub
       End If
@@ -900,7 +895,7 @@ Exit_Renamed:
 
 Err_Renamed:
 
-    x = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Exclui", 0)
+    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Exclui", 0)
 
     mRetorno = 2
 
