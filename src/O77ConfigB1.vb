@@ -223,7 +223,6 @@ erro_ProximoRegistro:
 
     Public Property BDConexao() As ADODB.Connection
         Set(ByVal Value As ADODB.Connection)
-            mCnx = New ADODB.Connection
             mCnx = Value
             ' Assigning a connection switches MontaSet to load every row ordered by Codigo. To
             ' load only the row for Codigo, set TotalSet to False after this, not before.

@@ -335,7 +335,6 @@ Friend Class o77EspeciePagto
     End Get
 
     Set(ByVal pcnx As ADODB.Connection)
-      mCnx = New ADODB.ConnectionClass()
       mCnx = pcnx
       ' Assigning a connection switches MontaSet to loading all rows. To load a single code, set
       ' TotalSet = False after this property, not before.

@@ -169,7 +169,6 @@ MyError:
         End Get
 
         Set(ByVal vNewValue As ADODB.Connection)
-            mCnx = New ADODB.Connection
             mCnx = vNewValue
             mTotalSet = True
         End Set

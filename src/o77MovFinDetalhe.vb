@@ -695,7 +695,6 @@ Friend Class o77MovFinDetalhe
         End Get
 
         Set(ByVal nVlr As ADODB.Connection)
-            mCnx = New ADODB.Connection
             mCnx = nVlr                   ' Carrega o objeto passado
             mTotalSet = True
         End Set

@@ -399,7 +399,6 @@ Class o77MovFinHeader
             BDConexao = mCnx
         End Get
         Set(ByVal Value As ADODB.Connection)
-            mCnx = New ADODB.Connection
             mCnx = Value
             mTotalSet = True
         End Set

@@ -94,7 +94,6 @@ Friend Class oCST_DEPARA
 			BDConexao = mCnx
 		End Get
 		Set(ByVal Value As ADODB.Connection)
-			mCnx = New ADODB.Connection
 			mCnx = Value
                mTotalSet = False
 		End Set

@@ -81,10 +81,6 @@ Namespace ADODB
         End Function
     End Class
 
-    Public Class ConnectionClass
-        Inherits Connection
-    End Class
-
     Public Class Recordset
         Private mNomes As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
         Private mLinhas As New List(Of Object())
