@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports VB = Microsoft.VisualBasic
-Imports System.Management
 Imports System
 ''' <summary>
 ''' Maps drive-letter paths to network share paths through the Windows networking API in mpr.dll.
@@ -29,8 +28,6 @@ Module Pathing
             ' make sure the path has a drive
             ' letter and get the UNC path
             If WNetGetConnection(originalPath.Substring(0, 2), remoteName, nameSize) = 0 Then
-                ' create an Info instance for the passed path
-                Dim inf As New System.IO.DirectoryInfo(originalPath)
                 ' get the root of the passed path
                 Dim root As String = System.IO.Path.GetPathRoot(originalPath)
                 ' cut off the root of the passed path
