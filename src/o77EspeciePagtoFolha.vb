@@ -292,10 +292,8 @@ MyError:
 
         If dSet.EOF Then
             mChaveExiste = False
-            BuscaChave = False
         Else
             mChaveExiste = True
-            BuscaChave = True
         End If
 
         mBuscaChave = True
