@@ -347,7 +347,7 @@ Sair:
         ' rSet is still Nothing if the error came before the first Execute. State 0 is a closed
         ' recordset, which is not closed again.
         If Not rSet Is Nothing Then
-            If Not rSet.State = 0 Then
+            If Not rSet.State = ADODB.ObjectStateEnum.adStateClosed Then
                 rSet.Close()
             End If
         End If
@@ -444,7 +444,7 @@ TrataErro:
 Sair:
 
         If Not rSet Is Nothing Then
-            If Not rSet.State = 0 Then
+            If Not rSet.State = ADODB.ObjectStateEnum.adStateClosed Then
                 rSet.Close()
             End If
         End If
@@ -501,7 +501,7 @@ TrataErro:
 
 Sair:
         If Not rSet Is Nothing Then
-            If Not rSet.State = 0 Then
+            If Not rSet.State = ADODB.ObjectStateEnum.adStateClosed Then
                 rSet.Close()
             End If
         End If
@@ -559,7 +559,7 @@ TrataErro:
 
 Sair:
         If Not rsVinc Is Nothing Then
-            If Not rsVinc.State = 0 Then
+            If Not rsVinc.State = ADODB.ObjectStateEnum.adStateClosed Then
                 rsVinc.Close()
             End If
         End If

@@ -281,7 +281,7 @@ erro_ProximoRegistro:
             Exit Sub
         End If
 
-        If Not mDset Is Nothing AndAlso mDset.State <> 0 Then mDset.Close()
+        If Not mDset Is Nothing AndAlso mDset.State <> ADODB.ObjectStateEnum.adStateClosed Then mDset.Close()
         mDset = Nothing
         mDset = New ADODB.Recordset
 
@@ -381,7 +381,7 @@ erro_MontaSet:
         mBuscaChave = True
 
 Exit_BuscaChave:
-        If Not oDset Is Nothing AndAlso oDset.State <> 0 Then oDset.Close()
+        If Not oDset Is Nothing AndAlso oDset.State <> ADODB.ObjectStateEnum.adStateClosed Then oDset.Close()
         oDset = Nothing
 
         Exit Function
@@ -619,7 +619,7 @@ erro_MoveDados:
 
         On Error Resume Next
 
-        If Not mDset Is Nothing AndAlso mDset.State <> 0 Then mDset.Close()
+        If Not mDset Is Nothing AndAlso mDset.State <> ADODB.ObjectStateEnum.adStateClosed Then mDset.Close()
         mDset = Nothing
         mCnx = Nothing
 

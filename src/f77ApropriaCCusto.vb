@@ -417,7 +417,7 @@ L1:
             Sql &= " WHERE mapCodEmpresa = '" & fSqlStr(P_EmpLotac) & "'"
             Sql &= " AND mapCodLotacao = '" & fSqlStr(dset.Fields("fihCodLotacao").Value) & "'"
             sAnoMes = "SELECT Count(*) AS C " & Sql
-            If dsetccg IsNot Nothing AndAlso dsetccg.State <> 0 Then dsetccg.Close()
+            If dsetccg IsNot Nothing AndAlso dsetccg.State <> ADODB.ObjectStateEnum.adStateClosed Then dsetccg.Close()
             dsetccg = HSIS.BDConexao.Execute(sAnoMes, , 0)
             Dim iCcg As Short
 

@@ -485,7 +485,7 @@ Sair_Rotina:
 Trata_Erro: 
 		
 		If Not rsErro Is Nothing Then
-			If rsErro.State <> 0 Then rsErro.Close()
+			If rsErro.State <> ADODB.ObjectStateEnum.adStateClosed Then rsErro.Close()
 			rsErro = Nothing
 		End If
 		X = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "MskCompet_Change", 0)

@@ -464,7 +464,7 @@ Retorno18:
 		End If
 		
 Fim: 
-		If Not dsethd Is Nothing AndAlso dsethd.State <> 0 Then dsethd.Close()
+		If Not dsethd Is Nothing AndAlso dsethd.State <> ADODB.ObjectStateEnum.adStateClosed Then dsethd.Close()
 		oProgresso.CR_Termina()
 		MousePointer = VBRUN.MousePointerConstants.vbDefault
 		

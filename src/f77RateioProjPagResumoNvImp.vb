@@ -413,8 +413,8 @@ Retorno18:
 
 Final:
 
-        If Not dsethd Is Nothing AndAlso dsethd.State <> 0 Then dsethd.Close()
-        If Not dsetdt Is Nothing AndAlso dsetdt.State <> 0 Then dsetdt.Close()
+        If Not dsethd Is Nothing AndAlso dsethd.State <> ADODB.ObjectStateEnum.adStateClosed Then dsethd.Close()
+        If Not dsetdt Is Nothing AndAlso dsetdt.State <> ADODB.ObjectStateEnum.adStateClosed Then dsetdt.Close()
         oProgresso.CR_Termina()
         Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
@@ -443,7 +443,7 @@ TrataPes:
 
         sSQL_Detalhe = sSQL_Detalhe & " ORDER BY rtpCodigoRubrica"
 
-        If Not dsetdt Is Nothing AndAlso dsetdt.State <> 0 Then dsetdt.Close()
+        If Not dsetdt Is Nothing AndAlso dsetdt.State <> ADODB.ObjectStateEnum.adStateClosed Then dsetdt.Close()
         dsetdt = HSIS.BDConexao.Execute(sSQL_Detalhe, , 0)
 
 
