@@ -213,9 +213,9 @@ L1:
             Dim sMsg As String = "Há Lotação sem vinculação com Centro de Custo."
             sMsg = sMsg & " Você deseja cancelar e revisar as vinculações?"
             bRet = VB6Methods.MsgBox6(sMsg, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, "Crítica")
-            ' 6 is Yes, and answering Yes cancels so the mappings can be reviewed. No continues
+            ' Answering Yes cancels so the mappings can be reviewed. No continues
             ' anyway.
-            If bRet = 6 Then Exit Sub
+            If bRet = MsgBoxResult.Yes Then Exit Sub
         End If
 
         Dim iLin, lMaxLin As Short
@@ -277,7 +277,7 @@ L1:
                     sAviso = sAviso & " como integrando a geração do Rateio! Prossegue assim mesmo?"
                     ' Any answer other than Yes stops here, before any DELETE. All warnings come
                     ' before anything in RATEIO_CCUSTO is touched.
-                    If VB6Methods.MsgBox6(sAviso, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Aviso") <> 6 Then Exit Sub
+                    If VB6Methods.MsgBox6(sAviso, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Aviso") <> MsgBoxResult.Yes Then Exit Sub
                 End If
             Else
                 grCot.Col = 0
@@ -292,7 +292,7 @@ L1:
                         grCot.Col = 1
                         sAviso = "A folha " & sDet & " - " & grCot.Text & " está assinalada no Cadastro de Folhas"
                         sAviso = sAviso & " como integrando a geração do Rateio! Prossegue assim mesmo?"
-                        If VB6Methods.MsgBox6(sAviso, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Aviso") <> 6 Then Exit Sub
+                        If VB6Methods.MsgBox6(sAviso, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Aviso") <> MsgBoxResult.Yes Then Exit Sub
                     End If
                 End If
             End If
