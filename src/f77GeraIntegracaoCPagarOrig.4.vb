@@ -155,7 +155,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		iNroTrbs = 0
 
 		For j = 1 To iNroRegs
-			grEspPg.Row = CInt(j)
+			grEspPg.Row = j
 			grEspPg.Col = 2
 			If grEspPg.CellPicture Is picOk.Picture Then
 				iNroTrbs = iNroTrbs + 1
@@ -166,7 +166,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		iNroTrbs = 0
 
 		For i = 1 To iNroRegs
-			grEspPg.Row = CInt(i)
+			grEspPg.Row = i
 			grEspPg.Col = 2
 			If grEspPg.CellPicture Is picOk.Picture Then
 				iNroTrbs = iNroTrbs + 1
@@ -190,7 +190,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		iNroTempFolhas = 0
 
 		For j = 1 To iNroRegs
-			grCot.Row = CInt(j)
+			grCot.Row = j
 			grCot.Col = 2
 			If grCot.CellPicture Is picOk.Picture Then
 				iNroTempFolhas = iNroTempFolhas + 1
@@ -206,14 +206,14 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		iNroTempFolhas = 0
 
 		For i = 1 To iNroRegs
-			grCot.Row = CInt(i)
+			grCot.Row = i
 			grCot.Col = 2
 			If grCot.CellPicture Is picOk.Picture Then
 				iNroTempFolhas = iNroTempFolhas + 1
 				grCot.Col = 0
 				' The code column must contain a ".". The key is the text before it plus the
 				' last two characters, e.g. "AB.01" gives "AB01".
-				j = CShort(InStr(grCot.Text, "."))
+				j = InStr(grCot.Text, ".")
 				vtCodFolha(iNroTempFolhas) = VB.Left(grCot.Text, j - 1) & VB.Right(grCot.Text, 2)
 
 				grCot.Col = 3
@@ -250,13 +250,13 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		'****INICIO: TRATAMENTO DO PERIODO A SER GERADO E COMPETENCIA ANTERIOR DO CRITERIO*****
 		iAno = VB.Left(lsDtCompet, 4)
 		iMes = VB.Right(lsDtCompet, 2)
-		dtInicio = Format6("01" & "/" & Format6(iMes, "0#", 0, 0) & "/" & CStr(iAno), "dd/mm/yyyy", 0, 0)
+		dtInicio = Format6("01" & "/" & Format6(iMes, "0#", 0, 0) & "/" & iAno, "dd/mm/yyyy", 0, 0)
 		iUltDiaMes = oLib.CR_fUltimoDiaMes(iMes, iAno)
-		dtFim = Format6(CStr(iUltDiaMes) & "/" & Format6(iMes, "0#", 0, 0) & "/" & CStr(iAno), "dd/mm/yyyy", 0, 0)
+		dtFim = Format6(iUltDiaMes & "/" & Format6(iMes, "0#", 0, 0) & "/" & iAno, "dd/mm/yyyy", 0, 0)
 		If Trim(datai) = "" Then
-			datai = Format6("01" & "/" & Format6(iMes, "0#", 0, 0) & "/" & CStr(iAno), "dd/mm/yyyy", 0, 0)
+			datai = Format6("01" & "/" & Format6(iMes, "0#", 0, 0) & "/" & iAno, "dd/mm/yyyy", 0, 0)
 			iUltDiaMes = oLib.CR_fUltimoDiaMes(iMes, iAno)
-			dataf = Format6(Format6(iUltDiaMes, "0#", 0, 0) & "/" & Format6(iMes, "0#", 0, 0) & "/" & CStr(iAno), "dd/mm/yyyy", 0, 0)
+			dataf = Format6(Format6(iUltDiaMes, "0#", 0, 0) & "/" & Format6(iMes, "0#", 0, 0) & "/" & iAno, "dd/mm/yyyy", 0, 0)
 		End If
 		' Month 01 rolls back to month 12 of the previous year for compet_ant.
 		iMes = iMes - 1
@@ -630,7 +630,7 @@ B1:
 					iQtd = iQtd + 1
 
 					If iQtd Mod 100 = 0 Then
-						iErro = CR_fSetProgresso("Geração Integração Contas a Pagar...", 1, "Processando...(Previsão Total Reg.: Nro.Colab * Nro.Subgrupos)", "Fase 1/3 - Registro:" & CStr(iQtd), 100)
+						iErro = CR_fSetProgresso("Geração Integração Contas a Pagar...", 1, "Processando...(Previsão Total Reg.: Nro.Colab * Nro.Subgrupos)", "Fase 1/3 - Registro:" & iQtd, 100)
 					End If
 
 				End With
@@ -652,7 +652,7 @@ Prox_Reg:
 			Exit Sub
 		End If
 
-		iErro = CR_fSetProgresso("Geração Integração Contas a Pagar...", 1, "Processando...", "Fase 1/3 - Registro:" & CStr(iQtd), 100)
+		iErro = CR_fSetProgresso("Geração Integração Contas a Pagar...", 1, "Processando...", "Fase 1/3 - Registro:" & iQtd, 100)
 
 		iErrcode = 1
 		sPrincSint = ""
