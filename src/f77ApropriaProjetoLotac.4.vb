@@ -16,7 +16,7 @@ Partial Friend Class f77ApropriaProjetoLotac
         Dim bAchou As Boolean
         Dim nTotDias As Integer
 
-        On Error GoTo erro_Renamed
+        On Error GoTo TrataErro
 
         ' The three arrays are shared by both history routines and are rebuilt on every call. They
         ' are 1-based, with slot 0 unused, and are kept the same length so that one index gives a
@@ -149,7 +149,7 @@ fim:
         oRs = Nothing
         Exit Function
 
-erro_Renamed:
+TrataErro:
         oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Busca Código GPS - Histórico Total")
         fBuscaCodGPSTotal = False
         Resume fim
@@ -168,7 +168,7 @@ erro_Renamed:
         Dim bAchou As Boolean
         Dim nTotDias As Integer
 
-        On Error GoTo erro_Renamed
+        On Error GoTo TrataErro
 
         ReDim vtCodLotGpsHT(0)
         ReDim vtDiasHT(0)
@@ -272,7 +272,7 @@ fim:
         oRs = Nothing
         Exit Function
 
-erro_Renamed:
+TrataErro:
         oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Busca Código Lotação - Histórico Total")
         fBuscaCodLotTotal = False
         Resume fim
@@ -287,7 +287,7 @@ erro_Renamed:
         Dim i As Short
         Dim nRetCall As Short
 
-        On Error GoTo erro_Renamed
+        On Error GoTo TrataErro
 
         ' Clearing first keeps a reload from duplicating entries and keeps i equal to each new
         ' item's position.
@@ -321,7 +321,7 @@ fim:
         sSql = ""
         Exit Sub
 
-erro_Renamed:
+TrataErro:
         nRetCall = oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Carga Cód. Folhas")
         ' A return of 4 retries the failing statement and 5 skips it. Anything else abandons the
         ' load.

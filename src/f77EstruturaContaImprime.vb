@@ -26,7 +26,7 @@ Partial Friend Class f77EstruturaContaImprime
 	End Sub
 	
 	Private Sub sImprime()
-		On Error GoTo Erro_Renamed
+		On Error GoTo TrataErro
 		
 		Dim iCon As Short
 		Dim sMascContaUsuarioExt As String
@@ -155,7 +155,7 @@ Partial Friend Class f77EstruturaContaImprime
 		End If
 		
 		' A failed Action returns False rather than raising, so its error is shown here and not by
-		' Erro_Renamed.
+		' TrataErro.
 		If Not Report1.Action(1) Then
 			CR77Lib.oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
 		End If
@@ -165,13 +165,13 @@ Partial Friend Class f77EstruturaContaImprime
 Saida: 
 		Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.Default
 		Exit Sub
-Erro_Renamed: 
+TrataErro: 
 		CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Impressão", 0)
 		Resume Saida
 	End Sub
 	
 	Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.VB6Button) Handles CRTBAR1.Clicado
-		On Error GoTo Erro_Renamed
+		On Error GoTo TrataErro
 		Select Case button.Key
 			Case "SAI"
 				Call VBLibrary.VB6Methods.Unload6(Me)
@@ -183,7 +183,7 @@ Erro_Renamed:
 Saida: 
 		Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.Default
 		Exit Sub
-Erro_Renamed: 
+TrataErro: 
 		CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
 		Resume Saida
 	End Sub

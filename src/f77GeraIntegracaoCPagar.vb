@@ -470,7 +470,7 @@ TrataErro:
         Dim iCaract As Short
         Dim iCodHistorico As Short
 
-        On Error GoTo erro_Renamed
+        On Error GoTo TrataErro
 
         If oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = 1 Or oLib.CR_fValidaCompetencia(txeCompetF.FormattedText) = 1 Then
             i = oErr.CR_Msg(535, 16, "Crítica")
@@ -1029,7 +1029,7 @@ fim:
         VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
-erro_Renamed:
+TrataErro:
         Select Case oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Geração Integração Contas a Pagar Sql.: " & Sql)
             Case 4
                 Resume

@@ -19,7 +19,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
     ''' </summary>
     Private Sub cmdGeraCtbl_Click() Handles cmdGeraCtbl.Click
         Dim tpfil As New Stack(Of Integer)
-10000:  On Error GoTo erro_Renamed
+10000:  On Error GoTo TrataErro
         ' Progress step for phases 2 and 3: 100 divided by the row count, so the bar reaches 100
         ' on the last row. Example: 8 accounts give steps of 12.5.
         Dim wPercentual As Single
@@ -1511,7 +1511,7 @@ fim:
 ' NroSeqTituloOriginal, which is the start value read for the last species opened, clamped at 0.
 ' The payroll rows matching wFrom and wControleSituacao get finProcMovIntFin = 0. The handler then
 ' resumes at fim, or restarts at Reinicio when no payroll rows match.
-erro_Renamed:
+TrataErro:
 15705:  If TamQuebra = 1 Then
 15710:      i = oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Geração Integração Contas a Pagar PC1: " & TamQuebra & " Lin.: " & Erl & " SQl.: " & wCompetencia)
 15715:  Else

@@ -23,7 +23,7 @@ Partial Friend Class f77RateioLotacao
 		Dim nQteDias As Short
 		Dim nTotDias As Short
 		
-        On Error GoTo Erro_Renamed
+        On Error GoTo TrataErro
 
         ' Reset first so results from a previous call never survive, even when this call fails.
         ReDim vtCodLotGpsHFN(0)
@@ -170,7 +170,7 @@ Erro_Sair:
 		
 		Exit Function
 
-Erro_Renamed: 
+TrataErro: 
 		
         ' The arrays may be left partly filled when this handler runs.
         CR77Lib.oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Busca Código GPS - Histórico Férias Normais")
@@ -197,7 +197,7 @@ Erro_Renamed:
 		Dim nQteDias As Short
 		Dim nTotDias As Short
 		
-        On Error GoTo Erro_Renamed
+        On Error GoTo TrataErro
 
         ReDim vtCodLotGpsHFV(0)
         ReDim vtDiasHFV(0)
@@ -324,7 +324,7 @@ Erro_Sair:
 		
 		Exit Function
 
-Erro_Renamed: 
+TrataErro: 
 		
         CR77Lib.oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Busca Código GPS - Histórico Férias Vencidas")
 		fBuscaCodGPSHFV = False

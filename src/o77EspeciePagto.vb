@@ -370,7 +370,7 @@ Friend Class o77EspeciePagto
   Public Sub MontaSet()
     '-- monta o dataset com todos os campos e dados
     '--
-    On Error GoTo Err_Renamed
+    On Error GoTo TrataErro
 
     Dim SQLExec As String = ""
 
@@ -434,7 +434,7 @@ Friend Class o77EspeciePagto
 
     Exit Sub
 
-Err_Renamed:
+TrataErro:
     CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSet", 0)
 
     mRetorno = 2
@@ -444,7 +444,7 @@ Err_Renamed:
   '-- Cut -------------------------------------------------------------------------------
   Public Function BuscaChave() As Boolean
     '--
-    On Error GoTo Err_Renamed
+    On Error GoTo TrataErro
 
     Dim SQLExec As String = ""
     Dim vBDSet As ADODB.Recordset
@@ -474,7 +474,7 @@ Err_Renamed:
         vBDSet = mCnx.Execute(.CR_SQLGerado, , 0)
       Else
         CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: BuscaChave", 0)
-        GoTo Exit_Renamed
+        GoTo Sair
       End If
     End With
 
@@ -492,25 +492,25 @@ Err_Renamed:
     ' Set only after the query ran, whether or not the code was found.
     mBuscaChave = True
 
-Exit_Renamed:
+Sair:
     If Not vBDSet Is Nothing AndAlso vBDSet.State <> ObjectStateEnum.adStateClosed Then vBDSet.Close()
     vBDSet = Nothing
 
     Exit Function
 
-Err_Renamed:
+TrataErro:
     CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: BuscaChave", 0)
     mBuscaChave = False
     BuscaChave = False
 
-    Resume Exit_Renamed
+    Resume Sair
 
   End Function
   '--------------------------------------------------------------------------------------
   '-- Cut -------------------------------------------------------------------------------
   Public Sub Salva(ByVal pModo As Short)
     '--
-    On Error GoTo Err_Renamed
+    On Error GoTo TrataErro
 
     Dim SQLExec As String = ""
     Dim pInclusao As Short
@@ -544,7 +544,7 @@ Err_Renamed:
 
 ' The error handler jumps back here when CR_ExibeErros answers 4. The statement is then rebuilt
 ' from the current fields and run again.
-Monta_Renamed:
+MontaSQL:
     If pInclusao = 1 Then
 
       SQLExec = "INSERT INTO FIN_ESPECIE_PAGTO("
@@ -650,29 +650,29 @@ Monta_Renamed:
 
     mRetorno = 0
 
-Exit_Renamed:
+Sair:
     Exit Sub
 
-Err_Renamed:
+TrataErro:
 
-    ' An answer of 4 retries from Monta_Renamed. Any other answer leaves Retorno 2.
+    ' An answer of 4 retries from MontaSQL. Any other answer leaves Retorno 2.
     Select Case CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Salva", 0)
 
       Case 4
-        Resume Monta_Renamed
+        Resume MontaSQL
       Case Else
     End Select
 
     mRetorno = 2
 
-    Resume Exit_Renamed
+    Resume Sair
 
   End Sub
   '--------------------------------------------------------------------------------------
 
   '-- MoveDados -------------------------------------------------------------------------
   Private Sub sMoveDados()
-    On Error GoTo Err_Renamed
+    On Error GoTo TrataErro
 
 
     ' Called after MontaSet and after each LeProximo step. It copies the current row into the
@@ -830,12 +830,12 @@ Err_Renamed:
 
     mRetorno = 0
 
-Exit_Renamed:
+Sair:
 
     Exit Sub
 
 
-Err_Renamed:
+TrataErro:
 
     CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MoveDados", 0)
 
@@ -847,7 +847,7 @@ Err_Renamed:
   '-- Cut -------------------------------------------------------------------------------
   Public Sub Exclui()
     '--
-    On Error GoTo Err_Renamed
+    On Error GoTo TrataErro
 
     ' No BuscaChave is needed here. Deleting a code that does not exist still ends with Retorno 0.
     Dim SQLExec As String = ""
@@ -886,13 +886,13 @@ Err_Renamed:
     End With
 
 ' The success path falls through this label, which is where Retorno becomes 0.
-Exit_Renamed:
+Sair:
 
     mRetorno = 0
 
     Exit Sub
 
-Err_Renamed:
+TrataErro:
 
     CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Exclui", 0)
 
