@@ -32,14 +32,14 @@ Partial Friend Class f77GeraContabilizacaoNew
         Dim sNomeFolhaNaoIntegra As String = ""
         Dim sSelFormula As String = ""
 
-        Dim dAcumMon As Double
+        Dim dTotPercent As Double
         Dim dValorRateio As Double
         Dim dAcumPerc As Double
         Dim dTotValor As Double
 
         Dim wMaskCta As String = ""
         Dim wMaskCCusto As String = ""
-        Dim dTotPercent As Double
+        Dim dAcumMon As Double
         Dim lAno As Integer
         Dim iMes As Integer
         Dim iUltDiaMes As Short
@@ -851,30 +851,30 @@ Partial Friend Class f77GeraContabilizacaoNew
 
                 ' Splits the row's monetary value across the cost centers of its lotação by
                 ' mapParticipacao. Each share is truncated to two decimals and added to
-                ' dTotPercent, which holds money, not a percentage. The row that brings the
+                ' dAcumMon. The row that brings the
                 ' running percentage to exactly 100 takes the remainder instead, so the shares
                 ' always add back to the full value. Example: VLM 10.00 over 33.33/33.33/33.34
                 ' gives 3.33, 3.33 and 10.00 - 6.66 = 3.34. The accumulators reset only on an
                 ' exact 100, so the participations of one lotação must add up to exactly 100 and
                 ' its rows must arrive one after another.
-                If Math.Round(dAcumMon + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value), 2) = 100 Then
-                    If dAcumMon = 0 Then
+                If Math.Round(dTotPercent + oLib.CR_fFormataValor(dset.Fields("mapParticipacao").Value), 2) = 100 Then
+                    If dTotPercent = 0 Then
 
                         dValorRateio = dAux1
-                        dAcumMon = 0
                         dTotPercent = 0
+                        dAcumMon = 0
                     Else
 
                         ' 31/01/2023
                         ' 09/01/2023
-                        dValorRateio = dAux1 - dTotPercent
-                        dAcumMon = 0
+                        dValorRateio = dAux1 - dAcumMon
                         dTotPercent = 0
+                        dAcumMon = 0
                     End If
                 Else
                     dValorRateio = oLib.CR_fTrunca(dAux1 * (oLib.CR_fFormataValor("" & dset.Fields("mapParticipacao").Value) / 100), 2)
-                    dTotPercent = dTotPercent + dValorRateio
-                    dAcumMon = dAcumMon + oLib.CR_fFormataValor("" & dset.Fields("mapParticipacao").Value)
+                    dAcumMon = dAcumMon + dValorRateio
+                    dTotPercent = dTotPercent + oLib.CR_fFormataValor("" & dset.Fields("mapParticipacao").Value)
                 End If
 
                 ' 22/10/2012 - Subgrupo contábil sem definição de conta
