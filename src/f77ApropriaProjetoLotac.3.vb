@@ -430,8 +430,8 @@ Partial Class f77ApropriaProjetoLotac
             ValorTotDividendo = 0
             ValorTotDividendoED = 0
 
-            ' The names are crossed here. SomaTotMovED and DiferencaValor carry the monetary
-            ' value, while SomaTotMov and DiferencaValorED carry the reference. fGravaRateio takes
+            ' SomaTotMovED and DiferencaValorED carry the monetary
+            ' value, while SomaTotMov and DiferencaValor carry the reference. fGravaRateio takes
             ' the reference third and the monetary value fourth.
             SomaTotMovED = CR77Lib.oLib.CR_fFormataValor(dset.Fields("finValorMonetario").Value)
             SomaTotMov = CR77Lib.oLib.CR_fFormataValor(dset.Fields("finValorReferencia").Value)
@@ -439,26 +439,26 @@ Partial Class f77ApropriaProjetoLotac
             For Cont = 1 To VBLibrary.VB6ArrayMethods.UBound6(vtCodLotGps, 1)
 
               If Cont = VBLibrary.VB6ArrayMethods.UBound6(vtCodLotGps, 1) Then
-                DiferencaValor = CR77Lib.oLib.CR_fTrunca(SomaTotMovED - ValorTotDividendoED, 2)
-                DiferencaValorED = CR77Lib.oLib.CR_fTrunca(SomaTotMov - ValorTotDividendo, 2)
+                DiferencaValorED = CR77Lib.oLib.CR_fTrunca(SomaTotMovED - ValorTotDividendoED, 2)
+                DiferencaValor = CR77Lib.oLib.CR_fTrunca(SomaTotMov - ValorTotDividendo, 2)
 
-                iRet = fGravaRateio(vtCodLotGps(Cont), dset.Fields("finCodigoRubrica").Value, DiferencaValorED, DiferencaValor)
+                iRet = fGravaRateio(vtCodLotGps(Cont), dset.Fields("finCodigoRubrica").Value, DiferencaValor, DiferencaValorED)
                 If iRet = -1 Then
                   fGeraRateioLotac = False
                   GoTo HSIS_Erro
                 End If
               Else
                 'Rateio Monetário
-                DiferencaValor = CR77Lib.oLib.CR_fTrunca(SomaTotMovED * vtPerc(Cont), 2)
-                DiferencaValor = CR77Lib.oLib.CR_fTrunca(DiferencaValor, 2)
-                ValorTotDividendoED = ValorTotDividendoED + DiferencaValor
+                DiferencaValorED = CR77Lib.oLib.CR_fTrunca(SomaTotMovED * vtPerc(Cont), 2)
+                DiferencaValorED = CR77Lib.oLib.CR_fTrunca(DiferencaValorED, 2)
+                ValorTotDividendoED = ValorTotDividendoED + DiferencaValorED
 
                 'Rateio Referência
-                DiferencaValorED = CR77Lib.oLib.CR_fTrunca(SomaTotMov * vtPerc(Cont), 2)
-                DiferencaValorED = CR77Lib.oLib.CR_fTrunca(DiferencaValorED, 2)
-                ValorTotDividendo = ValorTotDividendo + DiferencaValorED
+                DiferencaValor = CR77Lib.oLib.CR_fTrunca(SomaTotMov * vtPerc(Cont), 2)
+                DiferencaValor = CR77Lib.oLib.CR_fTrunca(DiferencaValor, 2)
+                ValorTotDividendo = ValorTotDividendo + DiferencaValor
 
-                iRet = fGravaRateio(vtCodLotGps(Cont), dset.Fields("finCodigoRubrica").Value, DiferencaValorED, DiferencaValor)
+                iRet = fGravaRateio(vtCodLotGps(Cont), dset.Fields("finCodigoRubrica").Value, DiferencaValor, DiferencaValorED)
                 If iRet = -1 Then
                   fGeraRateioLotac = False
                   GoTo HSIS_Erro
@@ -524,27 +524,27 @@ Partial Class f77ApropriaProjetoLotac
 
             For Cont = 1 To VBLibrary.VB6ArrayMethods.UBound6(vtCodLotGpsHT, 1)
               If Cont = VBLibrary.VB6ArrayMethods.UBound6(vtCodLotGpsHT, 1) Then
-                DiferencaValor = CDbl(VBLibrary.VB6Methods.Format6(SomaTotMovED - ValorTotDividendoED, "##0.00", 0, 0))
-                DiferencaValorED = CDbl(VBLibrary.VB6Methods.Format6(SomaTotMov - ValorTotDividendo, "##0.00", 0, 0))
+                DiferencaValorED = CDbl(VBLibrary.VB6Methods.Format6(SomaTotMovED - ValorTotDividendoED, "##0.00", 0, 0))
+                DiferencaValor = CDbl(VBLibrary.VB6Methods.Format6(SomaTotMov - ValorTotDividendo, "##0.00", 0, 0))
 
-                iRet = fGravaRateio(vtCodLotGpsHT(Cont), dset.Fields("finCodigoRubrica").Value, DiferencaValorED, DiferencaValor)
+                iRet = fGravaRateio(vtCodLotGpsHT(Cont), dset.Fields("finCodigoRubrica").Value, DiferencaValor, DiferencaValorED)
                 If iRet = -1 Then
                   GoTo HSIS_Erro
                 End If
               Else
                 'Rateio monetário
                 'Monta o valor a ser rateado para cada lotação
-                DiferencaValor = CDbl(VBLibrary.VB6Methods.Format6(SomaTotMovED * vtPercHT(Cont), "##0.00", 0, 0))
-                DiferencaValor = CR77Lib.oLib.CR_fTrunca(DiferencaValor, 2)
-                ValorTotDividendoED = ValorTotDividendoED + DiferencaValor
+                DiferencaValorED = CDbl(VBLibrary.VB6Methods.Format6(SomaTotMovED * vtPercHT(Cont), "##0.00", 0, 0))
+                DiferencaValorED = CR77Lib.oLib.CR_fTrunca(DiferencaValorED, 2)
+                ValorTotDividendoED = ValorTotDividendoED + DiferencaValorED
 
                 'Rateio referência
                 'Monta o valor a ser rateado para cada lotação
-                DiferencaValorED = CDbl(VBLibrary.VB6Methods.Format6(SomaTotMov * vtPercHT(Cont), "##0.00", 0, 0))
-                DiferencaValorED = CR77Lib.oLib.CR_fTrunca(DiferencaValorED, 2)
-                ValorTotDividendo = ValorTotDividendo + DiferencaValorED
+                DiferencaValor = CDbl(VBLibrary.VB6Methods.Format6(SomaTotMov * vtPercHT(Cont), "##0.00", 0, 0))
+                DiferencaValor = CR77Lib.oLib.CR_fTrunca(DiferencaValor, 2)
+                ValorTotDividendo = ValorTotDividendo + DiferencaValor
 
-                iRet = fGravaRateio(vtCodLotGpsHT(Cont), dset.Fields("finCodigoRubrica").Value, DiferencaValorED, DiferencaValor)
+                iRet = fGravaRateio(vtCodLotGpsHT(Cont), dset.Fields("finCodigoRubrica").Value, DiferencaValor, DiferencaValorED)
                 If iRet = -1 Then
                   GoTo HSIS_Erro
                 End If
