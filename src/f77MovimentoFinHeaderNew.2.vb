@@ -7,10 +7,10 @@ Partial Friend Class f77MovimentoFinHeaderNew
 	Inherits VBLibrary.VB6Form
 	
 	Private Sub cmdExportacao_Click() Handles cmdExportacao.Click
-		Dim sSQL As String
-		Dim sCodHumanus As String
-		Dim sNomeEmp As String
-		Dim sCodCalend As String
+		Dim sCodEmpresa As String
+		Dim sTitulo As String
+		Dim sDenomEspecie As String
+		Dim sCodEspecie As String
 		Dim nLinhas As Short
 		
 		On Error GoTo TrataErro
@@ -33,17 +33,17 @@ Partial Friend Class f77MovimentoFinHeaderNew
 				' e.g. "123" becomes "123" plus 12 spaces. Longer values are kept whole, only
 				' trimmed.
 				If Len6(Trim(GridHeader.Text)) > 15 Then
-					sCodHumanus = Trim(GridHeader.Text)
+					sTitulo = Trim(GridHeader.Text)
 				Else
-					sCodHumanus = VB.Left(GridHeader.Text & Space(15), 15)
+					sTitulo = VB.Left(GridHeader.Text & Space(15), 15)
 				End If
 				GridHeader.Col = 4
-				sCodCalend = GridHeader.Text
+				sCodEspecie = GridHeader.Text
 				GridHeader.Col = 5
-				sNomeEmp = GridHeader.Text
+				sDenomEspecie = GridHeader.Text
 				GridHeader.Col = 6
-				sSQL = GridHeader.Text
-				lstTitulos.AddItem(sSQL & " - " & sCodHumanus & " - " & sCodCalend & "-" & sNomeEmp, -1)
+				sCodEmpresa = GridHeader.Text
+				lstTitulos.AddItem(sCodEmpresa & " - " & sTitulo & " - " & sCodEspecie & "-" & sDenomEspecie, -1)
 			End If
 		Next nLinhas
 		
