@@ -384,7 +384,7 @@ Trata_Erro:
 	End Sub
 	
     Private Sub MskCompet_Change() Handles MskCompet.Change
-        Dim rsErro As ADODB.Recordset
+        Dim rsLista As ADODB.Recordset
 		Dim sComp As String, sTmp As String, sWhere As String
 		Dim I As Short, iCount As Short, sAux As String
 		Dim Inicio As Boolean
@@ -460,19 +460,19 @@ Trata_Erro:
 	            sTmp = sTmp & " ORDER BY ID_DATA_GERACAO DESC, ID_HORA_GERACAO DESC, ID_ESPECIE_PAGAMENTO ASC"
 
 	            ' An empty result raises no error; it is reported below by the EOF test.
-	            rsErro = HSIS.BDConexao.Execute(sTmp, , 0)
+	            rsLista = HSIS.BDConexao.Execute(sTmp, , 0)
 
-	            If rsErro.EOF Then
+	            If rsLista.EOF Then
 	                VB6Methods.MsgBox6("Nenhuma ocorrência encontrada para esta empresa nesta competência", MsgBoxStyle.Information, "Aviso")
 	            Else
-					Do While Not rsErro.EOF
-						Call CbLista.AddItem(rsErro.Fields("ID_DATA_GERACAO").Value & " " & rsErro.Fields("ID_HORA_GERACAO").Value & "   " & rsErro.Fields("ID_ESPECIE_PAGAMENTO").Value & "-" & rsErro.Fields("Denominacao").Value, I)
-						rsErro.MoveNext()
+					Do While Not rsLista.EOF
+						Call CbLista.AddItem(rsLista.Fields("ID_DATA_GERACAO").Value & " " & rsLista.Fields("ID_HORA_GERACAO").Value & "   " & rsLista.Fields("ID_ESPECIE_PAGAMENTO").Value & "-" & rsLista.Fields("Denominacao").Value, I)
+						rsLista.MoveNext()
 						I = I + 1
 					Loop 
 				End If
-				rsErro.Close()
-				rsErro = Nothing
+				rsLista.Close()
+				rsLista = Nothing
 			End If
 		End If
 
@@ -484,9 +484,9 @@ Sair_Rotina:
 		
 Trata_Erro: 
 		
-		If Not rsErro Is Nothing Then
-			If rsErro.State <> ADODB.ObjectStateEnum.adStateClosed Then rsErro.Close()
-			rsErro = Nothing
+		If Not rsLista Is Nothing Then
+			If rsLista.State <> ADODB.ObjectStateEnum.adStateClosed Then rsLista.Close()
+			rsLista = Nothing
 		End If
 		X = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "MskCompet_Change", 0)
 		Resume Sair_Rotina
