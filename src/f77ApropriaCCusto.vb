@@ -310,7 +310,7 @@ L1:
 
         Dim iAno, iMes As Short
         Dim sAnoMesAux As Integer
-        Dim sAnoMes As String = ""
+        Dim sSql As String = ""
 
         iAno = Microsoft.VisualBasic.Left(lsDtCompet, 4)
         iMes = Microsoft.VisualBasic.Right(lsDtCompet, 2)
@@ -384,9 +384,9 @@ L1:
 
         ' The count serves two purposes: it stops early when the ticked runs have no entries, and
         ' it gives the progress step. Prefixing "0" with & turns a Null count into 0.
-        sAnoMes = "SELECT Count(*) AS C " & Sql
+        sSql = "SELECT Count(*) AS C " & Sql
         Dim iReg As Integer = 0
-        dset = HSIS.BDConexao.Execute(sAnoMes, , 0)
+        dset = HSIS.BDConexao.Execute(sSql, , 0)
         If Not dset.EOF Then iReg = 0 & dset.Fields("c").Value
 
         VB6Methods.DoEvents6()
@@ -403,12 +403,12 @@ L1:
 
         Dim iRegInc As Integer = 0
 
-        sAnoMes = "SELECT * " & Sql
+        sSql = "SELECT * " & Sql
         ' Entries are processed per person and rubric. fGravaRateio reads the current row of dset,
         ' so dset must stay on the entry being allocated while it runs.
-        sAnoMes &= " ORDER BY finCodPessoa, finCodigoRubrica"
+        sSql &= " ORDER BY finCodPessoa, finCodigoRubrica"
         dset.Close()
-        dset = HSIS.BDConexao.Execute(sAnoMes, , 0)
+        dset = HSIS.BDConexao.Execute(sSql, , 0)
 
         bRet = CR_fSetProgresso("Cálculo da Apropriação...", 2, "Inicializando... ", "", 0)
 
@@ -416,9 +416,9 @@ L1:
             Sql = "FROM MAPA_CUSTO"
             Sql &= " WHERE mapCodEmpresa = '" & fSqlStr(P_EmpLotac) & "'"
             Sql &= " AND mapCodLotacao = '" & fSqlStr(dset.Fields("fihCodLotacao").Value) & "'"
-            sAnoMes = "SELECT Count(*) AS C " & Sql
+            sSql = "SELECT Count(*) AS C " & Sql
             If dsetccg IsNot Nothing AndAlso dsetccg.State <> ADODB.ObjectStateEnum.adStateClosed Then dsetccg.Close()
-            dsetccg = HSIS.BDConexao.Execute(sAnoMes, , 0)
+            dsetccg = HSIS.BDConexao.Execute(sSql, , 0)
             Dim iCcg As Short
 
             'retirada verificação Lotacao sem mapeamento(distribuição 100% centro de custo da filial)
@@ -431,9 +431,9 @@ L1:
             If iCcg = 0 Then
                 GoTo L2
             Else
-                sAnoMes = "SELECT * " & Sql
+                sSql = "SELECT * " & Sql
                 dsetccg.Close()
-                dsetccg = HSIS.BDConexao.Execute(sAnoMes, , 0)
+                dsetccg = HSIS.BDConexao.Execute(sSql, , 0)
             End If
 
             Dim iContaCcu As Short = 0

@@ -337,7 +337,7 @@ Busca_Folhas_ERR:
         Dim iPreponderante As Short
         Dim iPrepAux As Short
         Dim iTot As Short
-        Dim sema As String = ""
+        Dim sSql As String = ""
         Dim sNomeExtenso As String = ""
         Dim sCodPessoaAnt As Integer
 
@@ -548,9 +548,9 @@ Busca_Folhas_ERR:
         End If
 
 
-        sema = "SELECT Count(*)  AS C " & Sql
+        sSql = "SELECT Count(*)  AS C " & Sql
 
-        dset = CR77LibLogin.HSIS.BDConexao.Execute(sema, , 0)
+        dset = CR77LibLogin.HSIS.BDConexao.Execute(sSql, , 0)
         iTotRegDataCur = dset.Fields("c").Value
 
         ' With no rows the run ends here, before the division by the count. By then the log file
@@ -568,12 +568,12 @@ Busca_Folhas_ERR:
         ' row.
         Progresso = 100 / iTotRegDataCur
         iCtdRegDataCur = 0
-        sema = "SELECT * " & Sql
+        sSql = "SELECT * " & Sql
         ' finCodPessoa must stay the first sort key, because the loop groups pay items by person
         ' using only the previous code.
-        sema = sema & " ORDER BY finCodPessoa, finCodigoRubrica"
+        sSql = sSql & " ORDER BY finCodPessoa, finCodigoRubrica"
         dset.Close()
-        dset = CR77LibLogin.HSIS.BDConexao.Execute(sema, , 0)
+        dset = CR77LibLogin.HSIS.BDConexao.Execute(sSql, , 0)
         iCodError = CR77LibView.CR_fSetProgresso("Cálculo da Apropriação...", 2, "Inicializando... ", "", 0)
         sCodPessoaAnt = 0
         While Not dset.EOF
