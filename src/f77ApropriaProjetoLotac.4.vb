@@ -10,7 +10,7 @@ Partial Friend Class f77ApropriaProjetoLotac
         Dim oRs As ADODB.Recordset
         Dim i As Integer
         Dim j As Integer
-        Dim sDataIAux As Date
+        Dim dtDataIAux As Date
         Dim nDias As Integer
         Dim sCodLoc As String
         Dim bAchou As Boolean
@@ -57,7 +57,7 @@ Partial Friend Class f77ApropriaProjetoLotac
             ' A change on or before the period start only sets the code in force on the first day.
             ' When several such rows exist, the latest one wins.
             If DateDiff("d", pDataI, oRs.Fields("hcgDataCodigo").Value) <= 0 Then
-                sDataIAux = pDataI
+                dtDataIAux = pDataI
                 If Not IsNumeric(oRs.Fields("hcgReserva").Value) Then
                     sCodLoc = dsethd.Fields("fihCodGRPS").Value
                 Else
@@ -75,9 +75,9 @@ Partial Friend Class f77ApropriaProjetoLotac
                     sCodLoc = dsethd.Fields("fihCodGRPS").Value
                 Else
                     If j = 1 Then
-                        nDias = DateDiff("d", sDataIAux, oRs.Fields("hcgDataCodigo").Value)
+                        nDias = DateDiff("d", dtDataIAux, oRs.Fields("hcgDataCodigo").Value)
                     Else
-                        nDias = DateDiff("d", sDataIAux, oRs.Fields("hcgDataCodigo").Value)
+                        nDias = DateDiff("d", dtDataIAux, oRs.Fields("hcgDataCodigo").Value)
                     End If
                 End If
                 bAchou = False
@@ -100,7 +100,7 @@ Partial Friend Class f77ApropriaProjetoLotac
                     vtPercHT(i) = 0
                 End If
 
-                sDataIAux = oRs.Fields("hcgDataCodigo").Value
+                dtDataIAux = oRs.Fields("hcgDataCodigo").Value
                 If Not IsNumeric(oRs.Fields("hcgReserva").Value) Then
                     sCodLoc = dsethd.Fields("fihCodGRPS").Value
                 Else
@@ -113,7 +113,7 @@ Partial Friend Class f77ApropriaProjetoLotac
         Loop
         ' The last segment runs through the period end inclusive, hence the +1. With a change on
         ' the 11th, a 30-day period gives 20 more days, for a total of 30.
-        nDias = DateDiff("d", sDataIAux, pDataF) + 1
+        nDias = DateDiff("d", dtDataIAux, pDataF) + 1
         bAchou = False
         For i = 1 To UBound(vtCodLotGpsHT)
             If vtCodLotGpsHT(i) = sCodLoc Then
@@ -162,7 +162,7 @@ TrataErro:
         Dim oRs As ADODB.Recordset
         Dim i As Integer
         Dim j As Integer
-        Dim sDataIAux As Date
+        Dim dtDataIAux As Date
         Dim nDias As Integer
         Dim sCodLoc As String
         Dim bAchou As Boolean
@@ -199,7 +199,7 @@ TrataErro:
         Do While Not oRs.EOF
 
             If DateDiff("d", pDataI, oRs.Fields("hltDataEntrada").Value) <= 0 Then
-                sDataIAux = pDataI
+                dtDataIAux = pDataI
                 sCodLoc = oRs.Fields("hltCodLotacao").Value
                 j = 1
             Else
@@ -208,9 +208,9 @@ TrataErro:
                         sCodLoc = dsethd.Fields("fihCodLotacao").Value
                 Else
                     If j = 1 Then
-                        nDias = DateDiff("d", sDataIAux, oRs.Fields("hltDataEntrada").Value)
+                        nDias = DateDiff("d", dtDataIAux, oRs.Fields("hltDataEntrada").Value)
                     Else
-                        nDias = DateDiff("d", sDataIAux, oRs.Fields("hltDataEntrada").Value)
+                        nDias = DateDiff("d", dtDataIAux, oRs.Fields("hltDataEntrada").Value)
 
                     End If
                 End If
@@ -231,7 +231,7 @@ TrataErro:
                     vtPercHT(i) = 0
                 End If
 
-                sDataIAux = oRs.Fields("hltDataEntrada").Value
+                dtDataIAux = oRs.Fields("hltDataEntrada").Value
                 sCodLoc = oRs.Fields("hltCodLotacao").Value
                 j = 2
             End If
@@ -239,7 +239,7 @@ TrataErro:
             oRs.MoveNext()
         Loop
 
-        nDias = DateDiff("d", sDataIAux, pDataF) + 1
+        nDias = DateDiff("d", dtDataIAux, pDataF) + 1
         bAchou = False
         For i = 1 To UBound(vtCodLotGpsHT)
             If vtCodLotGpsHT(i) = sCodLoc Then
