@@ -51,7 +51,7 @@ Partial Class f77ApropriaProjetoLotac
 		Dim sFolha As String
 		Dim sDescrFolha As String
 		Dim sDescrEmp As String
-		Dim vAux100 As Boolean
+		Dim bRateioGerado As Boolean
 		
 		'--- Tratamento de erros
 		If oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.crEnumValCompErrada Then
@@ -174,8 +174,8 @@ Partial Class f77ApropriaProjetoLotac
 		' The department split is built first because the payroll query below joins RATEIO_LOTAC.
 		' If it fails, nothing is deleted.
 		If CT_RateioProjetoLotac = 1 Then
-			vAux100 = fGeraRateioLotac()
-			If vAux100 = False Then
+			bRateioGerado = fGeraRateioLotac()
+			If bRateioGerado = False Then
 				MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 				Exit Sub
 			End If
