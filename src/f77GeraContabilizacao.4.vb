@@ -37,7 +37,7 @@ Partial Class f77GeraContabilizacao
     Dim iFilial As Short 'Filial a processar
     Dim iControleTot As Integer, iContr As Short, iControl As Short, iControle As Short
     Dim iRetFunc As Short, iRetAux As Short
-    Dim sAuxProcesssar As String = ""
+    Dim sAuxProcessar As String = ""
     Dim bOkProc As Boolean
     Dim iContador As Integer
 
@@ -152,9 +152,9 @@ Partial Class f77GeraContabilizacao
         ' disagrees with the sheet register. The user may continue or abort.
         If oModObj.CR_f77GetFolhaProcesso(4, "000", vtCodFolha(iControle)) = 2 Then
           grCot.Col = 0
-          sAuxProcesssar = grCot.Text
+          sAuxProcessar = grCot.Text
           grCot.Col = 1
-          sTxTmp = "A folha " & sAuxProcesssar & " - " & grCot.Text & " NÃO está assinalada no Cadastro de Folhas"
+          sTxTmp = "A folha " & sAuxProcessar & " - " & grCot.Text & " NÃO está assinalada no Cadastro de Folhas"
           sTxTmp = sTxTmp & " como integrando a geração da Contabilização! Prossegue assim mesmo?"
           If MsgBox6(sTxTmp, vbQuestion + vbYesNo, "Aviso") <> vbYes Then Exit Sub
         End If
@@ -163,12 +163,12 @@ Partial Class f77GeraContabilizacao
         ' Unchecked rows with an empty code are not looked up.
         If grCot.Text <> "" Then
           iContr = InStr(grCot.Text, ".")
-          sAuxProcesssar = Strings.Left(grCot.Text, iContr - 1) & Strings.Right(grCot.Text, 2)
-          If oModObj.CR_f77GetFolhaProcesso(4, "000", sAuxProcesssar) = 1 Then
+          sAuxProcessar = Strings.Left(grCot.Text, iContr - 1) & Strings.Right(grCot.Text, 2)
+          If oModObj.CR_f77GetFolhaProcesso(4, "000", sAuxProcessar) = 1 Then
             grCot.Col = 0
-            sAuxProcesssar = grCot.Text
+            sAuxProcessar = grCot.Text
             grCot.Col = 1
-            sTxTmp = "A folha " & sAuxProcesssar & " - " & grCot.Text & " está assinalada no Cadastro de Folhas"
+            sTxTmp = "A folha " & sAuxProcessar & " - " & grCot.Text & " está assinalada no Cadastro de Folhas"
             sTxTmp = sTxTmp & " como integrando a geração da Contabilização! Prossegue assim mesmo?"
             If MsgBox6(sTxTmp, vbQuestion + vbYesNo, "Aviso") <> vbYes Then Exit Sub
           End If

@@ -507,10 +507,10 @@ TrataErro:
             Case 2
                 'SMS 81933 - Se Plano selecionado for Contábil de Trabalho dá mensagem de erro e sai
                 '    a função
-                iPlanoPermanete = Val(PL1.Retorno3)
+                iPlanoPermanente = Val(PL1.Retorno3)
                 ' Val of an empty or missing flag gives 0, so such plans are rejected too. On
                 ' rejection the earlier working chart is kept unchanged.
-                If iPlanoPermanete = 0 Then
+                If iPlanoPermanente = 0 Then
                     VBLibrary.VB6Methods.MsgBox6("O Plano de Contas selecionado não é de trabalho." & _
                             " Revise as definições no Cadastro de Planos!", _
                             MsgBoxStyle.Critical, "Crítica")

@@ -514,10 +514,10 @@ Trata_Erro:
 					txDenomGrupo.Text = PL1.Retorno2
 					
 				Case 2
-					iPlanoPermanete = Val(PL1.Retorno3)
+					iPlanoPermanente = Val(PL1.Retorno3)
 					' Only plans with a nonzero tplPlanoPermanente are accepted; a rejected pick
 					' keeps the previous auxiliary plan.
-					If iPlanoPermanete = 0 Then
+					If iPlanoPermanente = 0 Then
 						VBLibrary.VB6Methods.MsgBox6("O Plano de Contas selecionado não é de trabalho." & " Revise as definições no Cadastro de Planos!", MsgBoxStyle.Critical, "Crítica")
 						MousePointer = VBRUN.MousePointerConstants.vbDefault
 						cmdPLst(2).SetFocus()

@@ -40,7 +40,7 @@ Partial Friend Class f77GeraContabilizacao
 	
 	Dim iCtblTransf As Short
 	Dim compet_ant As Integer
-	Dim iPlanoPermanete As Short
+	Dim iPlanoPermanente As Short
 	Dim FolhaAberta As Boolean
 
 	Private components As System.ComponentModel.IContainer

@@ -37,7 +37,7 @@
     Dim iCtblTransf As Short
 
     Dim compet_ant As Integer
-    Dim iPlanoPermanete As Short
+    Dim iPlanoPermanente As Short
 
     Dim FolhaAberta As Boolean
 

@@ -30,7 +30,7 @@ Partial Friend Class f77GeraIntegracaoCPagar
     Dim vrTpPlanoUtl As Object
     Dim vtCodEspecia() As String
 
-    Dim iPlanoPermanete As Short
+    Dim iPlanoPermanente As Short
     ''' <summary>
     ''' Set by sBuscaFolhas from the last sheet it lists.
     ''' </summary>

@@ -44,7 +44,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
     Dim iCtblTransf As Short
 
     Dim compet_ant As Integer
-    Dim iPlanoPermanete As Short
+    Dim iPlanoPermanente As Short
 
 
     Private FolhaAberta As Boolean

@@ -38,7 +38,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 	Dim vtCSGF() As Short
 	Dim iCtblTransf As Short
 	Dim compet_ant As Integer
-	Dim iPlanoPermanete As Short
+	Dim iPlanoPermanente As Short
 	Dim FolhaAberta As Boolean
 	Dim datai As Object
 	Dim dataf As Object
