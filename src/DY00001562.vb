@@ -4,7 +4,7 @@ Imports VBLibrary
 ''' Counterparty block of 11 fixed-width fields. The widths add up to 245 positions:
 ''' 2+2+10+15+10+10+18+50+10+68+50. Changing any width moves the start of every field after it.
 ''' </summary>
-Friend Structure TD_DY00001562_ContraPartida
+Friend Structure TD_MovFinanceiro_CST0104_ContraPartida
     Implements System.ICloneable
 
     ''' <summary>
@@ -56,7 +56,7 @@ Friend Structure TD_DY00001562_ContraPartida
     ''' Clone, so the copy gets its own field objects. A field added to the structure but left
     ''' off this list keeps the value copied from Me.
     ''' </summary>
-    Public Function Clone() As TD_DY00001562_ContraPartida
+    Public Function Clone() As TD_MovFinanceiro_CST0104_ContraPartida
         Clone = Me
         Clone.C001 = C001.Clone
         Clone.C002 = C002.Clone

@@ -1,8 +1,8 @@
 '-- Export layouts of the title export (f77MovimentoFinHeader.3.vb, f77MovimentoFinHeaderNew.3.vb).
 '-- Their files are ';'-separated: each field holds the text written between two separators.
 
-'-- DY00001520 - Movimento Financeiro (26 campos)
-Friend Structure TD_DY00001520
+'-- Movimento Financeiro CST0060 (26 campos)
+Friend Structure TD_MovFinanceiro_CST0060
     Dim C001 As String
     Dim C002 As String
     Dim C003 As String
@@ -46,8 +46,8 @@ Friend Structure TD_MovFinanceiro_GVS
     Dim C011 As String
 End Structure
 
-'-- DY00002752 - Titulos selecionados de uma empresa
-Friend Structure TD_DY00002752
+'-- Titulos selecionados de uma empresa
+Friend Structure TD_TitulosEmpresa
     Dim sCodEmpresa As String
     Dim sListaTitulos As String
 End Structure

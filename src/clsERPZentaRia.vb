@@ -534,7 +534,7 @@ End Structure
 ''' <summary>
 ''' 681 characters per record. C019 alone takes 500 of them, at positions 151-650.
 ''' </summary>
-Friend Structure TD_16282
+Friend Structure TD_MovFinanceiro_CST0036
     Implements ICloneable
 
     Public C001 As VB6FixedString ' Tamanho : 1
@@ -606,7 +606,7 @@ Friend Structure TD_16282
     ''' All twenty-five fields are cloned, including the 500-character C019. A field added to
     ''' InitializeUDT must be added here too.
     ''' </summary>
-    Public Function Clone() As TD_16282
+    Public Function Clone() As TD_MovFinanceiro_CST0036
         Clone = Me
         Clone.C001 = C001.Clone()
         Clone.C002 = C002.Clone()
@@ -641,10 +641,10 @@ Friend Structure TD_16282
 End Structure
 
 ''' <summary>
-''' 200 characters: 2+4+8+181+5. All three TD_DY00001562 records are 200 wide and end in a
+''' 200 characters: 2+4+8+181+5. All three TD_MovFinanceiro_CST0104 records are 200 wide and end in a
 ''' 5-character field at positions 196-200.
 ''' </summary>
-Friend Structure TD_DY00001562_HeaderArquivo
+Friend Structure TD_MovFinanceiro_CST0104_HeaderArquivo
     Implements ICloneable
 
     Public C001 As VB6FixedString ' Tamanho : 2
@@ -673,7 +673,7 @@ Friend Structure TD_DY00001562_HeaderArquivo
     ''' Every field set up in InitializeUDT must also be cloned here, or the copy shares it with
     ''' this record.
     ''' </summary>
-    Public Function Clone() As TD_DY00001562_HeaderArquivo
+    Public Function Clone() As TD_MovFinanceiro_CST0104_HeaderArquivo
         Clone = Me
         Clone.C001 = C001.Clone()
         Clone.C002 = C002.Clone()
@@ -691,7 +691,7 @@ End Structure
 ''' 200 characters, the same width as the header: 2+4+2+8+8+3+16+20+132+5. C001 and C002 have the
 ''' same sizes as in the header.
 ''' </summary>
-Friend Structure TD_DY00001562_CabecalhoDocumento
+Friend Structure TD_MovFinanceiro_CST0104_CabecalhoDocumento
     Implements ICloneable
 
     Public C001 As VB6FixedString ' Tamanho : 2
@@ -730,7 +730,7 @@ Friend Structure TD_DY00001562_CabecalhoDocumento
     ''' Every field set up in InitializeUDT must also be cloned here, or the copy shares it with
     ''' this record.
     ''' </summary>
-    Public Function Clone() As TD_DY00001562_CabecalhoDocumento
+    Public Function Clone() As TD_MovFinanceiro_CST0104_CabecalhoDocumento
         Clone = Me
         Clone.C001 = C001.Clone()
         Clone.C002 = C002.Clone()
@@ -752,7 +752,7 @@ End Structure
 ''' <summary>
 ''' 200 characters as well, of which C011 (50) and C017 (46) make up almost half.
 ''' </summary>
-Friend Structure TD_DY00001562_ItensFornecedores
+Friend Structure TD_MovFinanceiro_CST0104_ItensFornecedores
     Implements ICloneable
 
     Public C001 As VB6FixedString ' Tamanho : 2
@@ -807,7 +807,7 @@ Friend Structure TD_DY00001562_ItensFornecedores
     ''' Every field set up in InitializeUDT must also be cloned here, or the copy shares it with
     ''' this record.
     ''' </summary>
-    Public Function Clone() As TD_DY00001562_ItensFornecedores
+    Public Function Clone() As TD_MovFinanceiro_CST0104_ItensFornecedores
         Clone = Me
         Clone.C001 = C001.Clone()
         Clone.C002 = C002.Clone()

@@ -34,12 +34,12 @@ Partial Friend Class f77MovimentoFinHeader
 
         Dim Titulos As o77MovFinDetalhe
         Dim Fin As New TD_MovFinanceiro(True)
-        Dim Fol As TD_DY00001520
-        Dim TXT As New TD_16282(True)
-        Dim HeaderArquivo As New TD_DY00001562_HeaderArquivo(True)
-        Dim CabecalhoDocumento As New TD_DY00001562_CabecalhoDocumento(True)
-        Dim ItensFornecedores As New TD_DY00001562_ItensFornecedores(True)
-        Dim ContraPartida() As TD_DY00001562_ContraPartida
+        Dim Fol As TD_MovFinanceiro_CST0060
+        Dim TXT As New TD_MovFinanceiro_CST0036(True)
+        Dim HeaderArquivo As New TD_MovFinanceiro_CST0104_HeaderArquivo(True)
+        Dim CabecalhoDocumento As New TD_MovFinanceiro_CST0104_CabecalhoDocumento(True)
+        Dim ItensFornecedores As New TD_MovFinanceiro_CST0104_ItensFornecedores(True)
+        Dim ContraPartida() As TD_MovFinanceiro_CST0104_ContraPartida
         Dim sArray() As String
         Dim i As Integer
         ' Holds the record count from ContaSetExportacao first, then counts processed records

@@ -18,15 +18,15 @@ Partial Friend Class f77MovimentoFinHeaderNew
         Dim Texto1369 As TD_MovFinanceiro_GVS
         'DY00001363
         Dim Texto1363 As New TD_MovFinanceiro_MRC(True)
-        Dim vListaTitulos() As TD_DY00002752
-        Dim Texto16282 As New TD_16282(True)
+        Dim vListaTitulos() As TD_TitulosEmpresa
+        Dim Texto16282 As New TD_MovFinanceiro_CST0036(True)
         'DY00001520
-        Dim Texto1520 As TD_DY00001520
+        Dim Texto1520 As TD_MovFinanceiro_CST0060
 
-        Dim Texto1562h As New TD_DY00001562_HeaderArquivo(True)
-        Dim Texto1562c As New TD_DY00001562_CabecalhoDocumento(True)
-        Dim Texto1562i As New TD_DY00001562_ItensFornecedores(True)
-        Dim Texto1562p() As TD_DY00001562_ContraPartida
+        Dim Texto1562h As New TD_MovFinanceiro_CST0104_HeaderArquivo(True)
+        Dim Texto1562c As New TD_MovFinanceiro_CST0104_CabecalhoDocumento(True)
+        Dim Texto1562i As New TD_MovFinanceiro_CST0104_ItensFornecedores(True)
+        Dim Texto1562p() As TD_MovFinanceiro_CST0104_ContraPartida
 
         Dim vAux() As String
 
