@@ -81,7 +81,7 @@ Friend Structure TD_MovFinanceiro_CST0104_ContraPartida
 End Structure
 
 
-'-- DY00001562 - Movimento Financeiro de RC - Baseado no EDB (40 Posições)
+'-- Movimento Financeiro de RC - Baseado no EDB (40 Posições)
 Friend Structure TD_MovFinanceiro_MRC
     Implements System.ICloneable
 

@@ -12,15 +12,12 @@ Partial Friend Class f77MovimentoFinHeaderNew
         Dim objMovimento As o77MovFinHeader
         Dim objMovimentoSet02 As o77MovFinDetalhe
 
-        'DY00002142 - Movimento Financeiro Modelo _Contábil
+        'Movimento Financeiro Modelo _Contábil
         Dim Texto142 As New TD_MovFinanceiro(True)
-        'DY00001369
         Dim Texto1369 As TD_MovFinanceiro_GVS
-        'DY00001363
         Dim Texto1363 As New TD_MovFinanceiro_MRC(True)
         Dim vListaTitulos() As TD_TitulosEmpresa
         Dim Texto16282 As New TD_MovFinanceiro_CST0036(True)
-        'DY00001520
         Dim Texto1520 As TD_MovFinanceiro_CST0060
 
         Dim Texto1562h As New TD_MovFinanceiro_CST0104_HeaderArquivo(True)
@@ -212,7 +209,6 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                         'Mudar o layout
                         Select Case HSIS.CustomID
-                            'DY00001363
                             Case "CST0036"
 
                                 sSigla = oModObj.CR_f77GetDescrFinanc(1, "FIN_SIGLAREAGER", .ID_SIGLA_AREA) & ""
@@ -311,7 +307,6 @@ Partial Friend Class f77MovimentoFinHeaderNew
                         'Tornar dinâmico
                         Select Case HSIS.CustomID
 
-                            'DY00001363
                             Case "CST0036"
 
                                 .OrdemSet = 1
@@ -469,7 +464,6 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                 End If
 
-                                'DY00002142
                             Case "CST0060"
 
                                 .OrdemSet = 3
@@ -631,7 +625,6 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                             Case "CST0104"
 
-                                '***************************DY00001562***************************
                                 .OrdemSet = 2
 
                                 Call .MontaSetExportacao(vListaTitulos(iEmpresaExp).sListaTitulos)
@@ -994,7 +987,6 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                         Texto1363.C156.Value = "000000"
                                         Texto1363.C157.Value = "000000"
                                         Texto1363.C158.Value = "000000"
-                                        'DY00001363
                                         Texto1363.C159.Value = "Carla.Nunes"
                                         Texto1363.C160.Value = ""
                                         Texto1363.C161.Value = "0000000000000.0000"
@@ -1092,7 +1084,6 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                         Select Case HSIS.CustomID
 
-                            'DY00001363
                             Case "CST0036"
 
                                 .OrdemSet = 1
@@ -1209,7 +1200,6 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                 End If
 
-                                'DY00002142
                             Case "CST0060"
 
                                 .OrdemSet = 4
@@ -1420,7 +1410,6 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                             Case "CST0104"
 
-                                '***************************DY00001562***************************
                                 .OrdemSet = 2
 
                                 Call .MontaSetExportacao(vListaTitulos(iEmpresaExp).sListaTitulos)
@@ -1724,7 +1713,6 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                         Texto1363.C156.Value = "000000"
                                         Texto1363.C157.Value = "000000"
                                         Texto1363.C158.Value = "000000"
-                                        'DY00001363
                                         Texto1363.C159.Value = "Carla.Nunes"
                                         Texto1363.C160.Value = ""
                                         Texto1363.C161.Value = "0000000000000.0000"
