@@ -54,7 +54,7 @@ Public Class EdicaoFinanceiraTests
 
     ''' <summary>
     ''' The header form that the main window's Integração Financeira › Edição menu opens for the
-    ''' customisation, with the generation of 03/2024 chosen in its list (job 70).
+    ''' customisation, with the generation of 03/2024 chosen in its list.
     ''' </summary>
     Private Function fAbreGeracao() As Object
         Dim m = ZentaRia.My.MyProject.Forms.MDIZentaRia
@@ -175,7 +175,7 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("D1", d.msfDados.get_TextMatrix(1, 2))
     End Sub
 
-    ''' <summary>The detail form of title T1, as the header form opens it (job 73).</summary>
+    ''' <summary>The detail form of title T1, as the header form opens it.</summary>
     Private Function fAbreDetalhes() As ZentaRia.f77MovimentoFinDet
         Dim f = fAbreGeracao()
         ClicaLinha(f, f.GridHeader, 1)
@@ -226,7 +226,7 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("", d.GridDet.get_TextMatrix(2, 28))
     End Sub
 
-    ''' <summary>The De-Para form as the titles' form opens it (job 74), on the type that the user chooses in its list.</summary>
+    ''' <summary>The De-Para form as the titles' form opens it, on the type that the user chooses in its list.</summary>
     Private Function fAbreDePara(ByVal pTipo As String) As ZentaRia.frmCadDePara
         CR77LibLogin.HSIS.CustomID = "CST0083"
         fAbreGeracao().cmdDePara.PerformClick()
@@ -297,7 +297,7 @@ Public Class EdicaoFinanceiraTests
         Assert.Equal("DF1", Le("SELECT CodDestino FROM CST_DEPARA WHERE TipoDePara = 'FILIAL' AND CodHumanus = ?", CR77LibLogin.HSIS.CodEmpresa & ";1"))
     End Sub
 
-    ''' <summary>Exports every title of the list (job 75), or only the one marked, into an empty folder; the files written, by name.</summary>
+    ''' <summary>Exports every title of the list, or only the one marked, into an empty folder; the files written, by name.</summary>
     Private Function fExporta(ByVal f As Object, Optional ByVal pSoOTitulo As Integer = -1) As SortedDictionary(Of String, String())
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "zentaria_exportacao_" & Diagnostics.Process.GetCurrentProcess().Id)
         If IO.Directory.Exists(sDir) Then IO.Directory.Delete(sDir, True)

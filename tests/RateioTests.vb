@@ -121,7 +121,7 @@ Public Class RateioTests
         Return {rs.Fields(0).Value, rs.Fields(1).Value}
     End Function
 
-    ''' <summary>Opens the allocation screen on the generated March run, ticked, as the user leaves it after job 37.</summary>
+    ''' <summary>Opens the allocation screen on the generated March run, ticked, as the user leaves it.</summary>
     Private Function GeraRateio() As f77RateioLotacao
         Dim f As New f77RateioLotacao
         f.Show(0)
