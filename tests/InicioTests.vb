@@ -53,7 +53,7 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub Job1_EscolherEmpresaHabilitaOsMenusEGuardaAEscolha()
+    Public Sub EscolherEmpresaHabilitaOsMenusEGuardaAEscolha()
         mMDI.mnuArqOpc(0).PerformClick()
         Assert.True(mMDI.picSelEmp.Visible)
         Assert.False(mMDI.mnuCadastros.Enabled)
@@ -74,7 +74,7 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub Job1_OAcessoDoUsuarioDesabilitaOQueEleNaoPode()
+    Public Sub OAcessoDoUsuarioDesabilitaOQueEleNaoPode()
         Dim sInsere As String = "INSERT INTO SIS_RECURSO_USUARIO VALUES (?, ?, ?, ?)"
         Consulta("DELETE FROM SIS_RECURSO_USUARIO WHERE CodUsuario = ?", "OPER")
         Consulta(sInsere, "OPER", HSIS.NroModulo, "", "1")
@@ -136,14 +136,14 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub Job2_TrocaDeSenhaVaiAoLogin()
+    Public Sub TrocaDeSenhaVaiAoLogin()
         EscolheEmpresa()
         mMDI.mnuArqOpc(2).PerformClick()
         Assert.Contains("Troca de Senha", Dialogos)
     End Sub
 
     <Fact>
-    Public Sub Job3_BloqueiaRecusaOFechamentoEDesbloqueia()
+    Public Sub BloqueiaRecusaOFechamentoEDesbloqueia()
         EscolheEmpresa()
         mMDI.mnuArqOpc(3).PerformClick()
         Assert.Equal("BLOQUEADO", mMDI.stBar.Panels(3).Text)
@@ -157,7 +157,7 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub Job1_Job3_EmpresaEBloqueioRecusadosComUmaTelaAberta()
+    Public Sub EmpresaEBloqueioRecusadosComUmaTelaAberta()
         EscolheEmpresa()
         mMDI.mnuCadOpc(1).PerformClick()
         Application.DoEvents()
@@ -172,7 +172,7 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub Job3_InatividadeBloqueiaEOLoginDesbloqueia()
+    Public Sub InatividadeBloqueiaEOLoginDesbloqueia()
         Const sBloqueio As String = "Módulo bloqueado por limite do tempo de inatividade"
         Dim oTimer = mMDI.GetType().GetMethod("Timer1_Timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim iAntes As Integer = fAuditorias(sBloqueio)
@@ -205,7 +205,7 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub Job4_TitulosDaBarraLigamEDesligam()
+    Public Sub TitulosDaBarraLigamEDesligam()
         Dim fAntes As Boolean = HSIS.MostraTituloTBar
         mMDI.mnuArqOpc(4).PerformClick()
         Assert.Equal(Not fAntes, HSIS.MostraTituloTBar)
@@ -213,7 +213,7 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub Job5_SairPedeConfirmacao()
+    Public Sub SairPedeConfirmacao()
         Responde(DialogResult.No)
         mMDI.Toolbar_Button1.PerformClick()
         Assert.False(mMDI.IsDisposed)
@@ -224,13 +224,13 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub Job6_CalendarioDevolveAData()
+    Public Sub CalendarioDevolveAData()
         mMDI.Toolbar_Button4.PerformClick()
         Assert.Equal(Today, CR77Lib.I_dArgRet)
     End Sub
 
     <Fact>
-    Public Sub Job7_CalculadoraAbre()
+    Public Sub CalculadoraAbre()
         Dim sPath = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs")) & ":" & sPath)
         ' Mono names a process by its program's path; only the calculator this test starts is closed.
@@ -262,13 +262,13 @@ Public Class InicioTests
     End Function
 
     <Fact>
-    Public Sub Job8_AjudaMostraOArquivo()
+    Public Sub AjudaMostraOArquivo()
         mMDI.mnuAjuOpc(0).PerformClick()
         Assert.Contains("Ajuda", Dialogos)
     End Sub
 
     <Fact>
-    Public Sub Job9_InformacoesDaSessao()
+    Public Sub InformacoesDaSessao()
         EscolheEmpresa()
         mMDI.mnuAjuOpc(2).PerformClick()
         Assert.Contains("Informações da Sessão", Dialogos)
@@ -276,7 +276,7 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub Job11_CustomizacaoExecutaOPrograma()
+    Public Sub CustomizacaoExecutaOPrograma()
         Dim sMarca = IO.Path.Combine(IO.Path.GetTempPath(), "zentaria_custom.txt")
         Dim sScript = IO.Path.Combine(IO.Path.GetTempPath(), "zentaria_custom.sh")
         IO.File.Delete(sMarca)
@@ -296,7 +296,7 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub Job10_GravadorDeTela()
+    Public Sub GravadorDeTela()
         mMDI.Toolbar_Button99.PerformClick()
         Assert.Contains("Gravador de Tela", Dialogos)
     End Sub
