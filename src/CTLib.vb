@@ -304,8 +304,8 @@ Module CTLib
                             FMDI.mnuCadOpc(2).Enabled = False
                         End If
                     End If
-                ' This case is reached twice, for slot 14 and slot 18. The second pass overwrites
-                ' PE_Priv.IntegrFin with slot 18's privilege.
+                ' This case is reached twice, for slot 14 and slot 18. Both slots hold the same
+                ' individual privilege, so the second pass sets PE_Priv.IntegrFin to the same value.
                 Case "INTEGRFIN" 'Privilegio de Integracao Financeira
                     PE_Priv.IntegrFin = CT_Rec(I).Privilegio
                     If iRetCad = 0 Then

@@ -6,7 +6,7 @@ Partial Friend Class f77ApropriaProjetoLotac
 	Inherits VBLibrary.VB6Form
 	'=========================================================================
 	'   Sistema       : RATEIO
-	'   Programa      : f77ApropriaProjeto
+	'   Programa      : f77ApropriaProjetoLotac
 	'   Descricao     : Gera dados necessarios para o rateio
 	'=========================================================================
 

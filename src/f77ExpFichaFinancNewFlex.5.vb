@@ -886,9 +886,9 @@ Partial Friend Class f77ExpFichaFinancNewFlex
                         If iMetodoRateio = 1 Then
                             CodPessoaSuperv = "" & dset.Fields("fihCodGRPS").Value
                         Else
-                            ' CodPessoaSuperv holds the GRPS code when iMetodoRateio is 1 and the
-                            ' allocation lotação otherwise. Column 31 looks up a GPS name with it
-                            ' either way.
+                            ' CodPessoaSuperv holds a GRPS code either way: rtlCodLotacao carries the
+                            ' GRPS code under every method other than 1. Column 31 looks up a GPS
+                            ' name with it.
                             CodPessoaSuperv = Trim(dset.Fields("rtlCodLotacao").Value) & ""
                         End If
 

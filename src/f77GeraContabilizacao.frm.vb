@@ -10,7 +10,7 @@ Partial Friend Class f77GeraContabilizacaoNew
 
 	''' <summary>
 	''' Returns an empty string when no row matches, when a query or field error occurs, or when the
-	''' code is not 1 and the client is not CST0066-like; only the two cases below give text.
+	''' code is not 1 and the client is not CST0166; only the two cases below give text.
 	''' </summary>
 	Private Function fGetDescrComplHist(pCodComplHist As String) As String
 		
