@@ -13,17 +13,17 @@ Partial Friend Class f77MovimentoFinHeaderNew
         Dim objMovimentoSet02 As o77MovFinDetalhe
 
         'Movimento Financeiro Modelo _Contábil
-        Dim Texto142 As New TD_MovFinanceiro(True)
-        Dim Texto1369 As TD_MovFinanceiro_GVS
-        Dim Texto1363 As New TD_MovFinanceiro_MRC(True)
+        Dim TextoContabil As New TD_MovFinanceiro(True)
+        Dim TextoGVS As TD_MovFinanceiro_GVS
+        Dim TextoMRC As New TD_MovFinanceiro_MRC(True)
         Dim vListaTitulos() As TD_TitulosEmpresa
-        Dim Texto16282 As New TD_MovFinanceiro_CST0036(True)
-        Dim Texto1520 As TD_MovFinanceiro_CST0060
+        Dim TextoCST0036 As New TD_MovFinanceiro_CST0036(True)
+        Dim TextoCST0060 As TD_MovFinanceiro_CST0060
 
-        Dim Texto1562h As New TD_MovFinanceiro_CST0104_HeaderArquivo(True)
-        Dim Texto1562c As New TD_MovFinanceiro_CST0104_CabecalhoDocumento(True)
-        Dim Texto1562i As New TD_MovFinanceiro_CST0104_ItensFornecedores(True)
-        Dim Texto1562p() As TD_MovFinanceiro_CST0104_ContraPartida
+        Dim TextoHeaderArquivo As New TD_MovFinanceiro_CST0104_HeaderArquivo(True)
+        Dim TextoCabecalhoDocumento As New TD_MovFinanceiro_CST0104_CabecalhoDocumento(True)
+        Dim TextoItensFornecedores As New TD_MovFinanceiro_CST0104_ItensFornecedores(True)
+        Dim TextoContraPartida() As TD_MovFinanceiro_CST0104_ContraPartida
 
         Dim vAux() As String
 
@@ -272,21 +272,21 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                     iNroLinha = 0
 
-                                    Texto1562h.C001.Value = "FP"
+                                    TextoHeaderArquivo.C001.Value = "FP"
 
-                                    Texto1562h.C002.Value = fGetDePara("EMPRESA", ByVal6(objMovimentoSet02.ID_EMP_CODIGO_HUMANUS), "") & ""
+                                    TextoHeaderArquivo.C002.Value = fGetDePara("EMPRESA", ByVal6(objMovimentoSet02.ID_EMP_CODIGO_HUMANUS), "") & ""
 
-                                    Texto1562h.C003.Value = Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & ""
+                                    TextoHeaderArquivo.C003.Value = Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & ""
 
-                                    Texto1562h.C004.Value = ""
+                                    TextoHeaderArquivo.C004.Value = ""
 
                                     ' Five digits, zero-filled: 7 gives "00007". From 100000 on
                                     ' only the last five digits remain, so 123456 gives "23456".
-                                    Texto1562h.C005.Value = Strings.Right(String6(5, "0") & iNroLinha, 5) & ""
+                                    TextoHeaderArquivo.C005.Value = Strings.Right(String6(5, "0") & iNroLinha, 5) & ""
 
                                     sLinha = ""
 
-                                    sLinha = sLinha & Texto1562h.C001.Value & Texto1562h.C002.Value & Texto1562h.C003.Value & Texto1562h.C004.Value & Texto1562h.C005.Value
+                                    sLinha = sLinha & TextoHeaderArquivo.C001.Value & TextoHeaderArquivo.C002.Value & TextoHeaderArquivo.C003.Value & TextoHeaderArquivo.C004.Value & TextoHeaderArquivo.C005.Value
 
                                     FilePrintLine6(iArquivo, sLinha)
 
@@ -401,47 +401,47 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                                 End If
 
-                                                Texto16282.C001.Value = "I"
-                                                Texto16282.C002.Value = sParametro & ""
-                                                Texto16282.C003.Value = "FOPAG"
-                                                Texto16282.C004.Value = "0200201"
-                                                Texto16282.C005.Value = "MAN"
+                                                TextoCST0036.C001.Value = "I"
+                                                TextoCST0036.C002.Value = sParametro & ""
+                                                TextoCST0036.C003.Value = "FOPAG"
+                                                TextoCST0036.C004.Value = "0200201"
+                                                TextoCST0036.C005.Value = "MAN"
 
-                                                Texto16282.C006.Value = objMovimentoSet02.ID_CONTA_CONTABIL & ""
-                                                Texto16282.C007.Value = "D"
-                                                Texto16282.C008.Value = objMovimentoSet02.ID_CPF_COLABORADOR & ""
-                                                Texto16282.C009.Value = "FOL"
-                                                Texto16282.C010.Value = "01"
+                                                TextoCST0036.C006.Value = objMovimentoSet02.ID_CONTA_CONTABIL & ""
+                                                TextoCST0036.C007.Value = "D"
+                                                TextoCST0036.C008.Value = objMovimentoSet02.ID_CPF_COLABORADOR & ""
+                                                TextoCST0036.C009.Value = "FOL"
+                                                TextoCST0036.C010.Value = "01"
 
-                                                Texto16282.C011.Value = Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & ""
-                                                Texto16282.C012.Value = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "yyyymmdd") & ""
-                                                Texto16282.C013.Value = "790"
+                                                TextoCST0036.C011.Value = Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & ""
+                                                TextoCST0036.C012.Value = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "yyyymmdd") & ""
+                                                TextoCST0036.C013.Value = "790"
 
-                                                Texto16282.C014.Value = sVlTotalTitulo & ""
-                                                Texto16282.C015.Value = "1000"
+                                                TextoCST0036.C014.Value = sVlTotalTitulo & ""
+                                                TextoCST0036.C015.Value = "1000"
                                                 ' "2E" plus an 8-digit zero-filled counter: 12 gives
                                                 ' "2E00000012". The counter only moves when a line
                                                 ' is actually written.
-                                                Texto16282.C016.Value = "2E" & Strings.Right(String6(8, "0") & iContaTitulo, 8)
-                                                Texto16282.C017.Value = "13"
-                                                Texto16282.C018.Value = "FOPAG"
+                                                TextoCST0036.C016.Value = "2E" & Strings.Right(String6(8, "0") & iContaTitulo, 8)
+                                                TextoCST0036.C017.Value = "13"
+                                                TextoCST0036.C018.Value = "FOPAG"
 
-                                                Texto16282.C019.Value = sTituloPagto & ""
+                                                TextoCST0036.C019.Value = sTituloPagto & ""
 
-                                                Texto16282.C020.Value = sCodigoBanco & ""
-                                                Texto16282.C021.Value = sCodigoAgencia & ""
-                                                Texto16282.C022.Value = sDV & ""
-                                                Texto16282.C023.Value = sContaBancaria & ""
-                                                Texto16282.C024.Value = sDVConta & ""
+                                                TextoCST0036.C020.Value = sCodigoBanco & ""
+                                                TextoCST0036.C021.Value = sCodigoAgencia & ""
+                                                TextoCST0036.C022.Value = sDV & ""
+                                                TextoCST0036.C023.Value = sContaBancaria & ""
+                                                TextoCST0036.C024.Value = sDVConta & ""
 
-                                                Texto16282.C025.Value = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & Strings.Right(String6(iEmpresaLite, "0") & objMovimentoSet02.ID_TITULO, iEmpresaLite)
+                                                TextoCST0036.C025.Value = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & Strings.Right(String6(iEmpresaLite, "0") & objMovimentoSet02.ID_TITULO, iEmpresaLite)
 
                                                 sLinha = ""
-                                                sLinha = sLinha & Texto16282.C001.Value & ";" & Texto16282.C002.Value & ";" & Texto16282.C003.Value & ";" & Texto16282.C004.Value & ";" & Texto16282.C005.Value & ";"
-                                                sLinha = sLinha & Texto16282.C006.Value & ";" & Texto16282.C007.Value & ";" & Texto16282.C008.Value & ";" & Texto16282.C009.Value & ";" & Texto16282.C010.Value & ";"
-                                                sLinha = sLinha & Texto16282.C011.Value & ";" & Texto16282.C012.Value & ";" & Texto16282.C013.Value & ";" & Texto16282.C014.Value & ";" & Texto16282.C015.Value & ";"
-                                                sLinha = sLinha & Texto16282.C016.Value & ";" & Texto16282.C017.Value & ";" & Texto16282.C018.Value & ";" & Texto16282.C019.Value & ";" & Texto16282.C020.Value & ";"
-                                                sLinha = sLinha & Texto16282.C021.Value & ";" & Texto16282.C022.Value & ";" & Texto16282.C023.Value & ";" & Texto16282.C024.Value & ";" & Texto16282.C025.Value
+                                                sLinha = sLinha & TextoCST0036.C001.Value & ";" & TextoCST0036.C002.Value & ";" & TextoCST0036.C003.Value & ";" & TextoCST0036.C004.Value & ";" & TextoCST0036.C005.Value & ";"
+                                                sLinha = sLinha & TextoCST0036.C006.Value & ";" & TextoCST0036.C007.Value & ";" & TextoCST0036.C008.Value & ";" & TextoCST0036.C009.Value & ";" & TextoCST0036.C010.Value & ";"
+                                                sLinha = sLinha & TextoCST0036.C011.Value & ";" & TextoCST0036.C012.Value & ";" & TextoCST0036.C013.Value & ";" & TextoCST0036.C014.Value & ";" & TextoCST0036.C015.Value & ";"
+                                                sLinha = sLinha & TextoCST0036.C016.Value & ";" & TextoCST0036.C017.Value & ";" & TextoCST0036.C018.Value & ";" & TextoCST0036.C019.Value & ";" & TextoCST0036.C020.Value & ";"
+                                                sLinha = sLinha & TextoCST0036.C021.Value & ";" & TextoCST0036.C022.Value & ";" & TextoCST0036.C023.Value & ";" & TextoCST0036.C024.Value & ";" & TextoCST0036.C025.Value
 
                                                 FilePrintLine6(iArquivo, sLinha)
 
@@ -487,51 +487,51 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                             iContaTitulo = iContaTitulo + 1
                                         End If
 
-                                        Texto1520.C001 = "H"
+                                        TextoCST0060.C001 = "H"
 
-                                        Texto1520.C002 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
-                                        Texto1520.C003 = sCodigoConta & ""
-                                        Texto1520.C004 = Format6(objMovimentoSet02.ID_DATA_GERACAO, "dd/mm/yyyy") & ""
-                                        Texto1520.C005 = Format6(objMovimentoSet02.ID_DATA_GERACAO, "dd/mm/yyyy") & ""
-                                        Texto1520.C006 = "BRL"
-                                        Texto1520.C007 = ""
-                                        Texto1520.C008 = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "dd/mm/yyyy") & ""
-                                        Texto1520.C009 = objMovimentoSet02.ID_COMPETENCIA & ""
+                                        TextoCST0060.C002 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
+                                        TextoCST0060.C003 = sCodigoConta & ""
+                                        TextoCST0060.C004 = Format6(objMovimentoSet02.ID_DATA_GERACAO, "dd/mm/yyyy") & ""
+                                        TextoCST0060.C005 = Format6(objMovimentoSet02.ID_DATA_GERACAO, "dd/mm/yyyy") & ""
+                                        TextoCST0060.C006 = "BRL"
+                                        TextoCST0060.C007 = ""
+                                        TextoCST0060.C008 = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "dd/mm/yyyy") & ""
+                                        TextoCST0060.C009 = objMovimentoSet02.ID_COMPETENCIA & ""
 
-                                        Texto1520.C010 = "I"
-                                        Texto1520.C011 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
-                                        Texto1520.C012 = sCodigoConta & ""
-                                        Texto1520.C013 = iContaTitulo & ""
-                                        Texto1520.C014 = "N"
+                                        TextoCST0060.C010 = "I"
+                                        TextoCST0060.C011 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
+                                        TextoCST0060.C012 = sCodigoConta & ""
+                                        TextoCST0060.C013 = iContaTitulo & ""
+                                        TextoCST0060.C014 = "N"
                                         ' The "#.00" mask prints no leading zero, so 0.5 becomes
                                         ' ".50".
-                                        Texto1520.C015 = Format6(objMovimentoSet02.ID_VALOR, "#.00") & ""
-                                        Texto1520.C016 = Format6(objMovimentoSet02.ID_VALOR, "#.00") & ""
-                                        Texto1520.C017 = "P"
-                                        Texto1520.C018 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
-                                        Texto1520.C019 = sCodigoConta & ""
-                                        Texto1520.C020 = iContaTitulo & ""
-                                        Texto1520.C021 = "1"
-                                        Texto1520.C022 = objMovimentoSet02.ID_CONTA_CONTABIL & ""
-                                        Texto1520.C023 = objMovimentoSet02.ID_CENTRO_CUSTO_CODIGO & ""
-                                        Texto1520.C024 = Format6(objMovimentoSet02.ID_VALOR, "#.00") & ""
-                                        Texto1520.C025 = Format6(objMovimentoSet02.ID_VALOR, "#.00") & ""
-                                        Texto1520.C026 = ""
+                                        TextoCST0060.C015 = Format6(objMovimentoSet02.ID_VALOR, "#.00") & ""
+                                        TextoCST0060.C016 = Format6(objMovimentoSet02.ID_VALOR, "#.00") & ""
+                                        TextoCST0060.C017 = "P"
+                                        TextoCST0060.C018 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
+                                        TextoCST0060.C019 = sCodigoConta & ""
+                                        TextoCST0060.C020 = iContaTitulo & ""
+                                        TextoCST0060.C021 = "1"
+                                        TextoCST0060.C022 = objMovimentoSet02.ID_CONTA_CONTABIL & ""
+                                        TextoCST0060.C023 = objMovimentoSet02.ID_CENTRO_CUSTO_CODIGO & ""
+                                        TextoCST0060.C024 = Format6(objMovimentoSet02.ID_VALOR, "#.00") & ""
+                                        TextoCST0060.C025 = Format6(objMovimentoSet02.ID_VALOR, "#.00") & ""
+                                        TextoCST0060.C026 = ""
 
                                         sLinha = ""
-                                        sLinha = sLinha & Texto1520.C001 & ";" & Texto1520.C002 & ";" & Texto1520.C003 & ";" & Texto1520.C004 & ";" & Texto1520.C005 & ";"
-                                        sLinha = sLinha & Texto1520.C006 & ";" & Texto1520.C007 & ";" & Texto1520.C008 & ";" & Texto1520.C009 & ";"
+                                        sLinha = sLinha & TextoCST0060.C001 & ";" & TextoCST0060.C002 & ";" & TextoCST0060.C003 & ";" & TextoCST0060.C004 & ";" & TextoCST0060.C005 & ";"
+                                        sLinha = sLinha & TextoCST0060.C006 & ";" & TextoCST0060.C007 & ";" & TextoCST0060.C008 & ";" & TextoCST0060.C009 & ";"
 
                                         FilePrintLine6(iArquivo, sLinha)
 
                                         sLinha = ""
-                                        sLinha = sLinha & Texto1520.C010 & ";" & Texto1520.C011 & ";" & Texto1520.C012 & ";" & Texto1520.C013 & ";" & Texto1520.C014 & ";" & Texto1520.C015 & ";" & Texto1520.C016 & ";"
+                                        sLinha = sLinha & TextoCST0060.C010 & ";" & TextoCST0060.C011 & ";" & TextoCST0060.C012 & ";" & TextoCST0060.C013 & ";" & TextoCST0060.C014 & ";" & TextoCST0060.C015 & ";" & TextoCST0060.C016 & ";"
 
                                         FilePrintLine6(iArquivo, sLinha)
 
                                         sLinha = ""
-                                        sLinha = sLinha & Texto1520.C017 & ";" & Texto1520.C018 & ";" & Texto1520.C019 & ";" & Texto1520.C020 & ";" & Texto1520.C021 & ";" & Texto1520.C022 & ";" & Texto1520.C023 & ";"
-                                        sLinha = sLinha & Texto1520.C024 & ";" & Texto1520.C025 & ";" & Texto1520.C026 & ";"
+                                        sLinha = sLinha & TextoCST0060.C017 & ";" & TextoCST0060.C018 & ";" & TextoCST0060.C019 & ";" & TextoCST0060.C020 & ";" & TextoCST0060.C021 & ";" & TextoCST0060.C022 & ";" & TextoCST0060.C023 & ";"
+                                        sLinha = sLinha & TextoCST0060.C024 & ";" & TextoCST0060.C025 & ";" & TextoCST0060.C026 & ";"
 
                                         FilePrintLine6(iArquivo, sLinha)
 
@@ -584,28 +584,28 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                         ' back to the supplier code when the mapping is empty.
                                         sLinha = fGetDePara("FIN_ESPECIE_PAGTO", ByVal6(.ID_ESPECIE_PAGAMENTO), "")
 
-                                        Texto142.C001.Value = .ID_EMP_COD_FIN_CONTABIL & ""
-                                        Texto142.C002.Value = .ID_FILIAL_COD_FIN_CONTABIL & ""
-                                        Texto142.C003.Value = oModObj.CR_f77GetDescrFinanc(1, "FIN_SIGLAREAGER", .ID_SIGLA_AREA) & ""
-                                        Texto142.C004.Value = Strings.Left(.ID_TITULO, 4) & String6(iEmpresaLite, "0") & .ID_MATRICULA_COLABORADOR
-                                        Texto142.C005.Value = "001"
-                                        Texto142.C006.Value = oModObj.CR_f77GetDescrFinanc(1, "FIN_SIGLPAGTIT", .ID_SIGLA_PAGAMENTO) & ""
-                                        Texto142.C007.Value = .ID_NATUREZA_DESPESA & ""
-                                        Texto142.C008.Value = If(sLinha <> "", sLinha, .ID_FORNECEDOR_CODIGO) & ""
-                                        Texto142.C009.Value = .ID_SERIE & ""
-                                        Texto142.C010.Value = .ID_DATA_EMISSAO & ""
-                                        Texto142.C011.Value = .ID_DATA_VENCIMENTO & ""
+                                        TextoContabil.C001.Value = .ID_EMP_COD_FIN_CONTABIL & ""
+                                        TextoContabil.C002.Value = .ID_FILIAL_COD_FIN_CONTABIL & ""
+                                        TextoContabil.C003.Value = oModObj.CR_f77GetDescrFinanc(1, "FIN_SIGLAREAGER", .ID_SIGLA_AREA) & ""
+                                        TextoContabil.C004.Value = Strings.Left(.ID_TITULO, 4) & String6(iEmpresaLite, "0") & .ID_MATRICULA_COLABORADOR
+                                        TextoContabil.C005.Value = "001"
+                                        TextoContabil.C006.Value = oModObj.CR_f77GetDescrFinanc(1, "FIN_SIGLPAGTIT", .ID_SIGLA_PAGAMENTO) & ""
+                                        TextoContabil.C007.Value = .ID_NATUREZA_DESPESA & ""
+                                        TextoContabil.C008.Value = If(sLinha <> "", sLinha, .ID_FORNECEDOR_CODIGO) & ""
+                                        TextoContabil.C009.Value = .ID_SERIE & ""
+                                        TextoContabil.C010.Value = .ID_DATA_EMISSAO & ""
+                                        TextoContabil.C011.Value = .ID_DATA_VENCIMENTO & ""
                                         ' Right-aligned in 15 characters with spaces. A longer
                                         ' text keeps only its rightmost 15 characters.
-                                        Texto142.C012.Value = Strings.Right(Space(15) & Format6(.ID_VALOR, "##,##0.00"), 15) & ""
-                                        Texto142.C013.Value = ""
-                                        Texto142.C014.Value = ""
-                                        Texto142.C015.Value = ""
+                                        TextoContabil.C012.Value = Strings.Right(Space(15) & Format6(.ID_VALOR, "##,##0.00"), 15) & ""
+                                        TextoContabil.C013.Value = ""
+                                        TextoContabil.C014.Value = ""
+                                        TextoContabil.C015.Value = ""
 
                                         sLinha = ""
-                                        sLinha = sLinha & Texto142.C001.Value & ";" & Texto142.C002.Value & ";" & Texto142.C003.Value & ";" & Texto142.C004.Value & ";" & Texto142.C005.Value & ";"
-                                        sLinha = sLinha & Texto142.C006.Value & ";" & Texto142.C007.Value & ";" & Texto142.C008.Value & ";" & Texto142.C009.Value & ";" & Texto142.C010.Value & ";"
-                                        sLinha = sLinha & Texto142.C011.Value & ";" & Texto142.C012.Value & ";" & Texto142.C013.Value & ";" & Texto142.C014.Value & ";" & Texto142.C015.Value
+                                        sLinha = sLinha & TextoContabil.C001.Value & ";" & TextoContabil.C002.Value & ";" & TextoContabil.C003.Value & ";" & TextoContabil.C004.Value & ";" & TextoContabil.C005.Value & ";"
+                                        sLinha = sLinha & TextoContabil.C006.Value & ";" & TextoContabil.C007.Value & ";" & TextoContabil.C008.Value & ";" & TextoContabil.C009.Value & ";" & TextoContabil.C010.Value & ";"
+                                        sLinha = sLinha & TextoContabil.C011.Value & ";" & TextoContabil.C012.Value & ";" & TextoContabil.C013.Value & ";" & TextoContabil.C014.Value & ";" & TextoContabil.C015.Value
 
                                         FilePrintLine6(iArquivo, sLinha)
 
@@ -642,26 +642,26 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                         sEmpresa = .ID_TITULO
 
-                                        Texto1562c.C001.Value = "TT"
+                                        TextoCabecalhoDocumento.C001.Value = "TT"
 
-                                        Texto1562c.C002.Value = fGetDePara("EMPRESA", ByVal6(objMovimentoSet02.ID_EMP_CODIGO_HUMANUS), "") & ""
+                                        TextoCabecalhoDocumento.C002.Value = fGetDePara("EMPRESA", ByVal6(objMovimentoSet02.ID_EMP_CODIGO_HUMANUS), "") & ""
 
-                                        Texto1562c.C003.Value = "KA"
+                                        TextoCabecalhoDocumento.C003.Value = "KA"
 
                                         ' Competence is read as MM/YYYY: the year is the last four
                                         ' characters and the month the first two. The
                                         ' CR_fUltimoDiaMes result is appended without padding.
-                                        Texto1562c.C004.Value = Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4) & Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2) & CStr(oLib.CR_fUltimoDiaMes(Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2), Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4)))
-                                        Texto1562c.C005.Value = Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4) & Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2) & CStr(oLib.CR_fUltimoDiaMes(Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2), Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4)))
-                                        Texto1562c.C006.Value = "BRL"
-                                        Texto1562c.C007.Value = "FOPAG" & objMovimentoSet02.ID_COMPETENCIA
-                                        Texto1562c.C008.Value = "FOPAG" & objMovimentoSet02.ID_COMPETENCIA
-                                        Texto1562c.C009.Value = ""
-                                        Texto1562c.C010.Value = Strings.Right(String6(5, "0") & iNroLinha, 5) & ""
+                                        TextoCabecalhoDocumento.C004.Value = Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4) & Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2) & CStr(oLib.CR_fUltimoDiaMes(Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2), Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4)))
+                                        TextoCabecalhoDocumento.C005.Value = Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4) & Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2) & CStr(oLib.CR_fUltimoDiaMes(Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2), Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4)))
+                                        TextoCabecalhoDocumento.C006.Value = "BRL"
+                                        TextoCabecalhoDocumento.C007.Value = "FOPAG" & objMovimentoSet02.ID_COMPETENCIA
+                                        TextoCabecalhoDocumento.C008.Value = "FOPAG" & objMovimentoSet02.ID_COMPETENCIA
+                                        TextoCabecalhoDocumento.C009.Value = ""
+                                        TextoCabecalhoDocumento.C010.Value = Strings.Right(String6(5, "0") & iNroLinha, 5) & ""
 
                                         sLinha = ""
 
-                                        sLinha = sLinha & Texto1562c.C001.Value & Texto1562c.C002.Value & Texto1562c.C003.Value & Texto1562c.C004.Value & Texto1562c.C005.Value & Texto1562c.C006.Value & Texto1562c.C007.Value & Texto1562c.C008.Value & Texto1562c.C009.Value & Texto1562c.C010.Value
+                                        sLinha = sLinha & TextoCabecalhoDocumento.C001.Value & TextoCabecalhoDocumento.C002.Value & TextoCabecalhoDocumento.C003.Value & TextoCabecalhoDocumento.C004.Value & TextoCabecalhoDocumento.C005.Value & TextoCabecalhoDocumento.C006.Value & TextoCabecalhoDocumento.C007.Value & TextoCabecalhoDocumento.C008.Value & TextoCabecalhoDocumento.C009.Value & TextoCabecalhoDocumento.C010.Value
 
                                         FilePrintLine6(iArquivo, sLinha)
 
@@ -670,7 +670,7 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                     End If
 
                                     ' One DD group per supplier. The DS lines are collected in
-                                    ' Texto1562p first because the DD line must carry their total
+                                    ' TextoContraPartida first because the DD line must carry their total
                                     ' in C005 and must come before them in the file with a lower
                                     ' line number.
                                     If sCodigo <> .ID_FORNECEDOR_CODIGO Then
@@ -679,29 +679,29 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                         lTotalPagtos = 0
 
-                                        Texto1562i.C001.Value = "DD"
-                                        Texto1562i.C002.Value = objMovimentoSet02.ID_SERIE & ""
-                                        Texto1562i.C003.Value = objMovimentoSet02.ID_FORNECEDOR_CODIGO & ""
-                                        Texto1562i.C004.Value = ""
-                                        Texto1562i.C005.Value = ""
-                                        Texto1562i.C006.Value = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "yyyymmdd") & ""
-                                        Texto1562i.C007.Value = "A"
-                                        Texto1562i.C008.Value = ""
-                                        Texto1562i.C009.Value = ""
-                                        Texto1562i.C010.Value = ""
-                                        Texto1562i.C011.Value = ""
-                                        Texto1562i.C012.Value = ""
-                                        Texto1562i.C013.Value = ""
-                                        Texto1562i.C014.Value = objMovimentoSet02.ID_NATUREZA_DESPESA & ""
-                                        Texto1562i.C015.Value = ""
-                                        Texto1562i.C016.Value = fGetDePara("FILIAL", ByVal6(objMovimentoSet02.ID_FILIAL_CODIGO_HUMANUS), "") & ""
-                                        Texto1562i.C017.Value = ""
+                                        TextoItensFornecedores.C001.Value = "DD"
+                                        TextoItensFornecedores.C002.Value = objMovimentoSet02.ID_SERIE & ""
+                                        TextoItensFornecedores.C003.Value = objMovimentoSet02.ID_FORNECEDOR_CODIGO & ""
+                                        TextoItensFornecedores.C004.Value = ""
+                                        TextoItensFornecedores.C005.Value = ""
+                                        TextoItensFornecedores.C006.Value = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "yyyymmdd") & ""
+                                        TextoItensFornecedores.C007.Value = "A"
+                                        TextoItensFornecedores.C008.Value = ""
+                                        TextoItensFornecedores.C009.Value = ""
+                                        TextoItensFornecedores.C010.Value = ""
+                                        TextoItensFornecedores.C011.Value = ""
+                                        TextoItensFornecedores.C012.Value = ""
+                                        TextoItensFornecedores.C013.Value = ""
+                                        TextoItensFornecedores.C014.Value = objMovimentoSet02.ID_NATUREZA_DESPESA & ""
+                                        TextoItensFornecedores.C015.Value = ""
+                                        TextoItensFornecedores.C016.Value = fGetDePara("FILIAL", ByVal6(objMovimentoSet02.ID_FILIAL_CODIGO_HUMANUS), "") & ""
+                                        TextoItensFornecedores.C017.Value = ""
 
                                         iContaTitulo = 0
 
                                         ' Index 0 stays unused. Items are stored from 1, matching
                                         ' the 1-based For that writes them.
-                                        Redim6(Texto1562p, 0, iContaTitulo)
+                                        Redim6(TextoContraPartida, 0, iContaTitulo)
 
                                         ' The group lasts while the supplier code stays the same.
                                         ' A title change inside the same supplier does not end the
@@ -710,9 +710,9 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                             iContaTitulo = iContaTitulo + 1
 
-                                            RedimPreserve6(Texto1562p, 0, iContaTitulo)
+                                            RedimPreserve6(TextoContraPartida, 0, iContaTitulo)
 
-                                            With Texto1562p(iContaTitulo)
+                                            With TextoContraPartida(iContaTitulo)
 
                                                 .C001.Value = "DS"
 
@@ -755,21 +755,21 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                         Loop
 
-                                        Texto1562i.C005.Value = Replace(Format6(lTotalPagtos, "####.00"), ",", "") & ""
+                                        TextoItensFornecedores.C005.Value = Replace(Format6(lTotalPagtos, "####.00"), ",", "") & ""
 
-                                        Texto1562i.C018.Value = Strings.Right(String6(5, "0") & iNroLinha, 5) & ""
+                                        TextoItensFornecedores.C018.Value = Strings.Right(String6(5, "0") & iNroLinha, 5) & ""
 
                                         sLinha = ""
 
-                                        sLinha = sLinha & Texto1562i.C001.Value & Texto1562i.C002.Value & Texto1562i.C003.Value & Texto1562i.C004.Value & Texto1562i.C005.Value & Texto1562i.C006.Value & Texto1562i.C007.Value & Texto1562i.C008.Value & Texto1562i.C009.Value & Texto1562i.C010.Value
-                                        sLinha = sLinha & Texto1562i.C011.Value & Texto1562i.C012.Value & Texto1562i.C013.Value & Texto1562i.C014.Value & Texto1562i.C015.Value & Texto1562i.C016.Value & Texto1562i.C017.Value & Texto1562i.C018.Value
+                                        sLinha = sLinha & TextoItensFornecedores.C001.Value & TextoItensFornecedores.C002.Value & TextoItensFornecedores.C003.Value & TextoItensFornecedores.C004.Value & TextoItensFornecedores.C005.Value & TextoItensFornecedores.C006.Value & TextoItensFornecedores.C007.Value & TextoItensFornecedores.C008.Value & TextoItensFornecedores.C009.Value & TextoItensFornecedores.C010.Value
+                                        sLinha = sLinha & TextoItensFornecedores.C011.Value & TextoItensFornecedores.C012.Value & TextoItensFornecedores.C013.Value & TextoItensFornecedores.C014.Value & TextoItensFornecedores.C015.Value & TextoItensFornecedores.C016.Value & TextoItensFornecedores.C017.Value & TextoItensFornecedores.C018.Value
 
                                         FilePrintLine6(iArquivo, sLinha)
 
                                         iNroLinha = iNroLinha + 1
 
-                                        For iContaTitulo = 1 To UBound6(Texto1562p)
-                                            With Texto1562p(iContaTitulo)
+                                        For iContaTitulo = 1 To UBound6(TextoContraPartida)
+                                            With TextoContraPartida(iContaTitulo)
                                                 ' Each DS line takes the next number after its DD
                                                 ' line. Numbering runs through the header, TT, DD
                                                 ' and DS lines of the whole file.
@@ -811,32 +811,32 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                     Do Until .Retorno <> 0
 
-                                        Texto1369.C001 = .ID_DATA_VENCIMENTO & ""
-                                        Texto1369.C002 = "001::Fornecedor"
-                                        Texto1369.C003 = .ID_CONTA_CONTABIL & ""
-                                        Texto1369.C004 = .ID_ESPECIE_PAGAMENTO_DENOM & "-" & .ID_COMPETENCIA
+                                        TextoGVS.C001 = .ID_DATA_VENCIMENTO & ""
+                                        TextoGVS.C002 = "001::Fornecedor"
+                                        TextoGVS.C003 = .ID_CONTA_CONTABIL & ""
+                                        TextoGVS.C004 = .ID_ESPECIE_PAGAMENTO_DENOM & "-" & .ID_COMPETENCIA
 
                                         ' Entry kind "1" goes to the debit column and any other
                                         ' value to the credit column; the unused column stays
                                         ' empty.
                                         If .ID_NATUREZA_LANCAMENTO = "1" Then
-                                            Texto1369.C005 = Format6(.ID_VALOR, "##,##0.00")
-                                            Texto1369.C006 = ""
+                                            TextoGVS.C005 = Format6(.ID_VALOR, "##,##0.00")
+                                            TextoGVS.C006 = ""
                                         Else
-                                            Texto1369.C005 = ""
-                                            Texto1369.C006 = Format6(.ID_VALOR, "##,##0.00")
+                                            TextoGVS.C005 = ""
+                                            TextoGVS.C006 = Format6(.ID_VALOR, "##,##0.00")
                                         End If
 
-                                        Texto1369.C007 = ""
-                                        Texto1369.C008 = ""
-                                        Texto1369.C009 = .ID_CENTRO_CUSTO_CODIGO & ""
-                                        Texto1369.C010 = "BRL"
-                                        Texto1369.C011 = "GVS"
+                                        TextoGVS.C007 = ""
+                                        TextoGVS.C008 = ""
+                                        TextoGVS.C009 = .ID_CENTRO_CUSTO_CODIGO & ""
+                                        TextoGVS.C010 = "BRL"
+                                        TextoGVS.C011 = "GVS"
 
                                         sLinha = ""
-                                        sLinha = sLinha & Texto1369.C001 & ";" & Texto1369.C002 & ";" & Texto1369.C003 & ";" & Texto1369.C004 & ";" & Texto1369.C005 & ";"
-                                        sLinha = sLinha & Texto1369.C006 & ";" & Texto1369.C007 & ";" & Texto1369.C008 & ";" & Texto1369.C009 & ";" & Texto1369.C010 & ";"
-                                        sLinha = sLinha & Texto1369.C011
+                                        sLinha = sLinha & TextoGVS.C001 & ";" & TextoGVS.C002 & ";" & TextoGVS.C003 & ";" & TextoGVS.C004 & ";" & TextoGVS.C005 & ";"
+                                        sLinha = sLinha & TextoGVS.C006 & ";" & TextoGVS.C007 & ";" & TextoGVS.C008 & ";" & TextoGVS.C009 & ";" & TextoGVS.C010 & ";"
+                                        sLinha = sLinha & TextoGVS.C011
 
                                         FilePrintLine6(iArquivo, sLinha)
 
@@ -897,12 +897,12 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                         End If
 
-                                        Texto1363.C101.Value = "L"
+                                        TextoMRC.C101.Value = "L"
 
-                                        Texto1363.C102.Value = "341"
+                                        TextoMRC.C102.Value = "341"
 
                                         ' Branch code zero-filled to 4 characters.
-                                        Texto1363.C103.Value = Strings.Right(String6(4, "0") & Format6(.ID_FILIAL_CODIGO_HUMANUS), 4) & ""
+                                        TextoMRC.C103.Value = Strings.Right(String6(4, "0") & Format6(.ID_FILIAL_CODIGO_HUMANUS), 4) & ""
 
                                         ' The supplier CNPJ comes from the mapping. When it is
                                         ' empty, CR_fGetCgcCpfCompleto for the company branch is
@@ -910,39 +910,39 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                         sCnpjFornec = fGetDeParaFornecPagto(ByVal6(.ID_FORNECEDOR_CODIGO))
 
                                         If sCnpjFornec = "" Then
-                                            Texto1363.C104.Value = Format6(oModObj.CR_fGetCgcCpfCompleto(.ID_EMP_CODIGO_HUMANUS, .ID_FILIAL_CODIGO_HUMANUS), "@@\.@@@\.@@@\/@@@@\-@@") & ""
+                                            TextoMRC.C104.Value = Format6(oModObj.CR_fGetCgcCpfCompleto(.ID_EMP_CODIGO_HUMANUS, .ID_FILIAL_CODIGO_HUMANUS), "@@\.@@@\.@@@\/@@@@\-@@") & ""
                                         Else
-                                            Texto1363.C104.Value = Format6(sCnpjFornec, "@@\.@@@\.@@@\/@@@@\-@@") & ""
+                                            TextoMRC.C104.Value = Format6(sCnpjFornec, "@@\.@@@\.@@@\/@@@@\-@@") & ""
                                         End If
 
-                                        Texto1363.C105.Value = Strings.Right("0000" & .ID_FORNECEDOR_CODIGO, 4)
+                                        TextoMRC.C105.Value = Strings.Right("0000" & .ID_FORNECEDOR_CODIGO, 4)
                                         ' The title is zero-filled to 10 and then space-padded to
                                         ' 40: "123" becomes "0000000123" followed by 30 spaces.
-                                        Texto1363.C106.Value = Strings.Left(Strings.Right("0000000000" & Format6(.ID_TITULO), 10) & Space(40), 40)
-                                        Texto1363.C107.Value = ""
-                                        Texto1363.C108.Value = .ID_STATUS_TITULO & ""
-                                        Texto1363.C109.Value = ""
-                                        Texto1363.C110.Value = ""
+                                        TextoMRC.C106.Value = Strings.Left(Strings.Right("0000000000" & Format6(.ID_TITULO), 10) & Space(40), 40)
+                                        TextoMRC.C107.Value = ""
+                                        TextoMRC.C108.Value = .ID_STATUS_TITULO & ""
+                                        TextoMRC.C109.Value = ""
+                                        TextoMRC.C110.Value = ""
 
-                                        Texto1363.C111.Value = fGetCodFormaPagto(.ID_EMP_CODIGO_HUMANUS, sQuebraEspecie) & ""
-                                        Texto1363.C112.Value = Format6(.ID_CONTA_CONTABIL, "@\.@\.@\.@@\.@@@") & ""
-                                        Texto1363.C113.Value = "0000"
+                                        TextoMRC.C111.Value = fGetCodFormaPagto(.ID_EMP_CODIGO_HUMANUS, sQuebraEspecie) & ""
+                                        TextoMRC.C112.Value = Format6(.ID_CONTA_CONTABIL, "@\.@\.@\.@@\.@@@") & ""
+                                        TextoMRC.C113.Value = "0000"
 
-                                        Texto1363.C114.Value = ""
-                                        Texto1363.C115.Value = "01.1.00001.004"
+                                        TextoMRC.C114.Value = ""
+                                        TextoMRC.C115.Value = "01.1.00001.004"
 
                                         ' The date becomes ddmmyy with any slash removed,
                                         ' zero-filled to 6.
-                                        Texto1363.C116.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_VENCIMENTO, "ddmmyy"), "/", ""), 6) & ""
+                                        TextoMRC.C116.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_VENCIMENTO, "ddmmyy"), "/", ""), 6) & ""
 
-                                        Texto1363.C117.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_EMISSAO, "ddmmyy"), "/", ""), 6) & ""
-                                        Texto1363.C118.Value = ""
-                                        Texto1363.C119.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_VENCIMENTO, "ddmmyy"), "/", ""), 6) & ""
-                                        Texto1363.C120.Value = ""
-                                        Texto1363.C121.Value = "2"
-                                        Texto1363.C122.Value = "R$"
-                                        Texto1363.C123.Value = ""
-                                        Texto1363.C124.Value = fGetDeParaSeriePagto(ByVal6(.ID_SERIE)) & ""
+                                        TextoMRC.C117.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_EMISSAO, "ddmmyy"), "/", ""), 6) & ""
+                                        TextoMRC.C118.Value = ""
+                                        TextoMRC.C119.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_VENCIMENTO, "ddmmyy"), "/", ""), 6) & ""
+                                        TextoMRC.C120.Value = ""
+                                        TextoMRC.C121.Value = "2"
+                                        TextoMRC.C122.Value = "R$"
+                                        TextoMRC.C123.Value = ""
+                                        TextoMRC.C124.Value = fGetDeParaSeriePagto(ByVal6(.ID_SERIE)) & ""
 
                                         ' This is a running sum over the records of one title.
                                         ' C125 and C038 hold the full title total only on the
@@ -953,91 +953,91 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                         ' the left to 18 characters: 1500.5 gives
                                         ' "0000000001500.5000". A longer text keeps only its
                                         ' rightmost 18 characters.
-                                        Texto1363.C125.Value = Strings.Right(String6(18, "0") & Replace(Format6(dValorDesdobr, "#.0000"), ",", "."), 18) & ""
-                                        Texto1363.C126.Value = ""
-                                        Texto1363.C127.Value = "0000000000000.0000"
-                                        Texto1363.C128.Value = "0000000000000.0000"
-                                        Texto1363.C129.Value = "0000000000000.0000"
-                                        Texto1363.C130.Value = "0000000000000.0000"
-                                        Texto1363.C131.Value = "0000000000000.0000"
-                                        Texto1363.C132.Value = "0000000000000.0000"
-                                        Texto1363.C133.Value = "0000000000000.0000"
-                                        Texto1363.C134.Value = "0000000000000.0000"
-                                        Texto1363.C135.Value = "0000000000000.0000"
-                                        Texto1363.C136.Value = "0000000000000.0000"
-                                        Texto1363.C137.Value = ""
-                                        Texto1363.C138.Value = "0"
-                                        Texto1363.C139.Value = "0"
-                                        Texto1363.C140.Value = ""
-                                        Texto1363.C141.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_EMISSAO, "ddmmyy"), "/", ""), 6) & ""
-                                        Texto1363.C142.Value = ""
-                                        Texto1363.C143.Value = "0"
-                                        Texto1363.C144.Value = ""
-                                        Texto1363.C145.Value = "0"
-                                        Texto1363.C146.Value = ""
-                                        Texto1363.C147.Value = "0"
-                                        Texto1363.C148.Value = ""
-                                        Texto1363.C149.Value = Strings.Right(String6(4, "0") & .ID_EMP_CODIGO_HUMANUS, 4) & ""
-                                        Texto1363.C150.Value = "0001"
-                                        Texto1363.C151.Value = ""
-                                        Texto1363.C152.Value = "0000000000000.0000"
-                                        Texto1363.C153.Value = ""
-                                        Texto1363.C154.Value = "0000000000000.0000"
-                                        Texto1363.C155.Value = ""
-                                        Texto1363.C156.Value = "000000"
-                                        Texto1363.C157.Value = "000000"
-                                        Texto1363.C158.Value = "000000"
-                                        Texto1363.C159.Value = "Carla.Nunes"
-                                        Texto1363.C160.Value = ""
-                                        Texto1363.C161.Value = "0000000000000.0000"
-                                        Texto1363.C162.Value = "1"
-                                        Texto1363.C163.Value = "0"
-                                        Texto1363.C164.Value = ""
-                                        Texto1363.C165.Value = "0000000000000.0000"
-                                        Texto1363.C166.Value = "0000000000000.0000"
-                                        Texto1363.C167.Value = "0000000000000.0000"
-                                        Texto1363.C168.Value = "0"
-                                        Texto1363.C169.Value = ""
-                                        Texto1363.C170.Value = "000000000000"
-                                        Texto1363.C171.Value = ""
-                                        Texto1363.C172.Value = "T"
-                                        Texto1363.C173.Value = ""
-                                        Texto1363.C174.Value = "00000000000000"
-                                        Texto1363.C175.Value = ""
-                                        Texto1363.C176.Value = "0"
-                                        Texto1363.C177.Value = "0000000000000.0000"
-                                        Texto1363.C178.Value = "0000000000000.0000"
-                                        Texto1363.C179.Value = "0000000000000.0000"
-                                        Texto1363.C180.Value = ""
-                                        Texto1363.C181.Value = "0000"
-                                        Texto1363.C182.Value = "10"
-                                        Texto1363.C183.Value = .ID_HISTORICO_CONTABIL & ""
-                                        Texto1363.C184.Value = "0000"
-                                        Texto1363.C185.Value = "00000000000000.0000"
-                                        Texto1363.C186.Value = ""
+                                        TextoMRC.C125.Value = Strings.Right(String6(18, "0") & Replace(Format6(dValorDesdobr, "#.0000"), ",", "."), 18) & ""
+                                        TextoMRC.C126.Value = ""
+                                        TextoMRC.C127.Value = "0000000000000.0000"
+                                        TextoMRC.C128.Value = "0000000000000.0000"
+                                        TextoMRC.C129.Value = "0000000000000.0000"
+                                        TextoMRC.C130.Value = "0000000000000.0000"
+                                        TextoMRC.C131.Value = "0000000000000.0000"
+                                        TextoMRC.C132.Value = "0000000000000.0000"
+                                        TextoMRC.C133.Value = "0000000000000.0000"
+                                        TextoMRC.C134.Value = "0000000000000.0000"
+                                        TextoMRC.C135.Value = "0000000000000.0000"
+                                        TextoMRC.C136.Value = "0000000000000.0000"
+                                        TextoMRC.C137.Value = ""
+                                        TextoMRC.C138.Value = "0"
+                                        TextoMRC.C139.Value = "0"
+                                        TextoMRC.C140.Value = ""
+                                        TextoMRC.C141.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_EMISSAO, "ddmmyy"), "/", ""), 6) & ""
+                                        TextoMRC.C142.Value = ""
+                                        TextoMRC.C143.Value = "0"
+                                        TextoMRC.C144.Value = ""
+                                        TextoMRC.C145.Value = "0"
+                                        TextoMRC.C146.Value = ""
+                                        TextoMRC.C147.Value = "0"
+                                        TextoMRC.C148.Value = ""
+                                        TextoMRC.C149.Value = Strings.Right(String6(4, "0") & .ID_EMP_CODIGO_HUMANUS, 4) & ""
+                                        TextoMRC.C150.Value = "0001"
+                                        TextoMRC.C151.Value = ""
+                                        TextoMRC.C152.Value = "0000000000000.0000"
+                                        TextoMRC.C153.Value = ""
+                                        TextoMRC.C154.Value = "0000000000000.0000"
+                                        TextoMRC.C155.Value = ""
+                                        TextoMRC.C156.Value = "000000"
+                                        TextoMRC.C157.Value = "000000"
+                                        TextoMRC.C158.Value = "000000"
+                                        TextoMRC.C159.Value = "Carla.Nunes"
+                                        TextoMRC.C160.Value = ""
+                                        TextoMRC.C161.Value = "0000000000000.0000"
+                                        TextoMRC.C162.Value = "1"
+                                        TextoMRC.C163.Value = "0"
+                                        TextoMRC.C164.Value = ""
+                                        TextoMRC.C165.Value = "0000000000000.0000"
+                                        TextoMRC.C166.Value = "0000000000000.0000"
+                                        TextoMRC.C167.Value = "0000000000000.0000"
+                                        TextoMRC.C168.Value = "0"
+                                        TextoMRC.C169.Value = ""
+                                        TextoMRC.C170.Value = "000000000000"
+                                        TextoMRC.C171.Value = ""
+                                        TextoMRC.C172.Value = "T"
+                                        TextoMRC.C173.Value = ""
+                                        TextoMRC.C174.Value = "00000000000000"
+                                        TextoMRC.C175.Value = ""
+                                        TextoMRC.C176.Value = "0"
+                                        TextoMRC.C177.Value = "0000000000000.0000"
+                                        TextoMRC.C178.Value = "0000000000000.0000"
+                                        TextoMRC.C179.Value = "0000000000000.0000"
+                                        TextoMRC.C180.Value = ""
+                                        TextoMRC.C181.Value = "0000"
+                                        TextoMRC.C182.Value = "10"
+                                        TextoMRC.C183.Value = .ID_HISTORICO_CONTABIL & ""
+                                        TextoMRC.C184.Value = "0000"
+                                        TextoMRC.C185.Value = "00000000000000.0000"
+                                        TextoMRC.C186.Value = ""
 
                                         sLinha = ""
-                                        sLinha = sLinha & Texto1363.C101.Value & Texto1363.C102.Value & Texto1363.C103.Value & Texto1363.C104.Value & Texto1363.C105.Value & Texto1363.C106.Value & Texto1363.C107.Value & Texto1363.C108.Value & Texto1363.C109.Value & Texto1363.C110.Value
-                                        sLinha = sLinha & Texto1363.C111.Value & Texto1363.C112.Value & Texto1363.C113.Value & Texto1363.C114.Value & Texto1363.C115.Value & Texto1363.C116.Value & Texto1363.C117.Value & Texto1363.C118.Value & Texto1363.C119.Value & Texto1363.C120.Value
-                                        sLinha = sLinha & Texto1363.C121.Value & Texto1363.C122.Value & Texto1363.C123.Value & Texto1363.C124.Value & Texto1363.C125.Value & Texto1363.C126.Value & Texto1363.C127.Value & Texto1363.C128.Value & Texto1363.C129.Value & Texto1363.C130.Value
-                                        sLinha = sLinha & Texto1363.C131.Value & Texto1363.C132.Value & Texto1363.C133.Value & Texto1363.C134.Value & Texto1363.C135.Value & Texto1363.C136.Value & Texto1363.C137.Value & Texto1363.C138.Value & Texto1363.C139.Value & Texto1363.C140.Value
-                                        sLinha = sLinha & Texto1363.C141.Value & Texto1363.C142.Value & Texto1363.C143.Value & Texto1363.C144.Value & Texto1363.C145.Value & Texto1363.C146.Value & Texto1363.C147.Value & Texto1363.C148.Value & Texto1363.C149.Value & Texto1363.C150.Value
-                                        sLinha = sLinha & Texto1363.C151.Value & Texto1363.C152.Value & Texto1363.C153.Value & Texto1363.C154.Value & Texto1363.C155.Value & Texto1363.C156.Value & Texto1363.C157.Value & Texto1363.C158.Value & Texto1363.C159.Value & Texto1363.C160.Value
-                                        sLinha = sLinha & Texto1363.C161.Value & Texto1363.C162.Value & Texto1363.C163.Value & Texto1363.C164.Value & Texto1363.C165.Value & Texto1363.C166.Value & Texto1363.C167.Value & Texto1363.C168.Value & Texto1363.C169.Value & Texto1363.C170.Value
-                                        sLinha = sLinha & Texto1363.C171.Value & Texto1363.C172.Value & Texto1363.C173.Value & Texto1363.C174.Value & Texto1363.C175.Value & Texto1363.C176.Value & Texto1363.C177.Value & Texto1363.C178.Value & Texto1363.C179.Value & Texto1363.C180.Value
-                                        sLinha = sLinha & Texto1363.C181.Value & Texto1363.C182.Value & Texto1363.C183.Value & Texto1363.C184.Value & Texto1363.C185.Value & Texto1363.C186.Value
+                                        sLinha = sLinha & TextoMRC.C101.Value & TextoMRC.C102.Value & TextoMRC.C103.Value & TextoMRC.C104.Value & TextoMRC.C105.Value & TextoMRC.C106.Value & TextoMRC.C107.Value & TextoMRC.C108.Value & TextoMRC.C109.Value & TextoMRC.C110.Value
+                                        sLinha = sLinha & TextoMRC.C111.Value & TextoMRC.C112.Value & TextoMRC.C113.Value & TextoMRC.C114.Value & TextoMRC.C115.Value & TextoMRC.C116.Value & TextoMRC.C117.Value & TextoMRC.C118.Value & TextoMRC.C119.Value & TextoMRC.C120.Value
+                                        sLinha = sLinha & TextoMRC.C121.Value & TextoMRC.C122.Value & TextoMRC.C123.Value & TextoMRC.C124.Value & TextoMRC.C125.Value & TextoMRC.C126.Value & TextoMRC.C127.Value & TextoMRC.C128.Value & TextoMRC.C129.Value & TextoMRC.C130.Value
+                                        sLinha = sLinha & TextoMRC.C131.Value & TextoMRC.C132.Value & TextoMRC.C133.Value & TextoMRC.C134.Value & TextoMRC.C135.Value & TextoMRC.C136.Value & TextoMRC.C137.Value & TextoMRC.C138.Value & TextoMRC.C139.Value & TextoMRC.C140.Value
+                                        sLinha = sLinha & TextoMRC.C141.Value & TextoMRC.C142.Value & TextoMRC.C143.Value & TextoMRC.C144.Value & TextoMRC.C145.Value & TextoMRC.C146.Value & TextoMRC.C147.Value & TextoMRC.C148.Value & TextoMRC.C149.Value & TextoMRC.C150.Value
+                                        sLinha = sLinha & TextoMRC.C151.Value & TextoMRC.C152.Value & TextoMRC.C153.Value & TextoMRC.C154.Value & TextoMRC.C155.Value & TextoMRC.C156.Value & TextoMRC.C157.Value & TextoMRC.C158.Value & TextoMRC.C159.Value & TextoMRC.C160.Value
+                                        sLinha = sLinha & TextoMRC.C161.Value & TextoMRC.C162.Value & TextoMRC.C163.Value & TextoMRC.C164.Value & TextoMRC.C165.Value & TextoMRC.C166.Value & TextoMRC.C167.Value & TextoMRC.C168.Value & TextoMRC.C169.Value & TextoMRC.C170.Value
+                                        sLinha = sLinha & TextoMRC.C171.Value & TextoMRC.C172.Value & TextoMRC.C173.Value & TextoMRC.C174.Value & TextoMRC.C175.Value & TextoMRC.C176.Value & TextoMRC.C177.Value & TextoMRC.C178.Value & TextoMRC.C179.Value & TextoMRC.C180.Value
+                                        sLinha = sLinha & TextoMRC.C181.Value & TextoMRC.C182.Value & TextoMRC.C183.Value & TextoMRC.C184.Value & TextoMRC.C185.Value & TextoMRC.C186.Value
 
                                         sLinhaCab = sLinha
 
-                                        Texto1363.C035.Value = "U"
-                                        Texto1363.C036.Value = Strings.Right(String6(4, "0") & Format6(.ID_FILIAL_CODIGO_HUMANUS), 4)
-                                        Texto1363.C037.Value = "01.1.00001.004"
+                                        TextoMRC.C035.Value = "U"
+                                        TextoMRC.C036.Value = Strings.Right(String6(4, "0") & Format6(.ID_FILIAL_CODIGO_HUMANUS), 4)
+                                        TextoMRC.C037.Value = "01.1.00001.004"
                                         ' The same running sum with two decimals, also 18 wide:
                                         ' 1500.5 gives "000000000001500.50".
-                                        Texto1363.C038.Value = Strings.Right(String6(18, "0") & Replace(Format6(dValorDesdobr, "#.00"), ",", "."), 18)
+                                        TextoMRC.C038.Value = Strings.Right(String6(18, "0") & Replace(Format6(dValorDesdobr, "#.00"), ",", "."), 18)
 
                                         sLinha = ""
-                                        sLinha = sLinha & Texto1363.C035.Value & Texto1363.C036.Value & Texto1363.C037.Value & Texto1363.C038.Value
+                                        sLinha = sLinha & TextoMRC.C035.Value & TextoMRC.C036.Value & TextoMRC.C037.Value & TextoMRC.C038.Value
 
                                         sLinhaDet = sLinha
 
@@ -1139,46 +1139,46 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                             If bResultado Then
 
-                                                Texto16282.C001.Value = "I"
-                                                Texto16282.C002.Value = sParametro & ""
-                                                Texto16282.C003.Value = "FOPAG"
-                                                Texto16282.C004.Value = "0200201"
-                                                Texto16282.C005.Value = "MAN"
+                                                TextoCST0036.C001.Value = "I"
+                                                TextoCST0036.C002.Value = sParametro & ""
+                                                TextoCST0036.C003.Value = "FOPAG"
+                                                TextoCST0036.C004.Value = "0200201"
+                                                TextoCST0036.C005.Value = "MAN"
 
-                                                Texto16282.C006.Value = objMovimentoSet02.ID_CONTA_CONTABIL & ""
-                                                Texto16282.C007.Value = "D"
+                                                TextoCST0036.C006.Value = objMovimentoSet02.ID_CONTA_CONTABIL & ""
+                                                TextoCST0036.C007.Value = "D"
                                                 ' In the G pass C008 carries the expense nature name
                                                 ' instead of a CPF.
-                                                Texto16282.C008.Value = objMovimentoSet02.ID_NATUREZA_DESPESA_DENOM & ""
-                                                Texto16282.C009.Value = "FOL"
-                                                Texto16282.C010.Value = "01"
+                                                TextoCST0036.C008.Value = objMovimentoSet02.ID_NATUREZA_DESPESA_DENOM & ""
+                                                TextoCST0036.C009.Value = "FOL"
+                                                TextoCST0036.C010.Value = "01"
 
-                                                Texto16282.C011.Value = Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & ""
-                                                Texto16282.C012.Value = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "yyyymmdd") & ""
-                                                Texto16282.C013.Value = "790"
+                                                TextoCST0036.C011.Value = Format6(objMovimentoSet02.ID_DATA_GERACAO, "yyyymmdd") & ""
+                                                TextoCST0036.C012.Value = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "yyyymmdd") & ""
+                                                TextoCST0036.C013.Value = "790"
 
-                                                Texto16282.C014.Value = sVlTotalTitulo & ""
-                                                Texto16282.C015.Value = "1000"
-                                                Texto16282.C016.Value = "2E" & Strings.Right(String6(8, "0") & iContaTitulo, 8)
-                                                Texto16282.C017.Value = "13"
-                                                Texto16282.C018.Value = "FOPAG"
+                                                TextoCST0036.C014.Value = sVlTotalTitulo & ""
+                                                TextoCST0036.C015.Value = "1000"
+                                                TextoCST0036.C016.Value = "2E" & Strings.Right(String6(8, "0") & iContaTitulo, 8)
+                                                TextoCST0036.C017.Value = "13"
+                                                TextoCST0036.C018.Value = "FOPAG"
 
-                                                Texto16282.C019.Value = sTituloPagto & ""
+                                                TextoCST0036.C019.Value = sTituloPagto & ""
 
-                                                Texto16282.C020.Value = ""
-                                                Texto16282.C021.Value = ""
-                                                Texto16282.C022.Value = ""
-                                                Texto16282.C023.Value = ""
-                                                Texto16282.C024.Value = ""
+                                                TextoCST0036.C020.Value = ""
+                                                TextoCST0036.C021.Value = ""
+                                                TextoCST0036.C022.Value = ""
+                                                TextoCST0036.C023.Value = ""
+                                                TextoCST0036.C024.Value = ""
 
-                                                Texto16282.C025.Value = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & Strings.Right(String6(iEmpresaLite, "0") & objMovimentoSet02.ID_TITULO, iEmpresaLite)
+                                                TextoCST0036.C025.Value = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & Strings.Right(String6(iEmpresaLite, "0") & objMovimentoSet02.ID_TITULO, iEmpresaLite)
 
                                                 sLinha = ""
-                                                sLinha = sLinha & Texto16282.C001.Value & ";" & Texto16282.C002.Value & ";" & Texto16282.C003.Value & ";" & Texto16282.C004.Value & ";" & Texto16282.C005.Value & ";"
-                                                sLinha = sLinha & Texto16282.C006.Value & ";" & Texto16282.C007.Value & ";" & Texto16282.C008.Value & ";" & Texto16282.C009.Value & ";" & Texto16282.C010.Value & ";"
-                                                sLinha = sLinha & Texto16282.C011.Value & ";" & Texto16282.C012.Value & ";" & Texto16282.C013.Value & ";" & Texto16282.C014.Value & ";" & Texto16282.C015.Value & ";"
-                                                sLinha = sLinha & Texto16282.C016.Value & ";" & Texto16282.C017.Value & ";" & Texto16282.C018.Value & ";" & Texto16282.C019.Value & ";" & Texto16282.C020.Value & ";"
-                                                sLinha = sLinha & Texto16282.C021.Value & ";" & Texto16282.C022.Value & ";" & Texto16282.C023.Value & ";" & Texto16282.C024.Value & ";" & Texto16282.C025.Value
+                                                sLinha = sLinha & TextoCST0036.C001.Value & ";" & TextoCST0036.C002.Value & ";" & TextoCST0036.C003.Value & ";" & TextoCST0036.C004.Value & ";" & TextoCST0036.C005.Value & ";"
+                                                sLinha = sLinha & TextoCST0036.C006.Value & ";" & TextoCST0036.C007.Value & ";" & TextoCST0036.C008.Value & ";" & TextoCST0036.C009.Value & ";" & TextoCST0036.C010.Value & ";"
+                                                sLinha = sLinha & TextoCST0036.C011.Value & ";" & TextoCST0036.C012.Value & ";" & TextoCST0036.C013.Value & ";" & TextoCST0036.C014.Value & ";" & TextoCST0036.C015.Value & ";"
+                                                sLinha = sLinha & TextoCST0036.C016.Value & ";" & TextoCST0036.C017.Value & ";" & TextoCST0036.C018.Value & ";" & TextoCST0036.C019.Value & ";" & TextoCST0036.C020.Value & ";"
+                                                sLinha = sLinha & TextoCST0036.C021.Value & ";" & TextoCST0036.C022.Value & ";" & TextoCST0036.C023.Value & ";" & TextoCST0036.C024.Value & ";" & TextoCST0036.C025.Value
 
                                                 FilePrintLine6(iArquivo, sLinha)
 
@@ -1227,19 +1227,19 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                             ' Item numbers restart for each payment kind.
                                             iContaTitulo = 0
 
-                                            Texto1520.C001 = "H"
-                                            Texto1520.C002 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
-                                            Texto1520.C003 = sCodigoConta & ""
-                                            Texto1520.C004 = Format6(objMovimentoSet02.ID_DATA_GERACAO, "dd/mm/yyyy") & ""
-                                            Texto1520.C005 = Format6(objMovimentoSet02.ID_DATA_GERACAO, "dd/mm/yyyy") & ""
-                                            Texto1520.C006 = "BRL"
-                                            Texto1520.C007 = ""
-                                            Texto1520.C008 = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "dd/mm/yyyy") & ""
-                                            Texto1520.C009 = objMovimentoSet02.ID_COMPETENCIA & ""
+                                            TextoCST0060.C001 = "H"
+                                            TextoCST0060.C002 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
+                                            TextoCST0060.C003 = sCodigoConta & ""
+                                            TextoCST0060.C004 = Format6(objMovimentoSet02.ID_DATA_GERACAO, "dd/mm/yyyy") & ""
+                                            TextoCST0060.C005 = Format6(objMovimentoSet02.ID_DATA_GERACAO, "dd/mm/yyyy") & ""
+                                            TextoCST0060.C006 = "BRL"
+                                            TextoCST0060.C007 = ""
+                                            TextoCST0060.C008 = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "dd/mm/yyyy") & ""
+                                            TextoCST0060.C009 = objMovimentoSet02.ID_COMPETENCIA & ""
 
                                             sLinha = ""
-                                            sLinha = sLinha & Texto1520.C001 & ";" & Texto1520.C002 & ";" & Texto1520.C003 & ";" & Texto1520.C004 & ";" & Texto1520.C005 & ";"
-                                            sLinha = sLinha & Texto1520.C006 & ";" & Texto1520.C007 & ";" & Texto1520.C008 & ";" & Texto1520.C009 & ";"
+                                            sLinha = sLinha & TextoCST0060.C001 & ";" & TextoCST0060.C002 & ";" & TextoCST0060.C003 & ";" & TextoCST0060.C004 & ";" & TextoCST0060.C005 & ";"
+                                            sLinha = sLinha & TextoCST0060.C006 & ";" & TextoCST0060.C007 & ";" & TextoCST0060.C008 & ";" & TextoCST0060.C009 & ";"
 
                                             FilePrintLine6(iArquivo, sLinha)
 
@@ -1265,28 +1265,28 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                                 lTotalPagtos = lTotalPagtos + objMovimentoSet02.ID_VALOR
 
-                                                Texto1520.C010 = "I"
-                                                Texto1520.C011 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
-                                                Texto1520.C012 = sCodigoConta & ""
-                                                Texto1520.C013 = iContaTitulo & ""
-                                                Texto1520.C014 = "N"
-                                                Texto1520.C015 = Format6(lTotalPagtos, "#.00") & ""
-                                                Texto1520.C016 = Format6(lTotalPagtos, "#.00") & ""
-                                                Texto1520.C017 = "P"
-                                                Texto1520.C018 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
-                                                Texto1520.C019 = sCodigoConta & ""
-                                                Texto1520.C020 = iContaTitulo & ""
-                                                Texto1520.C021 = "1"
-                                                Texto1520.C022 = objMovimentoSet02.ID_CONTA_CONTABIL & ""
+                                                TextoCST0060.C010 = "I"
+                                                TextoCST0060.C011 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
+                                                TextoCST0060.C012 = sCodigoConta & ""
+                                                TextoCST0060.C013 = iContaTitulo & ""
+                                                TextoCST0060.C014 = "N"
+                                                TextoCST0060.C015 = Format6(lTotalPagtos, "#.00") & ""
+                                                TextoCST0060.C016 = Format6(lTotalPagtos, "#.00") & ""
+                                                TextoCST0060.C017 = "P"
+                                                TextoCST0060.C018 = objMovimentoSet02.ID_ESPECIE_PAGAMENTO & ""
+                                                TextoCST0060.C019 = sCodigoConta & ""
+                                                TextoCST0060.C020 = iContaTitulo & ""
+                                                TextoCST0060.C021 = "1"
+                                                TextoCST0060.C022 = objMovimentoSet02.ID_CONTA_CONTABIL & ""
 
                                                 ' The cost centre is mapped. The raw code is used
                                                 ' when the mapping comes back empty.
                                                 sCentroCusto = fGetDePara("CENTRO_CUSTO", ByVal6(objMovimentoSet02.ID_CENTRO_CUSTO_CODIGO), "")
 
-                                                Texto1520.C023 = If(sCentroCusto <> "", sCentroCusto, objMovimentoSet02.ID_CENTRO_CUSTO_CODIGO) & ""
-                                                Texto1520.C024 = Format6(lTotalPagtos, "#.00") & ""
-                                                Texto1520.C025 = Format6(lTotalPagtos, "#.00") & ""
-                                                Texto1520.C026 = ""
+                                                TextoCST0060.C023 = If(sCentroCusto <> "", sCentroCusto, objMovimentoSet02.ID_CENTRO_CUSTO_CODIGO) & ""
+                                                TextoCST0060.C024 = Format6(lTotalPagtos, "#.00") & ""
+                                                TextoCST0060.C025 = Format6(lTotalPagtos, "#.00") & ""
+                                                TextoCST0060.C026 = ""
 
                                                 iContaRegistros = iContaRegistros + 1
 
@@ -1305,13 +1305,13 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                             Loop
 
                                             sLinha = ""
-                                            sLinha = sLinha & Texto1520.C010 & ";" & Texto1520.C011 & ";" & Texto1520.C012 & ";" & Texto1520.C013 & ";" & Texto1520.C014 & ";" & Texto1520.C015 & ";" & Texto1520.C016 & ";"
+                                            sLinha = sLinha & TextoCST0060.C010 & ";" & TextoCST0060.C011 & ";" & TextoCST0060.C012 & ";" & TextoCST0060.C013 & ";" & TextoCST0060.C014 & ";" & TextoCST0060.C015 & ";" & TextoCST0060.C016 & ";"
 
                                             FilePrintLine6(iArquivo, sLinha)
 
                                             sLinha = ""
-                                            sLinha = sLinha & Texto1520.C017 & ";" & Texto1520.C018 & ";" & Texto1520.C019 & ";" & Texto1520.C020 & ";" & Texto1520.C021 & ";" & Texto1520.C022 & ";" & Texto1520.C023 & ";"
-                                            sLinha = sLinha & Texto1520.C024 & ";" & Texto1520.C025 & ";" & Texto1520.C026 & ";"
+                                            sLinha = sLinha & TextoCST0060.C017 & ";" & TextoCST0060.C018 & ";" & TextoCST0060.C019 & ";" & TextoCST0060.C020 & ";" & TextoCST0060.C021 & ";" & TextoCST0060.C022 & ";" & TextoCST0060.C023 & ";"
+                                            sLinha = sLinha & TextoCST0060.C024 & ";" & TextoCST0060.C025 & ";" & TextoCST0060.C026 & ";"
 
                                             FilePrintLine6(iArquivo, sLinha)
 
@@ -1353,21 +1353,21 @@ Partial Friend Class f77MovimentoFinHeaderNew
                                             sCodigo = .ID_ESPECIE_PAGAMENTO
                                             sTitulo = .ID_TITULO
 
-                                            Texto142.C001.Value = .ID_EMP_COD_FIN_CONTABIL & ""
-                                            Texto142.C002.Value = .ID_FILIAL_COD_FIN_CONTABIL & ""
-                                            Texto142.C003.Value = oModObj.CR_f77GetDescrFinanc(1, "FIN_SIGLAREAGER", .ID_SIGLA_AREA) & ""
-                                            Texto142.C004.Value = .ID_TITULO & ""
-                                            Texto142.C005.Value = "001"
-                                            Texto142.C006.Value = oModObj.CR_f77GetDescrFinanc(1, "FIN_SIGLPAGTIT", .ID_SIGLA_PAGAMENTO) & ""
-                                            Texto142.C007.Value = .ID_NATUREZA_DESPESA & ""
-                                            Texto142.C008.Value = .ID_FORNECEDOR_CODIGO & ""
-                                            Texto142.C009.Value = .ID_SERIE & ""
-                                            Texto142.C010.Value = .ID_DATA_EMISSAO & ""
-                                            Texto142.C011.Value = .ID_DATA_VENCIMENTO & ""
-                                            Texto142.C012.Value = Strings.Right(Space(15) & Format6(.ID_VALOR, "##,##0.00"), 15) & ""
-                                            Texto142.C013.Value = ""
-                                            Texto142.C014.Value = ""
-                                            Texto142.C015.Value = ""
+                                            TextoContabil.C001.Value = .ID_EMP_COD_FIN_CONTABIL & ""
+                                            TextoContabil.C002.Value = .ID_FILIAL_COD_FIN_CONTABIL & ""
+                                            TextoContabil.C003.Value = oModObj.CR_f77GetDescrFinanc(1, "FIN_SIGLAREAGER", .ID_SIGLA_AREA) & ""
+                                            TextoContabil.C004.Value = .ID_TITULO & ""
+                                            TextoContabil.C005.Value = "001"
+                                            TextoContabil.C006.Value = oModObj.CR_f77GetDescrFinanc(1, "FIN_SIGLPAGTIT", .ID_SIGLA_PAGAMENTO) & ""
+                                            TextoContabil.C007.Value = .ID_NATUREZA_DESPESA & ""
+                                            TextoContabil.C008.Value = .ID_FORNECEDOR_CODIGO & ""
+                                            TextoContabil.C009.Value = .ID_SERIE & ""
+                                            TextoContabil.C010.Value = .ID_DATA_EMISSAO & ""
+                                            TextoContabil.C011.Value = .ID_DATA_VENCIMENTO & ""
+                                            TextoContabil.C012.Value = Strings.Right(Space(15) & Format6(.ID_VALOR, "##,##0.00"), 15) & ""
+                                            TextoContabil.C013.Value = ""
+                                            TextoContabil.C014.Value = ""
+                                            TextoContabil.C015.Value = ""
 
                                             ' Retorno is checked here because LeProximo inside
                                             ' this loop can reach the end of the set.
@@ -1387,12 +1387,12 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                             ' Replaces the first record's value, set above, with
                                             ' the group total.
-                                            Texto142.C012.Value = Strings.Right(Space(15) & Format6(lTotalPagtos, "##,##0.00"), 15) & ""
+                                            TextoContabil.C012.Value = Strings.Right(Space(15) & Format6(lTotalPagtos, "##,##0.00"), 15) & ""
 
                                             sLinha = ""
-                                            sLinha = sLinha & Texto142.C001.Value & ";" & Texto142.C002.Value & ";" & Texto142.C003.Value & ";" & Texto142.C004.Value & ";" & Texto142.C005.Value & ";"
-                                            sLinha = sLinha & Texto142.C006.Value & ";" & Texto142.C007.Value & ";" & Texto142.C008.Value & ";" & Texto142.C009.Value & ";" & Texto142.C010.Value & ";"
-                                            sLinha = sLinha & Texto142.C011.Value & ";" & Texto142.C012.Value & ";" & Texto142.C013.Value & ";" & Texto142.C014.Value & ";" & Texto142.C015.Value
+                                            sLinha = sLinha & TextoContabil.C001.Value & ";" & TextoContabil.C002.Value & ";" & TextoContabil.C003.Value & ";" & TextoContabil.C004.Value & ";" & TextoContabil.C005.Value & ";"
+                                            sLinha = sLinha & TextoContabil.C006.Value & ";" & TextoContabil.C007.Value & ";" & TextoContabil.C008.Value & ";" & TextoContabil.C009.Value & ";" & TextoContabil.C010.Value & ";"
+                                            sLinha = sLinha & TextoContabil.C011.Value & ";" & TextoContabil.C012.Value & ";" & TextoContabil.C013.Value & ";" & TextoContabil.C014.Value & ";" & TextoContabil.C015.Value
 
                                             FilePrintLine6(iArquivo, sLinha)
 
@@ -1424,23 +1424,23 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                         sEmpresa = .ID_TITULO
 
-                                        Texto1562c.C001.Value = "TT"
+                                        TextoCabecalhoDocumento.C001.Value = "TT"
 
-                                        Texto1562c.C002.Value = fGetDePara("EMPRESA", ByVal6(objMovimentoSet02.ID_EMP_CODIGO_HUMANUS), "") & ""
+                                        TextoCabecalhoDocumento.C002.Value = fGetDePara("EMPRESA", ByVal6(objMovimentoSet02.ID_EMP_CODIGO_HUMANUS), "") & ""
 
-                                        Texto1562c.C003.Value = "KA"
+                                        TextoCabecalhoDocumento.C003.Value = "KA"
 
-                                        Texto1562c.C004.Value = Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4) & Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2) & CStr(oLib.CR_fUltimoDiaMes(Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2), Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4)))
-                                        Texto1562c.C005.Value = Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4) & Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2) & CStr(oLib.CR_fUltimoDiaMes(Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2), Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4)))
-                                        Texto1562c.C006.Value = "BRL"
-                                        Texto1562c.C007.Value = "FOPAG" & objMovimentoSet02.ID_COMPETENCIA
-                                        Texto1562c.C008.Value = "FOPAG" & objMovimentoSet02.ID_COMPETENCIA
-                                        Texto1562c.C009.Value = ""
-                                        Texto1562c.C010.Value = Strings.Right(String6(5, "0") & iNroLinha, 5) & ""
+                                        TextoCabecalhoDocumento.C004.Value = Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4) & Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2) & CStr(oLib.CR_fUltimoDiaMes(Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2), Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4)))
+                                        TextoCabecalhoDocumento.C005.Value = Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4) & Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2) & CStr(oLib.CR_fUltimoDiaMes(Strings.Left(objMovimentoSet02.ID_COMPETENCIA, 2), Strings.Right(objMovimentoSet02.ID_COMPETENCIA, 4)))
+                                        TextoCabecalhoDocumento.C006.Value = "BRL"
+                                        TextoCabecalhoDocumento.C007.Value = "FOPAG" & objMovimentoSet02.ID_COMPETENCIA
+                                        TextoCabecalhoDocumento.C008.Value = "FOPAG" & objMovimentoSet02.ID_COMPETENCIA
+                                        TextoCabecalhoDocumento.C009.Value = ""
+                                        TextoCabecalhoDocumento.C010.Value = Strings.Right(String6(5, "0") & iNroLinha, 5) & ""
 
                                         sLinha = ""
 
-                                        sLinha = sLinha & Texto1562c.C001.Value & Texto1562c.C002.Value & Texto1562c.C003.Value & Texto1562c.C004.Value & Texto1562c.C005.Value & Texto1562c.C006.Value & Texto1562c.C007.Value & Texto1562c.C008.Value & Texto1562c.C009.Value & Texto1562c.C010.Value
+                                        sLinha = sLinha & TextoCabecalhoDocumento.C001.Value & TextoCabecalhoDocumento.C002.Value & TextoCabecalhoDocumento.C003.Value & TextoCabecalhoDocumento.C004.Value & TextoCabecalhoDocumento.C005.Value & TextoCabecalhoDocumento.C006.Value & TextoCabecalhoDocumento.C007.Value & TextoCabecalhoDocumento.C008.Value & TextoCabecalhoDocumento.C009.Value & TextoCabecalhoDocumento.C010.Value
 
                                         FilePrintLine6(iArquivo, sLinha)
 
@@ -1454,35 +1454,35 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                         lTotalPagtos = 0
 
-                                        Texto1562i.C001.Value = "DD"
-                                        Texto1562i.C002.Value = objMovimentoSet02.ID_SERIE & ""
-                                        Texto1562i.C003.Value = objMovimentoSet02.ID_FORNECEDOR_CODIGO & ""
-                                        Texto1562i.C004.Value = ""
-                                        Texto1562i.C005.Value = ""
-                                        Texto1562i.C006.Value = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "yyyymmdd") & ""
-                                        Texto1562i.C007.Value = "A"
-                                        Texto1562i.C008.Value = ""
-                                        Texto1562i.C009.Value = ""
-                                        Texto1562i.C010.Value = ""
-                                        Texto1562i.C011.Value = ""
-                                        Texto1562i.C012.Value = ""
-                                        Texto1562i.C013.Value = ""
-                                        Texto1562i.C014.Value = objMovimentoSet02.ID_NATUREZA_DESPESA & ""
-                                        Texto1562i.C015.Value = ""
-                                        Texto1562i.C016.Value = fGetDePara("FILIAL", ByVal6(objMovimentoSet02.ID_FILIAL_CODIGO_HUMANUS), "") & ""
-                                        Texto1562i.C017.Value = ""
+                                        TextoItensFornecedores.C001.Value = "DD"
+                                        TextoItensFornecedores.C002.Value = objMovimentoSet02.ID_SERIE & ""
+                                        TextoItensFornecedores.C003.Value = objMovimentoSet02.ID_FORNECEDOR_CODIGO & ""
+                                        TextoItensFornecedores.C004.Value = ""
+                                        TextoItensFornecedores.C005.Value = ""
+                                        TextoItensFornecedores.C006.Value = Format6(objMovimentoSet02.ID_DATA_VENCIMENTO, "yyyymmdd") & ""
+                                        TextoItensFornecedores.C007.Value = "A"
+                                        TextoItensFornecedores.C008.Value = ""
+                                        TextoItensFornecedores.C009.Value = ""
+                                        TextoItensFornecedores.C010.Value = ""
+                                        TextoItensFornecedores.C011.Value = ""
+                                        TextoItensFornecedores.C012.Value = ""
+                                        TextoItensFornecedores.C013.Value = ""
+                                        TextoItensFornecedores.C014.Value = objMovimentoSet02.ID_NATUREZA_DESPESA & ""
+                                        TextoItensFornecedores.C015.Value = ""
+                                        TextoItensFornecedores.C016.Value = fGetDePara("FILIAL", ByVal6(objMovimentoSet02.ID_FILIAL_CODIGO_HUMANUS), "") & ""
+                                        TextoItensFornecedores.C017.Value = ""
 
                                         iContaTitulo = 0
 
-                                        Redim6(Texto1562p, 0, iContaTitulo)
+                                        Redim6(TextoContraPartida, 0, iContaTitulo)
 
                                         Do While sCodigo = .ID_FORNECEDOR_CODIGO
 
                                             iContaTitulo = iContaTitulo + 1
 
-                                            RedimPreserve6(Texto1562p, 0, iContaTitulo)
+                                            RedimPreserve6(TextoContraPartida, 0, iContaTitulo)
 
-                                            With Texto1562p(iContaTitulo)
+                                            With TextoContraPartida(iContaTitulo)
 
                                                 .C001.Value = "DS"
 
@@ -1516,21 +1516,21 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                         Loop
 
-                                        Texto1562i.C005.Value = Replace(Format6(lTotalPagtos, "####.00"), ",", "") & ""
+                                        TextoItensFornecedores.C005.Value = Replace(Format6(lTotalPagtos, "####.00"), ",", "") & ""
 
-                                        Texto1562i.C018.Value = Strings.Right(String6(5, "0") & iNroLinha, 5) & ""
+                                        TextoItensFornecedores.C018.Value = Strings.Right(String6(5, "0") & iNroLinha, 5) & ""
 
                                         sLinha = ""
 
-                                        sLinha = sLinha & Texto1562i.C001.Value & Texto1562i.C002.Value & Texto1562i.C003.Value & Texto1562i.C004.Value & Texto1562i.C005.Value & Texto1562i.C006.Value & Texto1562i.C007.Value & Texto1562i.C008.Value & Texto1562i.C009.Value & Texto1562i.C010.Value
-                                        sLinha = sLinha & Texto1562i.C011.Value & Texto1562i.C012.Value & Texto1562i.C013.Value & Texto1562i.C014.Value & Texto1562i.C015.Value & Texto1562i.C016.Value & Texto1562i.C017.Value & Texto1562i.C018.Value
+                                        sLinha = sLinha & TextoItensFornecedores.C001.Value & TextoItensFornecedores.C002.Value & TextoItensFornecedores.C003.Value & TextoItensFornecedores.C004.Value & TextoItensFornecedores.C005.Value & TextoItensFornecedores.C006.Value & TextoItensFornecedores.C007.Value & TextoItensFornecedores.C008.Value & TextoItensFornecedores.C009.Value & TextoItensFornecedores.C010.Value
+                                        sLinha = sLinha & TextoItensFornecedores.C011.Value & TextoItensFornecedores.C012.Value & TextoItensFornecedores.C013.Value & TextoItensFornecedores.C014.Value & TextoItensFornecedores.C015.Value & TextoItensFornecedores.C016.Value & TextoItensFornecedores.C017.Value & TextoItensFornecedores.C018.Value
 
                                         FilePrintLine6(iArquivo, sLinha)
 
                                         iNroLinha = iNroLinha + 1
 
-                                        For iContaTitulo = 1 To UBound6(Texto1562p)
-                                            With Texto1562p(iContaTitulo)
+                                        For iContaTitulo = 1 To UBound6(TextoContraPartida)
+                                            With TextoContraPartida(iContaTitulo)
                                                 .C011.Value = Strings.Right(String6(5, "0") & iNroLinha, 5) & ""
 
                                                 sLinha = ""
@@ -1567,29 +1567,29 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                     Do Until .Retorno <> 0
 
-                                        Texto1369.C001 = .ID_DATA_VENCIMENTO & ""
-                                        Texto1369.C002 = "001::Fornecedor"
-                                        Texto1369.C003 = .ID_CONTA_CONTABIL & ""
-                                        Texto1369.C004 = .ID_ESPECIE_PAGAMENTO_DENOM & "-" & .ID_COMPETENCIA
+                                        TextoGVS.C001 = .ID_DATA_VENCIMENTO & ""
+                                        TextoGVS.C002 = "001::Fornecedor"
+                                        TextoGVS.C003 = .ID_CONTA_CONTABIL & ""
+                                        TextoGVS.C004 = .ID_ESPECIE_PAGAMENTO_DENOM & "-" & .ID_COMPETENCIA
 
                                         If .ID_NATUREZA_LANCAMENTO = "1" Then
-                                            Texto1369.C005 = Format6(.ID_VALOR, "##,##0.00")
-                                            Texto1369.C006 = ""
+                                            TextoGVS.C005 = Format6(.ID_VALOR, "##,##0.00")
+                                            TextoGVS.C006 = ""
                                         Else
-                                            Texto1369.C005 = ""
-                                            Texto1369.C006 = Format6(.ID_VALOR, "##,##0.00")
+                                            TextoGVS.C005 = ""
+                                            TextoGVS.C006 = Format6(.ID_VALOR, "##,##0.00")
                                         End If
 
-                                        Texto1369.C007 = ""
-                                        Texto1369.C008 = ""
-                                        Texto1369.C009 = .ID_CENTRO_CUSTO_CODIGO & ""
-                                        Texto1369.C010 = "BRL"
-                                        Texto1369.C011 = "GVS"
+                                        TextoGVS.C007 = ""
+                                        TextoGVS.C008 = ""
+                                        TextoGVS.C009 = .ID_CENTRO_CUSTO_CODIGO & ""
+                                        TextoGVS.C010 = "BRL"
+                                        TextoGVS.C011 = "GVS"
 
                                         sLinha = ""
-                                        sLinha = sLinha & Texto1369.C001 & ";" & Texto1369.C002 & ";" & Texto1369.C003 & ";" & Texto1369.C004 & ";" & Texto1369.C005 & ";"
-                                        sLinha = sLinha & Texto1369.C006 & ";" & Texto1369.C007 & ";" & Texto1369.C008 & ";" & Texto1369.C009 & ";" & Texto1369.C010 & ";"
-                                        sLinha = sLinha & Texto1369.C011
+                                        sLinha = sLinha & TextoGVS.C001 & ";" & TextoGVS.C002 & ";" & TextoGVS.C003 & ";" & TextoGVS.C004 & ";" & TextoGVS.C005 & ";"
+                                        sLinha = sLinha & TextoGVS.C006 & ";" & TextoGVS.C007 & ";" & TextoGVS.C008 & ";" & TextoGVS.C009 & ";" & TextoGVS.C010 & ";"
+                                        sLinha = sLinha & TextoGVS.C011
 
                                         FilePrintLine6(iArquivo, sLinha)
 
@@ -1639,129 +1639,129 @@ Partial Friend Class f77MovimentoFinHeaderNew
 
                                         End If
 
-                                        Texto1363.C101.Value = "L"
+                                        TextoMRC.C101.Value = "L"
 
-                                        Texto1363.C102.Value = "341"
+                                        TextoMRC.C102.Value = "341"
 
-                                        Texto1363.C103.Value = Strings.Right(String6(4, "0") & Format6(.ID_FILIAL_CODIGO_HUMANUS), 4) & ""
+                                        TextoMRC.C103.Value = Strings.Right(String6(4, "0") & Format6(.ID_FILIAL_CODIGO_HUMANUS), 4) & ""
 
                                         sCnpjFornec = fGetDeParaFornecPagto(ByVal6(.ID_FORNECEDOR_CODIGO))
 
                                         If sCnpjFornec = "" Then
-                                            Texto1363.C104.Value = Format6(oModObj.CR_fGetCgcCpfCompleto(.ID_EMP_CODIGO_HUMANUS, .ID_FILIAL_CODIGO_HUMANUS), "@@\.@@@\.@@@\/@@@@\-@@") & ""
+                                            TextoMRC.C104.Value = Format6(oModObj.CR_fGetCgcCpfCompleto(.ID_EMP_CODIGO_HUMANUS, .ID_FILIAL_CODIGO_HUMANUS), "@@\.@@@\.@@@\/@@@@\-@@") & ""
                                         Else
-                                            Texto1363.C104.Value = Format6(sCnpjFornec, "@@\.@@@\.@@@\/@@@@\-@@") & ""
+                                            TextoMRC.C104.Value = Format6(sCnpjFornec, "@@\.@@@\.@@@\/@@@@\-@@") & ""
                                         End If
 
-                                        Texto1363.C105.Value = Strings.Right("0000" & .ID_FORNECEDOR_CODIGO, 4)
-                                        Texto1363.C106.Value = Strings.Left(Strings.Right("0000000000" & Format6(.ID_TITULO), 10) & Space(40), 40)
-                                        Texto1363.C107.Value = ""
-                                        Texto1363.C108.Value = .ID_STATUS_TITULO & ""
-                                        Texto1363.C109.Value = ""
-                                        Texto1363.C110.Value = ""
+                                        TextoMRC.C105.Value = Strings.Right("0000" & .ID_FORNECEDOR_CODIGO, 4)
+                                        TextoMRC.C106.Value = Strings.Left(Strings.Right("0000000000" & Format6(.ID_TITULO), 10) & Space(40), 40)
+                                        TextoMRC.C107.Value = ""
+                                        TextoMRC.C108.Value = .ID_STATUS_TITULO & ""
+                                        TextoMRC.C109.Value = ""
+                                        TextoMRC.C110.Value = ""
 
-                                        Texto1363.C111.Value = fGetCodFormaPagto(.ID_EMP_CODIGO_HUMANUS, sQuebraEspecie) & ""
-                                        Texto1363.C112.Value = Format6(.ID_CONTA_CONTABIL, "@\.@\.@\.@@\.@@@") & ""
-                                        Texto1363.C113.Value = "0000"
+                                        TextoMRC.C111.Value = fGetCodFormaPagto(.ID_EMP_CODIGO_HUMANUS, sQuebraEspecie) & ""
+                                        TextoMRC.C112.Value = Format6(.ID_CONTA_CONTABIL, "@\.@\.@\.@@\.@@@") & ""
+                                        TextoMRC.C113.Value = "0000"
 
-                                        Texto1363.C114.Value = ""
-                                        Texto1363.C115.Value = "01.1.00001.004"
+                                        TextoMRC.C114.Value = ""
+                                        TextoMRC.C115.Value = "01.1.00001.004"
 
-                                        Texto1363.C116.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_VENCIMENTO, "ddmmyy"), "/", ""), 6) & ""
+                                        TextoMRC.C116.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_VENCIMENTO, "ddmmyy"), "/", ""), 6) & ""
 
-                                        Texto1363.C117.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_EMISSAO, "ddmmyy"), "/", ""), 6) & ""
-                                        Texto1363.C118.Value = ""
-                                        Texto1363.C119.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_VENCIMENTO, "ddmmyy"), "/", ""), 6) & ""
-                                        Texto1363.C120.Value = ""
-                                        Texto1363.C121.Value = "2"
-                                        Texto1363.C122.Value = "R$"
-                                        Texto1363.C123.Value = ""
-                                        Texto1363.C124.Value = fGetDeParaSeriePagto(ByVal6(.ID_SERIE)) & ""
+                                        TextoMRC.C117.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_EMISSAO, "ddmmyy"), "/", ""), 6) & ""
+                                        TextoMRC.C118.Value = ""
+                                        TextoMRC.C119.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_VENCIMENTO, "ddmmyy"), "/", ""), 6) & ""
+                                        TextoMRC.C120.Value = ""
+                                        TextoMRC.C121.Value = "2"
+                                        TextoMRC.C122.Value = "R$"
+                                        TextoMRC.C123.Value = ""
+                                        TextoMRC.C124.Value = fGetDeParaSeriePagto(ByVal6(.ID_SERIE)) & ""
 
                                         dValorDesdobr = dValorDesdobr + .ID_VALOR
-                                        Texto1363.C125.Value = Strings.Right(String6(18, "0") & Replace(Format6(dValorDesdobr, "#.0000"), ",", "."), 18) & ""
-                                        Texto1363.C126.Value = ""
-                                        Texto1363.C127.Value = "0000000000000.0000"
-                                        Texto1363.C128.Value = "0000000000000.0000"
-                                        Texto1363.C129.Value = "0000000000000.0000"
-                                        Texto1363.C130.Value = "0000000000000.0000"
-                                        Texto1363.C131.Value = "0000000000000.0000"
-                                        Texto1363.C132.Value = "0000000000000.0000"
-                                        Texto1363.C133.Value = "0000000000000.0000"
-                                        Texto1363.C134.Value = "0000000000000.0000"
-                                        Texto1363.C135.Value = "0000000000000.0000"
-                                        Texto1363.C136.Value = "0000000000000.0000"
-                                        Texto1363.C137.Value = ""
-                                        Texto1363.C138.Value = "0"
-                                        Texto1363.C139.Value = "0"
-                                        Texto1363.C140.Value = ""
-                                        Texto1363.C141.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_EMISSAO, "ddmmyy"), "/", ""), 6) & ""
-                                        Texto1363.C142.Value = ""
-                                        Texto1363.C143.Value = "0"
-                                        Texto1363.C144.Value = ""
-                                        Texto1363.C145.Value = "0"
-                                        Texto1363.C146.Value = ""
-                                        Texto1363.C147.Value = "0"
-                                        Texto1363.C148.Value = Strings.Right(String6(4, "0") & .ID_EMP_CODIGO_HUMANUS, 4) & ""
-                                        Texto1363.C149.Value = ""
-                                        Texto1363.C150.Value = Strings.Right(String6(4, "0") & .ID_EMP_CODIGO_HUMANUS, 4) & ""
-                                        Texto1363.C151.Value = ""
-                                        Texto1363.C152.Value = "0000000000000.0000"
-                                        Texto1363.C153.Value = ""
-                                        Texto1363.C154.Value = "0000000000000.0000"
-                                        Texto1363.C155.Value = ""
-                                        Texto1363.C156.Value = "000000"
-                                        Texto1363.C157.Value = "000000"
-                                        Texto1363.C158.Value = "000000"
-                                        Texto1363.C159.Value = "Carla.Nunes"
-                                        Texto1363.C160.Value = ""
-                                        Texto1363.C161.Value = "0000000000000.0000"
-                                        Texto1363.C162.Value = "1"
-                                        Texto1363.C163.Value = "0"
-                                        Texto1363.C164.Value = ""
-                                        Texto1363.C165.Value = "0000000000000.0000"
-                                        Texto1363.C166.Value = "0000000000000.0000"
-                                        Texto1363.C167.Value = "0000000000000.0000"
-                                        Texto1363.C168.Value = "0"
-                                        Texto1363.C169.Value = ""
-                                        Texto1363.C170.Value = "000000000000"
-                                        Texto1363.C171.Value = ""
-                                        Texto1363.C172.Value = "T"
-                                        Texto1363.C173.Value = ""
-                                        Texto1363.C174.Value = "00000000000000"
-                                        Texto1363.C175.Value = ""
-                                        Texto1363.C176.Value = "0"
-                                        Texto1363.C177.Value = "0000000000000.0000"
-                                        Texto1363.C178.Value = "0000000000000.0000"
-                                        Texto1363.C179.Value = "0000000000000.0000"
-                                        Texto1363.C180.Value = ""
-                                        Texto1363.C181.Value = "0000"
-                                        Texto1363.C182.Value = "10"
-                                        Texto1363.C183.Value = .ID_HISTORICO_CONTABIL & ""
-                                        Texto1363.C184.Value = "0000"
-                                        Texto1363.C185.Value = "00000000000000.0000"
-                                        Texto1363.C186.Value = ""
+                                        TextoMRC.C125.Value = Strings.Right(String6(18, "0") & Replace(Format6(dValorDesdobr, "#.0000"), ",", "."), 18) & ""
+                                        TextoMRC.C126.Value = ""
+                                        TextoMRC.C127.Value = "0000000000000.0000"
+                                        TextoMRC.C128.Value = "0000000000000.0000"
+                                        TextoMRC.C129.Value = "0000000000000.0000"
+                                        TextoMRC.C130.Value = "0000000000000.0000"
+                                        TextoMRC.C131.Value = "0000000000000.0000"
+                                        TextoMRC.C132.Value = "0000000000000.0000"
+                                        TextoMRC.C133.Value = "0000000000000.0000"
+                                        TextoMRC.C134.Value = "0000000000000.0000"
+                                        TextoMRC.C135.Value = "0000000000000.0000"
+                                        TextoMRC.C136.Value = "0000000000000.0000"
+                                        TextoMRC.C137.Value = ""
+                                        TextoMRC.C138.Value = "0"
+                                        TextoMRC.C139.Value = "0"
+                                        TextoMRC.C140.Value = ""
+                                        TextoMRC.C141.Value = Strings.Right(String6(6, "0") & Replace(Format6(.ID_DATA_EMISSAO, "ddmmyy"), "/", ""), 6) & ""
+                                        TextoMRC.C142.Value = ""
+                                        TextoMRC.C143.Value = "0"
+                                        TextoMRC.C144.Value = ""
+                                        TextoMRC.C145.Value = "0"
+                                        TextoMRC.C146.Value = ""
+                                        TextoMRC.C147.Value = "0"
+                                        TextoMRC.C148.Value = Strings.Right(String6(4, "0") & .ID_EMP_CODIGO_HUMANUS, 4) & ""
+                                        TextoMRC.C149.Value = ""
+                                        TextoMRC.C150.Value = Strings.Right(String6(4, "0") & .ID_EMP_CODIGO_HUMANUS, 4) & ""
+                                        TextoMRC.C151.Value = ""
+                                        TextoMRC.C152.Value = "0000000000000.0000"
+                                        TextoMRC.C153.Value = ""
+                                        TextoMRC.C154.Value = "0000000000000.0000"
+                                        TextoMRC.C155.Value = ""
+                                        TextoMRC.C156.Value = "000000"
+                                        TextoMRC.C157.Value = "000000"
+                                        TextoMRC.C158.Value = "000000"
+                                        TextoMRC.C159.Value = "Carla.Nunes"
+                                        TextoMRC.C160.Value = ""
+                                        TextoMRC.C161.Value = "0000000000000.0000"
+                                        TextoMRC.C162.Value = "1"
+                                        TextoMRC.C163.Value = "0"
+                                        TextoMRC.C164.Value = ""
+                                        TextoMRC.C165.Value = "0000000000000.0000"
+                                        TextoMRC.C166.Value = "0000000000000.0000"
+                                        TextoMRC.C167.Value = "0000000000000.0000"
+                                        TextoMRC.C168.Value = "0"
+                                        TextoMRC.C169.Value = ""
+                                        TextoMRC.C170.Value = "000000000000"
+                                        TextoMRC.C171.Value = ""
+                                        TextoMRC.C172.Value = "T"
+                                        TextoMRC.C173.Value = ""
+                                        TextoMRC.C174.Value = "00000000000000"
+                                        TextoMRC.C175.Value = ""
+                                        TextoMRC.C176.Value = "0"
+                                        TextoMRC.C177.Value = "0000000000000.0000"
+                                        TextoMRC.C178.Value = "0000000000000.0000"
+                                        TextoMRC.C179.Value = "0000000000000.0000"
+                                        TextoMRC.C180.Value = ""
+                                        TextoMRC.C181.Value = "0000"
+                                        TextoMRC.C182.Value = "10"
+                                        TextoMRC.C183.Value = .ID_HISTORICO_CONTABIL & ""
+                                        TextoMRC.C184.Value = "0000"
+                                        TextoMRC.C185.Value = "00000000000000.0000"
+                                        TextoMRC.C186.Value = ""
 
                                         sLinha = ""
-                                        sLinha = sLinha & Texto1363.C101.Value & Texto1363.C102.Value & Texto1363.C103.Value & Texto1363.C104.Value & Texto1363.C105.Value & Texto1363.C106.Value & Texto1363.C107.Value & Texto1363.C108.Value & Texto1363.C109.Value & Texto1363.C110.Value
-                                        sLinha = sLinha & Texto1363.C111.Value & Texto1363.C112.Value & Texto1363.C113.Value & Texto1363.C114.Value & Texto1363.C115.Value & Texto1363.C116.Value & Texto1363.C117.Value & Texto1363.C118.Value & Texto1363.C119.Value & Texto1363.C120.Value
-                                        sLinha = sLinha & Texto1363.C121.Value & Texto1363.C122.Value & Texto1363.C123.Value & Texto1363.C124.Value & Texto1363.C125.Value & Texto1363.C126.Value & Texto1363.C127.Value & Texto1363.C128.Value & Texto1363.C129.Value & Texto1363.C130.Value
-                                        sLinha = sLinha & Texto1363.C131.Value & Texto1363.C132.Value & Texto1363.C133.Value & Texto1363.C134.Value & Texto1363.C135.Value & Texto1363.C136.Value & Texto1363.C137.Value & Texto1363.C138.Value & Texto1363.C139.Value & Texto1363.C140.Value
-                                        sLinha = sLinha & Texto1363.C141.Value & Texto1363.C142.Value & Texto1363.C143.Value & Texto1363.C144.Value & Texto1363.C145.Value & Texto1363.C146.Value & Texto1363.C147.Value & Texto1363.C148.Value & Texto1363.C149.Value & Texto1363.C150.Value
-                                        sLinha = sLinha & Texto1363.C151.Value & Texto1363.C152.Value & Texto1363.C153.Value & Texto1363.C154.Value & Texto1363.C155.Value & Texto1363.C156.Value & Texto1363.C157.Value & Texto1363.C158.Value & Texto1363.C159.Value & Texto1363.C160.Value
-                                        sLinha = sLinha & Texto1363.C161.Value & Texto1363.C162.Value & Texto1363.C163.Value & Texto1363.C164.Value & Texto1363.C165.Value & Texto1363.C166.Value & Texto1363.C167.Value & Texto1363.C168.Value & Texto1363.C169.Value & Texto1363.C170.Value
-                                        sLinha = sLinha & Texto1363.C171.Value & Texto1363.C172.Value & Texto1363.C173.Value & Texto1363.C174.Value & Texto1363.C175.Value & Texto1363.C176.Value & Texto1363.C177.Value & Texto1363.C178.Value & Texto1363.C179.Value & Texto1363.C180.Value
-                                        sLinha = sLinha & Texto1363.C181.Value & Texto1363.C182.Value & Texto1363.C183.Value & Texto1363.C184.Value & Texto1363.C185.Value & Texto1363.C186.Value
+                                        sLinha = sLinha & TextoMRC.C101.Value & TextoMRC.C102.Value & TextoMRC.C103.Value & TextoMRC.C104.Value & TextoMRC.C105.Value & TextoMRC.C106.Value & TextoMRC.C107.Value & TextoMRC.C108.Value & TextoMRC.C109.Value & TextoMRC.C110.Value
+                                        sLinha = sLinha & TextoMRC.C111.Value & TextoMRC.C112.Value & TextoMRC.C113.Value & TextoMRC.C114.Value & TextoMRC.C115.Value & TextoMRC.C116.Value & TextoMRC.C117.Value & TextoMRC.C118.Value & TextoMRC.C119.Value & TextoMRC.C120.Value
+                                        sLinha = sLinha & TextoMRC.C121.Value & TextoMRC.C122.Value & TextoMRC.C123.Value & TextoMRC.C124.Value & TextoMRC.C125.Value & TextoMRC.C126.Value & TextoMRC.C127.Value & TextoMRC.C128.Value & TextoMRC.C129.Value & TextoMRC.C130.Value
+                                        sLinha = sLinha & TextoMRC.C131.Value & TextoMRC.C132.Value & TextoMRC.C133.Value & TextoMRC.C134.Value & TextoMRC.C135.Value & TextoMRC.C136.Value & TextoMRC.C137.Value & TextoMRC.C138.Value & TextoMRC.C139.Value & TextoMRC.C140.Value
+                                        sLinha = sLinha & TextoMRC.C141.Value & TextoMRC.C142.Value & TextoMRC.C143.Value & TextoMRC.C144.Value & TextoMRC.C145.Value & TextoMRC.C146.Value & TextoMRC.C147.Value & TextoMRC.C148.Value & TextoMRC.C149.Value & TextoMRC.C150.Value
+                                        sLinha = sLinha & TextoMRC.C151.Value & TextoMRC.C152.Value & TextoMRC.C153.Value & TextoMRC.C154.Value & TextoMRC.C155.Value & TextoMRC.C156.Value & TextoMRC.C157.Value & TextoMRC.C158.Value & TextoMRC.C159.Value & TextoMRC.C160.Value
+                                        sLinha = sLinha & TextoMRC.C161.Value & TextoMRC.C162.Value & TextoMRC.C163.Value & TextoMRC.C164.Value & TextoMRC.C165.Value & TextoMRC.C166.Value & TextoMRC.C167.Value & TextoMRC.C168.Value & TextoMRC.C169.Value & TextoMRC.C170.Value
+                                        sLinha = sLinha & TextoMRC.C171.Value & TextoMRC.C172.Value & TextoMRC.C173.Value & TextoMRC.C174.Value & TextoMRC.C175.Value & TextoMRC.C176.Value & TextoMRC.C177.Value & TextoMRC.C178.Value & TextoMRC.C179.Value & TextoMRC.C180.Value
+                                        sLinha = sLinha & TextoMRC.C181.Value & TextoMRC.C182.Value & TextoMRC.C183.Value & TextoMRC.C184.Value & TextoMRC.C185.Value & TextoMRC.C186.Value
 
                                         sLinhaCab = sLinha
 
-                                        Texto1363.C035.Value = "U"
-                                        Texto1363.C036.Value = Strings.Right(String6(4, "0") & Format6(.ID_FILIAL_CODIGO_HUMANUS), 4)
-                                        Texto1363.C037.Value = "01.1.00001.004"
-                                        Texto1363.C038.Value = Strings.Right(String6(18, "0") & Replace(Format6(dValorDesdobr, "#.00"), ",", "."), 18)
+                                        TextoMRC.C035.Value = "U"
+                                        TextoMRC.C036.Value = Strings.Right(String6(4, "0") & Format6(.ID_FILIAL_CODIGO_HUMANUS), 4)
+                                        TextoMRC.C037.Value = "01.1.00001.004"
+                                        TextoMRC.C038.Value = Strings.Right(String6(18, "0") & Replace(Format6(dValorDesdobr, "#.00"), ",", "."), 18)
 
                                         sLinha = ""
-                                        sLinha = sLinha & Texto1363.C035.Value & Texto1363.C036.Value & Texto1363.C037.Value & Texto1363.C038.Value
+                                        sLinha = sLinha & TextoMRC.C035.Value & TextoMRC.C036.Value & TextoMRC.C037.Value & TextoMRC.C038.Value
 
                                         sLinhaDet = sLinha
 
