@@ -1,4 +1,4 @@
-'-- Export layouts of the title export (f77MovimentoFinHeader.3.vb, f77MovimentoFinHeaderNew.3.vb).
+'-- Export layouts of the title export (f77MovimentoFinHeader.Exportacao.vb, f77MovimentoFinHeaderNew.Exportacao.vb).
 '-- Their files are ';'-separated: each field holds the text written between two separators.
 
 '-- Movimento Financeiro CST0060 (26 campos)
