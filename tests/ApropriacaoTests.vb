@@ -60,6 +60,7 @@ Public Module Folhas
     Public Sub Atende(ByVal pTitulo As String, ByVal pAcao As Action(Of Object))
         Responde(DialogResult.OK)
         mTitulo = pTitulo
+        Atendido = pTitulo
         mAcao = pAcao
         mDialogo = New Timer With {.Interval = 20, .Enabled = True}
     End Sub
@@ -68,6 +69,7 @@ Public Module Folhas
         For Each d As Form In Application.OpenForms
             If d.Modal And d.Text = mTitulo Then
                 mDialogo.Stop()
+                Atendido = Nothing
                 mAcao(d)
                 Exit For
             End If

@@ -32,6 +32,8 @@ Public Module BaseTeste
     Public ReadOnly Dialogos As New List(Of String)
     ''' <summary>The texts of those dialogs' controls, one string a dialog.</summary>
     Public ReadOnly Textos As New List(Of String)
+    ''' <summary>The caption of a dialog that Atende answers itself, which this timer leaves open.</summary>
+    Public Atendido As String
     Private WithEvents mTimer As System.Windows.Forms.Timer
     Private mResposta As System.Windows.Forms.DialogResult
 
@@ -39,6 +41,7 @@ Public Module BaseTeste
     Public Sub Responde(ByVal pResposta As System.Windows.Forms.DialogResult)
         Dialogos.Clear()
         Textos.Clear()
+        Atendido = Nothing
         mResposta = pResposta
         If Not mTimer Is Nothing Then mTimer.Dispose()
         mTimer = New System.Windows.Forms.Timer With {.Interval = 200}
@@ -54,7 +57,7 @@ Public Module BaseTeste
     Private Sub mTimer_Tick() Handles mTimer.Tick
         Dim lForms As New List(Of System.Windows.Forms.Form)
         For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
-            If f.Modal Then lForms.Add(f)
+            If f.Modal And (Atendido Is Nothing OrElse f.Text <> Atendido) Then lForms.Add(f)
         Next
         For Each f In lForms
             Dialogos.Add(f.Text)
