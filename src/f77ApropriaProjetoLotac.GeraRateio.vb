@@ -309,8 +309,8 @@ Partial Class f77ApropriaProjetoLotac
 
                 'Caso seja o ultimo codigo
                 If Contador = ContMov Then
-                  DiferencaValor = CR77Lib.oLib.CR_fTrunca(ValorMonetario - ValorTotDividendo, 2) 'Pega a diferença do calculo - soma dos valores calculados = o resto
-                  iRet = fGravaRateio(dsetmov.Fields("movCodLotacao").Value, dset.Fields("finCodigoRubrica").Value, CR77Lib.oLib.CR_fFormataValor(dsetmov.Fields("movReferencia").Value), DiferencaValor)
+                  DiferencaValorED = CR77Lib.oLib.CR_fTrunca(ValorMonetario - ValorTotDividendo, 2) 'Pega a diferença do calculo - soma dos valores calculados = o resto
+                  iRet = fGravaRateio(dsetmov.Fields("movCodLotacao").Value, dset.Fields("finCodigoRubrica").Value, CR77Lib.oLib.CR_fFormataValor(dsetmov.Fields("movReferencia").Value), DiferencaValorED)
                   If iRet = -1 Then
                     fGeraRateioLotac = False
                     GoTo HSIS_Erro
@@ -324,11 +324,11 @@ Partial Class f77ApropriaProjetoLotac
                   End If
 
                   'rateio por Referência
-                  DiferencaValor = CR77Lib.oLib.CR_fTrunca(ValorMonetario * Perc, 2)
-                  DiferencaValor = CR77Lib.oLib.CR_fTrunca(DiferencaValor, 2)
-                  ValorTotDividendo = ValorTotDividendo + DiferencaValor
+                  DiferencaValorED = CR77Lib.oLib.CR_fTrunca(ValorMonetario * Perc, 2)
+                  DiferencaValorED = CR77Lib.oLib.CR_fTrunca(DiferencaValorED, 2)
+                  ValorTotDividendo = ValorTotDividendo + DiferencaValorED
 
-                  iRet = fGravaRateio(dsetmov.Fields("movCodLotacao").Value, dset.Fields("finCodigoRubrica").Value, CR77Lib.oLib.CR_fFormataValor(dsetmov.Fields("movReferencia").Value), DiferencaValor)
+                  iRet = fGravaRateio(dsetmov.Fields("movCodLotacao").Value, dset.Fields("finCodigoRubrica").Value, CR77Lib.oLib.CR_fFormataValor(dsetmov.Fields("movReferencia").Value), DiferencaValorED)
                   If iRet = -1 Then
                     fGeraRateioLotac = False
                     GoTo HSIS_Erro
@@ -339,8 +339,8 @@ Partial Class f77ApropriaProjetoLotac
 
                 'Caso seja o ultimo codigo e tenha valores
                 If ContadorED = ContMovED Then
-                  DiferencaValor = CR77Lib.oLib.CR_fTrunca(ValorMonetarioReferencia - ValorTotDividendoED, 2) 'Pega a diferença do calculo - soma dos valores calculados = o resto
-                  iRet = fGravaRateio(dsetmov.Fields("movCodLotacao").Value, dset.Fields("finCodigoRubrica").Value, CR77Lib.oLib.CR_fFormataValor(dsetmov.Fields("movReferencia").Value), DiferencaValor)
+                  DiferencaValorED = CR77Lib.oLib.CR_fTrunca(ValorMonetarioReferencia - ValorTotDividendoED, 2) 'Pega a diferença do calculo - soma dos valores calculados = o resto
+                  iRet = fGravaRateio(dsetmov.Fields("movCodLotacao").Value, dset.Fields("finCodigoRubrica").Value, CR77Lib.oLib.CR_fFormataValor(dsetmov.Fields("movReferencia").Value), DiferencaValorED)
                   If iRet = -1 Then
                     fGeraRateioLotac = False
                     GoTo HSIS_Erro
@@ -354,11 +354,11 @@ Partial Class f77ApropriaProjetoLotac
                   End If
 
                   'rateio por Valor
-                  DiferencaValor = CR77Lib.oLib.CR_fTrunca(ValorMonetarioReferencia * Perc, 2)
-                  DiferencaValor = CR77Lib.oLib.CR_fTrunca(DiferencaValor, 2)
-                  ValorTotDividendoED = ValorTotDividendoED + DiferencaValor
+                  DiferencaValorED = CR77Lib.oLib.CR_fTrunca(ValorMonetarioReferencia * Perc, 2)
+                  DiferencaValorED = CR77Lib.oLib.CR_fTrunca(DiferencaValorED, 2)
+                  ValorTotDividendoED = ValorTotDividendoED + DiferencaValorED
 
-                  iRet = fGravaRateio(dsetmov.Fields("movCodLotacao").Value, dset.Fields("finCodigoRubrica").Value, CR77Lib.oLib.CR_fFormataValor(dsetmov.Fields("movReferencia").Value), DiferencaValor)
+                  iRet = fGravaRateio(dsetmov.Fields("movCodLotacao").Value, dset.Fields("finCodigoRubrica").Value, CR77Lib.oLib.CR_fFormataValor(dsetmov.Fields("movReferencia").Value), DiferencaValorED)
                   If iRet = -1 Then
                     fGeraRateioLotac = False
                     GoTo HSIS_Erro
