@@ -333,7 +333,7 @@ TrataErro:
             ' block must run after that check.
             Case "CST0089", "CST0096", "CST0061", "CST0073", "CST0247", "CST0057"
                 'tratamento utilizado para informar nro. da filial para
-                'geração de arquivo caso aplique Filiais(chamado: 154830)
+                'geração de arquivo caso aplique Filiais
                 frCmpUs101.Visible = True
 
                 If HSIS.CustomID = "CST0096" Then
