@@ -471,7 +471,7 @@ SaidaVerificaAcesso:
         VB6ArrayMethods.Erase6(CT_Rec, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         Exit Function
 TrataErro:
-        I = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Verificação de Acesso", 0)
+        I = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Verificação de Acesso", 0)
         'ERRO em verificacao de acesso / recurso. Impossivel continuar.
         CT_fVerificaAcesso = False
         Resume SaidaVerificaAcesso

@@ -143,7 +143,7 @@ L0:
         '--- Inicializando Modulo ----
 
         If Not oModObj.CR_fSistemaInicializado Then
-            oErr.CR_Msg(23, 16, "Inicialização")
+            oErr.CR_Msg(23, vbCritical, "Inicialização")
             GoTo L1
         End If
 
@@ -244,7 +244,7 @@ L0:
         Exit Sub
 
 L0:
-        iOpcao = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Carga da MDI", 0)
+        iOpcao = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Carga da MDI", 0)
 
 L1:
         fErroCargaMDI = True

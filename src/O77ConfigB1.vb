@@ -270,13 +270,13 @@ erro_ProximoRegistro:
         Dim sSQL As String = ""
 
         If mCnx Is Nothing Then
-            oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSet", 1)
+            oErr.CR_ExibeErros(1002, "", vbCritical, "Método: MontaSet", 1)
             mRetorno = 2
             Exit Sub
         End If
 
         If mTipoBanco = (-1) Then
-            oErr.CR_ExibeErros(1020, "", 16, "Método: MontaSet", 1)
+            oErr.CR_ExibeErros(1020, "", vbCritical, "Método: MontaSet", 1)
             mRetorno = 2
             Exit Sub
         End If
@@ -303,7 +303,7 @@ erro_ProximoRegistro:
             If .CR_Traduz(sSQL, False) Then
                 mDset = mCnx.Execute(.CR_SQLGerado)
             Else
-                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: MontaSet", 0)
+                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Método: MontaSet", 0)
                 mRetorno = 2
                 Exit Sub
             End If
@@ -322,7 +322,7 @@ Exit_MontaSet:
         Exit Sub
 
 erro_MontaSet:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSet", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MontaSet", 0)
         mRetorno = 2
         Resume Exit_MontaSet
 
@@ -346,12 +346,12 @@ erro_MontaSet:
         BuscaChave = False
 
         If mCnx Is Nothing Then
-            oErr.CR_ExibeErros(1002, "", 16, "Método: BuscaChave", 1)
+            oErr.CR_ExibeErros(1002, "", vbCritical, "Método: BuscaChave", 1)
             Exit Function
         End If
 
         If mTipoBanco = (-1) Then
-            oErr.CR_ExibeErros(1020, "", 16, "Método: BuscaChave", 1)
+            oErr.CR_ExibeErros(1020, "", vbCritical, "Método: BuscaChave", 1)
             Exit Function
         End If
 
@@ -365,7 +365,7 @@ erro_MontaSet:
             If .CR_Traduz(sSQL, False) Then
                 oDset = mCnx.Execute(.CR_SQLGerado)
             Else
-                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: BuscaChave", 0)
+                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Método: BuscaChave", 0)
                 GoTo Exit_BuscaChave
             End If
         End With
@@ -387,7 +387,7 @@ Exit_BuscaChave:
         Exit Function
 
 erro_BuscaChave:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: BuscaChave", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: BuscaChave", 0)
         mBuscaChave = False
         BuscaChave = False
         Resume Exit_BuscaChave
@@ -417,7 +417,7 @@ erro_BuscaChave:
             If pModo = 1 Then
                 Modo = 1
             Else
-                Erro = oErr.CR_ExibeErros(45, "", 16, "Método: Salva", 0)
+                Erro = oErr.CR_ExibeErros(45, "", vbCritical, "Método: Salva", 0)
                 mRetorno = 2
                 GoTo Exit_Salva
             End If
@@ -425,7 +425,7 @@ erro_BuscaChave:
             If pModo <> 1 Then
                 Modo = 0
             Else
-                Erro = oErr.CR_ExibeErros(15, "", 16, "Método: Salva", 0)
+                Erro = oErr.CR_ExibeErros(15, "", vbCritical, "Método: Salva", 0)
                 mRetorno = 2
                 GoTo Exit_Salva
             End If
@@ -490,7 +490,7 @@ Try_Salva:
             If .CR_Traduz(sSQL, False) Then
                 mCnx.Execute(.CR_SQLGerado, , -1)
             Else
-                Erro = oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: Salva", 0)
+                Erro = oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Método: Salva", 0)
                 mRetorno = 2
                 GoTo Exit_Salva
             End If
@@ -503,7 +503,7 @@ Exit_Salva:
         Exit Sub
 
 erro_Salva:
-        Erro = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Salva", 0)
+        Erro = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Salva", 0)
         ' Choosing Retry in the error dialog rebuilds and reruns the statement from Try_Salva with
         ' the same values. Any other answer sets Retorno to 2.
         If Erro = MsgBoxResult.Retry Then Resume Try_Salva
@@ -534,7 +534,7 @@ erro_Salva:
             If .CR_Traduz(sSQL, False) Then
                 mCnx.Execute(.CR_SQLGerado, , -1)
             Else
-                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: Salva", 0)
+                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Método: Salva", 0)
                 mRetorno = 2
                 GoTo Exit_Exclui
             End If
@@ -546,7 +546,7 @@ Exit_Exclui:
         Exit Sub
 
 erro_Exclui:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Salva", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Salva", 0)
         mRetorno = 2
         Resume Exit_Exclui
 
@@ -598,7 +598,7 @@ Exit_sMoveDados:
         Exit Sub
 
 erro_MoveDados:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MoveDados", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MoveDados", 0)
         mRetorno = 2
         Resume Exit_sMoveDados
 

@@ -77,7 +77,7 @@ L1:
         Dim iTpFolha As Short
 
         If oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.CR_CompetenciaInvalida Then
-            oErr.CR_Msg(535, 16, "Crítica")
+            oErr.CR_Msg(535, vbCritical, "Crítica")
             txeCompet.SetFocus()
             Exit Sub
         End If
@@ -300,7 +300,7 @@ L1:
         Next iPos
 
         If iLin = 0 Then
-            bRet = oErr.CR_Msg(267, 16, "Crítica")
+            bRet = oErr.CR_Msg(267, vbCritical, "Crítica")
             Exit Sub
         End If
 
@@ -392,7 +392,7 @@ L1:
         VB6Methods.DoEvents6()
 
         If iReg = 0 Then
-            bRet = oErr.CR_Msg(16, 16, "Crítica")
+            bRet = oErr.CR_Msg(16, vbCritical, "Crítica")
             VisualBasic6_Support.Screen6.MousePointer = 0
             Exit Sub
         End If
@@ -657,7 +657,7 @@ L1:
                 ' Printing handles a single run, so more than one tick is rejected. The multi-run
                 ' formula below therefore only ever sees one run.
                 If iLin > 1 Then
-                    oErr.CR_Msg(272, 16, "Crítica")
+                    oErr.CR_Msg(272, vbCritical, "Crítica")
                     Exit Sub
                 End If
 
@@ -690,7 +690,7 @@ L1:
                 Next iPos
 
                 If iLin = 0 Then
-                    oErr.CR_Msg(267, 16, "Crítica")
+                    oErr.CR_Msg(267, vbCritical, "Crítica")
                     Exit Sub
                 End If
 
@@ -699,7 +699,7 @@ L1:
                     ' An indicator with no complete quote blocks printing until Cotação is used
                     ' again.
                     If Not VB6Methods.IsDate6(txeDataCotac.Text) Or Trim(txValorCotac.Text) = "" Or Trim(txMultiplCotac.Text) = "" Or Trim(txDivisCotac.Text) = "" Then
-                        oErr.CR_Msg(273, 64, "Crítica")
+                        oErr.CR_Msg(273, vbInformation, "Crítica")
                         cmdCotacao.SetFocus()
                         Exit Sub
                     Else
@@ -794,7 +794,7 @@ L1:
                 End If
 
                 If Report1.Action(1) = False Then
-                    iPos = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+                    iPos = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
                 End If
         End Select
 
@@ -803,7 +803,7 @@ L2:
 
         Exit Sub
 L3:
-        iPos = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        iPos = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume L2
     End Sub
 

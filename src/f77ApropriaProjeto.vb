@@ -119,7 +119,7 @@ Carrega_ERRO:
         End With
 
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.cr_Competencia_Invalida Then
-            i = CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            i = CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 2
             txeCompet.SetFocus()
             Exit Sub
@@ -342,7 +342,7 @@ Busca_Folhas_ERR:
         Dim sCodPessoaAnt As Integer
 
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.cr_Competencia_Invalida Then
-            i = CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            i = CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 2
             txeCompet.SetFocus()
             Exit Sub
@@ -363,7 +363,7 @@ Busca_Folhas_ERR:
         Next
 
         If iRegCot = 0 Then
-            iCodError = CR77Lib.oErr.CR_Msg(267, 16, "Crítica")
+            iCodError = CR77Lib.oErr.CR_Msg(267, vbCritical, "Crítica")
             SSTab1.Tab = 2
             Exit Sub
         End If
@@ -441,7 +441,7 @@ Busca_Folhas_ERR:
         Next
 
         If iRegCot = 0 Then
-            iCodError = CR77Lib.oErr.CR_Msg(267, 16, "Crítica")
+            iCodError = CR77Lib.oErr.CR_Msg(267, vbCritical, "Crítica")
             SSTab1.Tab = 2
             Exit Sub
         End If
@@ -556,7 +556,7 @@ Busca_Folhas_ERR:
         ' With no rows the run ends here, before the division by the count. By then the log file
         ' has already been rewritten with only its header lines.
         If iTotRegDataCur = 0 Then
-            iCodError = CR77Lib.oErr.CR_Msg(16, 16, "Crítica")
+            iCodError = CR77Lib.oErr.CR_Msg(16, vbCritical, "Crítica")
             VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
             VB6FileMethods.FileClose6(f)
@@ -1007,7 +1007,7 @@ Inclui_Ocorrencia_Err:
                     End If
                 Next
                 If j = 0 Then
-                    CR77Lib.oErr.CR_Msg(267, 16, "Crítica")
+                    CR77Lib.oErr.CR_Msg(267, vbCritical, "Crítica")
                     Exit Sub
                 End If
                 ReDim vtCodEmpresa(j)
@@ -1043,7 +1043,7 @@ Inclui_Ocorrencia_Err:
                     VB6Methods.DoEvents6()
                 Next
                 If j = 0 Then
-                    CR77Lib.oErr.CR_Msg(267, 16, "Crítica")
+                    CR77Lib.oErr.CR_Msg(267, vbCritical, "Crítica")
                     Exit Sub
                 End If
                 dCotacao = 1
@@ -1051,7 +1051,7 @@ Inclui_Ocorrencia_Err:
                 ' without a chosen indicator the factor stays 1 and values print unconverted.
                 If Trim(txCodIndic.Text) <> "" Then
                     If Not VB6Methods.IsDate6(txeDataCotac.Text) Or Trim(txValorCotac.Text) = "" Or Trim(txMultiplCotac.Text) = "" Or Trim(txDivisCotac.Text) = "" Then
-                        CR77Lib.oErr.CR_Msg(273, 64, "Crítica")
+                        CR77Lib.oErr.CR_Msg(273, vbInformation, "Crítica")
                         cmdCotacao.SetFocus()
                         Exit Sub
                     End If
@@ -1179,7 +1179,7 @@ Inclui_Ocorrencia_Err:
                 End If
 
                 If Not Report1.Action(1) Then
-                    i = CR77Lib.oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+                    i = CR77Lib.oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
                 End If
 
         End Select
@@ -1189,7 +1189,7 @@ CRTBAR1_Clicado_ENT:
         Exit Sub
 
 CRTBAR1_Clicado_ERROR:
-        i = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        i = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume CRTBAR1_Clicado_ENT
         Resume
     End Sub

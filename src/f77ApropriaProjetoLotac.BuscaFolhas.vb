@@ -24,7 +24,7 @@ Partial Friend Class f77ApropriaProjetoLotac
 
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompet.FormattedText) =
                 CRLib80.crEnumValCompetencia.creValCompetInvalida Then
-            i = CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            i = CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 2
             txeCompet.SetFocus()
             Exit Sub
@@ -310,12 +310,12 @@ Trata_Erro:
 
         ' The summary accepts exactly one marked payroll run.
         If y > 1 Then
-            y = CR77Lib.oErr.CR_Msg(272, 16, "Crítica")
+            y = CR77Lib.oErr.CR_Msg(272, vbCritical, "Crítica")
             Exit Sub
         End If
 
         If y = 0 Then
-            y = CR77Lib.oErr.CR_Msg(267, 16, "Crítica")
+            y = CR77Lib.oErr.CR_Msg(267, vbCritical, "Crítica")
             Exit Sub
         End If
 
@@ -327,7 +327,7 @@ GoTo_SetaGrid:
         Exit Sub
 
 Trata_Erro:
-        y = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Folha de Pagamento/Resumo - Rateio", 0)
+        y = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Folha de Pagamento/Resumo - Rateio", 0)
         Resume GoTo_SetaGrid
     End Sub
 

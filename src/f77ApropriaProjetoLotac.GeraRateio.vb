@@ -124,7 +124,7 @@ Partial Class f77ApropriaProjetoLotac
       cabec = dsethd.Fields("c").Value
       ' One company without headers stops the whole run, including any companies still waiting.
       If cabec = 0 Then
-        iRet = CR77Lib.oErr.CR_Msg(16, 16, "Crítica")
+        iRet = CR77Lib.oErr.CR_Msg(16, vbCritical, "Crítica")
         fGeraRateioLotac = False
         GoTo HSIS_Erro
       Else

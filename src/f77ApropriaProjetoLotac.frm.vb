@@ -55,7 +55,7 @@ Partial Class f77ApropriaProjetoLotac
 		
 		'--- Tratamento de erros
 		If oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.crEnumValCompErrada Then
-			iRet = oErr.CR_Msg(535, 16, "Crítica")
+			iRet = oErr.CR_Msg(535, vbCritical, "Crítica")
 			SSTab1.Tab = 2
 			txeCompet.SetFocus()
 			Exit Sub
@@ -75,7 +75,7 @@ Partial Class f77ApropriaProjetoLotac
 		Next folha
 		
 		If iNumCh = 0 Then
-			iRet = oErr.CR_Msg(267, 16, "Crítica")
+			iRet = oErr.CR_Msg(267, vbCritical, "Crítica")
 			SSTab1.Tab = 2
 			Exit Sub
 		End If
@@ -161,7 +161,7 @@ Partial Class f77ApropriaProjetoLotac
 		Next i
 		
 		If iNumCh = 0 Then
-			iRet = oErr.CR_Msg(267, 16, "Crítica")
+			iRet = oErr.CR_Msg(267, vbCritical, "Crítica")
 			SSTab1.Tab = 2
 			Exit Sub
 		End If
@@ -287,7 +287,7 @@ Partial Class f77ApropriaProjetoLotac
 		' If no payroll rows match, the earlier split rows for these sheets have already been
 		' deleted by this point.
 		If iNumReg = 0 Then
-			iRet = oErr.CR_Msg(16, 16, "Crítica")
+			iRet = oErr.CR_Msg(16, vbCritical, "Crítica")
 			If handArq <> -1 Then
 				FileClose6(handArq)
 			End If

@@ -156,7 +156,7 @@ L0:
                 Call sSetBotoesEdit(True)
             Case "EXCLUI"
                 If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
-                If oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                If oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = vbYes Then
                     MousePointer = MousePointerConstants.vbHourglass
                     ' Exclui also removes the species' links to payroll types.
                     oEspPag.CodEmpresa = "000"
@@ -169,13 +169,13 @@ L0:
                 End If
             Case "SALVA"
                 If Trim(txCodEspecie.Text) = "" Then
-                    oErr.CR_Msg(13, 64, "Crítica")
+                    oErr.CR_Msg(13, vbInformation, "Crítica")
                     SSTab1.Tab = 0
                     txCodEspecie.SetFocus()
                     Exit Sub
                 End If
                 If Trim(txDenominacao.Text) = "" Then
-                    oErr.CR_Msg(14, 64, "Crítica")
+                    oErr.CR_Msg(14, vbInformation, "Crítica")
                     SSTab1.Tab = 0
                     txDenominacao.SetFocus()
                     Exit Sub
@@ -217,7 +217,7 @@ L0:
                     .CodContaEstruturaMestra = txContaMestra.Text
                     .Salva(lfModoEdicao)
                     If .Retorno > 2 Then
-                        oErr.CR_Msg(.Retorno, 16, "Atualização")
+                        oErr.CR_Msg(.Retorno, vbCritical, "Atualização")
                     ElseIf .Retorno = 0 Then
                         Call oAudit.CR_Registra("Financeiro-Espécie de Pagamento/" & IIf(lfModoEdicao = 1, "Inclui: ", "Edita: ") & txCodEspecie.Text)
                         lfModoEdicao = 0
@@ -236,7 +236,7 @@ L1:
         MousePointer = MousePointerConstants.vbDefault
         Exit Sub
 L0:
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume L1
     End Sub
 

@@ -68,7 +68,7 @@ Partial Friend Class f77CalendHeader
 
             Case "EXCLUI"
                 If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
-                If oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                If oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = vbYes Then
                     fExecuta("DELETE FROM FIN_CALEND_HEADER WHERE CodEmpresa = ? AND CodCalend = ?", HSIS.CodEmpresa, txCodCalend.Text)
                     oAudit.CR_Registra("Calendário de Pagamentos/Exclui:" & txCodCalend.Text)
                     CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crCancelar)
@@ -76,18 +76,18 @@ Partial Friend Class f77CalendHeader
 
             Case "SALVA"
                 If Trim(txCodCalend.Text) = "" Then
-                    oErr.CR_Msg(13, 64, "Crítica")
+                    oErr.CR_Msg(13, vbInformation, "Crítica")
                     txCodCalend.SetFocus()
                     Exit Sub
                 ElseIf Trim(txDescricao.Text) = "" Then
-                    oErr.CR_Msg(14, 64, "Crítica")
+                    oErr.CR_Msg(14, vbInformation, "Crítica")
                     txDescricao.SetFocus()
                     Exit Sub
                 End If
                 If liModoEdicao = 1 Then
                     ' A code the company already has is refused with message 15.
                     If Not fExecuta("SELECT CodCalend FROM FIN_CALEND_HEADER WHERE CodEmpresa = ? AND CodCalend = ?", HSIS.CodEmpresa, txCodCalend.Text).EOF Then
-                        oErr.CR_Msg(15, 16, "Atualização")
+                        oErr.CR_Msg(15, vbCritical, "Atualização")
                         Exit Sub
                     End If
                     ' A calendar made here serves every branch of the company (NroFilial 0).
@@ -113,7 +113,7 @@ Saida:
         Exit Sub
 
 TrataErro:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Saida
 
     End Sub
@@ -178,7 +178,7 @@ TrataErro:
         Exit Sub
 
 TrataErro:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Exibição da Tela", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Exibição da Tela", 0)
 
     End Sub
 

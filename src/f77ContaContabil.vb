@@ -313,7 +313,7 @@ Trata_Erro:
                 End If
 
                 '*** Exclui ***
-                If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                If CR77Lib.oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = vbYes Then
                     MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 
                     With oCtaCtbl
@@ -347,7 +347,7 @@ Trata_Erro:
                 ' The organization characteristics that require a branch (5, 6, 7, 16, 20, 29)
                 ' must match the list that fills CaracOrgFilial further down.
                 If (txCaracOrgFilial.Text = "") And ((CTLib.F_ctbCaractOrganiz = 5) Or (CTLib.F_ctbCaractOrganiz = 6) Or (CTLib.F_ctbCaractOrganiz = 7) Or (CTLib.F_ctbCaractOrganiz = 16) Or (CTLib.F_ctbCaractOrganiz = 20) Or (CTLib.F_ctbCaractOrganiz = 29)) Then
-                    CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(24, vbInformation, "Crítica")
                     cmdPLst(0).SetFocus()
                     Exit Sub
                 End If
@@ -355,7 +355,7 @@ Trata_Erro:
                 ' The characteristics that require a cost center or project (7, 20, 28, 29) must
                 ' match the list that fills CaracOrgCentroCusto further down.
                 If (txCaracOrgCentroCusto.Text = "") And ((CTLib.F_ctbCaractOrganiz = 7) Or (CTLib.F_ctbCaractOrganiz = 20) Or (CTLib.F_ctbCaractOrganiz = 28) Or (CTLib.F_ctbCaractOrganiz = 29)) Then
-                    CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(24, vbInformation, "Crítica")
                     cmdPLst(3).SetFocus()
                     Exit Sub
                 End If
@@ -363,7 +363,7 @@ Trata_Erro:
                 If (CTLib.F_ctbCaractOrganiz = 7) Or (CTLib.F_ctbCaractOrganiz = 29) Then
                     Dim vrNomeCCusto As String = CR77Lib.oModObj.CR_fGetNomeCCusto(CR77Lib.P_EmpCCusto, vrCaracOrgCentroCusto)
                     If vrNomeCCusto = "" Then
-                        CR77Lib.oErr.CR_Msg(312, 16, "Crítica")
+                        CR77Lib.oErr.CR_Msg(312, vbCritical, "Crítica")
                         txCaracOrgCentroCusto.SetFocus()
                         Exit Sub
                     End If
@@ -372,7 +372,7 @@ Trata_Erro:
                 If (CTLib.F_ctbCaractOrganiz = 28) Then
                     Dim vrNomeCCusto As String = CR77Lib.oModObj.CR_fGetNomeCCusto(CR77Lib.P_EmpCCusto, vrCaracOrgCentroCusto)
                     If vrNomeCCusto = "" Then
-                        CR77Lib.oErr.CR_Msg(312, 16, "Crítica")
+                        CR77Lib.oErr.CR_Msg(312, vbCritical, "Crítica")
                         txCaracOrgCentroCusto.SetFocus()
                         Exit Sub
                     End If
@@ -383,26 +383,26 @@ Trata_Erro:
                 If (CTLib.F_ctbCaractOrganiz = 20) Then
                     Dim vrNomeProjeto As String = CR77Lib.oModObj.CR_fGetNomeProjeto(vrCaracOrgCentroCusto)
                     If vrNomeProjeto = "" Then
-                        CR77Lib.oErr.CR_Msg(24, 16, "Crítica")
+                        CR77Lib.oErr.CR_Msg(24, vbCritical, "Crítica")
                         txCaracOrgCentroCusto.SetFocus()
                         Exit Sub
                     End If
                 End If
 
                 If (txCaracFuncTipoSalar.Text = "") And (CTLib.F_ctbIdCaracFuncTipoSalar = 1) Then
-                    CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(24, vbInformation, "Crítica")
                     cmdPLst(1).SetFocus()
                     Exit Sub
                 End If
 
                 If (txCaracFuncCodReceb.Text = "") And (CTLib.F_ctbIdCaracFuncCodReceb = 1) Then
-                    CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(24, vbInformation, "Crítica")
                     cmdPLst(4).SetFocus()
                     Exit Sub
                 End If
 
                 If (txCaracFuncTipoPessoa.Text = "") And (CTLib.F_ctbIdCaracFuncTipoPessoa = 1) Then
-                    CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(24, vbInformation, "Crítica")
                     cmdPLst(5).SetFocus()
                     Exit Sub
                 End If
@@ -411,7 +411,7 @@ Trata_Erro:
                 ' characteristics 25 and 26. The same rule is used in Form_Load, in the key below
                 ' and in sMostraTela.
                 If (txCaracFuncCodMaoObra.Text = "") And ((CTLib.F_ctbIdCaracFuncCodMaoObra = 1) Or (CTLib.F_ctbCaractOrganiz = 25) Or (CTLib.F_ctbCaractOrganiz = 26)) Then
-                    CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(24, vbInformation, "Crítica")
                     cmdPLst(2).SetFocus()
                     Exit Sub
                 End If
@@ -426,21 +426,21 @@ Trata_Erro:
 
                 '*** Verifica preenchimento da Conta Estrutural Detalhada ***
                 If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeCodContaEstrutDetalhe)) = "" Then
-                    CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(24, vbInformation, "Crítica")
                     txeCodContaEstrutDetalhe.SetFocus()
                     Exit Sub
                 End If
 
                 '*** Verifica preenchimento da Conta Exportada ***
                 If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeCodContabilExportado)) = "" Then
-                    CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(24, vbInformation, "Crítica")
                     txeCodContabilExportado.SetFocus()
                     Exit Sub
                 End If
 
                 '*** Verifica preenchimento do Código do Histórico ***
                 If Trim(txCodHistorico.Text) = "" Then
-                    CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(24, vbInformation, "Crítica")
                     cmdPLst(6).SetFocus()
                     Exit Sub
                 End If
@@ -580,7 +580,7 @@ Trata_Erro:
                     ' and leaves the screen in edit mode. Only 0 writes the audit entry and
                     ' returns to browse.
                     If .Retorno > 2 Then
-                        CR77Lib.oErr.CR_Msg(.Retorno, 16, "Atualização")
+                        CR77Lib.oErr.CR_Msg(.Retorno, vbCritical, "Atualização")
                     Else
                         If .Retorno = 0 Then
                             ' lfModoEdicao is 1 only after INCLUI, so the audit entry says Inclui
@@ -613,7 +613,7 @@ Sair:
 
 Trata_Erro:
         '*** Trata erro ***
-        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Sair
         Resume
 
@@ -864,7 +864,7 @@ Trata_Erro:
 
         '*** Obtem Máscara de Centro de Custo (Repositório do HSIS) ***
         If CR77Lib.oModObj.CR_fGetMascEdicao(10, "global", ccustomask, ccustoformat) > 0 Then
-            CR77Lib.oErr.CR_Msg(36, 64, "Crítica")
+            CR77Lib.oErr.CR_Msg(36, vbInformation, "Crítica")
             Exit Sub
         End If
 
@@ -891,7 +891,7 @@ Trata_Erro:
         If CRTBAR1.CR_BotaoAtivo(CRToolBar80.crEnumTBBotoes.crCancela) Then
             ' When the user answers Yes, Cancel is set to -1 so the form stays open, and the
             ' Cancel button is clicked. Any other answer lets the form close.
-            If CR77Lib.oErr.CR_Msg(1, 36, "Aviso") = vbYes Then
+            If CR77Lib.oErr.CR_Msg(1, vbQuestion + vbYesNo, "Aviso") = vbYes Then
                 Cancel = -1
                 CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crCancela)
             End If
@@ -1065,7 +1065,7 @@ Sair:
 
 Trata_Erro:
         '*** Trata erro ***
-        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 0, "Exibição da Tela", 0)
+        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbOKOnly, "Exibição da Tela", 0)
         Resume Sair
     End Sub
 
@@ -1142,7 +1142,7 @@ Trata_Erro:
 
     Private Sub PL1_TrapError(ByVal Tipo As Short, ByVal CodErro As Integer, ByVal Descricao As String, ByVal OndeOcorreu As String) Handles PL1.TrapError
         '*** Trata erro ***
-        CR77Lib.oErr.CR_ExibeErros(CodErro, Descricao, 16, "Picklist", 0)
+        CR77Lib.oErr.CR_ExibeErros(CodErro, Descricao, vbCritical, "Picklist", 0)
 
         'Restaura o ponteiro
         MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
@@ -1160,14 +1160,14 @@ Trata_Erro:
             If CTLib.F_ctbCaractOrganiz = 20 Then
                 ' Characteristic 20 holds a project here, so it is checked against projects.
                 If CR77Lib.oModObj.CR_fGetNomeProjeto(vrCaracOrgCentroCusto) = "" Then
-                    CR77Lib.oErr.CR_Msg(24, 16, "Crítica")
+                    CR77Lib.oErr.CR_Msg(24, vbCritical, "Crítica")
                 End If
             Else
                 Dim vrNomeCCusto As String = CR77Lib.oModObj.CR_fGetNomeCCusto(CR77Lib.P_EmpCCusto, vrCaracOrgCentroCusto)
 
                 '*** Teste ***
                 If vrNomeCCusto = "" Then
-                    CR77Lib.oErr.CR_Msg(312, 16, "Crítica")
+                    CR77Lib.oErr.CR_Msg(312, vbCritical, "Crítica")
                 End If
             End If
         End If

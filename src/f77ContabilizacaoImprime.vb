@@ -240,7 +240,7 @@ TrataErro:
 
         '==== Valida Competência
         If Trim(txeCompet.Text) = "" Then
-            oErr.CR_Msg(130, 16, "Crítica")
+            oErr.CR_Msg(130, vbCritical, "Crítica")
             txeCompet.SetFocus()
             Exit Sub
         End If
@@ -257,7 +257,7 @@ TrataErro:
         ' lsDtCompet must hold the year in its first four characters and the month in its last
         ' two. The year must lie between 1900 and 9999.
         If Val(Strings.Left(lsDtCompet, 4)) < 1900 Or Val(Strings.Left(lsDtCompet, 4)) > 9999 Then
-            oErr.CR_Msg(130, 16, "Crítica")
+            oErr.CR_Msg(130, vbCritical, "Crítica")
             txeCompet.SetFocus()
             Exit Sub
         End If
@@ -265,13 +265,13 @@ TrataErro:
         ' This is a text comparison, and it works because the month part is always two characters:
         ' "01" through "12" pass, while "00" and "13" fail.
         If Strings.Right(lsDtCompet, 2) < "01" Or Strings.Right(lsDtCompet, 2) > "12" Then
-            oErr.CR_Msg(21, 16, "Crítica")
+            oErr.CR_Msg(21, vbCritical, "Crítica")
             txeCompet.SetFocus()
             Exit Sub
         End If
 
         If Trim(txTpPlano.Text) = "" Then
-            oErr.CR_Msg(24, 16, "Crítica")
+            oErr.CR_Msg(24, vbCritical, "Crítica")
             cmdPLst(0).SetFocus()
             Exit Sub
         End If
@@ -289,7 +289,7 @@ TrataErro:
                 Sep = Strings.Left(sFormato, lRet - 1)
 
                 If Sep = 5 And Trim(txSep.Text) = "" Then
-                    oErr.CR_Msg(24, 16, "Crítica")
+                    oErr.CR_Msg(24, vbCritical, "Crítica")
                     txSep.SetFocus()
                     Exit Sub
                 End If
@@ -300,7 +300,7 @@ TrataErro:
             ' The model code picked here (semdCodRelat) chooses the export report file through
             ' CR_f76GetNomeExtRel.
             If txNmRel.Text = "" Then
-                oErr.CR_Msg(24, 64, "Crítica")
+                oErr.CR_Msg(24, vbInformation, "Crítica")
                 cmdPLst(1).SetFocus()
                 Exit Sub
             End If
@@ -401,7 +401,7 @@ EscolheArquivo:
             Exit Sub
         End If
         If oModObj.CR_fGetMascEdicao(10, "global", gstrMask6, gstrMask7) > 0 Then
-            oErr.CR_Msg(36, 64, "Crítica")
+            oErr.CR_Msg(36, vbInformation, "Crítica")
             Exit Sub
         End If
         If oModObj.CR_fGetMascEdicao(17, "global", gstrMask8, gstrMask9) > 0 Then
@@ -556,11 +556,11 @@ EscolheArquivo:
                 ' Exporta writes to PrintFileName in the chosen format. When chkDestExp is ticked,
                 ' the destination is preview and Action(1) shows the result on screen instead.
                 If Not Report1.Exporta(False) Then
-                    Sgl = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+                    Sgl = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
                 End If
             Else
                 If Not Report1.Action(1) Then
-                    Sgl = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+                    Sgl = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
                 End If
             End If
         Else
@@ -718,7 +718,7 @@ EscolheArquivo:
             End If
 
             If Not Report1.Action(1) Then
-                Sgl = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+                Sgl = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
             End If
         End If
 
@@ -891,7 +891,7 @@ SaiSub:
         Exit Sub
 
 TrataErro1:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume SaiSub
 
     End Sub

@@ -55,7 +55,7 @@ L0:
 		Exit Function
 L1: 
 		' Any error is shown, blocks the change, and resumes at L0 so the recordset is closed.
-		oErr.CR_ExibeErros(ERR.Number, ERR.Description, 0, "Verificação de Alteração", 0)
+		oErr.CR_ExibeErros(ERR.Number, ERR.Description, vbOKOnly, "Verificação de Alteração", 0)
         fNaoPodeAlterar = True
 		Resume L0
 
@@ -130,7 +130,7 @@ L0:
 
 		Exit Sub
 L1: 
-		oErr.CR_ExibeErros(ERR.Number, ERR.Description, 0, "Monta Lista Contas Mestras", 0)
+		oErr.CR_ExibeErros(ERR.Number, ERR.Description, vbOKOnly, "Monta Lista Contas Mestras", 0)
 		Me.MousePointer = 0
 		Resume L0
 		
@@ -479,7 +479,7 @@ L1:
         Me.MousePointer = 0
         Exit Sub
 L0: 
-        oErr.CR_ExibeErros(ERR.Number, ERR.Description, 0, "Exibição da Tela", 0)
+        oErr.CR_ExibeErros(ERR.Number, ERR.Description, vbOKOnly, "Exibição da Tela", 0)
         lfLoading = False
         Me.MousePointer = 0
     End Sub
@@ -546,7 +546,7 @@ L0:
             Case "EXCLUI"
                 If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
                 If fNaoPodeAlterar(fSqlContasVinculadas()) Then Exit Sub
-                If oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                If oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = vbYes Then
                     Me.MousePointer = 11
                     With oCtaEstr
                         .CodEmpresa = P_EmpPlnContbl
@@ -561,12 +561,12 @@ L0:
                 End If
             Case "SALVA"
                 If Trim(CRBiblioteca.GetTextBoxValue(txCodContaEstrutMestra)) = "" Then
-                    oErr.CR_Msg(13, 64, "Crítica")
+                    oErr.CR_Msg(13, vbInformation, "Crítica")
                     txCodContaEstrutMestra.SetFocus()
                     Exit Sub
                 End If
                 If Trim(txDenominacao.Text) = "" Then
-                    oErr.CR_Msg(14, 64, "Crítica")
+                    oErr.CR_Msg(14, vbInformation, "Crítica")
                     txDenominacao.SetFocus()
                     Exit Sub
                 End If
@@ -605,7 +605,7 @@ L0:
         Me.MousePointer = 0
         Exit Sub
 L1:
-        oErr.CR_ExibeErros(ERR.Number, ERR.Description, 16, "Operação", 0)
+        oErr.CR_ExibeErros(ERR.Number, ERR.Description, vbCritical, "Operação", 0)
         Resume L0
     End Sub
 

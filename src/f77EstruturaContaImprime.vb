@@ -52,7 +52,7 @@ Partial Friend Class f77EstruturaContaImprime
 			Exit Sub
 		End If
 		If CR77Lib.oModObj.CR_fGetMascEdicao(10, "global", sMaskEditCCu, sMascContaUsuario) > 0 Then
-			CR77Lib.oErr.CR_Msg(36, 64, "Crítica")
+			CR77Lib.oErr.CR_Msg(36, vbInformation, "Crítica")
 			Exit Sub
 		End If
 		
@@ -157,7 +157,7 @@ Partial Friend Class f77EstruturaContaImprime
 		' A failed Action returns False rather than raising, so its error is shown here and not by
 		' TrataErro.
 		If Not Report1.Action(1) Then
-			CR77Lib.oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+			CR77Lib.oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
 		End If
 		
 ' Both the normal path and the error path come here to restore the pointer. Resume also clears the
@@ -166,7 +166,7 @@ Saida:
 		Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.Default
 		Exit Sub
 TrataErro: 
-		CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Impressão", 0)
+		CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Impressão", 0)
 		Resume Saida
 	End Sub
 	
@@ -184,7 +184,7 @@ Saida:
 		Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.Default
 		Exit Sub
 TrataErro: 
-		CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+		CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
 		Resume Saida
 	End Sub
 	

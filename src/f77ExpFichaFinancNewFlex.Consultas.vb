@@ -467,7 +467,7 @@ Sai:
 
 Trata_Erro:
 
-    iRetorno = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Sub: sCarregaCampos", 0)
+    iRetorno = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Sub: sCarregaCampos", 0)
     ' When the user chooses Ignore, the next field is processed. Any other choice leaves the sub.
     If iRetorno = vbIgnore Then Resume Next
     Resume Sai

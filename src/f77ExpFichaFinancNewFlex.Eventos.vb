@@ -291,7 +291,7 @@ Partial Friend Class f77ExpFichaFinancNewFlex
                     Exit Sub
                 Else
 
-                    If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                    If CR77Lib.oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = vbYes Then
                         With o76InformacaoAlvo
                             .CodInfAlvo = TxCodigo.Text
                             .Exclui()

@@ -93,18 +93,18 @@ Partial Friend Class f77ExpFichaFinancNewFlex
         On Error GoTo L2
 
         If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(mskCompet)) = "" Then
-            Call CR77Lib.oErr.CR_Msg(130, 16, "Crítica")
+            Call CR77Lib.oErr.CR_Msg(130, vbCritical, "Crítica")
             mskCompet.SetFocus()
             Exit Sub
         End If
         If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(mskCompetFinal)) = "" Then
-            Call CR77Lib.oErr.CR_Msg(130, 16, "Crítica")
+            Call CR77Lib.oErr.CR_Msg(130, vbCritical, "Crítica")
             mskCompetFinal.SetFocus()
             Exit Sub
         End If
         ' A grouping must be chosen; vrCodGrupo is written into the SQL below without quotes.
         If Trim(txDenomGrupo.Text) = "" Then
-            Call CR77Lib.oErr.CR_Msg(24, 16, "Crítica")
+            Call CR77Lib.oErr.CR_Msg(24, vbCritical, "Crítica")
             cmdPLst(0).SetFocus()
             Exit Sub
         End If
@@ -118,36 +118,36 @@ Partial Friend Class f77ExpFichaFinancNewFlex
         ' SQL filter is added only when both are.
         If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(mskDtInicial)) <> "" Or Trim(CRLib80.CRBiblioteca.GetTextBoxValue(mskDtFinal)) <> "" Then
             If Not IsDate6(mskDtInicial.FormattedText) Then
-                Call CR77Lib.oErr.CR_Msg(22, 16, "Crítica")
+                Call CR77Lib.oErr.CR_Msg(22, vbCritical, "Crítica")
                 mskDtInicial.SetFocus()
                 Exit Sub
             End If
             If Not IsDate6(mskDtFinal.FormattedText) Then
-                Call CR77Lib.oErr.CR_Msg(22, 16, "Crítica")
+                Call CR77Lib.oErr.CR_Msg(22, vbCritical, "Crítica")
                 mskDtFinal.SetFocus()
                 Exit Sub
             End If
         End If
         If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDtPgInicial)) <> "" Or Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDtPgFinal)) <> "" Then
             If Not IsDate6(txeDtPgInicial.FormattedText) Then
-                Call CR77Lib.oErr.CR_Msg(22, 16, "Crítica")
+                Call CR77Lib.oErr.CR_Msg(22, vbCritical, "Crítica")
                 txeDtPgInicial.SetFocus()
                 Exit Sub
             End If
             If Not IsDate6(txeDtPgFinal.FormattedText) Then
-                Call CR77Lib.oErr.CR_Msg(22, 16, "Crítica")
+                Call CR77Lib.oErr.CR_Msg(22, vbCritical, "Crítica")
                 txeDtPgFinal.SetFocus()
                 Exit Sub
             End If
         End If
         If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(mskDtRescInicial)) <> "" Or Trim(CRLib80.CRBiblioteca.GetTextBoxValue(mskDtRescFinal)) <> "" Then
             If Not IsDate6(mskDtRescInicial.FormattedText) Then
-                Call CR77Lib.oErr.CR_Msg(22, 16, "Crítica")
+                Call CR77Lib.oErr.CR_Msg(22, vbCritical, "Crítica")
                 mskDtRescInicial.SetFocus()
                 Exit Sub
             End If
             If Not IsDate6(mskDtRescFinal.FormattedText) Then
-                Call CR77Lib.oErr.CR_Msg(22, 16, "Crítica")
+                Call CR77Lib.oErr.CR_Msg(22, vbCritical, "Crítica")
                 mskDtRescFinal.SetFocus()
                 Exit Sub
             End If
@@ -186,7 +186,7 @@ Partial Friend Class f77ExpFichaFinancNewFlex
             ChDrive(CR77LibLogin.HSIS.Drive)
 
             If aux = "" Then
-                Call CR77Lib.oErr.CR_Msg(11, 16, "Crítica")
+                Call CR77Lib.oErr.CR_Msg(11, vbCritical, "Crítica")
                 Exit Sub
             End If
             vtMes(1) = "Janeiro"
@@ -598,7 +598,7 @@ Partial Friend Class f77ExpFichaFinancNewFlex
             ' A zero count stops here, before the division below, and leaves through L1 with no
             ' file opened.
             If dset.Fields("Total").Value = 0 Then
-                Call CR77Lib.oErr.CR_Msg(289, 16, "Crítica")
+                Call CR77Lib.oErr.CR_Msg(289, vbCritical, "Crítica")
                 GoTo L1
             End If
 
@@ -1377,7 +1377,7 @@ L1:
 
 ' No message for 32755; every error resumes at L1 so the file and recordsets are still closed.
 L2:     If Err.Number <> 32755 Then
-            RetErro = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Impressão", 0)
+            RetErro = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Impressão", 0)
         End If
         Resume L1
         Resume

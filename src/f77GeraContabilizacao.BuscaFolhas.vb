@@ -28,7 +28,7 @@ Partial Friend Class f77GeraContabilizacao
 		' A result of 1 means the month is rejected. This exits before the hourglass is set and
 		' before the grid is cleared, so earlier rows stay on screen.
 		If CR77Lib.oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = 1 Then
-			CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+			CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
 			txeCompet.SetFocus()
 			Exit Sub
 		End If

@@ -229,7 +229,7 @@ SaidaEvent:
 
 TrataErro:
 
-        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
 
         Resume SaidaEvent
     End Sub

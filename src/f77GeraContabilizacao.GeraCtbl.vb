@@ -48,7 +48,7 @@ Partial Class f77GeraContabilizacao
 
     ' With the payroll open, answering Yes aborts.
     If FolhaAberta Then
-      iRetFunc = oErr.CR_Msg(743, 20, "Crítica")
+      iRetFunc = oErr.CR_Msg(743, vbCritical + vbYesNo, "Crítica")
       If iRetFunc = vbYes Then Exit Sub
     End If
 
@@ -60,26 +60,26 @@ Partial Class f77GeraContabilizacao
     End If
 
     If Trim(txTpPlano.Text) = "" Then
-      iRetFunc = oErr.CR_Msg(24, 16, "Crítica")
+      iRetFunc = oErr.CR_Msg(24, vbCritical, "Crítica")
       Me.cmdPLst(0).SetFocus()
       Exit Sub
     End If
 
     If Trim(txDenomGrupo.Text) = "" Then
-      iRetFunc = oErr.CR_Msg(24, 16, "Crítica")
+      iRetFunc = oErr.CR_Msg(24, vbCritical, "Crítica")
       Me.cmdPLst(1).SetFocus()
       Exit Sub
     End If
 
     If Not opGeracao(0).Value Then
       If Trim(txTpPlanoAux.Text) = "" Then
-        iRetFunc = oErr.CR_Msg(24, 16, "Crítica")
+        iRetFunc = oErr.CR_Msg(24, vbCritical, "Crítica")
         Me.cmdPLst(2).SetFocus()
         Exit Sub
       End If
       ' The main and auxiliary plans must differ.
       If vrTpPlano = vrTpPlanoAux Then
-        iRetFunc = oErr.CR_Msg(379, 16, "Crítica")
+        iRetFunc = oErr.CR_Msg(379, vbCritical, "Crítica")
         Me.cmdPLst(2).SetFocus()
         Exit Sub
       End If
@@ -90,7 +90,7 @@ Partial Class f77GeraContabilizacao
     End If
 
     If CTLib.P_CstGlb = "CST0022" And Trim(txGrupo.Text) = "" Then
-      iRetFunc = oErr.CR_Msg(24, 16, "Crítica")
+      iRetFunc = oErr.CR_Msg(24, vbCritical, "Crítica")
       Me.cmdPLst(3).SetFocus()
       Exit Sub
     End If
@@ -178,7 +178,7 @@ Partial Class f77GeraContabilizacao
     ' iControle is the number of checked sheets. Zero stops here, which also guarantees the
     ' sheet filter in the SQL below has at least one term.
     If iControle = 0 Then
-      iRetFunc = oErr.CR_Msg(267, 16, "Crítica")
+      iRetFunc = oErr.CR_Msg(267, vbCritical, "Crítica")
       Exit Sub
     End If
     ' For these custom IDs the branch must be a non-zero number. CST0096 only needs some text,
@@ -250,7 +250,7 @@ Partial Class f77GeraContabilizacao
 
     '--- Verificar a Máscara de Edição do Centro de Custo...
     If oModObj.CR_fGetMascEdicao(10, "global", sMascEdicaoAux, sMascEdicaoCCusto) > 0 Then
-      iRetFunc = oErr.CR_Msg(36, 64, "Crítica")
+      iRetFunc = oErr.CR_Msg(36, vbInformation, "Crítica")
       Exit Sub
     End If
 
@@ -859,7 +859,7 @@ ReadNextSubGrupoContab:
     If iContador = 0 Then
       ' This exit comes before oLcCont.Exclui, so a run that produced nothing leaves the
       ' previous postings untouched, though the work table is already empty.
-      iRetFunc = oErr.CR_Msg(16, 16, "Crítica")
+      iRetFunc = oErr.CR_Msg(16, vbCritical, "Crítica")
       VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
       CR_sResetProgresso()
       DoEvents6()
@@ -1374,7 +1374,7 @@ ReadNextDetContCtbl:
       End If
 
       If Not Report1.Action(1) Then
-        iRetFunc = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+        iRetFunc = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
       End If
 
       sql = "DELETE FROM CONTA_ESTRUTURA WHERE cstCodEmpresa = '" & P_EmpPlnContbl & "'"

@@ -221,7 +221,7 @@ Exit_Sub:
 		Exit Sub
 		
 Trata_Erro: 
-		CR77Lib.oErr.CR_ExibeErros(VB.Err.Number, VB.Err.Description, 16, "Operação", 0)
+		CR77Lib.oErr.CR_ExibeErros(VB.Err.Number, VB.Err.Description, vbCritical, "Operação", 0)
 		Resume Exit_Sub
 		
 	End Sub

@@ -2374,7 +2374,7 @@ Proximo1:
             '
 
             If Not Report1.Action(1) Then
-                iResp = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+                iResp = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
             End If
 
             ' limpa as tabelas auxiliares

@@ -328,7 +328,7 @@ ErrorHandler:
         oFolha.TipoBanco = CR77LibLogin.HSIS.BDClasse
 
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = 1 Then
-            CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 2
             txeCompet.SetFocus()
             Exit Sub

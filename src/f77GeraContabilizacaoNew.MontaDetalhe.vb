@@ -624,7 +624,7 @@ J6_Linha:
 ' message to point anywhere. A reply of 5 resumes at the next statement. Any other reply goes to
 ' J6_Linha, which closes the file and leaves.
 ErrorHandler:
-12095: iRet = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "sMontaContabilDetalhe - Linha: " & Erl, 0)
+12095: iRet = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "sMontaContabilDetalhe - Linha: " & Erl, 0)
     ' Shows the last SQL built, even when the error came from a step that runs no SQL.
     VB6Methods.MsgBox6("sql: " & sSql, MsgBoxStyle.Information, "Atenção")
 12100: If iRet = 5 Then Resume Next

@@ -85,13 +85,13 @@ Partial Friend Class f77GeraIntegracaoCPagar
         ' Both periods must be valid before any payment type is marked, because sBuscaFolhas
         ' relies on them.
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.crvInvalida Then
-            Call CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            Call CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompet.SetFocus()
             Exit Sub
         End If
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompetF.FormattedText) = CRLib80.crEnumValCompetencia.crvInvalida Then
-            Call CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            Call CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompetF.SetFocus()
             Exit Sub
@@ -133,7 +133,7 @@ Processa_Saida:
         Exit Sub
 
 Trata_Erro:
-        Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Processa_Saida
 
     End Sub
@@ -375,13 +375,13 @@ Trata_Erro:
         ' These are the same period checks as in CmdSelTodasFolhas_Click. A payment type cannot be
         ' toggled while either period is invalid.
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.crvInvalida Then
-            Call CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            Call CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompet.SetFocus()
             Exit Sub
         End If
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompetF.FormattedText) = CRLib80.crEnumValCompetencia.crvInvalida Then
-            Call CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            Call CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompetF.SetFocus()
             Exit Sub

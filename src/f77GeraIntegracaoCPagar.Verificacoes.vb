@@ -306,14 +306,14 @@ Trata_Erro:
         ' Both competences are checked before the grid is touched. An invalid one sends the user
         ' back to the first tab.
         If oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.crCompetenciaInvalida Then
-            oErr.CR_Msg(535, 16, "Crítica")
+            oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompet.SetFocus()
             Exit Sub
         End If
 
         If oLib.CR_fValidaCompetencia(txeCompetF.FormattedText) = CRLib80.crEnumValCompetencia.crCompetenciaInvalida Then
-            oErr.CR_Msg(535, 16, "Crítica")
+            oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompetF.SetFocus()
             Exit Sub

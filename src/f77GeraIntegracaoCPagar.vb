@@ -473,21 +473,21 @@ TrataErro:
         On Error GoTo TrataErro
 
         If oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = 1 Or oLib.CR_fValidaCompetencia(txeCompetF.FormattedText) = 1 Then
-            i = oErr.CR_Msg(535, 16, "Crítica")
+            i = oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             Exit Sub
         End If
         If FolhaAberta Then
-            If oErr.CR_Msg(743, 20, "Crítica") = vbYes Then Exit Sub
+            If oErr.CR_Msg(743, vbCritical + vbYesNo, "Crítica") = vbYes Then Exit Sub
         End If
         If (Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataInicio)) = "") <> (Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataFinal)) = "") _
            Or Not VB6Methods.IsDate6(txeDtProcessamento.FormattedText) Then
-            i = oErr.CR_Msg(22, 64, "Crítica")
+            i = oErr.CR_Msg(22, vbInformation, "Crítica")
             SSTab1.Tab = 0
             Exit Sub
         End If
         If Trim(txTpPlano.Text) = "" Or Trim(txDenomGrupo.Text) = "" Then
-            i = oErr.CR_Msg(24, 64, "Crítica")
+            i = oErr.CR_Msg(24, vbInformation, "Crítica")
             SSTab1.Tab = 0
             Exit Sub
         End If
@@ -505,7 +505,7 @@ TrataErro:
             End If
         Next x
         If UBound(vtCodEspecie) = 0 Then
-            i = oErr.CR_Msg(853, 16, "Crítica")
+            i = oErr.CR_Msg(853, vbCritical, "Crítica")
             SSTab1.Tab = 3
             Exit Sub
         End If
@@ -543,7 +543,7 @@ TrataErro:
             End If
         Next x
         If s = 0 Then
-            i = oErr.CR_Msg(854, 16, "Crítica")
+            i = oErr.CR_Msg(854, vbCritical, "Crítica")
             Exit Sub
         End If
 
@@ -568,11 +568,11 @@ TrataErro:
         compet_ant = Year(DateAdd("m", -1, dtInicio)) * 100 + Month(DateAdd("m", -1, dtInicio))
         vrTpPlanoUtl = vrTpPlano
         If oModObj.CR_fGetMascEdicao(16, "global", sMascara, sMask) > 0 Then
-            i = oErr.CR_Msg(33, 64, "Crítica")
+            i = oErr.CR_Msg(33, vbInformation, "Crítica")
             GoTo fim
         End If
         If oModObj.CR_fGetMascEdicao(10, "global", sCtNatureza, sCtResumo) > 0 Then
-            i = oErr.CR_Msg(36, 64, "Crítica")
+            i = oErr.CR_Msg(36, vbInformation, "Crítica")
             GoTo fim
         End If
         If fCargaCtaEstr() = -1 Then GoTo fim
@@ -743,7 +743,7 @@ ProxFilial:
             VB6Methods.DoEvents6()
         Loop
         If countreg = 0 Then
-            i = oErr.CR_Msg(16, 16, "Crítica")
+            i = oErr.CR_Msg(16, vbCritical, "Crítica")
             GoTo fim
         End If
         TipoFile = 1

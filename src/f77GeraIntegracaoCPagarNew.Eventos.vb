@@ -209,13 +209,13 @@ Partial Class f77GeraIntegracaoCPagarNew
         ' Both competences are checked before any sheet is marked. On failure the routine exits
         ' before the hourglass is set, so the pointer is not left busy.
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.crValCompetInv Then
-            CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompet.SetFocus()
             Exit Sub
         End If
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompetF.FormattedText) = CRLib80.crEnumValCompetencia.crValCompetInv Then
-            CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompetF.SetFocus()
             Exit Sub
@@ -251,7 +251,7 @@ Sai:
         Exit Sub
 
 Trata_Erro:
-        i = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        i = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Sai
     End Sub
 

@@ -410,13 +410,13 @@ Erro:
         '-------------------------------------------------------------
         FolhaAberta = False
         If oLib.CR_fValidaCompetencia((txeCompet.FormattedText)) = CRLib80.crEnumValCompetencia.crCompetInv Then
-            oErr.CR_Msg(535, 16, "Crítica")
+            oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompet.SetFocus()
             Exit Sub
         End If
         If oLib.CR_fValidaCompetencia((txeCompetF.FormattedText)) = CRLib80.crEnumValCompetencia.crCompetInv Then
-            oErr.CR_Msg(535, 16, "Crítica")
+            oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompetF.SetFocus()
             Exit Sub

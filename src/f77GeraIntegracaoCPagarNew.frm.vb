@@ -195,26 +195,26 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 10280:  TipoFile = 0
 10285:  TamQuebra = 0
 10290:  If oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = 1 Then
-10295:      i = oErr.CR_Msg(535, 16, "Crítica")
+10295:      i = oErr.CR_Msg(535, vbCritical, "Crítica")
 10300:      SSTab1.Tab = 0
 10305:      txeCompet.SetFocus()
 10310:      Exit Sub
 10315:  End If
 10320:  If oLib.CR_fValidaCompetencia(txeCompetF.FormattedText) = 1 Then
-10325:      i = oErr.CR_Msg(535, 16, "Crítica")
+10325:      i = oErr.CR_Msg(535, vbCritical, "Crítica")
 10330:      SSTab1.Tab = 0
 10335:      txeCompetF.SetFocus()
 10340:      Exit Sub
 10345:  End If
 10350:  If FolhaAberta Then
-10355:      i = oErr.CR_Msg(743, 20, "Crítica")
+10355:      i = oErr.CR_Msg(743, vbCritical + vbYesNo, "Crítica")
 10360:      If i = vbYes Then
 10365:          Exit Sub
 10370:      End If
 10375:  End If
 10380:  If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataInicio)) <> "" Then
 10385:      If Not VB6Methods.IsDate6(txeDataInicio.FormattedText) Then
-10390:          i = oErr.CR_Msg(22, 64, "Crítica")
+10390:          i = oErr.CR_Msg(22, vbInformation, "Crítica")
 10395:          SSTab1.Tab = 0
 10400:          txeDataInicio.SetFocus()
 10405:          Exit Sub
@@ -222,20 +222,20 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 10415:  End If
 10420:  If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataFinal)) <> "" Then
 10425:      If Not VB6Methods.IsDate6(txeDataFinal.FormattedText) Then
-10430:          i = oErr.CR_Msg(22, 64, "Crítica")
+10430:          i = oErr.CR_Msg(22, vbInformation, "Crítica")
 10435:          SSTab1.Tab = 0
 10440:          txeDataFinal.SetFocus()
 10445:          Exit Sub
 10450:      End If
 10455:  End If
 10460:  If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataInicio)) <> "" And Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataFinal)) = "" Then
-10465:      i = oErr.CR_Msg(22, 64, "Crítica")
+10465:      i = oErr.CR_Msg(22, vbInformation, "Crítica")
 10470:      SSTab1.Tab = 0
 10475:      txeDataFinal.SetFocus()
 10480:      Exit Sub
 10485:  End If
 10490:  If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataInicio)) = "" And Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataFinal)) <> "" Then
-10495:      i = oErr.CR_Msg(22, 64, "Crítica")
+10495:      i = oErr.CR_Msg(22, vbInformation, "Crítica")
 10500:      SSTab1.Tab = 0
 10505:      txeDataInicio.SetFocus()
 10510:      Exit Sub
@@ -248,19 +248,19 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 10545:      dataf = ""
 10550:  End If
 10555:  If Trim(txTpPlano.Text) = "" Then
-10560:      i = oErr.CR_Msg(24, 64, "Crítica")
+10560:      i = oErr.CR_Msg(24, vbInformation, "Crítica")
 10565:      SSTab1.Tab = 0
 10570:      cmdPLst(0).SetFocus()
 10575:      Exit Sub
 10580:  End If
 10585:  If Trim(txDenomGrupo.Text) = "" Then
-10590:      i = oErr.CR_Msg(24, 64, "Crítica")
+10590:      i = oErr.CR_Msg(24, vbInformation, "Crítica")
 10595:      SSTab1.Tab = 0
 10600:      cmdPLst(1).SetFocus()
 10605:      Exit Sub
 10610:  End If
 10615:  If Not VB6Methods.IsDate6(txeDtProcessamento.FormattedText) Then
-10620:      i = oErr.CR_Msg(22, 64, "Crítica")
+10620:      i = oErr.CR_Msg(22, vbInformation, "Crítica")
 10625:      SSTab1.Tab = 0
 10630:      txeDtProcessamento.SetFocus()
 10635:      Exit Sub
@@ -324,7 +324,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 10885:      End If
 10890:  Next x
 10895:  If s = 0 Then
-10900:      i = oErr.CR_Msg(853, 16, "Crítica")
+10900:      i = oErr.CR_Msg(853, vbCritical, "Crítica")
 10905:      SSTab1.Tab = 3
 10910:      Exit Sub
 10915:  End If
@@ -369,7 +369,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 11105:      End If
 11110:  Next x
 11115:  If s = 0 Then
-11120:      i = oErr.CR_Msg(854, 16, "Crítica")
+11120:      i = oErr.CR_Msg(854, vbCritical, "Crítica")
 11125:      Exit Sub
 11130:  End If
 
@@ -397,11 +397,11 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 11210:  compet_ant = AnoComp & VB6Methods.Format6(MesComp, "0#", 0, 0)
 11215:  vrTpPlanoUtl = vrTpPlano
 11220:  If oModObj.CR_fGetMascEdicao(16, "global", sMascara, sMask) > 0 Then
-11225:      i = oErr.CR_Msg(33, 64, "Crítica")
+11225:      i = oErr.CR_Msg(33, vbInformation, "Crítica")
 11230:      Exit Sub
 11235:  End If
 11240:  If oModObj.CR_fGetMascEdicao(10, "global", sCtNatureza, sCtResumo) > 0 Then
-11245:      i = oErr.CR_Msg(36, 64, "Crítica")
+11245:      i = oErr.CR_Msg(36, vbInformation, "Crítica")
 11250:      Exit Sub
 11255:  End If
 
@@ -842,7 +842,7 @@ ProxFilial:
 12915:          Loop
 12920:          TamQuebra = 10
 12925:          If countreg = 0 Then
-12930:              i = oErr.CR_Msg(16, 16, "Crítica")
+12930:              i = oErr.CR_Msg(16, vbCritical, "Crítica")
 12935:              VisualBasic6_Support.Screen6.MousePointer = MousePointerConstants.vbDefault
 12940:              CR_sResetProgresso()
 12945:              VB6Methods.DoEvents6()

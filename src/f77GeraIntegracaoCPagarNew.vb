@@ -106,13 +106,13 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
         ' invalid one shows message 535, brings tab 0 forward, takes focus, and stops the handler,
         ' so the grid stays untouched.
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.crValCompetenciaErrada Then
-            Call CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            Call CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompet.SetFocus()
             Exit Sub
         End If
         If CR77Lib.oLib.CR_fValidaCompetencia(txeCompetF.FormattedText) = CRLib80.crEnumValCompetencia.crValCompetenciaErrada Then
-            Call CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+            Call CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             SSTab1.Tab = 0
             txeCompetF.SetFocus()
             Exit Sub

@@ -75,7 +75,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		iErrcode = 0
 
 		If oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.CRCompetenciaInvalida Then
-			iErro = oErr.CR_Msg(535, 16, "Crítica")
+			iErro = oErr.CR_Msg(535, vbCritical, "Crítica")
 			SSTab1.Tab = 0
 			txeCompet.SetFocus()
 			Exit Sub
@@ -83,7 +83,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 
 		' Yes on the open-payroll warning cancels; any other answer continues.
 		If FolhaAberta Then
-			iErro = oErr.CR_Msg(743, 20, "Crítica")
+			iErro = oErr.CR_Msg(743, vbCritical + vbYesNo, "Crítica")
 			If iErro = MsgBoxResult.Yes Then
 				Exit Sub
 			End If
@@ -91,7 +91,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 
 		If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataInicio)) <> "" Then
 			If Not IsDate6(txeDataInicio.FormattedText) Then
-				iErro = oErr.CR_Msg(22, 64, "Crítica")
+				iErro = oErr.CR_Msg(22, vbInformation, "Crítica")
 				SSTab1.Tab = 0
 				txeDataInicio.SetFocus()
 				Exit Sub
@@ -99,7 +99,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		End If
 		If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataFinal)) <> "" Then
 			If Not IsDate6(txeDataFinal.FormattedText) Then
-				iErro = oErr.CR_Msg(22, 64, "Crítica")
+				iErro = oErr.CR_Msg(22, vbInformation, "Crítica")
 				SSTab1.Tab = 0
 				txeDataFinal.SetFocus()
 				Exit Sub
@@ -107,13 +107,13 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		End If
 		' Start and end dates must be given together or both left blank.
 		If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataInicio)) <> "" And Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataFinal)) = "" Then
-			iErro = oErr.CR_Msg(22, 64, "Crítica")
+			iErro = oErr.CR_Msg(22, vbInformation, "Crítica")
 			SSTab1.Tab = 0
 			txeDataFinal.SetFocus()
 			Exit Sub
 		End If
 		If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataInicio)) = "" And Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeDataFinal)) <> "" Then
-			iErro = oErr.CR_Msg(22, 64, "Crítica")
+			iErro = oErr.CR_Msg(22, vbInformation, "Crítica")
 			SSTab1.Tab = 0
 			txeDataInicio.SetFocus()
 			Exit Sub
@@ -127,21 +127,21 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		End If
 
 		If Trim(txTpPlano.Text) = "" Then
-			iErro = oErr.CR_Msg(24, 16, "Crítica")
+			iErro = oErr.CR_Msg(24, vbCritical, "Crítica")
 			SSTab1.Tab = 0
 			cmdPLst(0).SetFocus()
 			Exit Sub
 		End If
 
 		If Trim(txDenomGrupo.Text) = "" Then
-			iErro = oErr.CR_Msg(24, 16, "Crítica")
+			iErro = oErr.CR_Msg(24, vbCritical, "Crítica")
 			SSTab1.Tab = 0
 			cmdPLst(1).SetFocus()
 			Exit Sub
 		End If
 
 		If Not IsDate6(txeDtProcessamento.FormattedText) Then
-			iErro = oErr.CR_Msg(22, 64, "Crítica")
+			iErro = oErr.CR_Msg(22, vbInformation, "Crítica")
 			SSTab1.Tab = 0
 			txeDtProcessamento.SetFocus()
 			Exit Sub
@@ -176,7 +176,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		Next i
 
 		If iNroTrbs = 0 Then
-			iErro = oErr.CR_Msg(853, 16, "Crítica")
+			iErro = oErr.CR_Msg(853, vbCritical, "Crítica")
 			SSTab1.Tab = 0
 			Exit Sub
 		End If
@@ -230,7 +230,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		Next i
 
 		If iNroTempFolhas = 0 Then
-			iErro = oErr.CR_Msg(854, 16, "Crítica")
+			iErro = oErr.CR_Msg(854, vbCritical, "Crítica")
 			Exit Sub
 		End If
 
@@ -276,7 +276,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 			Exit Sub
 		End If
 		If oModObj.CR_fGetMascEdicao(10, "global", W_MascEdicaoMP, sMasc2) > 0 Then
-			iErro = oErr.CR_Msg(36, 64, "Crítica")
+			iErro = oErr.CR_Msg(36, vbInformation, "Crítica")
 			Exit Sub
 		End If
 		' Turns the mask into a display pattern: "@" becomes "X", "\" is dropped and the first
@@ -645,7 +645,7 @@ Prox_Reg:
 
 		' iQtd counts split rows already saved, so zero means nothing was written.
 		If iQtd = 0 Then
-			iErro = oErr.CR_Msg(16, 16, "Crítica")
+			iErro = oErr.CR_Msg(16, vbCritical, "Crítica")
 			Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 			CR_sResetProgresso()
 			DoEvents6()

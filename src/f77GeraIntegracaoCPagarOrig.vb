@@ -113,7 +113,7 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		' If the month is invalid, it shows message 535, goes back to the first tab and puts the
 		' focus on the month field, so the grid keeps its previous content.
 		If CR77Lib.oLib.CR_fValidaCompetencia(Me.txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.CRVAL_ERRADA Then
-			Call CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+			Call CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
             Me.SSTab1.Tab = 0
             Me.txeCompet.SetFocus()
 			Exit Sub

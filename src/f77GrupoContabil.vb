@@ -243,7 +243,7 @@ Partial Friend Class f77GrupoContabil
                     Exit Sub
                 End If
 
-                iRetorno = oErr.CR_Msg(12, 292, "Exclusão")
+                iRetorno = oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão")
 
                 Select Case iRetorno
                     Case vbYes
@@ -271,13 +271,13 @@ Partial Friend Class f77GrupoContabil
                 ' The description boxes are filled only by a successful lookup, so an empty one
                 ' means the sub-group or master account code was never validated.
                 If Trim(txDenomSubGrupo.Text) = "" Then
-                    iRetorno = oErr.CR_Msg(24, 16, "Crítica")
+                    iRetorno = oErr.CR_Msg(24, vbCritical, "Crítica")
                     cmdPList(0).SetFocus()
                     Exit Sub
                 End If
 
                 If Trim(txDenomContaMestra.Text) = "" Then
-                    iRetorno = oErr.CR_Msg(24, 16, "Crítica")
+                    iRetorno = oErr.CR_Msg(24, vbCritical, "Crítica")
                     cmdPList(1).SetFocus()
                     Exit Sub
                 End If
@@ -287,7 +287,7 @@ Partial Friend Class f77GrupoContabil
                 End If
 
                 If Not IsNumeric(Trim(txPercentual.Text)) Then
-                    iRetorno = oErr.CR_Msg(24, 16, "Crítica")
+                    iRetorno = oErr.CR_Msg(24, vbCritical, "Crítica")
                     txPercentual.SetFocus()
                     Exit Sub
                 End If
@@ -461,7 +461,7 @@ Erro_CRTBAR1_Clicado:
                         Percentual = Percentual + .Percentual
                     Else
                         If Percentual <> 100 Then
-                            iRetorno = oErr.CR_Msg(268, 64, "Crítica")
+                            iRetorno = oErr.CR_Msg(268, vbInformation, "Crítica")
                             Cancel = True
                             Exit Sub
                         End If
@@ -479,7 +479,7 @@ Erro_CRTBAR1_Clicado:
 
             ' Checks the last run, which the loop never closes itself.
             If Percentual <> 100 Then
-                iRetorno = oErr.CR_Msg(268, 64, "Crítica")
+                iRetorno = oErr.CR_Msg(268, vbInformation, "Crítica")
                 Cancel = True
                 Exit Sub
             Else

@@ -55,7 +55,7 @@ Friend Class f77GrupoContabilImprime
 		
 		Report1.ReportFileName = CR_f76MontaNomeExterno("rrgrct", False, 0)
 		If Not Report1.Action(1) Then
-			iIndice = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+			iIndice = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
 		End If
 		
 L0: 
@@ -64,7 +64,7 @@ L0:
 		
 ' Any runtime error is reported and then resumes at L0, so the hourglass cursor is always reset.
 L1: 
-		iIndice = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Impressão", 0)
+		iIndice = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Impressão", 0)
 		Resume L0
 	End Sub
 	
@@ -86,7 +86,7 @@ L2:
 		
 L3: 
 		Dim iIndice As Short
-		iIndice = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+		iIndice = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
 		Resume L2
 	End Sub
 	

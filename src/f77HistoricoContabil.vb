@@ -148,7 +148,7 @@ Partial Friend Class f77HistoricoContabil
 
                 If Report1.Action(1) = False Then
                     Dim lsTmp As Short
-                    lsTmp = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+                    lsTmp = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
                 End If
 
         End Select
@@ -163,7 +163,7 @@ Exit_CRTBAR1_Clicado:
 Err_CRTBAR1_Clicado:
 
         Dim lsTmp1 As Short
-        lsTmp1 = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        lsTmp1 = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
 
         Resume Exit_CRTBAR1_Clicado
 

@@ -50,7 +50,7 @@ Partial Friend Class f77HistoricoContabilComplemento
                 ' A code still referenced by any account in CONTA_CONTABIL for the current company
                 ' cannot be deleted, so this check must run before the confirmation prompt.
                 If oModObj.CR_fNaoPodeExcluir(lsSQL, "Conta Contábil") Then Exit Sub
-                If oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                If oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = vbYes Then
                     MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
                     With oCplHstCt
                         .CodEmpresa = CR77Lib.P_EmpPlnContbl
@@ -66,19 +66,19 @@ Partial Friend Class f77HistoricoContabilComplemento
                 End If
             Case "SALVA"
                 If Trim(txCodCplHistorico.Text) = "" Then
-                    oErr.CR_Msg(13, 64, "Crítica")
+                    oErr.CR_Msg(13, vbInformation, "Crítica")
                     txCodCplHistorico.SetFocus()
                     Exit Sub
                 End If
                 ' This runs after the empty check, so a blank entry gets its own message; zero is
                 ' rejected as a code.
                 If Trim(txCodCplHistorico.Text) = "0" Or Not VBLibrary.VB6Methods.IsNumeric6(txCodCplHistorico.Text) Then
-                    oErr.CR_Msg(24, 64, "Crítica")
+                    oErr.CR_Msg(24, vbInformation, "Crítica")
                     txCodCplHistorico.SetFocus()
                     Exit Sub
                 End If
                 If Trim(txDenominacao.Text) = "" Then
-                    oErr.CR_Msg(14, 64, "Crítica")
+                    oErr.CR_Msg(14, vbInformation, "Crítica")
                     txDenominacao.SetFocus()
                     Exit Sub
                 End If
@@ -111,7 +111,7 @@ Partial Friend Class f77HistoricoContabilComplemento
                     Call .LogOnServer(CR_oRegConexao.FonteDados, CR_oRegConexao.UserID, CR_oRegConexao.UserPWD)
                     Call .SetFormula("NomEmpr= '" & Replace(HSIS.NomeEmpresa, "'", "''") & "'", 1)
                     .ReportFileName = CR_f76MontaNomeExterno("rrcphs", False, 0)
-                    If Not .Action(1) Then oErr.CR_ExibeErros(.CodErro, .MsgErro, 16, "Impressão", 0)
+                    If Not .Action(1) Then oErr.CR_ExibeErros(.CodErro, .MsgErro, vbCritical, "Impressão", 0)
                 End With
         End Select
 
@@ -120,7 +120,7 @@ Finaliza:
         Exit Sub
 
 TrataErro:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         ' Every error path goes through Finaliza, so the hourglass cursor is always reset.
         Resume Finaliza
 

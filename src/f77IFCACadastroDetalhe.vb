@@ -193,7 +193,7 @@ Friend Class f77IFCACadastroDetalhe
         ' An enabled Save button means there are unsaved edits. On Yes, the save is triggered and
         ' closing is cancelled (-1). On any other answer the form closes and the edits are lost.
         If CRTBAR1.CR_BotaoAtivo(CRToolBar80.crEnumTBBotoes.cr_tb_SALVA) Then
-            If CR77Lib.oErr.CR_Msg(1, 36, "Aviso") = vbYes Then
+            If CR77Lib.oErr.CR_Msg(1, vbQuestion + vbYesNo, "Aviso") = vbYes Then
                 Me.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.cr_tb_SALVA)
                 Cancel = -1
             End If
@@ -315,7 +315,7 @@ Saida:
 ' The error is reported, then Resume Saida restores the default cursor.
 TrataErro:
         Dim Resp As Short
-        Resp = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Exibição da Tela", 0)
+        Resp = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Exibição da Tela", 0)
         Resume Saida
 
     End Sub
@@ -403,7 +403,7 @@ TrataErro:
                 End With
             Case "EXCLUI"
                 If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
-                If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                If CR77Lib.oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = vbYes Then
                     With oCarDet
                         .CodAssunto = CT_CodTabela
                         .CodEmpresa = sCodEmpTabela
@@ -417,12 +417,12 @@ TrataErro:
                 End If
             Case "SALVA"
                 If Trim(txCodigo.Text) = "" Then
-                    CR77Lib.oErr.CR_Msg(13, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(13, vbInformation, "Crítica")
                     txCodigo.SetFocus()
                     Exit Sub
                 End If
                 If Trim(txDenom.Text) = "" Then
-                    CR77Lib.oErr.CR_Msg(14, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(14, vbInformation, "Crítica")
                     txDenom.SetFocus()
                     Exit Sub
                 End If
@@ -439,7 +439,7 @@ TrataErro:
                     ' lfModoEdicao 1 inserts and 2 updates; Retorno 15 or 45 is shown as its message.
                     .Salva(lfModoEdicao)
                     If .Retorno > 2 Then
-                        CR77Lib.oErr.CR_Msg(.Retorno, 16, "Atualização")
+                        CR77Lib.oErr.CR_Msg(.Retorno, vbCritical, "Atualização")
                     ElseIf .Retorno = 0 Then
                         CR77Lib.oAudit.CR_Registra("Cadastros Auxiliares/" & CT_CodTabela & IIf(lfModoEdicao = 1, "/Inclui:", "/Edita:") & sCodigo)
                         CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.cr_tb_CANCELA)
@@ -452,7 +452,7 @@ Saida:
         Exit Sub
 
 TrataErro:
-        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Saida
 
     End Sub

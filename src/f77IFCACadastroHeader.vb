@@ -56,7 +56,7 @@ LocalExit:
 	Exit Sub
 	
 LocalErr: 
-	CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+	CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
 	Resume LocalExit
 	
 End Sub
@@ -167,7 +167,7 @@ LocalExit:
 	Exit Sub
 	
 LocalErr: 
-	CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Exibição da Tela", 0)
+	CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Exibição da Tela", 0)
 	Resume LocalExit
 	Resume
 	

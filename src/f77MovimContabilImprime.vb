@@ -35,12 +35,12 @@ Partial Friend Class f77MovimContabilImprime
         Dim iPosic As Short
         '------------------------------------------------------------------------------
         If optOpc(2).Value AndAlso Trim(txLotac.Text) = "" Then
-            oErr.CR_Msg(450, 16, "Crítica")
+            oErr.CR_Msg(450, vbCritical, "Crítica")
             Exit Sub
         End If
 
         If Trim(CRLib80.CRBiblioteca.GetTextBoxValue(txeCompet)) = "" Then
-            oErr.CR_Msg(130, 16, "Crítica")
+            oErr.CR_Msg(130, vbCritical, "Crítica")
             txeCompet.SetFocus()
             Exit Sub
         End If
@@ -48,7 +48,7 @@ Partial Friend Class f77MovimContabilImprime
         ' The month check gets the masked text with its slash, while the empty check and the
         ' parsing below use the digits only.
         If oLib.CR_fValidaCompetencia(txeCompet.FormattedText) = CRLib80.crEnumValCompetencia.crInvalidMonths Then
-            oErr.CR_Msg(22, 16, "Crítica")
+            oErr.CR_Msg(22, vbCritical, "Crítica")
             txeCompet.SetFocus()
             Exit Sub
         End If
@@ -115,7 +115,7 @@ Partial Friend Class f77MovimContabilImprime
         ' A failed print is reported with the report's own error code and message, not through
         ' Err_Imprime.
         If Not Report1.Action(1) Then
-            iPosic = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+            iPosic = oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
         End If
 
 Err_Exit:
@@ -123,7 +123,7 @@ Err_Exit:
         Exit Sub
 
 Err_Imprime:
-        iPosic = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Impressão", 0)
+        iPosic = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Impressão", 0)
         Resume Err_Exit
     End Sub
     Private Sub cmdPlst_Click() Handles cmdPLst.Click
@@ -143,7 +143,7 @@ Err_Imprime:
     Private Sub CRMATR1_Erro(ByVal CodErro As Integer, ByVal Descricao As String, ByVal Onde As String, ByVal Tipo As Short) Handles CRMATR1.Erro
         Dim iPosic As Short
 
-        iPosic = oErr.CR_ExibeErros(CodErro, Descricao, 16, "Seleção de Matrículas", Tipo)
+        iPosic = oErr.CR_ExibeErros(CodErro, Descricao, vbCritical, "Seleção de Matrículas", Tipo)
     End Sub
     Private Sub CRMATR1_Resposta(ByVal Status As Boolean) Handles CRMATR1.Resposta
         VBLibrary.VB6Methods.DoEvents6()
@@ -183,7 +183,7 @@ Err_Exit:
 
 Err_Clicado:
         Dim iPosic As Short
-        iPosic = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        iPosic = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Err_Exit
     End Sub
     Private Sub Form_Load() Handles MyBase.Load

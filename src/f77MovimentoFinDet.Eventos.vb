@@ -324,7 +324,7 @@ Partial Friend Class f77MovimentoFinDet
                 End If
 
                 ' Deletion goes ahead only when the message returns 6, the Yes answer.
-                If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = 6 Then
+                If CR77Lib.oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = 6 Then
                     Me.MousePointer = 11
 
                     With oMovDetalhe
@@ -455,7 +455,7 @@ TrataSaida:
 TrataErro:
         ' The error number and description are passed through for display, after which execution
         ' resumes at TrataSaida.
-        x = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        x = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume TrataSaida
     End Sub
 End Class

@@ -459,7 +459,7 @@ TrataErro:
 
         ' The error is shown to the user and the routine resumes at FechaRotina, so a failed load
         ' does not raise to the grid event.
-        x = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "GridDet_Click", 0)
+        x = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "GridDet_Click", 0)
 
         Resume FechaRotina
 

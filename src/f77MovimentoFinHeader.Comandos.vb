@@ -155,7 +155,7 @@ Resume_Block:
         MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 Erro_Controlado:
-        X = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "CmdBusca_Click", 0)
+        X = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "CmdBusca_Click", 0)
         Resume Resume_Block
     End Sub
 

@@ -261,7 +261,7 @@ Partial Friend Class f77MovimentoFinHeader
                 End If
 
                 ' Only an explicit Yes deletes anything.
-                If oErr.CR_Msg(12, 292, "Exclusão") = System.Windows.Forms.DialogResult.Yes Then
+                If oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = System.Windows.Forms.DialogResult.Yes Then
 
                     Me.MousePointer = MousePointerConstants.vbHourglass
 
@@ -321,7 +321,7 @@ Finaliza:
 Trata_Erro:
         ' Every runtime error in the handler is shown and then resumes at Finaliza, so the pointer
         ' is always reset on error.
-        X = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        X = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Finaliza
 
     End Sub

@@ -115,7 +115,7 @@ Trata_Fim:
 		
 		
 Trata_Erro: 
-		X = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "GridHeader_Click", 0)
+		X = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "GridHeader_Click", 0)
 		Resume Trata_Fim
 		
 	End Sub
@@ -176,7 +176,7 @@ Trata_Erro:
 		' A True result shows message 535 and stops before the list is cleared, so the previous
 		' list stays on screen.
 		If CR77Lib.oLib.CR_fValidaCompetencia(sCompetAux) Then
-			X = CR77Lib.oErr.CR_Msg(535, 16, "Crítica")
+			X = CR77Lib.oErr.CR_Msg(535, vbCritical, "Crítica")
 			MskCompet.SetFocus()
 			GoTo Trata_Fim
 		End If
@@ -271,7 +271,7 @@ Trata_Erro:
 		If Not lReg Is Nothing Then
 			If lReg.State = ADODB.ObjectStateEnum.adStateOpen Then lReg.Close()
 		End If
-		X = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "MskCompet_Change", 0)
+		X = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "MskCompet_Change", 0)
 		Resume Trata_Fim
 		
 	End Sub

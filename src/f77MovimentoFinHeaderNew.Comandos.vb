@@ -210,7 +210,7 @@ TrataF:
 		Exit Sub
 TrataErro: 
 		' Errors are shown and control resumes at TrataF, so the mouse pointer is always restored.
-		X = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "CmdBusca_Click", 0)
+		X = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "CmdBusca_Click", 0)
 		Resume TrataF
 		
 	End Sub

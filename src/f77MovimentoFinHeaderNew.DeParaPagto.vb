@@ -348,7 +348,7 @@ FechaArquivo:
 
                 ' 6 is the Yes answer of a message box, so a deletion goes ahead only on an
                 ' explicit Yes.
-                If oErr.CR_Msg(12, 292, "Exclusão") = 6 Then
+                If oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = 6 Then
                     Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
                     'Exclui detalhe
@@ -402,7 +402,7 @@ FechaArquivo:
 
 TrataErro:
         ' X only receives the result of the error dialog.
-        X = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        X = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Finaliza
 
 Finaliza:

@@ -359,7 +359,7 @@ Sair_Rotina:
 Trata_Erro: 
 		
 		' Errors are reported here, and then the routine leaves through Sair_Rotina.
-		X = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "GridHeader_Click", 0)
+		X = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "GridHeader_Click", 0)
 		Resume Sair_Rotina
 	End Sub
 	
@@ -404,7 +404,7 @@ Trata_Erro:
             sComp = VB.Right(CRBiblioteca.GetTextBoxValue(MskCompet), 4) & VB.Left(CRBiblioteca.GetTextBoxValue(MskCompet), 2)
 
 			If oLib.CR_fValidaCompetencia(sComp) <> 0 Then
-				X = oErr.CR_Msg(535, 16, "Crítica")
+				X = oErr.CR_Msg(535, vbCritical, "Crítica")
                 MskCompet.SetFocus()
 			Else
 				I = 0
@@ -488,7 +488,7 @@ Trata_Erro:
 			If rsLista.State <> ADODB.ObjectStateEnum.adStateClosed Then rsLista.Close()
 			rsLista = Nothing
 		End If
-		X = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "MskCompet_Change", 0)
+		X = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "MskCompet_Change", 0)
 		Resume Sair_Rotina
 	End Sub
 

@@ -93,15 +93,15 @@ Partial Friend Class f77RateioLotacao
         ' of types 1 and 4.
         If vnLinGrid > 1 Then
             If iQtdLotac(2) <> 0 Or iQtdLotac(3) <> 0 Or iQtdLotac(5) <> 0 Or iQtdLotac(6) <> 0 Then
-                nResulBsc = oErr.CR_Msg(272, 16, "Crítica")
+                nResulBsc = oErr.CR_Msg(272, vbCritical, "Crítica")
                 Exit Sub
             ElseIf iQtdLotac(1) > 1 Or iQtdLotac(4) > 1 Then
-                nResulBsc = oErr.CR_Msg(272, 16, "Crítica")
+                nResulBsc = oErr.CR_Msg(272, vbCritical, "Crítica")
                 Exit Sub
             End If
         End If
         If vnLinGrid = 0 Then
-            nResulBsc = oErr.CR_Msg(267, 16, "Crítica")
+            nResulBsc = oErr.CR_Msg(267, vbCritical, "Crítica")
             Exit Sub
         End If
         ' The audit entry is written before any stored rows are deleted.
@@ -252,7 +252,7 @@ Partial Friend Class f77RateioLotacao
         dset = HSIS.BDConexao.Execute(s, , 0)
         vnQtdReg = dset.Fields("c").value
         If vnQtdReg = 0 Then
-            nResulBsc = oErr.CR_Msg(16, 16, "Crítica")
+            nResulBsc = oErr.CR_Msg(16, vbCritical, "Crítica")
             VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub

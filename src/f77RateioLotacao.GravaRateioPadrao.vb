@@ -264,10 +264,10 @@ TrataErro:
         ' The count is checked only after the loop. Printing opens only when exactly one period is
         ' ticked.
         If j > 1 Then
-            Call oErr.CR_Msg(272, 16, "Crítica")
+            Call oErr.CR_Msg(272, vbCritical, "Crítica")
             Exit Sub
         ElseIf j = 0 Then
-            Call oErr.CR_Msg(267, 16, "Crítica")
+            Call oErr.CR_Msg(267, vbCritical, "Crítica")
             Exit Sub
         Else
             f77ReciboPagtoImp.Show(0, Nothing)
@@ -278,7 +278,7 @@ Label1:
         Exit Sub
 
 TrataErro:
-        Dim Dummy As Int16 = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Recibos de Pagamento - Rateio", 0)
+        Dim Dummy As Int16 = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Recibos de Pagamento - Rateio", 0)
         Resume Label1
 
     End Sub
@@ -301,7 +301,7 @@ Label1:
         Exit Sub
 
 TrataErro:
-        Dim Dummy As Int16 = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        Dim Dummy As Int16 = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Label1
 
     End Sub

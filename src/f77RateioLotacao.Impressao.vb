@@ -64,7 +64,7 @@ Partial Friend Class f77RateioLotacao
         Next
         ' Exits before the hourglass is set, so no pointer reset is needed.
         If nCntaFolha = 0 Then
-            Call oErr.CR_Msg(267, 16, "Crítica")
+            Call oErr.CR_Msg(267, vbCritical, "Crítica")
             Exit Sub
         End If
 
@@ -77,7 +77,7 @@ Partial Friend Class f77RateioLotacao
                Trim(Me.txMultiplCotac.Text) = "" Or _
                Trim(Me.txDivisCotac.Text) = "" Then
 
-                Call oErr.CR_Msg(273, 64, "Crítica")
+                Call oErr.CR_Msg(273, vbInformation, "Crítica")
                 Me.cmdCotacao.SetFocus() : Exit Sub
             Else
                 dFatorCont = (Me.txValorCotac.Text * Me.txMultiplCotac.Text) / Me.txDivisCotac.Text
@@ -197,7 +197,7 @@ Partial Friend Class f77RateioLotacao
 
         ' A false result carries the report's own error code and message.
         If Not Report1.Action(1) Then
-            Call oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+            Call oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
         End If
 
 ' Reached on success and after an error, so the pointer is always restored.
@@ -205,7 +205,7 @@ CR_SaidaErro:
         Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 CR_TrataErro:
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Impressão", 0)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Impressão", 0)
         Resume CR_SaidaErro
     End Sub
 

@@ -116,7 +116,7 @@ Friend Class f77RateioPagResumoNvImp
 		' A final lotação without an initial one is rejected. An initial one alone is copied to
 		' the final field, narrowing the range to a single code.
 		If txNomeLotacao.Text = "" And txNomeLotacaoF.Text <> "" Then
-			oErr.CR_Msg(24, 64, "Crítica")
+			oErr.CR_Msg(24, vbInformation, "Crítica")
 			cmdPLst(0).SetFocus()
 			Exit Sub
 		ElseIf txNomeLotacao.Text <> "" And txNomeLotacaoF.Text = "" Then 
@@ -128,7 +128,7 @@ Friend Class f77RateioPagResumoNvImp
 			' Once an indicator is chosen, the date, value, multiplier and divisor are all
 			' required.
 			If Not VB6Methods.IsDate6(txeDataCotac.Text) Or Trim(txValorCotac.Text) = "" Or Trim(txMultiplCotac.Text) = "" Or Trim(txDivisCotac.Text) = "" Then
-				oErr.CR_Msg(273, 64, "Crítica")
+				oErr.CR_Msg(273, vbInformation, "Crítica")
 				cmdCotacao.SetFocus()
 				Exit Sub
 			Else
@@ -212,7 +212,7 @@ Friend Class f77RateioPagResumoNvImp
 		' The reads of the first row further down rely on this count being above zero, since the
 		' main SELECT uses the same FROM clause.
 		If I = 0 Then
-			oErr.CR_Msg(289, 16, "Crítica")
+			oErr.CR_Msg(289, vbCritical, "Crítica")
 			oProgresso.CR_Termina()
 			GoTo Fim
 		End If
@@ -460,7 +460,7 @@ Retorno18:
 			Report1.ReportFileName = CR_f76MontaNomeExterno("rrfrgp", False, 0)
 		End If
 		If Not Report1.Action(1) Then
-			oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0) 'Aborto
+			oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0) 'Aborto
 		End If
 		
 Fim: 
@@ -471,7 +471,7 @@ Fim:
 		Exit Sub
 		
 TrataErro: 
-		oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Impressão", 0) 'Aborto
+		oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Impressão", 0) 'Aborto
 		
 		'* Termino
 		Resume Fim
@@ -922,7 +922,7 @@ Sair:
 		Exit Sub
 		
 trataERR: 
-		oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+		oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
 		Resume Sair
 	End Sub
 	Private Sub Form_Load() Handles MyBase.Load

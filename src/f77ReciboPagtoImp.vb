@@ -59,7 +59,7 @@ Friend Class f77ReciboPagtoImp
         ' txNmRel is filled only by the model picklist, so an empty value means no model has been
         ' chosen.
         If txNmRel.Text = "" Then
-            oErr.CR_Msg(24, 64, "Crítica")
+            oErr.CR_Msg(24, vbInformation, "Crítica")
             cmdPLst(1).SetFocus()
             Exit Sub
         End If
@@ -143,7 +143,7 @@ Friend Class f77ReciboPagtoImp
                     If Not dsettrb Is Nothing AndAlso dsettrb.State <> ADODB.ObjectStateEnum.adStateClosed Then dsettrb.Close()
                     dsettrb = HSIS.BDConexao.Execute(.CR_SQLGerado, , 0)
                 Else
-                    Call oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Verificação Líquidos Zerados", 0)
+                    Call oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Verificação Líquidos Zerados", 0)
 
                     GoTo Finaliza_Impressao
                 End If
@@ -156,7 +156,7 @@ Friend Class f77ReciboPagtoImp
             ' No rows stops here with a message, which also keeps the division below from getting
             ' a zero divisor.
             If iNumMatric = 0 Then
-                Call oErr.CR_ExibeErros(289, "", 16, "Crítica", 1)
+                Call oErr.CR_ExibeErros(289, "", vbCritical, "Crítica", 1)
                 GoTo Finaliza_Impressao
             End If
 
@@ -173,7 +173,7 @@ Friend Class f77ReciboPagtoImp
                 If .CR_Traduz(sSelect & sFROM & sOrderBy, False) = True Then
                     dsettrb = HSIS.BDConexao.Execute(.CR_SQLGerado, , 0)
                 Else
-                    Call oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Verificação Líquidos Zerados", 0)
+                    Call oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Verificação Líquidos Zerados", 0)
                     GoTo Finaliza_Impressao
 
                 End If
@@ -341,10 +341,10 @@ Pula1:
 
             Select Case .CodErro
                 Case 20504
-                    oErr.CR_Msg(218, 16, "Impressão")
+                    oErr.CR_Msg(218, vbCritical, "Impressão")
                     GoTo Finaliza_Impressao
                 Case 20506
-                    oErr.CR_Msg(216, 16, "Impressão")
+                    oErr.CR_Msg(216, vbCritical, "Impressão")
                     GoTo Finaliza_Impressao
                 ' Code 20510 on the first pass clears slots 0 to 13 and prints again. On the
                 ' second pass it shows message 217 and stops.
@@ -352,12 +352,12 @@ Pula1:
                     If iRel = 0 Then
                         GoTo SAI
                     Else
-                        oErr.CR_Msg(217, 64, "Impressão")
+                        oErr.CR_Msg(217, vbInformation, "Impressão")
                         GoTo Finaliza_Impressao
                     End If
 
                 Case Else
-                    Call oErr.CR_ExibeErros(.CodErro, .MsgErro, 16, "Impressão", 0)
+                    Call oErr.CR_ExibeErros(.CodErro, .MsgErro, vbCritical, "Impressão", 0)
                     GoTo Finaliza_Impressao
             End Select
         End With
@@ -467,7 +467,7 @@ SAI:
     End Sub
 
     Private Sub CRMATR1_Erro(ByVal CodErro As Integer, ByVal Descricao As String, ByVal Onde As String, ByVal Tipo As Short) Handles CRMATR1.Erro
-        Call oErr.CR_ExibeErros(CodErro, Descricao, 16, "Seleção de Matrícula", Tipo)
+        Call oErr.CR_ExibeErros(CodErro, Descricao, vbCritical, "Seleção de Matrícula", Tipo)
     End Sub
 
     ''' <summary>
@@ -507,7 +507,7 @@ Finaliza:
         Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 Trata_Erro:
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Finaliza
     End Sub
 

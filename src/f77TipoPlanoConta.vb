@@ -218,7 +218,7 @@ L0:
 
         Dim liMsg As Short
 
-        liMsg = CR77Lib.oErr.CR_ExibeErros(Err().Number, Err().Description, 0, "Exibição da Tela", 0)
+        liMsg = CR77Lib.oErr.CR_ExibeErros(Err().Number, Err().Description, vbOKOnly, "Exibição da Tela", 0)
 
         Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
@@ -257,7 +257,7 @@ L0:
 
 L1:
 
-        CR77Lib.oErr.CR_ExibeErros(Err().Number, Err().Description, 0, "Busca Dados", 0)
+        CR77Lib.oErr.CR_ExibeErros(Err().Number, Err().Description, vbOKOnly, "Busca Dados", 0)
 
         Resume L0
 
@@ -317,7 +317,7 @@ L1:
 
             Case "EXCLUI"
                 If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
-                If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+                If CR77Lib.oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = vbYes Then
                     Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
                     With oTpPlano
                         .CodEmpresa = CR77Lib.P_EmpPlnContbl
@@ -332,12 +332,12 @@ L1:
 
             Case "SALVA"
                 If Trim(Me.txCodTpPlano.Text) = "" Then
-                    CR77Lib.oErr.CR_Msg(13, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(13, vbInformation, "Crítica")
                     Me.txCodTpPlano.SetFocus()
                     Exit Sub
                 End If
                 If Trim(Me.txDenominacao.Text) = "" Then
-                    CR77Lib.oErr.CR_Msg(14, 64, "Crítica")
+                    CR77Lib.oErr.CR_Msg(14, vbInformation, "Crítica")
                     Me.txDenominacao.SetFocus()
                     Exit Sub
                 End If
@@ -352,7 +352,7 @@ L1:
                     .Habilitado = Me.chkHabilitado.Value
                     .Salva(liModoEdicao)
                     If .Retorno > 2 Then
-                        CR77Lib.oErr.CR_Msg(.Retorno, 16, "Atualização")
+                        CR77Lib.oErr.CR_Msg(.Retorno, vbCritical, "Atualização")
                     ElseIf .Retorno = 0 Then
                         CR77Lib.oAudit.CR_Registra("Plano de Contas/" & IIf(liModoEdicao = 1, "Inclui:", "Edita:") & Me.txCodTpPlano.Text)
                         Me.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crCancelar)
@@ -378,7 +378,7 @@ L2:
         Exit Sub
 
 L3:
-        CR77Lib.oErr.CR_ExibeErros(Err().Number, Err().Description, 16, "Operação", 0)
+        CR77Lib.oErr.CR_ExibeErros(Err().Number, Err().Description, vbCritical, "Operação", 0)
         Resume L2
 
     End Sub

@@ -126,7 +126,7 @@ Partial Friend Class f77TipoPlanoContaNew
         ' This rejects non-numeric codes and "0". With MaxLength 4, a code such as 9999 still fits
         ' the Short used by CShort below.
         If Not IsNumeric6(txCodGrupoDestino.Text) Or Trim(txCodGrupoDestino.Text) = "0" Then
-            Resp = CR77Lib.oErr.CR_Msg(126, 16, "Crítica")
+            Resp = CR77Lib.oErr.CR_Msg(126, vbCritical, "Crítica")
             txCodGrupoDestino.SetFocus()
             Exit Sub
         End If
@@ -159,7 +159,7 @@ Partial Friend Class f77TipoPlanoContaNew
 DefinicaoDupcPlano:
 
         '** Envia mensagem para o usuário verificar os dados informados antes de confirmar a duplica
-        If CR77Lib.oErr.CR_ExibeErros(12, "", 292, "Confirmação Operação", 1) = MsgBoxResult.No Then
+        If CR77Lib.oErr.CR_ExibeErros(12, "", vbQuestion + vbYesNo + vbDefaultButton2, "Confirmação Operação", 1) = MsgBoxResult.No Then
             Exit Sub
         End If
         MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
@@ -550,7 +550,7 @@ ErrorHandler:
 		Exit Sub
 ErrorHandler: 
 		Dim lResp As Short
-        lResp = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 0, "Exibição da Tela", 0)
+        lResp = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbOKOnly, "Exibição da Tela", 0)
 		MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 	End Sub
 	
@@ -581,7 +581,7 @@ ExitBusca:
 		Exit Sub
 		
 ErrorHandler: 
-        Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 0, "Busca Dados", 0)
+        Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbOKOnly, "Busca Dados", 0)
 		' Resuming at ExitBusca clears lfLoading even when the read fails.
 		Resume ExitBusca
 	End Sub
@@ -670,7 +670,7 @@ ErrorHandler:
 				Call CRTBAR1.CR_SetBarra("2222101")
 			Case "EXCLUI"
 				If Not CR77Lib.CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
-				If CR77Lib.oErr.CR_Msg(12, 292, "Exclusão") = vbYes Then
+				If CR77Lib.oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = vbYes Then
 					MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 					'** Exclui o plano com suas contas estruturadas, contas contábeis e grupamentos
 					With oTpPlano
@@ -685,12 +685,12 @@ ErrorHandler:
 				End If
 			Case "SALVA"
 				If Trim(txCodTpPlano.Text) = "" Then
-					Call CR77Lib.oErr.CR_Msg(13, 64, "Crítica")
+					Call CR77Lib.oErr.CR_Msg(13, vbInformation, "Crítica")
 					txCodTpPlano.SetFocus()
 					Exit Sub
 				End If
 				If Trim(txDenominacao.Text) = "" Then
-					Call CR77Lib.oErr.CR_Msg(14, 64, "Crítica")
+					Call CR77Lib.oErr.CR_Msg(14, vbInformation, "Crítica")
 					txDenominacao.SetFocus()
 					Exit Sub
 				End If
@@ -706,7 +706,7 @@ ErrorHandler:
 					' liModoEdicao 1 inserts and 0 updates; Retorno 15 or 45 is shown as its message.
 					.Salva(liModoEdicao)
 					If .Retorno > 2 Then
-						Call CR77Lib.oErr.CR_Msg(.Retorno, 16, "Atualização")
+						Call CR77Lib.oErr.CR_Msg(.Retorno, vbCritical, "Atualização")
 					ElseIf .Retorno = 0 Then
 						Call CR77Lib.oAudit.CR_Registra("Plano de Contas/" & IIf(liModoEdicao = 1, "Inclui:", "Edita:") & txCodTpPlano.Text)
 						Call CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crCancelar)
@@ -729,7 +729,7 @@ ExitClicado:
 		MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 		Exit Sub
 ErrorHandler:
-		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
 		Resume ExitClicado
 	End Sub
 End Class

@@ -476,10 +476,10 @@ Partial Friend Class frmCadDePara
             Case "SALVA"
 
                 If Trim(txtCodHumanus(0).Text) = "" Then
-                    iRet = CR77Lib.oErr.CR_Msg(13, 16, "Crítica")
+                    iRet = CR77Lib.oErr.CR_Msg(13, vbCritical, "Crítica")
                     txtCodHumanus(0).SetFocus()
                 ElseIf Trim(txtCodDestino.Text) = "" Then
-                    iRet = CR77Lib.oErr.CR_Msg(13, 16, "Crítica")
+                    iRet = CR77Lib.oErr.CR_Msg(13, vbCritical, "Crítica")
                     txtCodDestino.SetFocus()
                 Else
                     With oDePara
@@ -513,7 +513,7 @@ Partial Friend Class frmCadDePara
                                 ' holds 3 characters.
                                 If cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 501 Or cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 502 Or cmbTipoDePara.ItemData(cmbTipoDePara.ListIndex) = 503 Then
                                     If Trim(txtCodCCustoHumanus.Text) = "" Then
-                                        iRet = CR77Lib.oErr.CR_Msg(13, 16, "Crítica")
+                                        iRet = CR77Lib.oErr.CR_Msg(13, vbCritical, "Crítica")
                                         txtCodCCustoHumanus.SetFocus()
                                         ' This skips the save; SaiSub still restores the cursor.
                                         GoTo SaiSub
@@ -552,9 +552,9 @@ Partial Friend Class frmCadDePara
                             Case 0
                                 CRTBAR1.CR_ClicaBotao(7)
                             Case 15
-                                iRet = CR77Lib.oErr.CR_Msg(15, 16, "Crítica")
+                                iRet = CR77Lib.oErr.CR_Msg(15, vbCritical, "Crítica")
                             Case 45
-                                iRet = CR77Lib.oErr.CR_Msg(45, 16, "Crítica")
+                                iRet = CR77Lib.oErr.CR_Msg(45, vbCritical, "Crítica")
                         End Select
                     End With
                 End If
@@ -577,7 +577,7 @@ SaiSub:
         Exit Sub
 Trata_Erro:
 
-        iRet = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "CRTBAR1_Clicado - Botão: " & Button.Key & " - Linha: " & Erl, 0)
+        iRet = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "CRTBAR1_Clicado - Botão: " & Button.Key & " - Linha: " & Erl, 0)
         ' Ignore resumes after the failing statement; any other answer abandons the button and
         ' goes to SaiSub.
         If iRet = vbIgnore Then Resume Next
@@ -764,7 +764,7 @@ TrataErro:
 
         ' Ignore resumes past the failing statement; otherwise setup stops at SaiSub, which still
         ' sets the toolbar and cursor.
-        iAux = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Form_Load - Linha: " & CStr(Erl), 0)
+        iAux = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Form_Load - Linha: " & CStr(Erl), 0)
         If iAux = vbIgnore Then Resume Next
         Resume SaiSub
     End Sub
@@ -1046,7 +1046,7 @@ SaiSub:
         Exit Sub
 TrataErro:
 
-        iRet = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "sMontaGrid - Linha: " & CStr(Erl), 0)
+        iRet = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "sMontaGrid - Linha: " & CStr(Erl), 0)
         If iRet = vbIgnore Then Resume Next
         Resume SaiSub
 

@@ -375,12 +375,12 @@ Friend Class o77EspeciePagto
     Dim SQLExec As String = ""
 
     If mCnx Is Nothing Then
-      CR77Lib.oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSet", 1)
+      CR77Lib.oErr.CR_ExibeErros(1002, "", vbCritical, "Método: MontaSet", 1)
       mRetorno = 2
       Exit Sub
     End If
     If mTipoBanco = -1 Then
-      CR77Lib.oErr.CR_ExibeErros(1020, "", 16, "Método: MontaSet", 1)
+      CR77Lib.oErr.CR_ExibeErros(1020, "", vbCritical, "Método: MontaSet", 1)
       mRetorno = 2
       Exit Sub
     End If
@@ -417,7 +417,7 @@ Friend Class o77EspeciePagto
       If .CR_Traduz(SQLExec, False) Then
         mDset = mCnx.Execute(.CR_SQLGerado, , 0)
       Else
-        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: MontaSet", 0)
+        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, vbCritical, "Método: MontaSet", 0)
         mRetorno = 2
         Exit Sub
       End If
@@ -435,7 +435,7 @@ Friend Class o77EspeciePagto
     Exit Sub
 
 TrataErro:
-    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSet", 0)
+    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MontaSet", 0)
 
     mRetorno = 2
   End Sub
@@ -454,11 +454,11 @@ TrataErro:
     BuscaChave = False
 
     If mCnx Is Nothing Then
-      CR77Lib.oErr.CR_ExibeErros(1002, "", 16, "Método: BuscaChave", 1)
+      CR77Lib.oErr.CR_ExibeErros(1002, "", vbCritical, "Método: BuscaChave", 1)
       Exit Function
     End If
     If mTipoBanco = -1 Then
-      CR77Lib.oErr.CR_ExibeErros(1020, "", 16, "Método: BuscaChave", 1)
+      CR77Lib.oErr.CR_ExibeErros(1020, "", vbCritical, "Método: BuscaChave", 1)
       Exit Function
     End If
 
@@ -473,7 +473,7 @@ TrataErro:
       If .CR_Traduz(SQLExec, False) Then
         vBDSet = mCnx.Execute(.CR_SQLGerado, , 0)
       Else
-        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: BuscaChave", 0)
+        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, vbCritical, "Método: BuscaChave", 0)
         GoTo Sair
       End If
     End With
@@ -499,7 +499,7 @@ Sair:
     Exit Function
 
 TrataErro:
-    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: BuscaChave", 0)
+    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: BuscaChave", 0)
     mBuscaChave = False
     BuscaChave = False
 
@@ -518,7 +518,7 @@ TrataErro:
     ' The flags from BuscaChave are not tied to a key. Changing CodEmpresa or CodEspecie after
     ' BuscaChave leaves them describing the old code.
     If Not mBuscaChave Then
-      CR77Lib.oErr.CR_ExibeErros(1024, "", 16, "Método: Salva", 1)
+      CR77Lib.oErr.CR_ExibeErros(1024, "", vbCritical, "Método: Salva", 1)
       mRetorno = 2
       Exit Sub
     End If
@@ -642,7 +642,7 @@ MontaSQL:
       If .CR_Traduz(SQLExec, False) Then
         mCnx.Execute(.CR_SQLGerado)
       Else
-        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: Salva", 0)
+        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, vbCritical, "Método: Salva", 0)
         mRetorno = 2
         Exit Sub
       End If
@@ -656,7 +656,7 @@ Sair:
 TrataErro:
 
     ' An answer of 4 retries from MontaSQL. Any other answer leaves Retorno 2.
-    Select Case CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Salva", 0)
+    Select Case CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Salva", 0)
 
       Case 4
         Resume MontaSQL
@@ -837,7 +837,7 @@ Sair:
 
 TrataErro:
 
-    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MoveDados", 0)
+    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MoveDados", 0)
 
     mRetorno = 2
 
@@ -862,7 +862,7 @@ TrataErro:
       If .CR_Traduz(SQLExec, False) Then
         mCnx.Execute(.CR_SQLGerado)
       Else
-        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: Exclui", 0)
+        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, vbCritical, "Método: Exclui", 0)
         mRetorno = 2
         Exit Sub
       End If
@@ -879,7 +879,7 @@ TrataErro:
       If .CR_Traduz(SQLExec, False) Then
         mCnx.Execute(.CR_SQLGerado)
       Else
-        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, 16, "Método: Exclui", 0)
+        CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & VB.vbCrLf & .CR_SQLGerado, vbCritical, "Método: Exclui", 0)
         mRetorno = 2
         Exit Sub
       End If
@@ -894,7 +894,7 @@ Sair:
 
 TrataErro:
 
-    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Exclui", 0)
+    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Exclui", 0)
 
     mRetorno = 2
 

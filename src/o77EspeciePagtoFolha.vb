@@ -31,13 +31,13 @@ Friend Class o77EspeciePagtoFolha
         Dim sSQL As String
         sSQL = ""
         If mCnx Is Nothing Then
-            oErr.CR_ExibeErros(1002, "", 16, "Espécie Pagamento: BuscaVincFolha", 1)
+            oErr.CR_ExibeErros(1002, "", vbCritical, "Espécie Pagamento: BuscaVincFolha", 1)
             mRetorno = 2
             Exit Sub
         End If
 
         If mTipoBanco = -1 Then
-            oErr.CR_ExibeErros(1020, "", 16, "Espécie Pagamento: BuscaVincFolha", 1)
+            oErr.CR_ExibeErros(1020, "", vbCritical, "Espécie Pagamento: BuscaVincFolha", 1)
             mRetorno = 2
             Exit Sub
         End If
@@ -59,7 +59,7 @@ Friend Class o77EspeciePagtoFolha
                 If Not mDset Is Nothing AndAlso mDset.State <> ADODB.ObjectStateEnum.adStateClosed Then mDset.Close()
                 mDset = mCnx.Execute(.CR_SQLGerado, , 0)
             Else
-                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Espécie Pagamento: BuscaVincFolha", 0)
+                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Espécie Pagamento: BuscaVincFolha", 0)
                 mRetorno = 2
                 Exit Sub
             End If
@@ -74,7 +74,7 @@ Friend Class o77EspeciePagtoFolha
 
         Exit Sub
 MyError:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Espécie Pagamento: BuscaVincFolha", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Espécie Pagamento: BuscaVincFolha", 0)
         mRetorno = 2
         Exit Sub
     End Sub
@@ -95,7 +95,7 @@ MyError:
                 If .CR_Traduz(sSQL) Then
                     mCnx.Execute(.CR_SQLGerado)
                 Else
-                    oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Perfil: ProcessaVincFolha", 0)
+                    oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Perfil: ProcessaVincFolha", 0)
                     mRetorno = 2
                     Exit Sub
                 End If
@@ -115,7 +115,7 @@ MyError:
             If .CR_Traduz(sSQL) Then
                 mCnx.Execute(.CR_SQLGerado)
             Else
-                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Perfil: ProcessaVincFolha", 0)
+                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Perfil: ProcessaVincFolha", 0)
                 mRetorno = 2
                 Exit Sub
             End If
@@ -125,7 +125,7 @@ MyError:
 
         Exit Sub
 MyError:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Perfil: ProcessaVincFolha", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Perfil: ProcessaVincFolha", 0)
         mRetorno = 2
         Exit Sub
 
@@ -208,13 +208,13 @@ MyError:
         sSQL = ""
 
         If mCnx Is Nothing Then
-            oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSet", 1)
+            oErr.CR_ExibeErros(1002, "", vbCritical, "Método: MontaSet", 1)
             mRetorno = 2
             Exit Sub
         End If
 
         If mTipoBanco = -1 Then
-            oErr.CR_ExibeErros(1020, "", 16, "Método: MontaSet", 1)
+            oErr.CR_ExibeErros(1020, "", vbCritical, "Método: MontaSet", 1)
             mRetorno = 2
             Exit Sub
         End If
@@ -234,7 +234,7 @@ MyError:
             If .CR_Traduz(sSQL) Then
                 mDset = mCnx.Execute(.CR_SQLGerado, , 0)
             Else
-                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: MontaSet", 0)
+                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Método: MontaSet", 0)
                 mRetorno = 2
                 Exit Sub
             End If
@@ -249,7 +249,7 @@ MyError:
 
         Exit Sub
 MyError:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSet", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MontaSet", 0)
         mRetorno = 2
         Exit Sub
 
@@ -265,12 +265,12 @@ MyError:
         BuscaChave = False
 
         If mCnx Is Nothing Then
-            oErr.CR_ExibeErros(1002, "", 16, "Método: BuscaChave", 1)
+            oErr.CR_ExibeErros(1002, "", vbCritical, "Método: BuscaChave", 1)
             Exit Function
         End If
 
         If mTipoBanco = -1 Then
-            oErr.CR_ExibeErros(1020, "", 16, "Método: BuscaChave", 1)
+            oErr.CR_ExibeErros(1020, "", vbCritical, "Método: BuscaChave", 1)
             Exit Function
         End If
 
@@ -284,7 +284,7 @@ MyError:
             If .CR_Traduz(sSQL) Then
                 dSet = mCnx.Execute(.CR_SQLGerado, , 0)
             Else
-                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: BuscaChave", 0)
+                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Método: BuscaChave", 0)
                 GoTo Exit_Function
             End If
         End With
@@ -304,7 +304,7 @@ Exit_Function:
         dSet = Nothing
         Exit Function
 MyError:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: BuscaChave", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: BuscaChave", 0)
         mBuscaChave = False
         BuscaChave = False
         Resume Exit_Function
@@ -317,7 +317,7 @@ MyError:
         sSQL = ""
 
         If mBuscaChave = False Then
-            oErr.CR_ExibeErros(1024, "", 16, "Método: Salva", 1)
+            oErr.CR_ExibeErros(1024, "", vbCritical, "Método: Salva", 1)
             mRetorno = 2
             Exit Sub
         End If
@@ -328,13 +328,13 @@ MyError:
             If pModo = 1 Then
                 iModo = 1
             Else
-                oErr.CR_ExibeErros(45, "", 16, "Método: Salva", 0)
+                oErr.CR_ExibeErros(45, "", vbCritical, "Método: Salva", 0)
                 mRetorno = 2
                 Exit Sub
             End If
         Else
             If pModo = 1 Then
-                oErr.CR_ExibeErros(15, "", 16, "Método: Salva", 0)
+                oErr.CR_ExibeErros(15, "", vbCritical, "Método: Salva", 0)
                 mRetorno = 2
                 Exit Sub
             Else
@@ -367,7 +367,7 @@ Monta_SQL:
             If .CR_Traduz(sSQL) Then
                 mCnx.Execute(.CR_SQLGerado)
             Else
-                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: Salva", 0)
+                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Método: Salva", 0)
                 mRetorno = 2
                 Exit Sub
             End If
@@ -378,7 +378,7 @@ Monta_SQL:
 Exit_Sub:
         Exit Sub
 MyError:
-        If CShort(oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Salva", 0)) = 4 Then Resume Monta_SQL
+        If CShort(oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Salva", 0)) = 4 Then Resume Monta_SQL
         mRetorno = 2
         Resume Exit_Sub
     End Sub
@@ -418,7 +418,7 @@ MyError:
 
         Exit Sub
 MyError:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MoveDados", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MoveDados", 0)
         mRetorno = 2
     End Sub
 
@@ -436,7 +436,7 @@ MyError:
             If .CR_Traduz(sSQL) Then
                 mCnx.Execute(.CR_SQLGerado)
             Else
-                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: Exclui", 0)
+                oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Método: Exclui", 0)
                 mRetorno = 2
                 Exit Sub
             End If
@@ -446,7 +446,7 @@ MyError:
 
         Exit Sub
 MyError:
-        oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Exclui", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Exclui", 0)
         mRetorno = 2
     End Sub
 

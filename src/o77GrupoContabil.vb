@@ -195,7 +195,7 @@ Class o77GrupoContabil
 
     Exit Sub
 TrataErro:
-    Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 0, "Método: MontaSet", MB_OK)
+    Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbOKOnly, "Método: MontaSet", MB_OK)
     mvarRetorno = 2
   End Sub
   ''' <summary>
@@ -247,7 +247,7 @@ TrataErro:
 
     Exit Sub
 TrataErro:
-    Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 0, "Método: MontaSet", MB_OK)
+    Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbOKOnly, "Método: MontaSet", MB_OK)
     mvarRetorno = 2
   End Sub
 

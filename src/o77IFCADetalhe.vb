@@ -130,7 +130,7 @@ Friend Class o77IFCADetalhe
 
         ' Without a connection, the error is shown and Retorno is 2, and no query is run.
         If mvarCn Is Nothing Then
-            voErr = oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSet", 1)
+            voErr = oErr.CR_ExibeErros(1002, "", vbCritical, "Método: MontaSet", 1)
             mvarRetorno = 2
             Exit Sub
         End If
@@ -167,7 +167,7 @@ Friend Class o77IFCADetalhe
         Exit Sub
 
 TrataErro:
-        voErr = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSet", 0)
+        voErr = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MontaSet", 0)
         mvarRetorno = 2
 
     End Sub

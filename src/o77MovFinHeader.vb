@@ -439,14 +439,14 @@ Class o77MovFinHeader
         '----
         If mCnx Is Nothing Then
             '... Erro de Conexão com o BD
-            Call oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSet", 1)
+            Call oErr.CR_ExibeErros(1002, "", vbCritical, "Método: MontaSet", 1)
             mRetorno = 2
             Exit Sub
         End If
 
         If mTipoBanco = -1 Then
             '... Banco não informado
-            Call oErr.CR_ExibeErros(1020, "", 16, "Método: MontaSet", 1)
+            Call oErr.CR_ExibeErros(1020, "", vbCritical, "Método: MontaSet", 1)
             mRetorno = 2
             Exit Sub
         End If
@@ -499,7 +499,7 @@ Class o77MovFinHeader
 
 LclErro:
         '... Erro ao montar Recordset [mDset]
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSet", 0)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MontaSet", 0)
         mRetorno = 2
         Exit Sub
 
@@ -515,14 +515,14 @@ LclErro:
         '----
         If mCnx Is Nothing Then
             '... Erro de Conexão com o BD
-            Call oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSetComp", 1)
+            Call oErr.CR_ExibeErros(1002, "", vbCritical, "Método: MontaSetComp", 1)
             mRetorno = 2
             Exit Sub
         End If
 
         If mTipoBanco = -1 Then
             '... Banco não informado
-            Call oErr.CR_ExibeErros(1020, "", 16, "Método: MontaSetComp", 1)
+            Call oErr.CR_ExibeErros(1020, "", vbCritical, "Método: MontaSetComp", 1)
             mRetorno = 2
             Exit Sub
         End If
@@ -592,7 +592,7 @@ LclErro:
 
 LclErro:
         '... Erro ao montar Recordset [mDset]
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSetComp", 0)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MontaSetComp", 0)
         mRetorno = 2
         Exit Sub
 
@@ -609,14 +609,14 @@ LclErro:
         '----
         If mCnx Is Nothing Then
             '... Erro de Conexão com o BD
-            Call oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSetExportacao1", 1)
+            Call oErr.CR_ExibeErros(1002, "", vbCritical, "Método: MontaSetExportacao1", 1)
             mRetorno = 2
             Exit Sub
         End If
 
         If mTipoBanco = -1 Then
             '... Banco não informado
-            Call oErr.CR_ExibeErros(1020, "", 16, "Método: MontaSetExportacao1", 1)
+            Call oErr.CR_ExibeErros(1020, "", vbCritical, "Método: MontaSetExportacao1", 1)
             mRetorno = 2
             Exit Sub
         End If
@@ -717,7 +717,7 @@ LclErro:
 
 LclErro1:
         '... Erro ao montar Recordset [mDset]
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSetExportacao1", 0)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MontaSetExportacao1", 0)
         mRetorno = 2
         Exit Sub
 
@@ -732,14 +732,14 @@ LclErro1:
         '----
         If mCnx Is Nothing Then
             '... Erro de Conexão com o BD
-            Call oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSetExportacaoTitGlobal", 1)
+            Call oErr.CR_ExibeErros(1002, "", vbCritical, "Método: MontaSetExportacaoTitGlobal", 1)
             mRetorno = 2
             Exit Sub
         End If
 
         If mTipoBanco = -1 Then
             '... Banco não informado
-            Call oErr.CR_ExibeErros(1020, "", 16, "Método: MontaSetExportacaoTitGlobal", 1)
+            Call oErr.CR_ExibeErros(1020, "", vbCritical, "Método: MontaSetExportacaoTitGlobal", 1)
             mRetorno = 2
             Exit Sub
         End If
@@ -800,7 +800,7 @@ LclErro1:
 
 LclErro1:
         '... Erro ao montar Recordset [mDset]
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSetExportacaoTitGlobal", 0)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MontaSetExportacaoTitGlobal", 0)
         mRetorno = 2
         Exit Sub
 
@@ -816,14 +816,14 @@ LclErro1:
         '-- 
         If mCnx Is Nothing Then
             '... Erro de Conexão com o BD
-            Call oErr.CR_ExibeErros(1002, "", 16, "Método: ContaSetExportacao", 1)
+            Call oErr.CR_ExibeErros(1002, "", vbCritical, "Método: ContaSetExportacao", 1)
             mRetorno = 2
             Exit Function
         End If
 
         If mTipoBanco = -1 Then
             '... Banco não informado
-            Call oErr.CR_ExibeErros(1020, "", 16, "Método: ContaSetExportacao", 1)
+            Call oErr.CR_ExibeErros(1020, "", vbCritical, "Método: ContaSetExportacao", 1)
             mRetorno = 2
             Exit Function
         End If
@@ -882,7 +882,7 @@ LclSai:
         Exit Function
 
 LclErro1:
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: ContaSetExportacao", 0)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: ContaSetExportacao", 0)
         ContaSetExportacao = 0
         Resume LclSai
 
@@ -901,13 +901,13 @@ LclErro1:
 
         If mCnx Is Nothing Then
             '... Erro de Conexão com o BD
-            Call oErr.CR_ExibeErros(1002, "", 16, "Método: BuscaChave", 1)
+            Call oErr.CR_ExibeErros(1002, "", vbCritical, "Método: BuscaChave", 1)
             Exit Function
         End If
 
         If mTipoBanco = -1 Then
             '... Banco não informado
-            Call oErr.CR_ExibeErros(1020, "", 16, "Método: BuscaChave", 1)
+            Call oErr.CR_ExibeErros(1020, "", vbCritical, "Método: BuscaChave", 1)
             Exit Function
         End If
 
@@ -953,7 +953,7 @@ LclSai:
         Exit Function
 
 LclErro2:
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: BuscaChave", 0)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: BuscaChave", 0)
         mBuscaChave = False
         BuscaChave = False
         Resume LclSai
@@ -970,13 +970,13 @@ LclErro2:
         '----
         If mCnx Is Nothing Then
             '... Erro de Conexão com o BD
-            Call oErr.CR_ExibeErros(1002, "", 16, "Método: Verificação Chave Principal - Mov. Header", 1)
+            Call oErr.CR_ExibeErros(1002, "", vbCritical, "Método: Verificação Chave Principal - Mov. Header", 1)
             Exit Function
         End If
 
         If mTipoBanco = -1 Then
             '... Banco não informado
-            Call oErr.CR_ExibeErros(1020, "", 16, "Método: Verificação Chave Principal - Mov. Header", 1)
+            Call oErr.CR_ExibeErros(1020, "", vbCritical, "Método: Verificação Chave Principal - Mov. Header", 1)
             Exit Function
         End If
 
@@ -1020,7 +1020,7 @@ LclSai:
 
 LclErro2:
         Call oErr.CR_ExibeErros(Err.Number, _
-                                Err.Description, 16, _
+                                Err.Description, vbCritical, _
                                 "Método: Verificação Chave Principal - Mov. Header", 0)
 
         VerifChavePrinc = True
@@ -1038,13 +1038,13 @@ LclErro2:
         '---
         If mCnx Is Nothing Then
             '... Erro de Conexão com o BD
-            Call oErr.CR_ExibeErros(1002, "", 16, "Método: Verificação Chave Principal - Mov. Header", 1)
+            Call oErr.CR_ExibeErros(1002, "", vbCritical, "Método: Verificação Chave Principal - Mov. Header", 1)
             Exit Function
         End If
 
         If mTipoBanco = -1 Then
             '... Banco não informado
-            Call oErr.CR_ExibeErros(1020, "", 16, "Método: Verificação Chave Principal - Mov. Header", 1)
+            Call oErr.CR_ExibeErros(1020, "", vbCritical, "Método: Verificação Chave Principal - Mov. Header", 1)
             Exit Function
         End If
 
@@ -1107,7 +1107,7 @@ LclSai:
 
 LclErro:
         Call oErr.CR_ExibeErros(Err.Number, _
-                                Err.Description, 16, _
+                                Err.Description, vbCritical, _
                                 "Método: Verificação Chave Principal - Mov. Header", 0)
 
         RemoveChavePrinc = False
@@ -1128,7 +1128,7 @@ LclErro:
 
         If mBuscaChave = False Then
             '... Erro - Operacao sem busca da chave primaria
-            Call oErr.CR_ExibeErros(1024, "", 16, "Método: Salva", 1)
+            Call oErr.CR_ExibeErros(1024, "", vbCritical, "Método: Salva", 1)
             mRetorno = 2
             Exit Sub
         End If
@@ -1139,14 +1139,14 @@ LclErro:
                 '... Ok - Inclusao
             Else
                 '... Erro - Chave primária não existente
-                Call oErr.CR_ExibeErros(45, "", 16, "Método: Salva", 0)
+                Call oErr.CR_ExibeErros(45, "", vbCritical, "Método: Salva", 0)
                 mRetorno = 2
                 Exit Sub
             End If
         Else
             If pModo = 1 Then
                 '... Erro - Chave primária ja existente
-                Call oErr.CR_ExibeErros(15, "", 16, "Método: Salva", 0)
+                Call oErr.CR_ExibeErros(15, "", vbCritical, "Método: Salva", 0)
                 mRetorno = 2
                 Exit Sub
             Else
@@ -1302,7 +1302,7 @@ LclSai:
         Exit Sub
 
 LclErro:
-        If oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Salva", 0) = 4 Then
+        If oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Salva", 0) = 4 Then
             Call VerifChavePrinc()
             Resume
         End If
@@ -1393,7 +1393,7 @@ LclSai:
         Exit Sub
 
 LclErro:
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: SalvaSalvaStatusDetalhe", 0)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: SalvaSalvaStatusDetalhe", 0)
 
         mRetorno = 2
 
@@ -1680,7 +1680,7 @@ LclErro:
 
 LclErro:
 10970:  VBLibrary.VB6Methods.MsgBox6("PC 81 Lin.: " & Erl() & " Mens.:" & Err.Description, MsgBoxStyle.Information, "Aviso")
-10975:  Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MoveDados", 0)
+10975:  Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MoveDados", 0)
 
 10980:  mRetorno = 2
 10985:
@@ -1731,7 +1731,7 @@ LclErro:
         Exit Sub
 
 LclErro:
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Exclui", 0)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Exclui", 0)
         mRetorno = 2
 
     End Sub

@@ -228,7 +228,7 @@ Finaliza:
 ' Any failure lands here, including a missing connection or a failed write. It sets Retorno to 2
 ' and then resumes at Finaliza.
 TrataErro:
-10270:      CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 0, "Método: Salva - Linha: " & Erl(), 0)
+10270:      CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbOKOnly, "Método: Salva - Linha: " & Erl(), 0)
 10275:      mvarRetorno = 2
 10280:      Resume Finaliza
     End Sub
@@ -326,7 +326,7 @@ TrataErro:
 10075:      mvarRetorno = 0
 10080:      Exit Sub
 TrataErro:
-10090:      CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 0, "Método: Exclui - Linha: " & Erl(), 0)
+10090:      CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbOKOnly, "Método: Exclui - Linha: " & Erl(), 0)
 10095:      mvarRetorno = 2
 10100:
     End Sub

@@ -147,7 +147,7 @@ Friend Class oCST_DEPARA
 
 		'-- Verifica se BD Foi SETADO
 		If mTipoBanco = -1 Then
-			Call CR77Lib.oErr.CR_ExibeErros(1020, "", 16, "Método: CalcNroRegs", 1)
+			Call CR77Lib.oErr.CR_ExibeErros(1020, "", vbCritical, "Método: CalcNroRegs", 1)
 			CalcNroRegs = 0
 			Exit Function
 		End If
@@ -176,7 +176,7 @@ Friend Class oCST_DEPARA
 		If oSQL.CR_Traduz(mSQL, False) Then
 			oRst = mCnx.Execute(oSQL.CR_SQLGerado, , 0)
 		Else
-			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, 16, "Método: CalcNroRegs", 0)
+			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, vbCritical, "Método: CalcNroRegs", 0)
 			GoTo CalcNroRegs_Sai
 		End If
 		'--
@@ -197,7 +197,7 @@ CalcNroRegs_Err:
 
 		'-- Exibe BOX de erro
 		'--
-		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: CalcNroRegs", 0)
+		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: CalcNroRegs", 0)
 
 		'--
 		CalcNroRegs = 0
@@ -237,7 +237,7 @@ CalcNroRegs_Err:
 		If oSQL.CR_Traduz(mSQL, False) Then
 			oRst = mCnx.Execute(oSQL.CR_SQLGerado, , 0)
 		Else
-			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, 16, "Método: Edita", 0)
+			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, vbCritical, "Método: Edita", 0)
 			mRetorno = 2
 			Exit Sub
 		End If
@@ -273,7 +273,7 @@ CalcNroRegs_Err:
 		If oSQL.CR_Traduz(mSQL, False) Then
 			mCnx.Execute(oSQL.CR_SQLGerado)
 		Else
-			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, 16, "Método: Edita", 0)
+			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, vbCritical, "Método: Edita", 0)
 			mRetorno = 2
 			Exit Sub
 		End If
@@ -295,7 +295,7 @@ Edita_Err:
 
 		'-- Exibe BOX de erro
 		'--
-		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Edita", 0)
+		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Edita", 0)
 
 		'--
 		mRetorno = 2
@@ -336,7 +336,7 @@ Edita_Err:
 		If oSQL.CR_Traduz(mSQL, False) Then
 			mCnx.Execute(oSQL.CR_SQLGerado)
 		Else
-			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, 16, "Método: Exclui", 0)
+			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, vbCritical, "Método: Exclui", 0)
 			mRetorno = 2
 			Exit Sub
 		End If
@@ -355,7 +355,7 @@ Exclui_Err:
 
 		'-- Exibe BOX de erro
 		'--
-		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Exclui", 0)
+		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Exclui", 0)
 
 		'--
 		mRetorno = 2
@@ -395,7 +395,7 @@ Exclui_Err:
 		If oSQL.CR_Traduz(mSQL, False) Then
 			oRst = mCnx.Execute(oSQL.CR_SQLGerado, , 0)
 		Else
-			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, 16, "Método: Inclui", 0)
+			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, vbCritical, "Método: Inclui", 0)
 			mRetorno = 2
 			Exit Sub
 		End If
@@ -443,7 +443,7 @@ Exclui_Err:
 		If oSQL.CR_Traduz(mSQL, False) Then
 			mCnx.Execute(oSQL.CR_SQLGerado)
 		Else
-			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, 16, "Método: Inclui", 0)
+			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, vbCritical, "Método: Inclui", 0)
 			mRetorno = 2
 			Exit Sub
 		End If
@@ -465,7 +465,7 @@ Inclui_Err:
 
 		'-- Exibe BOX de erro
 		'--
-		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Inclui", 0)
+		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Inclui", 0)
 
 		'--
 		mRetorno = 2
@@ -516,13 +516,13 @@ Inclui_Err:
 
 		'-- Verifica se BD Foi SETADO
 		If mCnx Is Nothing Then
-			Call CR77Lib.oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSet", 1)
+			Call CR77Lib.oErr.CR_ExibeErros(1002, "", vbCritical, "Método: MontaSet", 1)
 			mRetorno = 2
 			Exit Sub
 		End If
 		'-- Verifica se BD Foi SETADO
 		If mTipoBanco = -1 Then
-			Call CR77Lib.oErr.CR_ExibeErros(1020, "", 16, "Método: MontaSet", 1)
+			Call CR77Lib.oErr.CR_ExibeErros(1020, "", vbCritical, "Método: MontaSet", 1)
 			mRetorno = 2
 			Exit Sub
 		End If
@@ -564,7 +564,7 @@ Inclui_Err:
 		If oSQL.CR_Traduz(mSQL, False) Then
 			mRst = mCnx.Execute(oSQL.CR_SQLGerado, , 0)
 		Else
-			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, 16, "Método: MontaSet", 0)
+			Call CR77Lib.oErr.CR_ExibeErros(1019, oSQL.CR_MsgErro & vbNewLine & oSQL.CR_SQLGerado, vbCritical, "Método: MontaSet", 0)
 			mRetorno = 2
 			Exit Sub
 		End If
@@ -589,7 +589,7 @@ MontaSet_Err:
 
 		'-- Exibe BOX de erro
 		'--
-		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSet", 0)
+		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MontaSet", 0)
 
 		'--
 		mRetorno = 2
@@ -640,7 +640,7 @@ MoveDados_Err:
 
 		'-- Exibe BOX de erro
 		'--
-		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MoveDados", 0)
+		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MoveDados", 0)
 
 		'--
 		mRetorno = 2
