@@ -239,7 +239,7 @@ L0:
         stBar.Panels(3).Text = "ATIVO"
         ' The Tag holds the lock toggle state: "D" means unlocked and "B" means locked.
         mnuArqOpc(3).Tag = "D"
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Me.Show(0)
         Exit Sub
 
@@ -248,7 +248,7 @@ L0:
 
 L1:
         fErroCargaMDI = True
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         VB6Methods.Unload6(Me)
     End Sub
 
@@ -276,7 +276,7 @@ L1:
 	Private Sub MDIForm_Unload(ByRef Cancel As Short) Handles MyBase.Unload
     On Error Resume Next
 
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
         Call CR_s77FechaCustomizacoes()
         HSIS.BDConexao = Nothing
         FMDI = Nothing
@@ -299,7 +299,7 @@ L1:
 
 	Private Sub mnuApropOpc_Click(ByRef Index As Short)
 
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         picSelEmp.Visible = False
 
@@ -316,12 +316,12 @@ L1:
                 f77ExpFichaFinancNewFlex.Show(0)
         End Select
 
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
 L0:
         oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Apropriação/Rateio")
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
     End Sub
 
@@ -405,7 +405,7 @@ L0:
     Private Sub mnuCadAuxOpc_Click(ByRef Index As Short)
 
         On Error GoTo L0
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
         picSelEmp.Visible = False
 
         Select Case Index
@@ -417,18 +417,18 @@ L0:
                 f77CadEspeciePagto.Show(0)
         End Select
 
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
 L0:
         oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Integração Financeira")
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
     End Sub
 
     Private Sub mnuCadOpc_Click(ByRef Index As Short)
 
         On Error GoTo L0
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
         picSelEmp.Visible = False
 
         Select Case Index
@@ -440,12 +440,12 @@ L0:
                 f77HistoricoContabilComplemento.Show(0)
         End Select
 
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
 L0:
         oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Contabilização")
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
     End Sub
 
@@ -459,7 +459,7 @@ L0:
     Private Sub mnuContOpc_Click(ByRef Index As Short)
 
         On Error GoTo L0
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
         picSelEmp.Visible = False
 
         Select Case Index
@@ -480,19 +480,19 @@ L0:
             Case 7
                 f77MovimContabilImprime.Show(0)
         End Select
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
 L0:
         oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Contabilização")
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
     End Sub
 
     Private Sub mnuIntFin_Click(ByRef Index As Short)
 
         On Error GoTo L0
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
         picSelEmp.Visible = False
 
         Select Case Index
@@ -514,12 +514,12 @@ L0:
                 End Select
         End Select
 
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
 L0:
         oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Integração Financeira")
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
     End Sub
 
@@ -672,16 +672,16 @@ L0:
             Case "EMPRESA"
                 mnuArqOpc_click(0)
             Case "CALENDAR"
-                Me.MousePointer = 11
+                Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
                 I_dArgRet = oCalend.CR_GetData("")
-                Me.MousePointer = 0
+                Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Case "CALC"
-                Me.MousePointer = 11
+                Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
                 ' The calculator is launched only if it is not already running.
                 If Not CR_f76Executando("Calculadora") Then
                     Shell("calc.exe", 1)
                 End If
-                Me.MousePointer = 0
+                Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Case "AJUDA"
                 mnuAjuOpc_click(0)
             Case "APRPROJ"

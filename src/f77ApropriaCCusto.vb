@@ -82,7 +82,7 @@ L1:
             Exit Sub
         End If
 
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         ' Zera Grid
         grCot.Rows = 1
@@ -157,7 +157,7 @@ L0:
         grCot.Col = 0
 
         nPrm = Nothing
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Exit Sub
 L1:
@@ -172,7 +172,7 @@ L1:
         F_ratCodIndic = txCodIndic.Text
         F_ratNomeIndic = txNomeIndic.Text
 
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         f77Cotacao.Show(1, Nothing)
 
@@ -196,7 +196,7 @@ L1:
 
         End If
 
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
     End Sub
 
@@ -304,7 +304,7 @@ L1:
             Exit Sub
         End If
 
-        VisualBasic6_Support.Screen6.MousePointer = 11
+        VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         oAudit.CR_Registra("Cálc. Apropriação por Centro de Custo")
 
@@ -393,7 +393,7 @@ L1:
 
         If iReg = 0 Then
             bRet = oErr.CR_Msg(16, vbCritical, "Crítica")
-            VisualBasic6_Support.Screen6.MousePointer = 0
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
 
@@ -480,7 +480,7 @@ L2:
 
 L3:
         CR_sResetProgresso()
-        VisualBasic6_Support.Screen6.MousePointer = 0
+        VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Exit Sub
 
@@ -574,7 +574,7 @@ L1:
     End Function
 
     Private Sub cmdPlst_Click(ByRef Index As Short)
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         PL1.DBClasse = HSIS.BDClasse
         PL1.DBConexao = HSIS.BDConexao
@@ -709,7 +709,7 @@ L1:
                     End If
                 End If
 
-                Me.MousePointer = 11
+                Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
                 Report1.LogOnServer(CR_oRegConexao.FonteDados, CR_oRegConexao.UserID, CR_oRegConexao.UserPWD)
 
@@ -799,7 +799,7 @@ L1:
         End Select
 
 L2:
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Exit Sub
 L3:
@@ -857,7 +857,7 @@ L3:
 
     Private Sub Form_Unload(ByRef Cancel As Short) Handles MyBase.Unload
 
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         ' The recordsets may never have been opened, so errors on Close are ignored to let the
         ' unload finish.
@@ -870,7 +870,7 @@ L3:
         Sql = ""
 
         VB6Methods.DoEvents6()
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         I_ProcGeracaoAtivo -= 1
 
@@ -926,7 +926,7 @@ L3:
                 txMultiplCotac.Text = ""
                 txDivisCotac.Text = ""
             End If
-            Me.MousePointer = 0
+            Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
 
@@ -951,14 +951,14 @@ L3:
 
         End Select
 
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
     End Sub
 
     Private Sub PL1_TrapError(ByVal Tipo As Short, ByVal CodErro As Integer, ByVal Descricao As String, ByVal OndeOcorreu As String) Handles PL1.TrapError
 
         oErr.CR_TrataErros(CodErro, Descricao, 16, "Picklist")
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
     End Sub
 

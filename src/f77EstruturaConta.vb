@@ -81,7 +81,7 @@ L1:
 		On Error GoTo L1
 		
 		' 11 is the hourglass pointer and 0 the default. Every exit path below resets it.
-		Me.MousePointer = 11
+		Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
         CrMsgAviso1.Exibe("Aguarde! Carregando a estrutura...")
 
         LWConta.Nodes.Clear()
@@ -98,7 +98,7 @@ L1:
             .TotalSet = True
             .MontaSet()
             If .Retorno <> 0 Then
-                Me.MousePointer = 0
+                Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
                 GoTo L0
             End If
             Dim wNode As VB6Node
@@ -126,12 +126,12 @@ L1:
 L0: 
         LWConta.ResumeLayout()
 		CrMsgAviso1.Fecha()
-		Me.MousePointer = 0
+		Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
 		Exit Sub
 L1: 
 		oErr.CR_ExibeErros(ERR.Number, ERR.Description, vbOKOnly, "Monta Lista Contas Mestras", 0)
-		Me.MousePointer = 0
+		Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 		Resume L0
 		
 	End Sub
@@ -220,7 +220,7 @@ L1:
             oErr.CR_Msg(202, vbInformation, "Crítica")
             Exit Sub
         End If
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
         CTLib.F_ctbCodPlanoContas = txCodPlanoContas.Text
         CTLib.F_ctbNomePlanoContas = lblPlano.Caption
 
@@ -239,7 +239,7 @@ L1:
         f77ContaContabil.Show(1, Nothing)
         VB6Methods.DoEvents6()
         Me.Refresh()
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
     End Sub
 
     Private Sub cmdPlst_Click(ByRef Index As Short)
@@ -248,7 +248,7 @@ L1:
             oErr.CR_Msg(202, vbInformation, "Crítica")
             Exit Sub
         End If
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
         PL1.Tipo = CRPLst80.crEnumTipoPickList.crPickList
         PL1.Indice = Index
         Select Case Index
@@ -404,8 +404,8 @@ L1:
     Private Sub Form_Unload(ByRef Cancel As Short) Handles MyBase.Unload
 
         On Error Resume Next
-        Me.MousePointer = 11
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
     End Sub
 
@@ -446,7 +446,7 @@ L1:
 	Private Sub sMostraTela()
 		
 		On Error GoTo L0
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
         With oCtaEstr
             .CodEmpresa = P_EmpPlnContbl
             .CodPlanoContas = txCodPlanoContas.Text
@@ -476,18 +476,18 @@ L1:
             End If
         End With
         lfLoading = False
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 L0: 
         oErr.CR_ExibeErros(ERR.Number, ERR.Description, vbOKOnly, "Exibição da Tela", 0)
         lfLoading = False
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
     End Sub
 
     Private Sub PL1_Change(ByVal Indice As Short, ByVal Status As Boolean) Handles PL1.Change
         ' False means the picklist closed without a choice, so nothing is reloaded.
         If Status = False Then
-            Me.MousePointer = 0
+            Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
         Select Case Indice
@@ -500,12 +500,12 @@ L0:
                 sMostraContas()
                 CRTBAR1.CR_SetBarra("1022201")
         End Select
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
     End Sub
 
     Private Sub PL1_TrapError(ByVal Tipo As Short, ByVal CodErro As Integer, ByVal Descricao As String, ByVal OndeOcorreu As String) Handles PL1.TrapError
         oErr.CR_TrataErros(CodErro, Descricao, 16, "Picklist")
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
     End Sub
 
     Private Sub txCodContaEstrutMestra_LostFocus() Handles txCodContaEstrutMestra.LostFocus
@@ -547,7 +547,7 @@ L0:
                 If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
                 If fNaoPodeAlterar(fSqlContasVinculadas()) Then Exit Sub
                 If oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = vbYes Then
-                    Me.MousePointer = 11
+                    Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
                     With oCtaEstr
                         .CodEmpresa = P_EmpPlnContbl
                         .CodPlanoContas = txCodPlanoContas.Text
@@ -570,7 +570,7 @@ L0:
                     txDenominacao.SetFocus()
                     Exit Sub
                 End If
-                Me.MousePointer = 11
+                Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
                 With oCtaEstr
                     .CodEmpresa = P_EmpPlnContbl
                     .CodPlanoContas = txCodPlanoContas.Text
@@ -602,7 +602,7 @@ L0:
                 f77EstruturaContaImprime.Show(0, Nothing)
         End Select
 L0:
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 L1:
         oErr.CR_ExibeErros(ERR.Number, ERR.Description, vbCritical, "Operação", 0)

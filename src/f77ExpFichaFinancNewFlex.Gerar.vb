@@ -273,7 +273,7 @@ Partial Friend Class f77ExpFichaFinancNewFlex
             Next vtTpFolha
         End If
         'UPGRADE_WARNING: Le résultat de l'accès à un membre de AbsMouseCursor possède un nouveau comportement. Cliquez pour obtenir plus d'informations : 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"'
-        VisualBasic6_Support.Screen6.MousePointer = 11 ' VBRUN.MousePointerConstants.vbHourglass
+        VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass ' VBRUN.MousePointerConstants.vbHourglass
         ' Seleção de Situação
         NroAuxTpFolha = 0
         ReDim Preserve vSituacao(NroAuxTpFolha)
@@ -1372,7 +1372,7 @@ L1:
             dsetaux = Nothing
         End If
         'UPGRADE_WARNING: Le résultat de l'accès à un membre de AbsMouseCursor possède un nouveau comportement. Cliquez pour obtenir plus d'informations : 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"'
-        VisualBasic6_Support.Screen6.MousePointer = 0
+        VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
 ' No message for 32755; every error resumes at L1 so the file and recordsets are still closed.

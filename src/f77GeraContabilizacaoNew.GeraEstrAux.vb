@@ -376,7 +376,7 @@ ErrorHandler:
             Exit Sub
         End If
 
-        MousePointer = 11
+        MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         ' Cutting the grid to the header row clears the previous search. The rows are then
         ' presized from the grid height to fill the visible area.
@@ -470,7 +470,7 @@ LiberaVar:
 
         oFolha = Nothing
 
-        MousePointer = 0
+        MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
 ErrorHandler:

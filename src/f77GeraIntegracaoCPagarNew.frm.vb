@@ -1501,7 +1501,7 @@ ProxEmpresa:
 ' Validation failures inside the phases jump here and end the run for all remaining companies. The
 ' undo in the error handler does not run on these paths, so rows already saved stay.
 fim:
-15690:  VisualBasic6_Support.Screen6.MousePointer = 0
+15690:  VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 15695:  Exit Sub
 15700:
 ' CR_TrataErros decides the next step. A return of 4 retries the failing statement and 5 skips it.

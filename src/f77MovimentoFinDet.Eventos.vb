@@ -20,7 +20,7 @@ Partial Friend Class f77MovimentoFinDet
 
         ' Hourglass cursor while the list is set up. Each early return below resets it to 0
         ' itself.
-        Me.MousePointer = 11
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         ' The connection and class are assigned on every call, so every lookup runs against the
         ' current login's database.
@@ -155,13 +155,13 @@ Partial Friend Class f77MovimentoFinDet
                 ' is not opened.
                 If Trim(TxDetalhe(7).Text) = "" Then
                     MsgBox6("Informe uma filial no campo Cód. Filial Humanus!", MsgBoxStyle.Critical, "Crítica")
-                    Me.MousePointer = 0
+                    Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
                     Return
                 End If
 
                 If Trim(TxDetalhe(33).Text) = "" Then
                     MsgBox6("Informe um tipo de pessoa no campo Tipo Pessoa Colaborador!", MsgBoxStyle.Critical, "Crítica")
-                    Me.MousePointer = 0
+                    Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
                     Return
                 End If
 
@@ -213,7 +213,7 @@ Partial Friend Class f77MovimentoFinDet
                 ' is quoted the same way as above.
                 If Trim(TxDetalhe(49).Text) = "" Then
                     MsgBox6("Informe um projeto no campo Código do Projeto!", MsgBoxStyle.Critical, "Crítica")
-                    Me.MousePointer = 0
+                    Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
                     Return
                 End If
 
@@ -325,7 +325,7 @@ Partial Friend Class f77MovimentoFinDet
 
                 ' Deletion goes ahead only when the message returns 6, the Yes answer.
                 If CR77Lib.oErr.CR_Msg(12, vbQuestion + vbYesNo + vbDefaultButton2, "Exclusão") = 6 Then
-                    Me.MousePointer = 11
+                    Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
                     With oMovDetalhe
                         .Exclui()
@@ -449,7 +449,7 @@ Partial Friend Class f77MovimentoFinDet
 
 TrataSaida:
         ' Both the normal path and the error path end here, which restores the default cursor.
-        Me.MousePointer = 0
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
 TrataErro:

@@ -1426,7 +1426,7 @@ TrataErroFim:
         CType(GridHeader, System.Windows.Forms.Control).Enabled = True
         iCtrlExp = 0
 
-        Me.MousePointer = 0  ' vbDefault
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault  ' vbDefault
 
         Exit Sub
 
