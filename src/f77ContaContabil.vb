@@ -1152,7 +1152,7 @@ Trata_Erro:
     Private Sub txCaracOrgCentroCusto_KeyPress(ByRef KeyAscii As Short) Handles txCaracOrgCentroCusto.KeyPress
         ' 13 is Enter. An unknown cost center only shows a message here and is kept. SALVA checks
         ' it again and refuses to save.
-        If KeyAscii = 13 Then
+        If KeyAscii = System.Windows.Forms.Keys.Return Then
             '*** Atribui Máscara e Caracteristica Organizacional ***
             vrCaracOrgCentroCusto = txCaracOrgCentroCusto.Text
 

@@ -422,7 +422,7 @@ Trata_Erro:
 
         ' Enter (13) applies the same rule as LostFocus. Either path keeps llCompetencia and
         ' lsDtCompet in step, with 0 and "" when the field is empty.
-        If KeyAscii = 13 Then
+        If KeyAscii = System.Windows.Forms.Keys.Return Then
 
             If CRLib80.CRBiblioteca.GetTextBoxValue(txeCompet) <> "" Then
                 llCompetencia = CRLib80.CRBiblioteca.GetTextBoxValue(txeCompet)
@@ -451,7 +451,7 @@ Trata_Erro:
     ''' lsDtCompetF, with 0 and "" when the field is empty.
     ''' </summary>
     Private Sub txeCompetF_KeyPress(ByRef KeyAscii As Short) Handles txeCompetF.KeyPress
-        If KeyAscii = 13 Then
+        If KeyAscii = System.Windows.Forms.Keys.Return Then
 
             If CRLib80.CRBiblioteca.GetTextBoxValue(txeCompetF) <> "" Then
                 llCompetenciaF = CRLib80.CRBiblioteca.GetTextBoxValue(txeCompetF)

@@ -76,7 +76,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 	''' </summary>
 	Private Sub txeCompet_KeyPress(ByRef KeyAscii As Short) Handles txeCompet.KeyPress
 		
-		If KeyAscii = 13 Then
+		If KeyAscii = System.Windows.Forms.Keys.Return Then
 			If CRLib80.CRBiblioteca.GetTextBoxValue(txeCompet) <> "" Then
 				llCompetencia = CRLib80.CRBiblioteca.GetTextBoxValue(txeCompet)
 				lsDtCompet = CRLib80.CRBiblioteca.GetTextBoxValue(txeCompet)
@@ -101,7 +101,7 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 	
 	Private Sub txeCompetF_KeyPress(ByRef KeyAscii As Short) Handles txeCompetF.KeyPress
 		
-		If KeyAscii = 13 Then
+		If KeyAscii = System.Windows.Forms.Keys.Return Then
 			If CRLib80.CRBiblioteca.GetTextBoxValue(txeCompetF) <> "" Then
 				llCompetenciaF = CRLib80.CRBiblioteca.GetTextBoxValue(txeCompetF)
 				lsDtCompetF = CRLib80.CRBiblioteca.GetTextBoxValue(txeCompetF)

@@ -764,7 +764,7 @@ Ver_Erros:
 
 	Private Sub txContaMestra_KeyPress(ByRef KeyAscii As Short) Handles txContaMestra.KeyPress
 
-        If KeyAscii = 13 Then
+        If KeyAscii = System.Windows.Forms.Keys.Return Then
 
             KeyAscii = 0
 
@@ -810,7 +810,7 @@ Ver_Erros:
 
 	Private Sub txSubGrupo_KeyPress(ByRef KeyAscii As Short) Handles txSubGrupo.KeyPress
 
-        If KeyAscii = 13 Then
+        If KeyAscii = System.Windows.Forms.Keys.Return Then
 
             KeyAscii = 0
 
