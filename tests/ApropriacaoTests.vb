@@ -136,6 +136,17 @@ Public Class ApropriacaoTests
         f.Close()
     End Sub
 
+    ''' <summary>The allocation by project and lotação, run on the March payroll with its answer Yes; the form stays open.</summary>
+    Private Function GeraPorLotacao() As f77ApropriaProjetoLotac
+        Dim f As New f77ApropriaProjetoLotac
+        f.Show(0)
+        f.lstTpFolha.set_Selected(0, True)
+        BuscaEMarca(f)
+        Responde(DialogResult.Yes)
+        Aciona(f, "cmdGeraRateio_Click")
+        Return f
+    End Function
+
     <Fact>
     Public Sub ProjetoAtividadePorLotacao()
         Executa("DELETE FROM PROJETO_PESSOA_ATIV", "DELETE FROM RATEIO_PROJETO_ATIV", "DELETE FROM HIST_COD_GFIP",
@@ -144,12 +155,7 @@ Public Class ApropriacaoTests
                 "INSERT INTO SIS_OPCAO_MODULO (NroModulo, NroOpcao, Valor) VALUES (6, 8, '1') ON DUPLICATE KEY UPDATE Valor = '1'")
         CTLib.CT_TipoRateioProjeto = 1
         CTLib.CT_RateioProjetoLotac = 1
-        Dim f As New f77ApropriaProjetoLotac
-        f.Show(0)
-        f.lstTpFolha.set_Selected(0, True)
-        BuscaEMarca(f)
-        Responde(DialogResult.Yes)
-        Aciona(f, "cmdGeraRateio_Click")
+        Dim f = GeraPorLotacao()
         ' The lotação split (by the movements' shares) comes first; each lotação's share then goes to the activity.
         Assert.Equal(750.0, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'L2' AND rtlCodigoRubrica = 10"))
         Assert.Equal(250.0, Valor("SELECT rtpValorMonetario FROM RATEIO_PROJETO_ATIV WHERE rtpCodProjeto = 'P1' AND rtpCodAtividade = 'A1' AND rtpCodLotacao = 'L1'"))
@@ -166,12 +172,7 @@ Public Class ApropriacaoTests
                 "INSERT INTO HIST_COD_GFIP VALUES (901, '2024-03-11', '001', NULL), (901, '2024-03-21', '001', '0007')",
                 "INSERT INTO SIS_OPCAO_MODULO (NroModulo, NroOpcao, Valor) VALUES (6, 8, '2') ON DUPLICATE KEY UPDATE Valor = '2'")
         CTLib.CT_RateioProjetoLotac = 1
-        Dim f As New f77ApropriaProjetoLotac
-        f.Show(0)
-        f.lstTpFolha.set_Selected(0, True)
-        BuscaEMarca(f)
-        Responde(DialogResult.Yes)
-        Aciona(f, "cmdGeraRateio_Click")
+        Dim f = GeraPorLotacao()
         ' A code without reserve keeps the header's G1; code 7 holds 11 of the month's 31 days, and
         ' 11 of the 1552 days since the contract's start.
         Assert.Equal(645.16, Valor("SELECT rtlValorMonetario FROM RATEIO_LOTAC WHERE rtlCodLotacao = 'G1' AND rtlCodigoRubrica = 10"))
@@ -183,13 +184,8 @@ Public Class ApropriacaoTests
     <Fact>
     Public Sub ProjetoSemUnicoPreponderanteVaiAoResumo()
         Executa("UPDATE PROJETO_PESSOA SET pjpPreponderante = 1")
-        Dim f As New f77ApropriaProjetoLotac
-        f.Show(0)
-        f.lstTpFolha.set_Selected(0, True)
-        BuscaEMarca(f)
-        Responde(DialogResult.Yes)
         IO.File.Delete(IO.Path.Combine(CR77LibLogin.HSIS.DiretorioTemp, "APJ" & Format(CR77LibLogin.HSIS.NroEstacao, "00000") & ".LOG"))
-        Aciona(f, "cmdGeraRateio_Click")
+        Dim f = GeraPorLotacao()
         ' Nothing is allocated to a person with two main projects; the summary window lists the person.
         Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM RATEIO_PROJETO")))
         Assert.Contains("Ocorrências no Cálculo da Apropriação por Projeto", Dialogos)

@@ -208,16 +208,7 @@ Public Class IntegracaoTests
         Executa("DELETE FROM FILIAL WHERE filNroFilial = 2")
         Executa("INSERT INTO FILIAL (filCodEmpresa, filNroFilial, filNomeFilial, filHabilitado) VALUES (?, 2, ?, 0)", "001", "Filial 2")
         For Each f As Object In New Object() {New ZentaRia.f77GeraIntegracaoCPagarNew, New ZentaRia.f77GeraIntegracaoCPagar}
-            f.Show()
-            BaseTeste.Responde(DialogResult.OK)
-            If TypeOf f Is ZentaRia.f77GeraIntegracaoCPagarNew Then
-                f.lstEmpresa.Selected(0) = True
-                Chama(f, "lstEmpresa_Click")
-            End If
-            f.lstFilial.Selected(1) = True
-            Seleciona(f)
-            Chama(f, "cmdGeraCtbl_Click")
-            f.Close()
+            GeraNaTela(f, 1)
         Next
         Executa("DELETE FROM FILIAL WHERE filNroFilial = 2")
         Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM CONTABIL_TRAB_PROJ_ATIV_CPAG")))
@@ -235,17 +226,23 @@ Public Class IntegracaoTests
             Executa("DELETE FROM MAPA_CUSTO")
             Executa("INSERT INTO CENTRO_CUSTO (ccuCodEmpresa, ccuCodCentroCusto, ccuDenominacao) VALUES (?, ?, ?)", "001", "CC3", "Centro 3")
             Executa("INSERT INTO MAPA_CUSTO (mapCodEmpresa, mapCodLotacao, mapCodCentroCusto, mapParticipacao) VALUES (?, ?, ?, 64.02), (?, ?, ?, 0.07), (?, ?, ?, 35.91)", "001", "L1", "CC1", "001", "L1", "CC2", "001", "L1", "CC3")
-            f.Show()
-            BaseTeste.Responde(DialogResult.OK)
-            If TypeOf f Is ZentaRia.f77GeraIntegracaoCPagarNew Then
-                f.lstEmpresa.Selected(0) = True
-                Chama(f, "lstEmpresa_Click")
-            End If
-            Seleciona(f)
-            Chama(f, "cmdGeraCtbl_Click")
-            f.Close()
+            GeraNaTela(f)
             Assert.Equal(1000.01, CDbl(Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB_PROJ_ATIV_CPAG")), 2)
         Next
+    End Sub
+
+    ''' <summary>Runs form f as the user does: the first company (the New form), branch pFilial when given, March's run and species, then Gera.</summary>
+    Private Shared Sub GeraNaTela(ByVal f As Object, Optional ByVal pFilial As Short = -1)
+        f.Show()
+        BaseTeste.Responde(DialogResult.OK)
+        If TypeOf f Is ZentaRia.f77GeraIntegracaoCPagarNew Then
+            f.lstEmpresa.Selected(0) = True
+            Chama(f, "lstEmpresa_Click")
+        End If
+        If pFilial >= 0 Then f.lstFilial.Selected(pFilial) = True
+        Seleciona(f)
+        Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
     End Sub
 
     ''' <summary>
