@@ -276,6 +276,7 @@ Partial Friend Class f77RateioLotacao
         nCodPessoaAnt = 0
         Dim nCodBaseAnt As Short
         Dim sChaveFolhaAnt As String = ""
+        Dim sChaveFolha As String
         While Not dset.EOF
             ' The provisions, deductions and net-pay rubrics are skipped here. They are computed
             ' in the second phase from the rows this phase writes.
@@ -953,10 +954,11 @@ Proxima:
                 ' The base amounts are cached per person, base rubric and sheet. When none
                 ' changes, nCont1, tbLotac, tbTotParLot and nTotBase keep the values from the
                 ' previous lookup.
-                If dset.Fields("fihCodPessoa").value <> nCodPessoaAnt Or dset.Fields("rubRateioRubrBase").value <> nCodBaseAnt Or CStr(dset.Fields("fihTipoFolha").value) & "|" & CStr(dset.Fields("fihTipoFolhaSecund").value) & "|" & CStr(dset.Fields("fihDtInicVigencia").value) & "|" & CStr(dset.Fields("finCaracFolha").value) <> sChaveFolhaAnt Then
+                sChaveFolha = CStr(dset.Fields("fihTipoFolha").value) & "|" & CStr(dset.Fields("fihTipoFolhaSecund").value) & "|" & CStr(dset.Fields("fihDtInicVigencia").value) & "|" & CStr(dset.Fields("finCaracFolha").value)
+                If dset.Fields("fihCodPessoa").value <> nCodPessoaAnt Or dset.Fields("rubRateioRubrBase").value <> nCodBaseAnt Or sChaveFolha <> sChaveFolhaAnt Then
                     nCodPessoaAnt = dset.Fields("fihCodPessoa").value
                     nCodBaseAnt = dset.Fields("rubRateioRubrBase").value
-                    sChaveFolhaAnt = CStr(dset.Fields("fihTipoFolha").value) & "|" & CStr(dset.Fields("fihTipoFolhaSecund").value) & "|" & CStr(dset.Fields("fihDtInicVigencia").value) & "|" & CStr(dset.Fields("finCaracFolha").value)
+                    sChaveFolhaAnt = sChaveFolha
                     Sql = "SELECT rtlCodLotacao, "
 
                     ' For database class 4 the stored value is cast to double before it is
