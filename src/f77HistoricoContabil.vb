@@ -64,6 +64,7 @@ Partial Friend Class f77HistoricoContabil
                 CRTBAR1.CR_SetBarra("2222101")
 
             Case "EXCLUI"
+                If CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) = False Then Exit Sub
 
                 lsSQL = "SELECT ccoCodComplHistorico FROM CONTA_CONTABIL "
                 ' Doubling single quotes keeps the company code a single SQL string literal.

@@ -32,7 +32,7 @@ Partial Friend Class f77HistoricoContabilComplemento
                 txCodCplHistorico.SetFocus()
                 CRTBAR1.CR_SetBarra("2222102")
             Case "EDITA"
-                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.priInclusao, 0) Then Exit Sub
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivAltera, 0) Then Exit Sub
                 frEdicao.Enabled = True
                 frEdicao.Caption = "Edição"
                 liModoEdicao = 0
@@ -41,7 +41,7 @@ Partial Friend Class f77HistoricoContabilComplemento
                 txCodCplHistorico.Enabled = False
                 CRTBAR1.CR_SetBarra("2222101")
             Case "EXCLUI"
-                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.priInclusao, 0) Then Exit Sub
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivExclui, 0) Then Exit Sub
                 lsSQL = "SELECT ccoCodComplHistorico FROM CONTA_CONTABIL "
                 ' Single quotes are doubled so the company code cannot end the SQL literal early,
                 ' and Val keeps the complement code numeric.

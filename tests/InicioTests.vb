@@ -81,6 +81,7 @@ Public Class InicioTests
         Consulta(sInsere, "OPER", HSIS.NroModulo, "ESPPAGTO", "0")
         Consulta(sInsere, "OPER", HSIS.NroModulo, "APROP", "0")
         Consulta(sInsere, "OPER", HSIS.NroModulo, "CPLHIST", "10000000")
+        Consulta(sInsere, "OPER", HSIS.NroModulo, "HSTCONTA", "11011")
         HSIS.UsrNome = "OPER"
         HSIS.UsrNivel = 1
         HSIS.UsrPrivilegioNivel = "11111"
@@ -90,6 +91,30 @@ Public Class InicioTests
         ' A resource's own privileges go to the form it opens.
         Assert.True(mMDI.mnuCadOpc(2).Enabled)
         Assert.Equal("10000000", ZentaRia.CTLib.PE_Priv.ComplHist)
+        ' There he may add complements but neither change nor delete them, and he may not delete a history.
+        Consulta("INSERT INTO COMPL_HISTORICO (cplCodEmpresa, cplCodComplHistorico, cplComplemento) VALUES (?, 905, ?)", "001", "Ref. teste")
+        Consulta("INSERT INTO HISTORICO_CONTABIL (hisCodEmpresa, hisCodHistorico, hisDenominacao) VALUES (?, 905, ?)", "001", "Teste")
+        Responde(DialogResult.Yes)
+        mMDI.mnuCadOpc(2).PerformClick()
+        Dim fCompl = ZentaRia.My.MyProject.Forms.f77HistoricoContabilComplemento
+        Linha(fCompl.grCot, "905")
+        Aciona(fCompl, "grCot_Click")
+        fCompl.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_EDITAR)
+        Dim fEditou As Boolean = fCompl.frEdicao.Enabled
+        fCompl.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
+        fCompl.Close()
+        mMDI.mnuCadOpc(1).PerformClick()
+        Dim fHist = ZentaRia.My.MyProject.Forms.f77HistoricoContabil
+        Linha(fHist.grCot, "905")
+        Aciona(fHist, "grCot_Click")
+        fHist.CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tpBotExcluir)
+        fHist.Close()
+        Dim iFicaram As Integer = Consulta("SELECT (SELECT COUNT(*) FROM COMPL_HISTORICO WHERE cplCodComplHistorico = 905) + COUNT(*) FROM HISTORICO_CONTABIL WHERE hisCodHistorico = 905").Fields(0).Value
+        Consulta("DELETE FROM COMPL_HISTORICO WHERE cplCodComplHistorico = 905")
+        Consulta("DELETE FROM HISTORICO_CONTABIL WHERE hisCodHistorico = 905")
+        Assert.False(fEditou)
+        Assert.Equal(2, iFicaram)
+        Assert.Equal({"Privilégio", "Privilégio", "Privilégio"}, Dialogos)
         Assert.False(mMDI.mnuApropRat.Enabled)
         Assert.False(mMDI.Toolbar_Button8.Enabled)
         Assert.True(mMDI.mnuContab.Enabled)
