@@ -227,6 +227,10 @@ Partial Friend Class f77GrupoContabil
 
             Case "EDITA"
 
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, crEnumPrivilegios.crPrivAltera, 0) Then
+                    Exit Sub
+                End If
+
                 Me.SSTab1.Tab = 1
                 Me.SSTab1.TabEnabled(1) = True
                 Me.SSTab1.TabCaption(1) = "Edicao"

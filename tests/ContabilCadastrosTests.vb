@@ -245,12 +245,22 @@ Public Class ContabilCadastrosTests
                 "INSERT INTO GRUPAMENTO (gsgCodEmpresa, gsgCodGrupo, gsgCodSubGrupo, gsgDenomGrupamento) VALUES ('001', 901, 1, 'Proventos'), ('001', 901, 2, 'Horas extras')",
                 "INSERT INTO GRUPAMENTO_CONTABILIZACAO (gcoCodEmpresa, gcoCodGrupo, gcoCodSubGrupo, gcoCodPlanoContas, gcoCodContaEstrutMestra, gcoPercentual, gcoReserva) VALUES ('001', 901, 1, 'T5', '20', 100, ''), ('001', 901, 2, 'T5', '20', 60, '')")
         Dim f As f77GrupoContabil = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabil
-        f.Show(0)
-        f.PL1.Retorno1 = "T5"
-        Aciona(f, "PL1_Change", CShort(0), True)
-        f.PL1.Retorno1 = "901"
-        Aciona(f, "PL1_Change", CShort(1), True)
-        Linha(f.grCot, "2")
+        ' A user who may not change the entries (CTBRUBR 10111) stays on the list.
+        CR77LibLogin.HSIS.UsrNivel = 1
+        CTLib.PE_Priv.ContabRubr = "10111"
+        Try
+            f.Show(0)
+            f.PL1.Retorno1 = "T5"
+            Aciona(f, "PL1_Change", CShort(0), True)
+            f.PL1.Retorno1 = "901"
+            Aciona(f, "PL1_Change", CShort(1), True)
+            Linha(f.grCot, "2")
+            Aciona(f, "grCot_DblClick")
+        Finally
+            CR77LibLogin.HSIS.UsrNivel = 0
+        End Try
+        Assert.Equal(0, f.SSTab1.Tab)
+        Assert.Contains("Privilégio", Dialogos)
         Aciona(f, "grCot_DblClick")
         Assert.Equal(1, f.SSTab1.Tab)
         Assert.Equal("Encargos", f.txDenomContaMestra.Text)
