@@ -331,11 +331,12 @@ Err_sMostraGrid:
     Private Sub txDenominacao_KeyPress(ByRef KeyAscii As Short) Handles txDenominacao.KeyPress
 
         If KeyAscii = System.Windows.Forms.Keys.Return Then
-            ' In insert mode Enter saves and then starts a new insert, which clears both boxes and
-            ' focuses the code box so entries can be typed one after another.
+            ' In insert mode Enter saves and, once the save has gone through (its refresh drops the
+            ' mode), starts a new insert, which clears both boxes and focuses the code box so entries
+            ' can be typed one after another. A failed save keeps the boxes as typed.
             If liModoEdicao = CTLib.I_INCLUI Then
                 CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
-                CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_INCLUI)
+                If liModoEdicao = CTLib.I_RNULL Then CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_INCLUI)
             Else
                 CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.TB_SALVA)
             End If

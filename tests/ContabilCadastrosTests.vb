@@ -237,6 +237,25 @@ Public Class ContabilCadastrosTests
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
+    ''' <summary>Histories typed one after another with Enter: a saved one clears the boxes for the next, one not saved stays as typed.</summary>
+    <Fact>
+    Public Sub HistoricoDigitadoComEnterSoLimpaOQueGravou()
+        Dim f As f77HistoricoContabil = Global.ZentaRia.My.MyProject.Forms.f77HistoricoContabil
+        f.Show(0)
+        f.CRTBAR1.CR_ClicaBotao(TB_INCLUI)
+        f.txCodHistorico.Text = "903"
+        f.txDenominacao.Text = "Provisão"
+        Aciona(f, "txDenominacao_KeyPress", CShort(Windows.Forms.Keys.Return))
+        Assert.Equal(1, Conta("SELECT COUNT(*) FROM HISTORICO_CONTABIL WHERE hisCodEmpresa = '001' AND hisCodHistorico = 903 AND hisDenominacao = 'Provisão'"))
+        Assert.Equal({"", ""}, {f.txCodHistorico.Text, f.txDenominacao.Text})
+        ' The same code again is not saved (Salva answers 15).
+        f.txCodHistorico.Text = "903"
+        f.txDenominacao.Text = "Provisão de férias"
+        Aciona(f, "txDenominacao_KeyPress", CShort(Windows.Forms.Keys.Return))
+        Assert.Equal({"903", "Provisão de férias"}, {f.txCodHistorico.Text, f.txDenominacao.Text})
+        VBLibrary.VB6Methods.Unload6(f)
+    End Sub
+
     ''' <summary>Two subgroups on one master account: a double-click on the second's row loads and saves that row.</summary>
     <Fact>
     Public Sub ContabilizacaoDaRubricaEditadaPeloDuploClique()
