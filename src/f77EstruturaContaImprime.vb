@@ -41,6 +41,7 @@ Partial Friend Class f77EstruturaContaImprime
 		Dim sMascCCtDetExt As String
 		Dim sMascCCtDetUsr As String
 		Dim sMascCCtExpUsr As String
+		Dim sMascCCtExpExt As String
 		
 		Dim sSelFormula As String
 		
@@ -60,6 +61,8 @@ Partial Friend Class f77EstruturaContaImprime
 			VBLibrary.VB6Methods.MsgBox6("Não há máscara de edição para a Conta Contábil!", MsgBoxStyle.Critical, "Crítica")
 			Exit Sub
 		End If
+		' The exported account's mask (18) is optional: without it its pattern stays empty.
+		CR77Lib.oModObj.CR_fGetMascEdicao(18, "global", sMaskEditCCtExp, sMascCCtExpExt)
 		
 		'--- Máscara de cta mestra externa...
 		
@@ -102,16 +105,16 @@ Partial Friend Class f77EstruturaContaImprime
 			End Select
 		Next 
 		
-		'--- Máscara de conta expurgo externa...
+		'--- Máscara de conta exportada externa...
 		For iCon = 1 To 30
-			Select Case Mid(sMaskEditCCtExp, iCon, 1)
+			Select Case Mid(sMascCCtExpExt, iCon, 1)
 				Case Chr(32)
 					Exit For
 				Case Chr(64)
 					sMascCCtExpUsr = sMascCCtExpUsr & "X"
 				Case Chr(92)
 				Case Else
-					sMascCCtExpUsr = sMascCCtExpUsr & Mid(sMaskEditCCtExp, iCon, 1)
+					sMascCCtExpUsr = sMascCCtExpUsr & Mid(sMascCCtExpExt, iCon, 1)
 			End Select
 		Next 
 		

@@ -73,6 +73,18 @@ Public Class ContabilCadastrosTests
         VBLibrary.VB6Methods.Unload6(f)
     End Sub
 
+    ''' <summary>The structure report prints the exported accounts with the pattern of their mask (18).</summary>
+    <Fact>
+    Public Sub EstruturaImprimeMascaraDaContaExportada()
+        ApagaRelatorio("rrctes")
+        Dim r As f77EstruturaContaImprime = Global.ZentaRia.My.MyProject.Forms.f77EstruturaContaImprime
+        r.Show(0)
+        r.opRel(0).Value = True
+        Clica(r.CRTBAR1, "IMPRIME")
+        Assert.Contains("Formula4=maskImpCtaExp= 'XXXXXXXXXXXXXXXXX'", Relatorio("rrctes"))
+        VBLibrary.VB6Methods.Unload6(r)
+    End Sub
+
     ''' <summary>A master account that a detail account uses is not deleted.</summary>
     <Fact>
     Public Sub EstruturaEmUsoNaoEExcluida()
