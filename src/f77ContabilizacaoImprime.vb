@@ -219,6 +219,7 @@ TrataErro:
         Dim gstrMask2 As String
         Dim gstrMask3 As String
         Dim gstrMask4 As String
+        Dim gstrMask5 As String
         Dim gstrMask6 As String
         Dim gstrMask7 As String
         Dim gstrMask8 As String
@@ -408,6 +409,8 @@ EscolheArquivo:
             MsgBox6("Não há máscara de edição para a Conta Contábil!", MsgBoxStyle.Critical, "Crítica")
             Exit Sub
         End If
+        ' The exported account's mask (18) is optional: without it its pattern stays empty.
+        oModObj.CR_fGetMascEdicao(18, "global", gstrMask5, gstrMask4)
 
         ' Turns an edit mask into a print pattern. It scans at most 30 characters and stops at the
         ' first space. "@" becomes "X", "\" is dropped and any other character is kept, so
