@@ -100,9 +100,9 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
         ' code, and index 0 is skipped.
         Dim byFilial As Short
         ' True keeps the row's own filial, lotação, cost center, project and activity. False
-        ' substitutes iNroFilialGer, sCodLotacGer and, when it is not empty, sCodCCustoGer. The
-        ' False branch does not assign CodProjeto or CodAtividade, so oCtTrab keeps the values of
-        ' the previous row. Rules: iCtblTransf 0 always gives True. With 1, it is False only for
+        ' substitutes iNroFilialGer, sCodLotacGer and, when it is not empty, sCodCCustoGer, and
+        ' keeps the row's own project and activity as True does.
+        ' Rules: iCtblTransf 0 always gives True. With 1, it is False only for
         ' grouping "PA" when a transfer applies. With 2 and no transfer, "P", "PA" and "PDC" rows
         ' are skipped; with a transfer, "PDD" rows are skipped and "PA" gives False.
         Dim BCompara As Boolean
@@ -733,6 +733,8 @@ Reinicio:
 12455:                          Else
 12460:                              .CodCentroCusto = sCodCCustoGer
 12465:                          End If
+                            .CodProjeto = dset.Fields("rtpCodProjeto").Value
+                            .CodAtividade = dset.Fields("rtpCodAtividade").Value
 12470:                      End If
 12475:                      sCampoAux = oModObj.CR_fGetjPatrAfetacaoCCusto(If(P_EmpCCusto = "000", P_EmpCCusto, sCodEmpresa), .CodCentroCusto)
 12480:                      .CodPatrAfetado = Strings.Left(sCampoAux, 17)
