@@ -549,6 +549,8 @@ B1:
 						Else
 							.CodCentroCusto = sCodCCustoGer
 						End If
+						.CodProjeto = dset.Fields("rtpCodProjeto").Value
+						.CodAtividade = dset.Fields("rtpCodAtividade").Value
 					End If
 
 					' A result centre on the account row overrides the cost centre chosen
