@@ -1100,7 +1100,8 @@ Partial Friend Class f77GeraContabilizacaoNew
                     Else
                         ' Rows with bPodeProc False are not dropped. They are posted to
                         ' iNroFilialGer and sCodLotacGer. The cost center is sCodCCustoGer when it
-                        ' is set, otherwise the mapped cost center. Amount, history and save still
+                        ' is set, otherwise the mapped cost center. Project and activity are the
+                        ' ones the branch above gives the mode. Amount, history and save still
                         ' run for them below.
                         oCtTrab.NroFilial = iNroFilialGer
                         If P_CstGlb = "CST0004" And vtCaractOrganiz(iCSG) = 27 Then
@@ -1108,6 +1109,13 @@ Partial Friend Class f77GeraContabilizacaoNew
                             oCtTrab.CodProjeto = dset.Fields("CodProjeto").Value
                         Else
                             oCtTrab.CodLotacao = sCodLotacGer
+                            If opContbl(2).Value = False And Not (P_CstGlb = "CST0041" And CheckGeraCUS.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked) Then
+                                oCtTrab.CodProjeto = "XXXXXXXXXXXXXXXXX"
+                                oCtTrab.CodAtividade = "XXXXXXXXXXXXXXXXX"
+                            ElseIf opContbl(2).Value And CT_TipoRateioProjeto <> 0 And opGeracao(3).Value = False Then
+                                oCtTrab.CodProjeto = dset.Fields("rtpCodProjeto").Value
+                                oCtTrab.CodAtividade = dset.Fields("rtpCodAtividade").Value
+                            End If
                         End If
                         If sCodCCustoGer = "" Then
                             oCtTrab.CodCentroCusto = dset.Fields("mapCodCentroCusto").Value  'ex: rtpCodProjeto

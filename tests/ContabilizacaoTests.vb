@@ -155,6 +155,43 @@ Public Class ContabilizacaoTests
         Assert.Equal({f.Caption}, BaseTeste.Dialogos)
     End Sub
 
+    ''' <summary>
+    ''' Account 2101 at scope 21 (postings by project and activity), grouping PA, and person 8
+    ''' after person 7 on lotação L1 with project P2, activity A2, moved there from L2 on 11/03
+    ''' (HIST_LOTACAO): 8's work lines go to L2 and keep 8's own project, and so do his postings.
+    ''' </summary>
+    <Fact>
+    Public Sub TransferidoGrupamentoPALevaSeuProjeto()
+        IntegracaoTests.Cenario()
+        IntegracaoTests.Executa("UPDATE CONTA_ESTRUTURA SET cstCaractOrganiz = 21")
+        IntegracaoTests.Executa("UPDATE GRUPAMENTO SET gsgCodGrupamento = ?", "PA")
+        IntegracaoTests.Executa("INSERT INTO FICHAFINANC_HEADER (fihCodEmpresa, fihNroFilial, fihCodLotacao, fihCodPessoa, fihDataCompet, fihTipoFolha, fihTipoFolhaSecund, fihDtInicVigencia, fihDtFimVigencia, fihCaracFolha, fihDataPagto, fihTipoSalario, fihCodRecebimento, fihTipoPessoa, fihCodMaoObra) VALUES (?, 1, ?, 8, 202403, ?, ?, ?, ?, 0, ?, ?, ?, ?, ?)", "001", "L1", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31", "M", "1", "E", "MO")
+        IntegracaoTests.Executa("INSERT INTO RATEIO_PROJETO_ATIV (rtpCodEmpresa, rtpCodProjeto, rtpCodAtividade, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorMonetario, rtpCodLotacao) VALUES (?, ?, ?, 8, ?, ?, 202403, ?, ?, 0, 100, 500, ?)", "001", "P2", "A2", "0101", "0101", "2024-03-01", "2024-03-31", "L1")
+        IntegracaoTests.Executa("REPLACE INTO PESSOA_FUNC (pfuCodPessoa, pfuDtInicioContrato) VALUES (8, ?)", "2020-01-01")
+        IntegracaoTests.Executa("INSERT INTO HIST_LOTACAO VALUES (8, ?, ?, 1, ?), (8, ?, ?, 1, ?)", "2020-01-01", "001", "L2", "2024-03-11", "001", "L1")
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 1
+        Dim f As Object = AbreMenu(3)
+        BaseTeste.Responde(DialogResult.Yes)
+        f.lstEmpresa.Selected(0) = True
+        f.lstTpFolha.Selected(0) = True
+        MarcaFolha(f, 1)
+        f.opContbl(2).Value = True
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+
+        Assert.Equal("L2 P2 A2", IntegracaoTests.Valor("SELECT DISTINCT CONCAT_WS(' ', cttCodLotacao, cttCodProjeto, cttCodAtividade) FROM CONTABIL_TRAB_PROJ_ATIV WHERE cttCodPessoa = 8"))
+        Assert.Equal(500.0, CDbl(IntegracaoTests.Valor("SELECT SUM(lctValorLancamento) FROM LCTO_CONTABIL_PROJ_ATIV WHERE lctProjeto = ? AND lctAtividadeProjeto = ?", "P2", "A2")), 2)
+
+        ' Then by lotação on the same screen, 8 first (on L0): his lines take the no-project mark, not the last run's project.
+        IntegracaoTests.Executa("INSERT INTO MAPA_CUSTO (mapCodEmpresa, mapCodLotacao, mapCodCentroCusto, mapParticipacao) VALUES (?, ?, ?, 100)", "001", "L0", "CC1")
+        IntegracaoTests.Executa("INSERT INTO RATEIO_LOTAC (rtlCodEmpresa, rtlNroFilial, rtlCodLotacao, rtlCodPessoa, rtlDataCompet, rtlTipoFolha, rtlTipoFolhaSecund, rtlDtInicVigencia, rtlDtFimVigencia, rtlCaracFolha, rtlCodigoRubrica, rtlValorMonetario, rtlValorReferencia, rtlDataPagto) VALUES (?, 1, ?, 8, 202403, ?, ?, ?, ?, 0, 100, 500, 30, ?)", "001", "L0", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31")
+        IntegracaoTests.Executa("UPDATE CONTA_ESTRUTURA SET cstCaractOrganiz = 1")
+        f.opContbl(1).Value = True
+        IntegracaoTests.Chama(f, "cmdGeraCtbl_Click")
+        f.Close()
+        ZentaRia.CTLib.CT_TipoRateioProjeto = 0
+        Assert.Equal("L2 XXXXXXXXXXXXXXXXX", IntegracaoTests.Valor("SELECT DISTINCT CONCAT_WS(' ', cttCodLotacao, cttCodProjeto) FROM CONTABIL_TRAB_PROJ_ATIV WHERE cttCodPessoa = 8"))
+    End Sub
+
     <Fact>
     Public Sub ImprimeMovimentoDoColaborador()
         IntegracaoTests.Cenario()
