@@ -59,7 +59,10 @@ Public Class ContabilCadastrosTests
         Dim r As f77EstruturaContaImprime = Global.ZentaRia.My.MyProject.Forms.f77EstruturaContaImprime
         r.optOpc(1).Value = True
         Clica(r.CRTBAR1, "IMPRIME")
-        Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'T5'", Relatorio("rrctes"))
+        Dim sJob As String = Relatorio("rrctes")
+        Assert.Contains("{CONTA_ESTRUTURA.cstCodPlanoContas} = 'T5'", sJob)
+        ' The exported accounts print with the pattern of their mask (18).
+        Assert.Contains("Formula4=maskImpCtaExp= 'XXXXXXXXXXXXXXXXX'", sJob)
         ' The summary report keeps the accounts without a cost centre.
         r.opRel(1).Value = True
         Clica(r.CRTBAR1, "IMPRIME")
@@ -71,18 +74,6 @@ Public Class ContabilCadastrosTests
         f.CRTBAR1.CR_ClicaBotao(tpBotExcluir)
         Assert.Equal(0, Conta("SELECT COUNT(*) FROM CONTA_ESTRUTURA WHERE cstCodPlanoContas = 'T5'"))
         VBLibrary.VB6Methods.Unload6(f)
-    End Sub
-
-    ''' <summary>The structure report prints the exported accounts with the pattern of their mask (18).</summary>
-    <Fact>
-    Public Sub EstruturaImprimeMascaraDaContaExportada()
-        ApagaRelatorio("rrctes")
-        Dim r As f77EstruturaContaImprime = Global.ZentaRia.My.MyProject.Forms.f77EstruturaContaImprime
-        r.Show(0)
-        r.opRel(0).Value = True
-        Clica(r.CRTBAR1, "IMPRIME")
-        Assert.Contains("Formula4=maskImpCtaExp= 'XXXXXXXXXXXXXXXXX'", Relatorio("rrctes"))
-        VBLibrary.VB6Methods.Unload6(r)
     End Sub
 
     ''' <summary>A master account that a detail account uses is not deleted.</summary>

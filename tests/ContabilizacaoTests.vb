@@ -22,22 +22,8 @@ Public Class ContabilizacaoTests
         Dim sJob As String = Relatorio("rrctan")
         Assert.Contains("{CONTA_CONTABIL.ccoCodPlanoContas} = 'PL1'", sJob)
         Assert.Contains("{LANCAMENTO_CONTABIL.lctDataCompet} = 202403", sJob)
-    End Sub
-
-    ''' <summary>The postings report prints the exported accounts with the pattern of their mask (18).</summary>
-    <Fact>
-    Public Sub ImprimeContabilizacaoComMascaraDaContaExportada()
-        IntegracaoTests.Cenario()
-        ApagaRelatorio("rrctan")
-        Dim f As New ZentaRia.f77ContabilizacaoImprime
-        f.Show()
-        BaseTeste.Responde(DialogResult.OK)
-        f.txeCompet.Text = "202403"
-        IntegracaoTests.Chama(f, "cmdPlst_Click", CShort(0))
-        f.opRel(0).Value = True
-        f.CRTBAR1.CR_ClicaBotao(CType(9, CRToolBar80.crEnumTBBotoes))
-        f.Close()
-        Assert.Contains("Formula4=maskImpCtaExp= 'XXXXXXXXXXXXXXXXX'", Relatorio("rrctan"))
+        ' The exported accounts print with the pattern of their mask (18).
+        Assert.Contains("Formula4=maskImpCtaExp= 'XXXXXXXXXXXXXXXXX'", sJob)
     End Sub
 
     <Fact>
