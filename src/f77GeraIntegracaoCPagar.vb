@@ -435,9 +435,9 @@ TrataErro:
     ''' and HoraChave. Phase 2 sums those rows per account of each selected payment species into
     ''' detail lines, grouped and filtered by the account's scope, and one title header with the
     ''' species' next title number. Phase 3 sets finProcMovIntFin = 1 on the payroll detail rows of
-    ''' the run. An error after phase 1 and before the first species is finished removes the run's
-    ''' titles, sets the species' numbers back and sets finProcMovIntFin = 0 on the payroll detail
-    ''' rows of the run's filter; after that, an error skips the failing statement.
+    ''' the run. An error after phase 1 stops the run and undoes it: it removes the run's titles,
+    ''' sets each species' number back and sets finProcMovIntFin = 0 on the payroll detail rows of
+    ''' the run's filter.
     ''' </summary>
     Private Sub cmdGeraCtbl_Click() Handles cmdGeraCtbl.Click
         Dim i, x, s, y, byFilial As Short
@@ -1036,10 +1036,9 @@ TrataErro:
             Case 5
                 Resume Next
         End Select
-        If TipoFile = 2 Then Resume Next
         If TipoFile = 0 Then Resume fim
-        ' Undo: the run's titles go, the species' numbers go back, and the payroll detail rows of
-        ' the run's filter get finProcMovIntFin = 0.
+        ' Undo: the run's titles go, each species' number goes back by its one title, and the
+        ' payroll detail rows of the run's filter get finProcMovIntFin = 0.
         VB6Methods.MsgBox6("Aguarde, removendo geração parcial em função do erro!", vbCritical, "Exclusão Geração Parcial")
         oMovFHea.ID_DATA_GERACAO = DataChave
         oMovFHea.ID_HORA_GERACAO = HoraChave
@@ -1052,7 +1051,7 @@ TrataErro:
                 .TotalSet = False
                 .MontaSet()
                 If .Retorno = 0 Then
-                    .InicNroSeqTitulo = NroSeqTituloOriginal
+                    .InicNroSeqTitulo = Val(.InicNroSeqTitulo) - 1
                     .BuscaChave()
                     .Salva(2)
                 End If

@@ -148,13 +148,14 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
         Dim wControleSituacao As String = ""
         Dim wUsrNome As String = ""
         Dim wEMAIL As String = ""
-        ' Number of payment species whose InicNroSeqTitulo was saved. The undo walks
-        ' vtCodEspecieProc from 1 to this count to reset them.
+        ' Number of payment species of the current company whose InicNroSeqTitulo was saved. The
+        ' undo walks vtCodEspecieProc from 1 to this count and gives each species the start number
+        ' that vtNroSeqTituloProc keeps beside it.
         Dim iEspProc As Short
+        Dim vtNroSeqTituloProc() As Integer
         Dim sEmailAprov As String = ""
         ' Output stage: 0 before any output, 1 once phase 1 rows exist, 2 once a payment species
-        ' has finished. At 2 the error handler resumes at the next statement instead of undoing.
-        ' From then on a failing statement is skipped and processing goes on.
+        ' has finished.
         Dim TipoFile As Short
         ' Last master account seen for characteristics 25 and 26; only the first result row of
         ' each such account is processed. It is cleared once per company, not once per payment
@@ -442,6 +443,8 @@ Reinicio:
 11340:  For icont = 0 To lstEmpresa.ListCount - 1
 11345:      If lstEmpresa.Selected(icont) Then
 11350:          sCodEmpresa = Strings.Left(lstEmpresa.List(icont), 3)
+                ' The undo covers this company's output alone: the species it numbers.
+                iEspProc = 0
                 'Vinculação Lotação vazio - cancela
 11355:          bAchou = fVerVincLot(sCodEmpresa)
 11360:          If bAchou = -1 Then
@@ -1436,6 +1439,8 @@ ProxConta:
 15400:              iEspProc = iEspProc + 1
 15405:              ReDim Preserve vtCodEspecieProc(iEspProc)
 15410:              vtCodEspecieProc(iEspProc) = dsetEP.Fields("CodEspecie").Value
+                    ReDim Preserve vtNroSeqTituloProc(iEspProc)
+                    vtNroSeqTituloProc(iEspProc) = NroSeqTituloOriginal
 15415:              oAudit.CR_Registra("Geração da Integração Contas a Pagar/Compet.Inicial: " & txeCompet.FormattedText & " Compet.Final:" & txeCompetF.FormattedText & "  Espécie de Pagamento: " & dsetEP.Fields("CodEspecie").Value & "-" & dsetEP.Fields("Denominacao").Value & " Data/Hora: " & DataChave & "/" & HoraChave)
 15420:              If dsetEP.Fields("GeracaoTitulo").Value = 0 And dsetEP.Fields("GeraHeader").Value = 1 Then
 15425:                  dsetEP.MoveNext()
@@ -1507,12 +1512,11 @@ fim:
 15695:  Exit Sub
 15700:
 ' CR_TrataErros decides the next step. A return of 4 retries the failing statement and 5 skips it.
-' Otherwise, once TipoFile is 2, the statement is skipped as well. Before that point, the output
-' of the current DataChave, HoraChave and company is undone: headers are removed through
-' oMovFHea.RemoveChavePrinc. Each species in vtCodEspecieProc gets InicNroSeqTitulo reset to
-' NroSeqTituloOriginal, which is the start value read for the last species opened, clamped at 0.
-' The payroll rows matching wFrom and wControleSituacao get finProcMovIntFin = 0. The handler then
-' resumes at fim, or restarts at Reinicio when no payroll rows match.
+' Otherwise the output of the current DataChave, HoraChave and company is undone and the run
+' stops: headers are removed through oMovFHea.RemoveChavePrinc. Each species in vtCodEspecieProc
+' gets back the InicNroSeqTitulo it had when this company opened it (vtNroSeqTituloProc), clamped
+' at 0. The payroll rows matching wFrom and wControleSituacao get finProcMovIntFin = 0. The handler
+' then resumes at fim, or restarts at Reinicio when no payroll rows match.
 TrataErro:
 15705:  If TamQuebra = 1 Then
 15710:      i = oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Geração Integração Contas a Pagar PC1: " & TamQuebra & " Lin.: " & Erl & " SQl.: " & wCompetencia)
@@ -1526,9 +1530,6 @@ TrataErro:
             Case 5
                 Resume Next
 15735:  End Select
-15740:  If TipoFile = 2 Then
-15745:      Resume Next
-15750:  End If
 15755:  VB6Methods.MsgBox6("Aguarde, removendo geração parcial em função do erro!", vbCritical, "Exclusão Geração Parcial")
 15760:  oMovFHea.ID_DATA_GERACAO = DataChave
 15765:  oMovFHea.ID_HORA_GERACAO = HoraChave
@@ -1541,7 +1542,7 @@ TrataErro:
 15800:          .TotalSet = False
 15805:          .MontaSet()
 15810:          If .Retorno = 0 Then
-15815:              .InicNroSeqTitulo = NroSeqTituloOriginal
+15815:              .InicNroSeqTitulo = vtNroSeqTituloProc(x)
 15820:              If CDbl(.InicNroSeqTitulo) < 0 Then
 15825:                  .InicNroSeqTitulo = 0
 15830:              End If

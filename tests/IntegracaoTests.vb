@@ -126,6 +126,24 @@ Public Class IntegracaoTests
         Assert.Equal({f.Caption}, BaseTeste.Dialogos)
     End Sub
 
+    ''' <summary>
+    ''' Both forms, species ESP1 (expense nature ND1) and ESP2 (titles from 20, no name) ticked: the
+    ''' error in ESP2's lines, after ESP1's title is done, stops the run and undoes it, each species
+    ''' getting its own number back.
+    ''' </summary>
+    <Fact>
+    Public Sub ErroNaSegundaEspecieDesfazAGeracao()
+        For Each f As Object In New Object() {New ZentaRia.f77GeraIntegracaoCPagarNew, New ZentaRia.f77GeraIntegracaoCPagar}
+            CenarioComProjeto(21)
+            Executa("UPDATE FIN_ESPECIE_PAGTO SET CodNatDespesa = ?", "ND1")
+            Executa("INSERT INTO FIN_ESPECIE_PAGTO (CodEmpresa, CodEspecie, Habilitado, GeracaoTitulo, GeraHeader, CodEmpresaPlanoContas, CodPlanoContas, CodContaEstruturaMestra, UtilizaCalendario, FloutDtTitulo, NroDiasFlout, SinalFlout, PagtoTitulo, InicNroSeqTitulo, CodFornecedor) VALUES (?, ?, 0, 1, 0, ?, ?, ?, 0, 0, 0, 0, 0, ?, ?)", "000", "ESP2", "001", "PL1", "2101", "20", "F1")
+            GeraNaTela(f, , , 2)
+            Assert.Equal({"Erro", "Exclusão Geração Parcial"}, BaseTeste.Dialogos)
+            Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE")))
+            Assert.Equal("10 20", Valor("SELECT GROUP_CONCAT(InicNroSeqTitulo ORDER BY CodEspecie SEPARATOR ' ') FROM FIN_ESPECIE_PAGTO"))
+        Next
+    End Sub
+
     ''' <summary>An account at scope 22 (by project) refuses the run before any payroll row is marked.</summary>
     <Fact>
     Public Sub AbrangenciaPorProjetoRecusaAGeracao()
@@ -251,8 +269,12 @@ Public Class IntegracaoTests
         Next
     End Sub
 
-    ''' <summary>Runs form f as the user does: the first company (the New form), branch pFilial when given, March's run and species, then Gera.</summary>
-    Private Shared Sub GeraNaTela(ByVal f As Object, Optional ByVal pFilial As Short = -1)
+    ''' <summary>
+    ''' Runs form f as the user does: the first company (the New form), branch pFilial when given,
+    ''' March's run and species (and the species of row pOutraEspecie when given), the payroll lines
+    ''' of option pRegAlvo, then Gera.
+    ''' </summary>
+    Private Shared Sub GeraNaTela(ByVal f As Object, Optional ByVal pFilial As Short = -1, Optional ByVal pRegAlvo As Short = 0, Optional ByVal pOutraEspecie As Short = 0)
         f.Show()
         BaseTeste.Responde(DialogResult.OK)
         If TypeOf f Is ZentaRia.f77GeraIntegracaoCPagarNew Then
@@ -261,6 +283,11 @@ Public Class IntegracaoTests
         End If
         If pFilial >= 0 Then f.lstFilial.Selected(pFilial) = True
         Seleciona(f)
+        If pOutraEspecie > 0 Then
+            f.grEspPg.Row = pOutraEspecie
+            Chama(f, "grEspPg_DblClick")
+        End If
+        f.opRegAlvo(pRegAlvo).Value = True
         Chama(f, "cmdGeraCtbl_Click")
         f.Close()
     End Sub
