@@ -56,10 +56,11 @@ Partial Friend Class f77GeraIntegracaoCPagar
     Public cmdPLst As VBLibrary.VB6ControlArray(Of VBLibrary.VB6CommandButton)
 
     ''' <summary>
-    ''' Sets finProcMovIntFin to pMarca on each payroll detail row that pSelecao (the run's FROM and
-    ''' WHERE) picks: phase 3 marks them 1, the undo after an error sets them back to 0.
+    ''' Sets finProcMovIntFin to pMarca on each payroll detail row of pFolhas (read with the run's
+    ''' FROM and WHERE) that was not integrated when read: phase 3 marks them 1, the undo after an
+    ''' error sets them back to 0. A row that an earlier run integrated keeps its mark.
     ''' </summary>
-    Private Sub sMarcaFolhas(ByVal pSelecao As String, ByVal pMarca As Short)
+    Private Sub sMarcaFolhas(ByVal pFolhas As ADODB.Recordset, ByVal pMarca As Short)
         Dim sSql As String
         Dim rs As ADODB.Recordset
         Dim cmd As ADODB.Command
@@ -67,7 +68,7 @@ Partial Friend Class f77GeraIntegracaoCPagar
         sSql = "UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = ? " & _
                 "WHERE finCodPessoa = ? AND finTipoFolha = ? AND finTipoFolhaSecund = ? " & _
                 "AND finDataCompet = ? AND finDtInicVigencia = ? AND finCaracFolha = ? AND finCodigoRubrica = ?"
-        rs = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & pSelecao, , 0)
+        rs = pFolhas
         Do While Not rs.EOF
             cmd = New ADODB.Command
             cmd.ActiveConnection = HSIS.BDConexao
@@ -80,7 +81,7 @@ Partial Friend Class f77GeraIntegracaoCPagar
             cmd.Parameters.Append(cmd.CreateParameter("pDtInicVigencia", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, Format(rs.Fields("finDtInicVigencia").Value, "yyyy-MM-dd")))
             cmd.Parameters.Append(cmd.CreateParameter("pCaracFolha", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, rs.Fields("finCaracFolha").Value))
             cmd.Parameters.Append(cmd.CreateParameter("pCodigoRubrica", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, rs.Fields("finCodigoRubrica").Value))
-            cmd.Execute()
+            If Val("" & rs.Fields("finProcMovIntFin").Value) <> 1 Then cmd.Execute()
             rs.MoveNext()
         Loop
     End Sub
@@ -436,8 +437,8 @@ TrataErro:
     ''' detail lines, grouped and filtered by the account's scope, and one title header with the
     ''' species' next title number. Phase 3 sets finProcMovIntFin = 1 on the payroll detail rows of
     ''' the run. An error after phase 1 stops the run and undoes it: it removes the run's titles,
-    ''' sets each species' number back and sets finProcMovIntFin = 0 on the payroll detail rows of
-    ''' the run's filter.
+    ''' sets each species' number back and sets finProcMovIntFin = 0 on the payroll detail rows that
+    ''' phase 3 marked.
     ''' </summary>
     Private Sub cmdGeraCtbl_Click() Handles cmdGeraCtbl.Click
         Dim i, x, s, y, byFilial As Short
@@ -469,6 +470,8 @@ TrataErro:
         Dim sFloutAP As String = ""
         Dim iCaract As Short
         Dim iCodHistorico As Short
+        ' The payroll rows of the run as phase 3 finds them, before it marks them; Nothing until then.
+        Dim dsetMarca As ADODB.Recordset
 
         On Error GoTo TrataErro
 
@@ -1021,7 +1024,8 @@ ProxConta:
         Loop
 
         ' Phase 3
-        sMarcaFolhas(wFrom & wControleSituacao, 1)
+        dsetMarca = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & wFrom & wControleSituacao, , 0)
+        sMarcaFolhas(HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & wFrom & wControleSituacao, , 0), 1)
         VB6Methods.MsgBox6("Rotina concluída com sucesso!", vbInformation, Me.Caption)
 
 fim:
@@ -1038,7 +1042,7 @@ TrataErro:
         End Select
         If TipoFile = 0 Then Resume fim
         ' Undo: the run's titles go, each species' number goes back by its one title, and the
-        ' payroll detail rows of the run's filter get finProcMovIntFin = 0.
+        ' payroll detail rows that phase 3 marked get finProcMovIntFin = 0.
         VB6Methods.MsgBox6("Aguarde, removendo geração parcial em função do erro!", vbCritical, "Exclusão Geração Parcial")
         oMovFHea.ID_DATA_GERACAO = DataChave
         oMovFHea.ID_HORA_GERACAO = HoraChave
@@ -1057,7 +1061,7 @@ TrataErro:
                 End If
             End With
         Next x
-        sMarcaFolhas(wFrom & wControleSituacao, 0)
+        If Not dsetMarca Is Nothing Then sMarcaFolhas(dsetMarca, 0)
         Resume fim
     End Sub
 

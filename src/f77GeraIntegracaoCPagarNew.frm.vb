@@ -137,15 +137,18 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
         ' after each payment species. With GeraHeader 3 it is also the value of the single summary
         ' detail, and the individual details are not saved.
         Dim dTotCredito As Double
-        ' FROM and WHERE of the phase 1 query. Phase 3 and the undo reuse it with
-        ' wControleSituacao, so a condition added here also narrows which payroll rows are marked
-        ' and unmarked.
+        ' FROM and WHERE of the phase 1 query. Phase 3 reuses it with wControleSituacao, so a
+        ' condition added here also narrows which payroll rows are marked, and so unmarked by the
+        ' undo.
         Dim wFrom As String = ""
         Dim sqlea As String = ""
         ' Option 0 selects payroll rows never integrated (finProcMovIntFin null or 0), and option
         ' 1 selects rows already integrated. With neither option set it stays empty and the status
         ' is not filtered.
         Dim wControleSituacao As String = ""
+        ' The payroll rows of the current company as phase 3 finds them, before it marks them;
+        ' Nothing until then. The undo sets back to 0 those that were not integrated yet.
+        Dim dsetMarca As ADODB.Recordset
         Dim wUsrNome As String = ""
         Dim wEMAIL As String = ""
         ' Number of payment species of the current company whose InicNroSeqTitulo was saved. The
@@ -436,15 +439,15 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
 11325:  Next ccid
 11330:  DataChave = VB6Methods.Format6(Today, "dd/mm/yyyy", 0, 0)
 11335:  HoraChave = VB6Methods.Format6(TimeOfDay, "hh:mm:ss", 0, 0)
-' Restart point of the loop over the selected companies. The undo jumps back here when the unmark
-' query finds no rows. The loop then starts again from the first selected company with the same
-' DataChave and HoraChave.
+' Start of the loop over the selected companies.
 Reinicio:
 11340:  For icont = 0 To lstEmpresa.ListCount - 1
 11345:      If lstEmpresa.Selected(icont) Then
 11350:          sCodEmpresa = Strings.Left(lstEmpresa.List(icont), 3)
-                ' The undo covers this company's output alone: the species it numbers.
+                ' The undo covers this company's output alone: the species it numbers and the
+                ' payroll rows its phase 3 marks.
                 iEspProc = 0
+                dsetMarca = Nothing
                 'Vinculação Lotação vazio - cancela
 11355:          bAchou = fVerVincLot(sCodEmpresa)
 11360:          If bAchou = -1 Then
@@ -1468,6 +1471,7 @@ ProxConta:
 15535:              GoTo FimMarcacao
 15540:          End If
 15545:          dset = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & wFrom & wControleSituacao, , 0)
+                dsetMarca = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & wFrom & wControleSituacao, , 0)
 15550:          i = CR_fSetProgresso("Geração Integração Contas a Pagar...", 1, "Inicializando... ", _
                                      "", 0)
 15555:          Do While dset.EOF = False
@@ -1515,8 +1519,8 @@ fim:
 ' Otherwise the output of the current DataChave, HoraChave and company is undone and the run
 ' stops: headers are removed through oMovFHea.RemoveChavePrinc. Each species in vtCodEspecieProc
 ' gets back the InicNroSeqTitulo it had when this company opened it (vtNroSeqTituloProc), clamped
-' at 0. The payroll rows matching wFrom and wControleSituacao get finProcMovIntFin = 0. The handler
-' then resumes at fim, or restarts at Reinicio when no payroll rows match.
+' at 0. The payroll rows that phase 3 found not yet integrated (dsetMarca) get finProcMovIntFin =
+' 0; before phase 3 there are none. The handler then resumes at fim.
 TrataErro:
 15705:  If TamQuebra = 1 Then
 15710:      i = oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Geração Integração Contas a Pagar PC1: " & TamQuebra & " Lin.: " & Erl & " SQl.: " & wCompetencia)
@@ -1551,19 +1555,11 @@ TrataErro:
 15845:          End If
 15850:      End With
 15855:  Next
-15860:  y = 0
-15865:  dset = HSIS.BDConexao.Execute("SELECT Count(*) AS C  " & wFrom & wControleSituacao, , 0)
-15870:  y = dset.Fields("c").Value
-15875:  If y <> 0 Then
-15880:      wPercentual = 100 / y
-15885:      countreg = 0
-15890:  Else
-15895:      GoTo Reinicio
-15900:  End If
-15905:  dset = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & wFrom & wControleSituacao, , 0)
+15885:  countreg = 0
+15905:  dset = dsetMarca
 15910:  i = CR_fSetProgresso("Geração Integração Contas a Pagar...", 1, "Inicializando... ", _
                              "", 0)
-15915:  Do While dset.EOF = False
+15915:  Do While Not dset Is Nothing AndAlso dset.EOF = False
 15920:      Sql = "UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = 0"
 15925:      Sql = Sql & " WHERE "
 15930:      Sql = Sql & " finCodPessoa = " & dset.Fields("finCodPessoa").Value
@@ -1573,7 +1569,8 @@ TrataErro:
 15950:      Sql = Sql & " AND finDtInicVigencia = " & oLib.CR_FormatData(dset.Fields("finDtInicVigencia").Value, HSIS.BDClasse)
 15955:      Sql = Sql & " AND finCaracFolha = " & dset.Fields("finCaracFolha").Value
 15960:      Sql = Sql & " AND finCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
-15965:      HSIS.BDConexao.Execute(Sql, , -1)
+            ' A row that an earlier run had integrated keeps its mark.
+15965:      If Val("" & dset.Fields("finProcMovIntFin").Value) <> 1 Then HSIS.BDConexao.Execute(Sql, , -1)
 15970:      countreg = countreg + 1
 15975:      If countreg Mod 100 = 0 Then
 15980:          i = CR_fSetProgresso("Geração Integração Contas a Pagar...", 1, "Desmarcando Registros Processados...", _

@@ -69,6 +69,8 @@ Partial Friend Class f77GeraIntegracaoCPagarOrig
 		Dim sMsg As String = ""
 		Dim iErrcode As Short
 		Dim sPrincSint As String = ""
+		' The payroll rows as phase 3 finds them, before it marks them; Nothing until then.
+		Dim dsetMarca As Recordset
 
 		On Error GoTo Trata_Erro
 
@@ -406,7 +408,7 @@ B1:
 		sFrom = sFrom & " AND " & oLib.CR_FormatData(dataf, HSIS.BDClasse)
 
 		' sWhere picks unexported rows (flag null or 0) or already exported ones (flag 1).
-		' Phase 3 and the undo reuse it.
+		' Phase 3 reuses it, and the undo the rows that phase 3 read.
 		If opRegAlvo(0).Value Then 'Gerados
 			sWhere = " AND (finProcMovIntFin Is Null OR finProcMovIntFin=0)"
 		ElseIf opRegAlvo(1).Value Then 'exportados
@@ -1304,6 +1306,7 @@ Prox_Reg1:
 			bar100 = 100 / iNroRegs
 			iQtd = 0
 			dset = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & sFrom & sWhere, , 0)
+			dsetMarca = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & sFrom & sWhere, , 0)
 
 			iErro = CR_fSetProgresso("Geração Integração Contas a Pagar...", 1, "Inicializando... ", "", 0)
 
@@ -1387,19 +1390,14 @@ Trata_Erro:
 			End With
 		Next i
 
-		' Flags are cleared using the run's own sFrom and sWhere. With no matching rows it
-		' goes straight to the audit entry.
-		iNroRegs = 0
-		dset = HSIS.BDConexao.Execute("SELECT Count(*) AS C  " & sFrom & sWhere, , 0)
-		iNroRegs = dset.Fields("c").Value
-		If iNroRegs = 0 Then GoTo Registra
-		bar100 = 100 / iNroRegs
+		' Flags are cleared on the rows that phase 3 found not yet integrated (dsetMarca);
+		' before phase 3 there are none.
 		iQtd = 0
-		dset = HSIS.BDConexao.Execute("SELECT FICHAFINANC_DETALHE.* " & sFrom & sWhere, , 0)
+		dset = dsetMarca
 
 		iErro = CR_fSetProgresso("Geração Integração Contas a Pagar...", 1, "Inicializando... ", "", 0)
 
-		Do While Not dset.EOF
+		Do While Not dset Is Nothing AndAlso Not dset.EOF
 
 			Sql = "UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = 0"
 			Sql = Sql & " WHERE "
@@ -1411,7 +1409,8 @@ Trata_Erro:
 			Sql = Sql & " AND finCaracFolha = " & dset.Fields("finCaracFolha").Value
 			Sql = Sql & " AND finCodigoRubrica = " & dset.Fields("finCodigoRubrica").Value
 
-			HSIS.BDConexao.Execute(Sql)
+			' A row that an earlier run had integrated keeps its mark.
+			If Val("" & dset.Fields("finProcMovIntFin").Value) <> 1 Then HSIS.BDConexao.Execute(Sql)
 
 			iQtd = iQtd + 1
 			If iQtd Mod 100 = 0 Then

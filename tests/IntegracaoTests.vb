@@ -144,6 +144,25 @@ Public Class IntegracaoTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' Both forms, generating again the payroll already integrated ("Somente Registros já
+    ''' Processados"): an error before the species is done (it has no name) undoes the run: no
+    ''' title, the numbering stays, and the payroll keeps the mark of the run that integrated it.
+    ''' </summary>
+    <Fact>
+    Public Sub ErroNaRegeracaoMantemAFolhaIntegrada()
+        For Each f As Object In New Object() {New ZentaRia.f77GeraIntegracaoCPagarNew, New ZentaRia.f77GeraIntegracaoCPagar}
+            CenarioComProjeto(21)
+            Executa("UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = 1")
+            Executa("UPDATE FIN_ESPECIE_PAGTO SET Denominacao = NULL")
+            GeraNaTela(f, , 1)
+            Assert.Equal({"Erro", "Exclusão Geração Parcial"}, BaseTeste.Dialogos)
+            Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE")))
+            Assert.Equal(1, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
+            Assert.Equal("10", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO"))
+        Next
+    End Sub
+
     ''' <summary>An account at scope 22 (by project) refuses the run before any payroll row is marked.</summary>
     <Fact>
     Public Sub AbrangenciaPorProjetoRecusaAGeracao()
@@ -344,23 +363,6 @@ Public Class IntegracaoTests
         GeraPadrao(0)
         Assert.Equal(#3/25/2024#, CDate(Valor("SELECT DISTINCT ID_DATA_VENCIMENTO FROM MOV_FINANCEIRO_DETALHE")))
         Assert.Equal("7-P", Valor("SELECT CONCAT(ID_FLOUT, ID_FLOUT_SINAL, ID_FLOUT_A_P) FROM MOV_FINANCEIRO_HEADER"))
-    End Sub
-
-    ''' <summary>
-    ''' Generating again the payroll already integrated ("Somente Registros já Processados"), an
-    ''' error before the species is done (it has no name) undoes the run: no title, the numbering
-    ''' stays, and the run's payroll lines are left unmarked.
-    ''' </summary>
-    <Fact>
-    Public Sub ErroNaGeracaoDesmarcaAFolha()
-        Cenario()
-        Executa("UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = 1")
-        Executa("UPDATE FIN_ESPECIE_PAGTO SET Denominacao = NULL")
-        GeraPadrao(1)
-        Assert.Equal({"Erro", "Exclusão Geração Parcial"}, BaseTeste.Dialogos)
-        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE")))
-        Assert.Equal(0, CInt(Valor("SELECT finProcMovIntFin FROM FICHAFINANC_DETALHE WHERE finCodPessoa = 7")))
-        Assert.Equal("10", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO"))
     End Sub
 
 End Class
