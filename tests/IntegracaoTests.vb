@@ -111,7 +111,8 @@ Public Class IntegracaoTests
         CenarioComProjeto(25)
         Executa("UPDATE CONTA_CONTABIL SET ccoCaracFuncCodMaoObra = ?", "OUT")
         Executa("INSERT INTO CONTA_CONTABIL (ccoCodEmpresa, ccoCodPlanoContas, ccoCodContaEstrutMestra, ccoCodContaEstrutDetalhe, ccoCaracOrgEmpresa, ccoCaracFuncCodMaoObra, ccoCodContabilExportado, ccoCodHistorico, ccoReserva) VALUES (?, ?, ?, ?, ?, ?, ?, 1, ?)", "001", "PL1", "2101", "02", "000", "MO", "210102", "CF2")
-        Dim f = GeraPadrao(0)
+        Dim f As New ZentaRia.f77GeraIntegracaoCPagar
+        GeraNaTela(f)
 
         ' Phase 1: 1000.01 split 60/40, the share that closes 100 taking the remainder.
         Assert.Equal(600.0, CDbl(Valor("SELECT cttValor FROM CONTABIL_TRAB_PROJ_ATIV_CPAG WHERE cttCodCentroCusto = ?", "CC1")))
@@ -167,7 +168,7 @@ Public Class IntegracaoTests
     <Fact>
     Public Sub AbrangenciaPorProjetoRecusaAGeracao()
         CenarioComProjeto(22)
-        GeraPadrao(0)
+        GeraNaTela(New ZentaRia.f77GeraIntegracaoCPagar)
         ' The refusal, under the program's own title, is the run's one message: no "Rotina concluída".
         Assert.Equal({"ZentaRia"}, BaseTeste.Dialogos)
         Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM FICHAFINANC_DETALHE WHERE finProcMovIntFin = 1")))
@@ -176,8 +177,8 @@ Public Class IntegracaoTests
     <Fact>
     Public Sub NaoIntegraDuasVezesAMesmaFolha()
         Cenario()
-        GeraPadrao(0)
-        GeraPadrao(0)
+        GeraNaTela(New ZentaRia.f77GeraIntegracaoCPagar)
+        GeraNaTela(New ZentaRia.f77GeraIntegracaoCPagar)
         ' The second run finds the payroll already marked: no new title, the numbering stays.
         Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_HEADER")))
         Assert.Equal("11", "" & Valor("SELECT InicNroSeqTitulo FROM FIN_ESPECIE_PAGTO WHERE CodEspecie = ?", "ESP1"))
@@ -312,25 +313,6 @@ Public Class IntegracaoTests
     End Sub
 
     ''' <summary>
-    ''' Runs f77GeraIntegracaoCPagar on the scenario for the payroll lines of option pRegAlvo (0 not
-    ''' yet integrated, 1 already integrated), with the species rows given ticked too; the form, closed.
-    ''' </summary>
-    Private Shared Function GeraPadrao(ByVal pRegAlvo As Short, ByVal ParamArray pOutrasEspecies() As Integer) As ZentaRia.f77GeraIntegracaoCPagar
-        Dim f As New ZentaRia.f77GeraIntegracaoCPagar
-        f.Show()
-        BaseTeste.Responde(DialogResult.OK)
-        Seleciona(f)
-        For Each iLinha In pOutrasEspecies
-            f.grEspPg.Row = iLinha
-            Chama(f, "grEspPg_DblClick")
-        Next
-        f.opRegAlvo(pRegAlvo).Value = True
-        Chama(f, "cmdGeraCtbl_Click")
-        f.Close()
-        Return f
-    End Function
-
-    ''' <summary>
     ''' Species PEN (one global title, supplier F900) and SAL (a title a person, on account 2102),
     ''' both ticked: PEN's lines carry F900 and its name, SAL's the person's own supplier code.
     ''' </summary>
@@ -346,7 +328,7 @@ Public Class IntegracaoTests
         Executa("DELETE FROM FIN_FORNECFIN WHERE Codigo = ?", "F900")
         Executa("INSERT INTO FIN_FORNECFIN (CodEmpresa, Codigo, Denominacao) VALUES (?, ?, ?)", "000", "F900", "Instituto de Previdência")
         Executa("REPLACE INTO SIS_CAMPO_USUARIO (CodPessoa, NroCampo, Valor) VALUES (7, 9901, ?)", "C0007")
-        GeraPadrao(0, 2)
+        GeraNaTela(New ZentaRia.f77GeraIntegracaoCPagar, , , 2)
         Assert.Equal("F900 Instituto de Previdência", Valor("SELECT DISTINCT CONCAT(ID_FORNECEDOR_CODIGO, ' ', ID_RAZAO_SOCIAL_FORNECEDOR) FROM MOV_FINANCEIRO_DETALHE WHERE ID_ESPECIE_PAGAMENTO = ?", "PEN"))
         Assert.Equal("C0007", Valor("SELECT DISTINCT ID_FORNECEDOR_CODIGO FROM MOV_FINANCEIRO_DETALHE WHERE ID_ESPECIE_PAGAMENTO = ?", "SAL"))
     End Sub
@@ -360,7 +342,7 @@ Public Class IntegracaoTests
     Public Sub VencimentoSegueAEspecie()
         Cenario()
         Executa("UPDATE FIN_ESPECIE_PAGTO SET UtilizaCalendario = 1, NroDiasFlout = 7, SinalFlout = 1, PagtoTitulo = 1")
-        GeraPadrao(0)
+        GeraNaTela(New ZentaRia.f77GeraIntegracaoCPagar)
         Assert.Equal(#3/25/2024#, CDate(Valor("SELECT DISTINCT ID_DATA_VENCIMENTO FROM MOV_FINANCEIRO_DETALHE")))
         Assert.Equal("7-P", Valor("SELECT CONCAT(ID_FLOUT, ID_FLOUT_SINAL, ID_FLOUT_A_P) FROM MOV_FINANCEIRO_HEADER"))
     End Sub
