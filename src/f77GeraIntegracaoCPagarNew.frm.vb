@@ -172,6 +172,9 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
         ' is open for this species yet, so the first row only records the key.
         Dim ByEmpTrb As String = ""
         Dim ByFilialTrabTransf As String = ""
+        ' Filial of the current phase 2 group where the query selects it (GeracaoTitulo 2 and
+        ' characteristics 8, 9, 19, 21, 24, 25 and 26); else 0, as a company-level header has.
+        Dim vNroFilialTrb As Object = Nothing
         ' Date of the open title. On a key change, wgaux is set to it for a moment so GravaHeader
         ' receives the date of the title being closed. gDtLctoAux2 keeps the new date to restore
         ' afterwards.
@@ -1157,6 +1160,10 @@ ProxFilial:
 14070:                      If dTotalFilialRateio = 0 Then
 14075:                          GoTo ProxTrb
 14080:                      End If
+                        vNroFilialTrb = If(dsetEP.Fields("GeracaoTitulo").Value = 2 Or dset.Fields("cstCaractOrganiz").Value = 8 Or _
+                            dset.Fields("cstCaractOrganiz").Value = 9 Or dset.Fields("cstCaractOrganiz").Value = 19 Or _
+                            dset.Fields("cstCaractOrganiz").Value = 21 Or dset.Fields("cstCaractOrganiz").Value = 24 Or _
+                            dset.Fields("cstCaractOrganiz").Value = 25 Or dset.Fields("cstCaractOrganiz").Value = 26, dsettrb.Fields("cttNroFilial").Value, 0)
 14085:                      If dsetEP.Fields("GeracaoTitulo").Value <> 0 Or dsetEP.Fields("GeraHeader").Value <> 1 Then
 14090:                          If dsetEP.Fields("FloutDtTitulo").Value = 0 Then
 14095:                              wDtTitulo = dtFim
@@ -1177,11 +1184,11 @@ ProxFilial:
 14165:                                      GravaHeader(ByLinha, sCodEmpresa, ByFilialTrabTransf, ByEmpTrb, ByCodPatr, wgaux, dTotCredito)
 14170:                                      gDtLctoAux = gDtLctoAux2
 14175:                                      ByEmpTrb = sCodEmpresa
-14180:                                      ByFilialTrabTransf = "" & dsettrb.Fields("cttNroFilial").Value
+14180:                                      ByFilialTrabTransf = "" & vNroFilialTrb
 14185:                                      ByCodPatr = "" & dsettrb.Fields("cttCodPatrAfetado").Value
 14190:                                  End If
 14195:                              ElseIf dsetEP.Fields("GeracaoTitulo").Value = 2 Or dsetEP.Fields("GeraHeader").Value = 2 Or dsetEP.Fields("GeraHeader").Value = 3 Then
-14200:                                  If ByEmpTrb <> sCodEmpresa Or ByFilialTrabTransf <> Trim("" & dsettrb.Fields("cttNroFilial").Value) Or ByCodPatr <> Trim("" & dsettrb.Fields("cttCodPatrAfetado").Value) Or gDtLctoAux <> wgaux Then
+14200:                                  If ByEmpTrb <> sCodEmpresa Or ByFilialTrabTransf <> Trim("" & vNroFilialTrb) Or ByCodPatr <> Trim("" & dsettrb.Fields("cttCodPatrAfetado").Value) Or gDtLctoAux <> wgaux Then
 14205:                                      gDtLctoAux2 = wgaux
 14210:                                      wgaux = gDtLctoAux
 14215:                                      If dsetEP.Fields("GeraHeader").Value = 3 Then
@@ -1192,13 +1199,13 @@ ProxFilial:
 14240:                                      GravaHeader(ByLinha, sCodEmpresa, ByFilialTrabTransf, ByEmpTrb, ByCodPatr, wgaux, dTotCredito)
 14245:                                      gDtLctoAux = gDtLctoAux2
 14250:                                      ByEmpTrb = sCodEmpresa
-14255:                                      ByFilialTrabTransf = "" & dsettrb.Fields("cttNroFilial").Value
+14255:                                      ByFilialTrabTransf = "" & vNroFilialTrb
 14260:                                      ByCodPatr = "" & dsettrb.Fields("cttCodPatrAfetado").Value
 14265:                                  End If
 14270:                              End If
 14275:                          Else
 14280:                              ByEmpTrb = sCodEmpresa
-14285:                              ByFilialTrabTransf = "" & dsettrb.Fields("cttNroFilial").Value
+14285:                              ByFilialTrabTransf = "" & vNroFilialTrb
 14290:                              gDtLctoAux = wgaux
 14295:                              ByCodPatr = "" & dsettrb.Fields("cttCodPatrAfetado").Value
 14300:                          End If
@@ -1270,19 +1277,19 @@ ProxFilial:
 14595:                              .ID_CONTA_CONTABIL = "" & dset.Fields("ccoCodContabilExportado").Value
 14600:                              .ID_HISTORICO_CONTABIL = fGetDescrHist(sCodEmpresa, "" & dset.Fields("ccoCodHistorico").Value)
 14605:                          End If
-14610:                          .ID_FILIAL_CODIGO_HUMANUS = "" & dsettrb.Fields("cttNroFilial").Value
+14610:                          .ID_FILIAL_CODIGO_HUMANUS = "" & vNroFilialTrb
 14615:                          oModObj.CR_CodEmpresa = sCodEmpresa
-14620:                          .ID_FILIAL_DENOMINACAO_HUMANUS = oModObj.CR_fGetNomeFilial("" & dsettrb.Fields("cttNroFilial").Value)
-14625:                          oFAD.CR_fGetParamGEF(2, sCodEmpresa, dsettrb.Fields("cttNroFilial").Value, 80, sCampoAux)
+14620:                          .ID_FILIAL_DENOMINACAO_HUMANUS = oModObj.CR_fGetNomeFilial("" & vNroFilialTrb)
+14625:                          oFAD.CR_fGetParamGEF(2, sCodEmpresa, vNroFilialTrb, 80, sCampoAux)
 14630:                          .ID_FILIAL_COD_FIN_CONTABIL = Strings.Left(sCampoAux, 17)
-14635:                          oFAD.CR_fGetParamGEF(2, sCodEmpresa, dsettrb.Fields("cttNroFilial").Value, 81, sCampoAux)
+14635:                          oFAD.CR_fGetParamGEF(2, sCodEmpresa, vNroFilialTrb, 81, sCampoAux)
 14640:                          .ID_FILIAL_SUP_FIN_CONTABIL = Strings.Left(sCampoAux, 30)
 14645:                          sCalend_Cod = ""
 14650:                          sCalend_Den = ""
 14655:                          .ID_CALENDARIO = sCalend_Cod
 14660:                          .ID_CALENDARIO_DENOMINACAO = sCalend_Den
 14665:                          If dsetEP.Fields("UtilizaCalendario").Value = 1 Then
-14670:                              fBuscaCalendario(sCodEmpresa, dsettrb.Fields("cttNroFilial").Value, sCalend_Cod, sCalend_Den)
+14670:                              fBuscaCalendario(sCodEmpresa, vNroFilialTrb, sCalend_Cod, sCalend_Den)
 14675:                              .ID_CALENDARIO = sCalend_Cod
 14680:                              .ID_CALENDARIO_DENOMINACAO = sCalend_Den
 14685:                          End If
@@ -1402,7 +1409,7 @@ ProxFilial:
 15235:                          End If
 15240:                          If dsetEP.Fields("GeracaoTitulo").Value = 0 And dsetEP.Fields("GeraHeader").Value = 1 Then
 15245:                              ByEmpTrb = sCodEmpresa
-15250:                              ByFilialTrabTransf = dsettrb.Fields("cttNroFilial").Value
+15250:                              ByFilialTrabTransf = vNroFilialTrb
 15255:                              gDtLctoAux = wgaux
 15260:                              GravaHeader(ByLinha, sCodEmpresa, ByFilialTrabTransf, ByEmpTrb, ByCodPatr, wgaux, dTotCredito)
 15265:                          End If

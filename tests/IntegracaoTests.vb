@@ -275,17 +275,21 @@ Public Class IntegracaoTests
 
     ''' <summary>
     ''' Lotação L1 split 64.02/0.07/35.91 between three cost centres: in both forms the last share
-    ''' takes the remainder, so the work lines add up to the payroll's 1000.01.
+    ''' takes the remainder, so the work lines add up to the payroll's 1000.01, and so does the
+    ''' title that phase 2 makes of them: in the New form too, whose lines here, at characteristic
+    ''' 1 and one title a company, have no branch.
     ''' </summary>
     <Fact>
     Public Sub RateioPorCentroDeCustoFechaOValor()
         For Each f As Object In New Object() {New ZentaRia.f77GeraIntegracaoCPagarNew, New ZentaRia.f77GeraIntegracaoCPagar}
             Cenario()
+            Executa("UPDATE FIN_ESPECIE_PAGTO SET CodNatDespesa = ?", "ND1")
             Executa("DELETE FROM MAPA_CUSTO")
             Executa("INSERT INTO CENTRO_CUSTO (ccuCodEmpresa, ccuCodCentroCusto, ccuDenominacao) VALUES (?, ?, ?)", "001", "CC3", "Centro 3")
             Executa("INSERT INTO MAPA_CUSTO (mapCodEmpresa, mapCodLotacao, mapCodCentroCusto, mapParticipacao) VALUES (?, ?, ?, 64.02), (?, ?, ?, 0.07), (?, ?, ?, 35.91)", "001", "L1", "CC1", "001", "L1", "CC2", "001", "L1", "CC3")
             GeraNaTela(f)
             Assert.Equal(1000.01, CDbl(Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB_PROJ_ATIV_CPAG")), 2)
+            Assert.Equal(1000.01, CDbl(Valor("SELECT ID_VALOR_TOTAL_TITULO FROM MOV_FINANCEIRO_HEADER")), 2)
         Next
     End Sub
 
