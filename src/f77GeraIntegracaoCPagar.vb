@@ -658,6 +658,9 @@ TrataErro:
             End If
             For byFilial = vtCSGI(dset.Fields("grrCodSubGrupo").Value) To vtCSGF(dset.Fields("grrCodSubGrupo").Value)
                 If byFilial = 0 Then GoTo ProxFilial
+                ' Each further selected species on the same account loads the subgroup's account
+                ' row again, next to the first; the value goes to the account once.
+                If byFilial > vtCSGI(dset.Fields("grrCodSubGrupo").Value) And vtCodContaEstrutMestra(byFilial) = vtCodContaEstrutMestra(byFilial - 1) Then GoTo ProxFilial
                 lCodPessoaPsq = dset.Fields("rtlCodPessoa").Value
                 iFilialPsq = dset.Fields("rtlNroFilial").Value
                 If lCodPessoa <> lCodPessoaPsq Then
