@@ -673,6 +673,9 @@ Reinicio:
 12135:                  If byFilial = 0 Then
 12140:                      GoTo ProxFilial
 12145:                  End If
+                    ' Each further selected species on the same account loads the subgroup's account
+                    ' row again, next to the first; the value goes to the account once.
+                    If byFilial > vtCSGI(dset.Fields("grrCodSubGrupo").Value) And vtCodContaEstrutMestra(byFilial) = vtCodContaEstrutMestra(byFilial - 1) Then GoTo ProxFilial
 12150:                  lCodPessoaPsq = dset.Fields("fihCodPessoa").Value
 12155:                  iFilialPsq = dset.Fields("fihNroFilial").Value
 12160:                  If lCodPessoa <> lCodPessoaPsq Then

@@ -473,6 +473,9 @@ B1:
 				If iLoop2 = 0 Then
 					GoTo Prox_Reg
 				End If
+				' Each further selected species on the same account loads the subgroup's account
+				' row again, next to the first; the value goes to the account once.
+				If iLoop2 > vtCSGI(dset.Fields("grrCodSubGrupo").Value) And vtCodContaEstrutMestra(iLoop2) = vtCodContaEstrutMestra(iLoop2 - 1) Then GoTo Prox_Reg
 
 				lCodPessoaPsq = dset.Fields("fihCodPessoa").Value
 				iFilialPsq = dset.Fields("fihNroFilial").Value

@@ -338,17 +338,21 @@ Public Class IntegracaoTests
     End Sub
 
     ''' <summary>
-    ''' Species ESP1 and ESP2 on the same account 2101, both ticked: the payroll's 1000.01 goes to
-    ''' the work lines once, and each species' title, which takes its whole account, comes to 1000.01.
+    ''' Both forms, species ESP1 and ESP2 on the same account 2101, both ticked: the payroll's
+    ''' 1000.01 goes to the work lines once, and each species' title, which takes its whole
+    ''' account, comes to 1000.01.
     ''' </summary>
     <Fact>
     Public Sub DuasEspeciesNaMesmaContaNaoDobramOValor()
-        Cenario()
-        Executa("INSERT INTO FIN_ESPECIE_PAGTO (CodEmpresa, CodEspecie, Denominacao, Habilitado, GeracaoTitulo, GeraHeader, CodEmpresaPlanoContas, CodPlanoContas, CodContaEstruturaMestra, UtilizaCalendario, FloutDtTitulo, NroDiasFlout, SinalFlout, PagtoTitulo, InicNroSeqTitulo, CodFornecedor) VALUES (?, ?, ?, 0, 1, 0, ?, ?, ?, 0, 0, 0, 0, 0, ?, ?)", "000", "ESP2", "Adiantamentos", "001", "PL1", "2101", "20", "F1")
-        GeraNaTela(New ZentaRia.f77GeraIntegracaoCPagar, , , 2)
-        Assert.Equal(1000.01, CDbl(Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB_PROJ_ATIV_CPAG")), 2)
-        For Each sEspecie As String In {"ESP1", "ESP2"}
-            Assert.Equal(1000.01, CDbl(Valor("SELECT ID_VALOR_TOTAL_TITULO FROM MOV_FINANCEIRO_HEADER WHERE ID_ESPECIE_PAGAMENTO = ?", sEspecie)), 2)
+        For Each f As Object In New Object() {New ZentaRia.f77GeraIntegracaoCPagarNew, New ZentaRia.f77GeraIntegracaoCPagar}
+            Cenario()
+            Executa("UPDATE FIN_ESPECIE_PAGTO SET CodNatDespesa = ?", "ND1")
+            Executa("INSERT INTO FIN_ESPECIE_PAGTO (CodEmpresa, CodEspecie, Denominacao, Habilitado, GeracaoTitulo, GeraHeader, CodEmpresaPlanoContas, CodPlanoContas, CodContaEstruturaMestra, UtilizaCalendario, FloutDtTitulo, NroDiasFlout, SinalFlout, PagtoTitulo, InicNroSeqTitulo, CodFornecedor, CodNatDespesa) VALUES (?, ?, ?, 0, 1, 0, ?, ?, ?, 0, 0, 0, 0, 0, ?, ?, ?)", "000", "ESP2", "Adiantamentos", "001", "PL1", "2101", "20", "F1", "ND1")
+            GeraNaTela(f, , , 2)
+            Assert.Equal(1000.01, CDbl(Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB_PROJ_ATIV_CPAG")), 2)
+            For Each sEspecie As String In {"ESP1", "ESP2"}
+                Assert.Equal(1000.01, CDbl(Valor("SELECT ID_VALOR_TOTAL_TITULO FROM MOV_FINANCEIRO_HEADER WHERE ID_ESPECIE_PAGAMENTO = ?", sEspecie)), 2)
+            Next
         Next
     End Sub
 
