@@ -172,8 +172,8 @@ Partial Friend Class f77GeraIntegracaoCPagarNew
         ' is open for this species yet, so the first row only records the key.
         Dim ByEmpTrb As String = ""
         Dim ByFilialTrabTransf As String = ""
-        ' Filial of the current phase 2 group where the query selects it (GeracaoTitulo 2 and
-        ' characteristics 8, 9, 19, 21, 24, 25 and 26); else 0, as a company-level header has.
+        ' Filial of the current phase 2 group where the query selects it (the group has one);
+        ' else 0, as a company-level header has.
         Dim vNroFilialTrb As Object = Nothing
         ' Date of the open title. On a key change, wgaux is set to it for a moment so GravaHeader
         ' receives the date of the title being closed. gDtLctoAux2 keeps the new date to restore
@@ -982,8 +982,11 @@ ProxFilial:
                            dset.Fields("cstCaractOrganiz").Value = 25 Or dset.Fields("cstCaractOrganiz").Value = 26 Then
 13460:                      Sql = Sql & ", cttNroFilial, cttCodPatrAfetado, cttCodCentroCusto, cttCodMaoObra"
 13465:                  End If
+                        ' 5, 6, 7 and 16 group by the account's filial as well.
 13470:                  If dset.Fields("cstCaractOrganiz").Value = 8 Or dset.Fields("cstCaractOrganiz").Value = 9 Or _
-                           dset.Fields("cstCaractOrganiz").Value = 19 Then
+                           dset.Fields("cstCaractOrganiz").Value = 19 Or dset.Fields("cstCaractOrganiz").Value = 5 Or _
+                           dset.Fields("cstCaractOrganiz").Value = 6 Or dset.Fields("cstCaractOrganiz").Value = 7 Or _
+                           dset.Fields("cstCaractOrganiz").Value = 16 Then
 13475:                      Sql = Sql & ", cttNroFilial"
 13480:                  End If
 13485:                  If dset.Fields("cstCaractOrganiz").Value = 10 Or dset.Fields("cstCaractOrganiz").Value = 11 Or _
@@ -1163,10 +1166,7 @@ ProxFilial:
 14070:                      If dTotalFilialRateio = 0 Then
 14075:                          GoTo ProxTrb
 14080:                      End If
-                        vNroFilialTrb = If(dsetEP.Fields("GeracaoTitulo").Value = 2 Or dset.Fields("cstCaractOrganiz").Value = 8 Or _
-                            dset.Fields("cstCaractOrganiz").Value = 9 Or dset.Fields("cstCaractOrganiz").Value = 19 Or _
-                            dset.Fields("cstCaractOrganiz").Value = 21 Or dset.Fields("cstCaractOrganiz").Value = 24 Or _
-                            dset.Fields("cstCaractOrganiz").Value = 25 Or dset.Fields("cstCaractOrganiz").Value = 26, dsettrb.Fields("cttNroFilial").Value, 0)
+                        vNroFilialTrb = If(InStr(Strings.Left(Sql, InStr(Sql, " FROM ")), "cttNroFilial") > 0, dsettrb.Fields("cttNroFilial").Value, 0)
 14085:                      If dsetEP.Fields("GeracaoTitulo").Value <> 0 Or dsetEP.Fields("GeraHeader").Value <> 1 Then
 14090:                          If dsetEP.Fields("FloutDtTitulo").Value = 0 Then
 14095:                              wDtTitulo = dtFim

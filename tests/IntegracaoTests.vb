@@ -291,6 +291,13 @@ Public Class IntegracaoTests
             Assert.Equal(1000.01, CDbl(Valor("SELECT SUM(cttValor) FROM CONTABIL_TRAB_PROJ_ATIV_CPAG")), 2)
             Assert.Equal(1000.01, CDbl(Valor("SELECT ID_VALOR_TOTAL_TITULO FROM MOV_FINANCEIRO_HEADER")), 2)
         Next
+        ' At characteristic 5 (the cost centres of the account's branch, 1) the New form's lines carry that branch.
+        Cenario()
+        Executa("UPDATE FIN_ESPECIE_PAGTO SET CodNatDespesa = ?", "ND1")
+        Executa("UPDATE CONTA_ESTRUTURA SET cstCaractOrganiz = 5")
+        Executa("UPDATE CONTA_CONTABIL SET ccoCaracOrgFilial = 1")
+        GeraNaTela(New ZentaRia.f77GeraIntegracaoCPagarNew)
+        Assert.Equal("1", "" & Valor("SELECT DISTINCT ID_FILIAL_CODIGO_HUMANUS FROM MOV_FINANCEIRO_DETALHE"))
     End Sub
 
     ''' <summary>
