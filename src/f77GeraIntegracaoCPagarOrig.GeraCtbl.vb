@@ -1393,14 +1393,15 @@ Trata_Erro:
 			End With
 		Next i
 
-		' Flags are cleared on the rows that phase 3 found not yet integrated (dsetMarca);
-		' before phase 3 there are none.
+		' Flags are cleared on the rows that phase 3 found not yet integrated (dsetMarca).
+		' Before phase 3 there are none, and it goes straight to the audit entry.
+		If dsetMarca Is Nothing Then GoTo Registra
 		iQtd = 0
 		dset = dsetMarca
 
 		iErro = CR_fSetProgresso("Geração Integração Contas a Pagar...", 1, "Inicializando... ", "", 0)
 
-		Do While Not dset Is Nothing AndAlso Not dset.EOF
+		Do While Not dset.EOF
 
 			Sql = "UPDATE FICHAFINANC_DETALHE SET finProcMovIntFin = 0"
 			Sql = Sql & " WHERE "

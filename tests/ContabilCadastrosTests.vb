@@ -268,6 +268,7 @@ Public Class ContabilCadastrosTests
                 "INSERT INTO GRUPAMENTO_CONTABILIZACAO (gcoCodEmpresa, gcoCodGrupo, gcoCodSubGrupo, gcoCodPlanoContas, gcoCodContaEstrutMestra, gcoPercentual, gcoReserva) VALUES ('001', 901, 1, 'T5', '20', 100, ''), ('001', 901, 2, 'T5', '20', 60, '')")
         Dim f As f77GrupoContabil = Global.ZentaRia.My.MyProject.Forms.f77GrupoContabil
         ' A user who may not change the entries (CTBRUBR 10111) stays on the list.
+        Dim sPriv As String = CTLib.PE_Priv.ContabRubr
         CR77LibLogin.HSIS.UsrNivel = 1
         CTLib.PE_Priv.ContabRubr = "10111"
         Try
@@ -280,6 +281,7 @@ Public Class ContabilCadastrosTests
             Aciona(f, "grCot_DblClick")
         Finally
             CR77LibLogin.HSIS.UsrNivel = 0
+            CTLib.PE_Priv.ContabRubr = sPriv
         End Try
         Assert.Equal(0, f.SSTab1.Tab)
         Assert.Contains("Privilégio", Dialogos)
