@@ -150,11 +150,7 @@ Public Class ContabilizacaoTests
     Public Sub TransferidoGrupamentoPALevaSeuProjeto()
         IntegracaoTests.Cenario()
         IntegracaoTests.Executa("UPDATE CONTA_ESTRUTURA SET cstCaractOrganiz = 21")
-        IntegracaoTests.Executa("UPDATE GRUPAMENTO SET gsgCodGrupamento = ?", "PA")
-        IntegracaoTests.Executa("INSERT INTO FICHAFINANC_HEADER (fihCodEmpresa, fihNroFilial, fihCodLotacao, fihCodPessoa, fihDataCompet, fihTipoFolha, fihTipoFolhaSecund, fihDtInicVigencia, fihDtFimVigencia, fihCaracFolha, fihDataPagto, fihTipoSalario, fihCodRecebimento, fihTipoPessoa, fihCodMaoObra) VALUES (?, 1, ?, 8, 202403, ?, ?, ?, ?, 0, ?, ?, ?, ?, ?)", "001", "L1", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31", "M", "1", "E", "MO")
-        IntegracaoTests.Executa("INSERT INTO RATEIO_PROJETO_ATIV (rtpCodEmpresa, rtpCodProjeto, rtpCodAtividade, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorMonetario, rtpCodLotacao) VALUES (?, ?, ?, 8, ?, ?, 202403, ?, ?, 0, 100, 500, ?)", "001", "P2", "A2", "0101", "0101", "2024-03-01", "2024-03-31", "L1")
-        IntegracaoTests.Executa("REPLACE INTO PESSOA_FUNC (pfuCodPessoa, pfuDtInicioContrato) VALUES (8, ?)", "2020-01-01")
-        IntegracaoTests.Executa("INSERT INTO HIST_LOTACAO VALUES (8, ?, ?, 1, ?), (8, ?, ?, 1, ?)", "2020-01-01", "001", "L2", "2024-03-11", "001", "L1")
+        IntegracaoTests.Transferido()
         ZentaRia.CTLib.CT_TipoRateioProjeto = 1
         Dim f As Object = AbreMenu(3)
         BaseTeste.Responde(DialogResult.Yes)

@@ -193,15 +193,23 @@ Public Class IntegracaoTests
     Public Sub TransferidoGrupamentoPALevaSeuProjeto()
         CenarioComProjeto(21)
         Executa("UPDATE FIN_ESPECIE_PAGTO SET CodNatDespesa = ?", "ND1")
+        Transferido()
+        GeraNaTela(New ZentaRia.f77GeraIntegracaoCPagarNew)
+        Assert.Equal("L2 P2 A2", Valor("SELECT DISTINCT CONCAT_WS(' ', cttCodLotacao, cttCodProjeto, cttCodAtividade) FROM CONTABIL_TRAB_PROJ_ATIV_CPAG WHERE cttCodPessoa = 8"))
+        Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = ? AND ID_PROJETO_CODIGO = ? AND ID_PROJETO_ATIVIDADE_CODIGO = ?", "11", "P2", "A2")))
+    End Sub
+
+    ''' <summary>
+    ''' Grouping PA, and person 8 on lotação L1 of branch 1 with project P2, activity A2 and 500 of
+    ''' rubric 100, moved there from L2 on 11/03/2024 (HIST_LOTACAO, contract since 2020).
+    ''' </summary>
+    Friend Shared Sub Transferido()
         Executa("UPDATE GRUPAMENTO SET gsgCodGrupamento = ?", "PA")
         Executa("INSERT INTO FICHAFINANC_HEADER (fihCodEmpresa, fihNroFilial, fihCodLotacao, fihCodPessoa, fihDataCompet, fihTipoFolha, fihTipoFolhaSecund, fihDtInicVigencia, fihDtFimVigencia, fihCaracFolha, fihDataPagto, fihTipoSalario, fihCodRecebimento, fihTipoPessoa, fihCodMaoObra) VALUES (?, 1, ?, 8, 202403, ?, ?, ?, ?, 0, ?, ?, ?, ?, ?)", "001", "L1", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31", "M", "1", "E", "MO")
         Executa("INSERT INTO FICHAFINANC_DETALHE (finCodPessoa, finDataCompet, finTipoFolha, finTipoFolhaSecund, finDtInicVigencia, finCaracFolha, finCodigoRubrica, finProcMovIntFin) VALUES (8, 202403, ?, ?, ?, 0, 100, 0)", "0101", "0101", "2024-03-01")
         Executa("INSERT INTO RATEIO_PROJETO_ATIV (rtpCodEmpresa, rtpCodProjeto, rtpCodAtividade, rtpCodPessoa, rtpTipoFolha, rtpTipoFolhaSecund, rtpDataCompet, rtpDtInicVigencia, rtpDtFimVigencia, rtpCaracFolha, rtpCodigoRubrica, rtpValorReferencia, rtpValorMonetario, rtpDataPagto, rtpCodLotacao) VALUES (?, ?, ?, 8, ?, ?, 202403, ?, ?, 0, 100, 30, 500, ?, ?)", "001", "P2", "A2", "0101", "0101", "2024-03-01", "2024-03-31", "2024-03-31", "L1")
         Executa("REPLACE INTO PESSOA_FUNC (pfuCodPessoa, pfuDtInicioContrato) VALUES (8, ?)", "2020-01-01")
         Executa("INSERT INTO HIST_LOTACAO VALUES (8, ?, ?, 1, ?), (8, ?, ?, 1, ?)", "2020-01-01", "001", "L2", "2024-03-11", "001", "L1")
-        GeraNaTela(New ZentaRia.f77GeraIntegracaoCPagarNew)
-        Assert.Equal("L2 P2 A2", Valor("SELECT DISTINCT CONCAT_WS(' ', cttCodLotacao, cttCodProjeto, cttCodAtividade) FROM CONTABIL_TRAB_PROJ_ATIV_CPAG WHERE cttCodPessoa = 8"))
-        Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM MOV_FINANCEIRO_DETALHE WHERE ID_TITULO = ? AND ID_PROJETO_CODIGO = ? AND ID_PROJETO_ATIVIDADE_CODIGO = ?", "11", "P2", "A2")))
     End Sub
 
     ''' <summary>
